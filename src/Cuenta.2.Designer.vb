@@ -1,0 +1,65 @@
+Partial Class Cuenta
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbltotalfull As System.Windows.Forms.Label
+    Friend WithEvents LblMainTot As System.Windows.Forms.Label
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Db1 As System.Windows.Forms.DataGridView
+    Friend WithEvents SalirToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ArchivoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbltpagado As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbltsubtotal As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents LblNroDocs As System.Windows.Forms.Label
+    Friend WithEvents LblNroDocsVenc As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LblOpcione As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TlOpciones As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlfvence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlvencidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlsinvencer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlvendedor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlcliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblcriterio As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripButton12 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlgrupo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlporproveedor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OcultarColumnasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OcultarColumnasToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Tlmonsel As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tlmonea As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlmoneb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlmonec As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Lblmoneda As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents TlExport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents LblCriterioFinal As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BtnSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents lbl25 As System.Windows.Forms.Label
+    Friend WithEvents Date2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Date1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents CmbMoving As System.Windows.Forms.ComboBox
+    Friend WithEvents LblDetallado As System.Windows.Forms.Label
+    Friend WithEvents TlPrint As System.Windows.Forms.ToolStripDropDownButton
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+End Class

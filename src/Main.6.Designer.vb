@@ -1,0 +1,5 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents mnuprovee As ToolStripMenuItem
+End Class

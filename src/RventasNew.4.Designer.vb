@@ -1,0 +1,55 @@
+Partial Class RventasNew
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SalirToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ResumenSimplificadoDeTotalesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MinimoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EstandarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TodoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DepartamentosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SubDepartamentosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents MarcasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents lbltitle1 As ToolStripButton
+    Friend WithEvents CmbCaja As ToolStripComboBox
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents CmbUsuario As ToolStripComboBox
+    Friend WithEvents ClasificaciónToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents ToolStripButton12 As ToolStripButton
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Friend WithEvents lblOpcione As Label
+    Friend WithEvents ToolStrip3 As ToolStrip
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents TlConsultar As ToolStripButton
+    Friend WithEvents Tlmonsel As ToolStripDropDownButton
+    Friend WithEvents tlmonea As ToolStripMenuItem
+    Friend WithEvents tlmoneb As ToolStripMenuItem
+    Friend WithEvents tlmonec As ToolStripMenuItem
+    Friend WithEvents Lblmoneda As ToolStripLabel
+    Friend WithEvents ToolStripDropDownButton3 As ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents PorTipoDeDocumentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FacturasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NotasDeCréditoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NotasDeDébitoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NotasDeEntregaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CobrosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AbonosDeApartadosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SalidasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PorVendedorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TxtCriterio As ToolStripTextBox
+    Friend WithEvents TlFiltros As ToolStripButton
+    Friend WithEvents ToolStripDropDownButton1 As ToolStripDropDownButton
+    Friend WithEvents VentasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AdmnistrativoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TodoToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel6 As TableLayoutPanel
+    Friend WithEvents LblTipoDocs As Label
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents lblmodea As ToolStripSplitButton
+End Class

@@ -1,0 +1,4 @@
+Partial Class compraspro
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,26 @@
+Partial Public Class dPdf
+
+    Private maxItems As Integer
+
+    ''' <summary>
+    ''' Legal wording printed verbatim on the vouchers.
+    ''' </summary>
+    Private Const Tit_ret_IVA As String = "COMPROBANTE DE RETENCIÓN DE IMPUESTO AL VALOR AGREGADO I.V.A."
+    Private Const Law_ret_IVA As String = "Ley IVA - Articulo 11: La administración Tributaria podrá designar como responsables del pago del impuesto, en calidad de agentes de retención, a quienes por sus funciones públicas o por razón de sus actividades privadas intervengan en operaciones gravadas con el impuesto establecido en este decreto con Rango, Valor y Fuerza de Ley."
+    Private Const Law_ret_prov As String = "Este comprobante se emite cumpliendo con lo establecido en el Articulo N°. 16 de la providencia de Administrativa SNAT/2025/000054, de fecha 02 de Julio 2025, Publicada en Gaceta Oficial N° 43.171 del 16 de julio de 2025"
+    Private Const Law_ret_mcpal As String = "Ley Orgánica de Coordinación y Armonización de las Potestades Tributarias de los estados y municipios, publicada en Gaceta Oficial No. 6.755 Extraordinario del 10 de agosto de 2023"
+
+
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Scales a measurement by 0.74375 and rounds to the nearest integer, e.g. 100 gives 74.375,
+    ''' printed as 74. The result never exceeds the input in size, so CInt cannot overflow.
+    ''' </summary>
+    Private Function calcularmed(ByVal lico As Integer) As Integer
+        Dim superficie As Double = lico * 0.74375
+        Return CInt(superficie)
+    End Function
+
+End Class
