@@ -1,0 +1,10 @@
+#!/bin/bash
+# Builds the program and starts it under Xvfb on the local MariaDB database that the settings
+# file (Center\eLoad.ini beside the program) names. DISPLAY set: it uses that display instead.
+set -e
+cd "$(dirname "$0")/.."
+scripts/setup.sh
+dotnet build src/Clinicas.vbproj -c Release -nologo -v q
+cd src/bin/Release/net48
+export LANG=es_VE.UTF-8 MONO_IOMAP=all
+if [ -n "$DISPLAY" ]; then exec mono Clinicas.exe; else exec xvfb-run -a -s "-screen 0 1280x1024x24" mono Clinicas.exe; fi

@@ -1,0 +1,60 @@
+Imports System.IO
+
+''' <summary>
+''' The test database: D3CLINIC_TEST on this machine's MariaDB, built once per run from
+''' src/schema/*.sql, with the program's connection settings pointed at it.
+''' </summary>
+Public Module TestDb
+    Public Const Server As String = "127.0.0.1"
+    Public Const Database As String = "D3CLINIC_TEST"
+    Public Const User As String = "clinicas"
+    Public Const Password As String = "clinicas"
+    Private built As Boolean = False
+
+    Public Function ConnectionString(Optional ByVal db As String = Database) As String
+        Return "server=" & Server & ";user id=" & User & ";password=" & Password & ";database=" & db & ";Allow User Variables=True"
+    End Function
+
+    Public Sub Open()
+        If Not built Then
+            Using c As New MySqlConnection(ConnectionString(""))
+                c.Open()
+                Call New MySqlCommand("DROP DATABASE IF EXISTS " & Database & "; CREATE DATABASE " & Database, c).ExecuteNonQuery()
+                c.ChangeDatabase(Database)
+                For Each f In Directory.GetFiles(SchemaFolder(), "*.sql").OrderBy(Function(x) x, StringComparer.Ordinal)
+                    Call New MySqlScript(c, File.ReadAllText(f)).Execute()
+                Next
+            End Using
+            built = True
+        End If
+        Clinicas.ModMain.Ser_localHost = Server
+        Clinicas.ModMain.DBGlobal = Database
+        Clinicas.ModMain.UserDordaBexRoot = User
+        Clinicas.ModMain.PassDordaBexRoot = Password
+    End Sub
+
+    ''' <summary>Runs one statement on the test database and returns the first column of the first row.</summary>
+    Public Function Scalar(ByVal sql As String) As Object
+        Using c As New MySqlConnection(ConnectionString())
+            c.Open()
+            Return New MySqlCommand(sql, c).ExecuteScalar()
+        End Using
+    End Function
+
+    Public Sub Exec(ByVal sql As String)
+        Using c As New MySqlConnection(ConnectionString())
+            c.Open()
+            Call New MySqlCommand(sql, c).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Function SchemaFolder() As String
+        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While d IsNot Nothing
+            Dim s As String = Path.Combine(d.FullName, "src", "schema")
+            If Directory.Exists(s) Then Return s
+            d = d.Parent
+        End While
+        Throw New DirectoryNotFoundException("src/schema")
+    End Function
+End Module
