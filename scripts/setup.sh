@@ -12,6 +12,7 @@ command -v mono >/dev/null || need+=(mono-complete)
 ls /usr/lib/libgdiplus.so* /usr/lib/*/libgdiplus.so* >/dev/null 2>&1 || need+=(libgdiplus)
 command -v xvfb-run >/dev/null || need+=(xvfb xauth)
 command -v mysqld >/dev/null || command -v mariadbd >/dev/null || need+=(mariadb-server)
+command -v lpadmin >/dev/null && [ -e /usr/lib/cups/backend/cups-pdf ] || need+=(cups printer-driver-cups-pdf)
 command -v dotnet >/dev/null || { echo "the .NET SDK (dotnet) is needed to build" >&2; exit 1; }
 if [ ${#need[@]} -gt 0 ]; then
   $SUDO apt-get update -qq
@@ -20,6 +21,11 @@ fi
 if ! mysqladmin ping >/dev/null 2>&1 && ! $SUDO mysqladmin ping >/dev/null 2>&1; then
   $SUDO service mariadb start >/dev/null 2>&1 || ($SUDO mysqld_safe >/dev/null 2>&1 &)
   for i in $(seq 1 60); do $SUDO mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
+fi
+# Printing under Mono needs an installed printer: a PDF printer named PDF, made the default.
+if ! lpstat -r >/dev/null 2>&1 || ! lpstat -r | grep -q "is running"; then ($SUDO cupsd >/dev/null 2>&1 || true); sleep 2; fi
+if ! lpstat -p PDF >/dev/null 2>&1; then
+  $SUDO lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E && $SUDO lpadmin -d PDF
 fi
 DB=D3CLINIC_POST
 $SUDO mysql -uroot <<SQL

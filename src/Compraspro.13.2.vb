@@ -99,7 +99,7 @@ Partial Public Class Compraspro
 
                             ' Movement type 0 is used here for purchases, and type 2 below for
                             ' credit notes.
-                            InformaAlModificarInventario(Main.LblFecaja.Text, 0, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Compra Factura # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UserOnline, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
+                            InformaAlModificarInventario(Main.LblFecaja.Text, 0, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Compra Factura # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
 
                         End If
                     Else
@@ -124,7 +124,7 @@ Partial Public Class Compraspro
                             If db3.Item(39, i).Value <> "" And db3.Item(40, i).Value <> "" Then
                             End If
 
-                            InformaAlModificarInventario(Main.LblFecaja.Text, 2, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Compra Nota de Crédito # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UserOnline, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
+                            InformaAlModificarInventario(Main.LblFecaja.Text, 2, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Compra Nota de Crédito # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
                         Else
                             errores = errores + 1
                         End If

@@ -33,7 +33,7 @@ Partial Public Class Compraspro
                     '==============
                     ' Remover Cantidades del resumen X lote
                     '================
-                    If Fr.Set_RemoveIrrelevantProductos(db3.Item(2, i).Value, db3.Item(1, i).Value, db3.Item(35, i).Value, db3.Item(6, i).Value, db3.Item(28, i).Value, db3.Item(29, i).Value, db3.Item(30, i).Value, db3.Item(31, i).Value, db3.Item(48, i).Value, db3.Item(49, i).Value, db3.Item(50, i).Value, db3.Item(51, i).Value, db3.Item(52, i).Value, db3.Item(53, i).Value, db3.Item(54, i).Value, "Anular Compra a: " & Left(txtprov.Text, 30), txtnumfac.Text) Then
+                    If Fr.Set_RemoveIrrelevantProductos(db3.Item(2, i).Value, db3.Item(1, i).Value, db3.Item(35, i).Value, db3.Item(6, i).Value, db3.Item(28, i).Value, db3.Item(29, i).Value, db3.Item(30, i).Value, db3.Item(31, i).Value, db3.Item(48, i).Value, db3.Item(49, i).Value, db3.Item(50, i).Value, db3.Item(51, i).Value, db3.Item(52, i).Value, db3.Item(53, i).Value, db3.Item(54, i).Value, "Anular Compra a: " & Microsoft.VisualBasic.Left(txtprov.Text, 30), txtnumfac.Text) Then
 
                         ' The lot summary is only touched when both lot columns, 37 and 38, hold
                         ' text. Rows without a lot change only the product totals.
@@ -48,7 +48,7 @@ Partial Public Class Compraspro
 
                         ' The quantity logged is column 1 times column 35. For example, 3 packs of
                         ' 12 gives 36 units.
-                        InformaAlModificarInventario(Main.LblFecaja.Text, 2, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Anulación de Compra # " & txtnumfac.Text & " " & Left(txtprov.Text, 20), UserOnline, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
+                        InformaAlModificarInventario(Main.LblFecaja.Text, 2, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Anulación de Compra # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
                     Else
                         ' ii counts rows whose stock call returned False. Those rows get no lot
                         ' update and no inventory movement.
@@ -63,7 +63,7 @@ Partial Public Class Compraspro
                     ' SUMAR Cantidades del resumen X lote
                     '================
 
-                    If Fr.Set_AddIrrelevantProductos(db3.Item(2, i).Value, db3.Item(1, i).Value, db3.Item(35, i).Value, db3.Item(6, i).Value, db3.Item(28, i).Value, db3.Item(29, i).Value, db3.Item(30, i).Value, db3.Item(31, i).Value, db3.Item(48, i).Value, db3.Item(49, i).Value, db3.Item(50, i).Value, db3.Item(51, i).Value, db3.Item(52, i).Value, db3.Item(53, i).Value, db3.Item(54, i).Value, "Anular Nota de Credito Anterior: " & Left(txtprov.Text, 30), txtnumfac.Text) Then
+                    If Fr.Set_AddIrrelevantProductos(db3.Item(2, i).Value, db3.Item(1, i).Value, db3.Item(35, i).Value, db3.Item(6, i).Value, db3.Item(28, i).Value, db3.Item(29, i).Value, db3.Item(30, i).Value, db3.Item(31, i).Value, db3.Item(48, i).Value, db3.Item(49, i).Value, db3.Item(50, i).Value, db3.Item(51, i).Value, db3.Item(52, i).Value, db3.Item(53, i).Value, db3.Item(54, i).Value, "Anular Nota de Credito Anterior: " & Microsoft.VisualBasic.Left(txtprov.Text, 30), txtnumfac.Text) Then
 
                         If db3.Item(37, i).Value <> "" And db3.Item(38, i).Value <> "" Then
 
@@ -72,7 +72,7 @@ Partial Public Class Compraspro
 
                         End If
 
-                        InformaAlModificarInventario(Main.LblFecaja.Text, 0, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Anulación de Nota de Crédito # " & txtnumfac.Text & " " & Left(txtprov.Text, 20), UserOnline, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
+                        InformaAlModificarInventario(Main.LblFecaja.Text, 0, db3.Item(2, i).Value, db3.Item(3, i).Value, CDbl(db3.Item(1, i).Value) * CDbl(db3.Item(35, i).Value), db3.Item(10, i).Value, db3.Item(6, i).Value, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Anulación de Nota de Crédito # " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, Yosoy, False, DevMonedaID(db3.Item(20, i).Value))
                     Else
                         ii = ii + 1
                     End If
@@ -361,7 +361,7 @@ Partial Public Class Compraspro
         ' The column list and the value list must stay in the same order. lbtipo, lbanula,
         ' lbnafec, lbreten and lgasto are always written as 0, and lbimport2 takes the IGTF
         ' amount.
-        If CrearVarios("INSERT INTO lbcompras(lbref,lbfecha,lbrif,lbnombre,lbnfac,lbctrl,lbtipo,lbanula,lbnafec,lbtotal,lbexento,lbbase1,lbiva1,lbbase2,lbiva2,lbbase3,lbiva3,lbbase4,lbiva4,lbvaliv1,lbvaliv2,lbvaliv3,lbvaliv4,lbreten,lgasto,lbimport1,lbimport2) VALUES('" & MySqlHelper.EscapeString(lblcompran.Text) & "','" & FechaFormatedYMD(txtdateemite.Value) & "','" & MySqlHelper.EscapeString(Left(txtrifprov.Text.ToUpper, 150)) & "','" & MySqlHelper.EscapeString(txtprov.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txtnumfac.Text) & "','" & MySqlHelper.EscapeString(txtcontrol.Text) & "',0,0,0," & PrepararMontosDBLparaDB(CDbl(lbltotalcompra.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lblex.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl1.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli1.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl2.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli2.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl3.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli3.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl4.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli4.Text)) & "," & PrepararMontosDBLparaDB(CStr(Iva1)) & "," & PrepararMontosDBLparaDB(CStr(Iva2)) & "," & PrepararMontosDBLparaDB(CStr(Iva3)) & "," & PrepararMontosDBLparaDB(CStr(Iva4)) & ",0,0," & PrepararMontosDBLparaDB(CDbl(lbl5.Text)) & "," & PrepararMontosDBLparaDB(CDbl(txtigtf.Text)) & ");", 0) = True Then
+        If CrearVarios("INSERT INTO lbcompras(lbref,lbfecha,lbrif,lbnombre,lbnfac,lbctrl,lbtipo,lbanula,lbnafec,lbtotal,lbexento,lbbase1,lbiva1,lbbase2,lbiva2,lbbase3,lbiva3,lbbase4,lbiva4,lbvaliv1,lbvaliv2,lbvaliv3,lbvaliv4,lbreten,lgasto,lbimport1,lbimport2) VALUES('" & MySqlHelper.EscapeString(lblcompran.Text) & "','" & FechaFormatedYMD(txtdateemite.Value) & "','" & MySqlHelper.EscapeString(Microsoft.VisualBasic.Left(txtrifprov.Text.ToUpper, 150)) & "','" & MySqlHelper.EscapeString(txtprov.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txtnumfac.Text) & "','" & MySqlHelper.EscapeString(txtcontrol.Text) & "',0,0,0," & PrepararMontosDBLparaDB(CDbl(lbltotalcompra.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lblex.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl1.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli1.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl2.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli2.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl3.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli3.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbl4.Text)) & "," & PrepararMontosDBLparaDB(CDbl(lbli4.Text)) & "," & PrepararMontosDBLparaDB(CStr(Iva1)) & "," & PrepararMontosDBLparaDB(CStr(Iva2)) & "," & PrepararMontosDBLparaDB(CStr(Iva3)) & "," & PrepararMontosDBLparaDB(CStr(Iva4)) & ",0,0," & PrepararMontosDBLparaDB(CDbl(lbl5.Text)) & "," & PrepararMontosDBLparaDB(CDbl(txtigtf.Text)) & ");", 0) = True Then
 
             MsgBox("¡Compra Validada Satisfactoriamente!", MsgBoxStyle.Information, "Compra Validada")
 

@@ -172,7 +172,7 @@ Partial Public Class Compraspro
                         ",buy_otrsaldoajustado=" + PrepararMontosDBLparaDB(xtotao) +
                         ",buy_tasacambio=" + PrepararMontosDBLparaDB(CDbl(txttasacambio.Text)) +
                         ",buy_define=" + CStr(DevolverDeudadefineINT(cmbdeudadefine.Text)) +
-                        ",Buy_usuario ='" + UserOnline + "',buy_equipo ='" + Yosoy + "'" +
+                        ",Buy_usuario ='" + UsuarioEnMemoriaTemporal + "',buy_equipo ='" + Yosoy + "'" +
                         ",Buy_status=0,Buy_conforma=" + CStr(estiloapli) +
                         ",Buy_pagado=" + PrepararMontosDBLparaDB(pagado1) + " where buy_codigo='" + lblcompran.Text + "';", 0)
             If ncomoes = 1 Then

@@ -266,7 +266,7 @@ Partial Public Class Compraspro
                 montoDivisa = CDbl(txttasacambio.Text)
             End If
 
-            PrepararCtrlEgresos(TipoCtrlEgreso.Compra, accionEnlace.cancelando, CDbl(lbltotalcompra.Text), "Pago de Documento " & lblfact1.Text, descriprel, lblfact1.Text, txtdateemite.Text, CDbl(lblpagado.Text), lbltotalcompra.Text, cPMayor, cPIntermedio, cPMenor, True, Val(txtidprov.Text), UsuarioDiario, DevMonedaID(Mone.ToString))
+            PrepararCtrlEgresos(TipoCtrlEgreso.Compra, accionEnlace.cancelando, CDbl(lbltotalcompra.Text), "Pago de Documento " & lblfact1.Text, descriprel, lblfact1.Text, txtdateemite.Text, CDbl(lblpagado.Text), lbltotalcompra.Text, cPMayor, cPIntermedio, cPMenor, True, Val(txtidprov.Text), UsuarioEnMemoriaTemporal, DevMonedaID(Mone.ToString))
         End If
     End Sub
     Private Sub cmbivaImporta1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbivaImporta1.SelectedIndexChanged

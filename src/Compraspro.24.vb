@@ -259,7 +259,7 @@ Partial Public Class Compraspro
         tlcancel.Enabled = True
         ' Only reached after a confirmed and validated edit, since both branches exit earlier
         ' otherwise. It marks the purchase with status 1 and records the user and the machine.
-        CrearVarios("UPDATE lista_compras SET Buy_usuario ='" + MySqlHelper.EscapeString(UserOnline) + "',buy_equipo ='" + MySqlHelper.EscapeString(Yosoy) + "',Buy_status=1 where buy_codigo='" + MySqlHelper.EscapeString(Me.lblcompran.Text) + "';", 0)
+        CrearVarios("UPDATE lista_compras SET Buy_usuario ='" + MySqlHelper.EscapeString(UsuarioEnMemoriaTemporal) + "',buy_equipo ='" + MySqlHelper.EscapeString(Yosoy) + "',Buy_status=1 where buy_codigo='" + MySqlHelper.EscapeString(Me.lblcompran.Text) + "';", 0)
     End Sub
 
     Private Sub Nomodificar(ByVal truep As Boolean)

@@ -72,7 +72,7 @@ Partial Public Class Compraspro
             txtnumfac.Focus()
         End If
     End Sub
-    Private Sub cmbcriterio_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbcriterio_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbcriterio.SelectedIndexChanged
         ' Reacts only to user selection; setting the text from code does not start a search.
         If cmbcriterio.Focused = False Then Return
         ' Maps the filter to its state code: applied 1, partial 2, not applied 0, anything else 3.

@@ -11,7 +11,6 @@ Imports iTextSharp.text
 Imports iTextSharp.text.pdf
 Imports System.Drawing.Image
 Imports RestSharp
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Compraspro
     Inherits System.Windows.Forms.Form
 

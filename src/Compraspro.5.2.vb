@@ -244,7 +244,7 @@ Partial Public Class Compraspro
     ''' This empties the system clipboard for every application each time the box gets focus, not
     ''' just for this control.
     ''' </summary>
-    Private Sub Cmbmoving_GotFocus(sender As Object, e As EventArgs)
+    Private Sub Cmbmoving_GotFocus(sender As Object, e As EventArgs) Handles cmbmoving.GotFocus
         My.Computer.Clipboard.Clear()
     End Sub
 
@@ -253,7 +253,7 @@ Partial Public Class Compraspro
     ''' be a list item. The exact-string matches in Cmbmoving_SelectedIndexChanged and Seleccionar
     ''' depend on that.
     ''' </summary>
-    Private Sub Cmbmoving_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Cmbmoving_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cmbmoving.KeyPress
         Select Case e.KeyChar
             Case Chr(13) : Exit Sub
             Case Else
@@ -262,7 +262,7 @@ Partial Public Class Compraspro
 
     End Sub
 
-    Private Sub Cmbmoving_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub Cmbmoving_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbmoving.SelectedIndexChanged
 
         ' Both pickers start disabled. Only "EL DIA" and "MES" re-enable date1, and only "POR
         ' RANGO" also enables date2.
@@ -274,7 +274,7 @@ Partial Public Class Compraspro
             Case "AYER"
                 ' The DateAdd result goes through ToString and back into a Date, so it also
                 ' depends on the current culture parsing its own date format.
-                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Day, -1, Main.LblFecaja.Text).ToString
+                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Day, -1, CDate(Main.LblFecaja.Text)).ToString
                 i2 = i1
 
 
@@ -296,7 +296,7 @@ Partial Public Class Compraspro
                 ' DateAdd clamps to the last valid day. For example, 31 March minus one month
                 ' gives 28 or 29 February, so i1 always lands in the previous month before
                 ' Inicio_del_Mes runs.
-                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Month, -1, Main.LblFecaja.Text).ToString
+                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Month, -1, CDate(Main.LblFecaja.Text)).ToString
                 i1 = Inicio_del_Mes(i1)
                 i2 = Fin_del_Mes(i1)
             Case "MES"
@@ -313,7 +313,7 @@ Partial Public Class Compraspro
                     i2 = DateSerial(.Year, .Month, .Day)
                 End With
             Case "AÑO ANTERIOR"
-                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Year, -1, Main.LblFecaja.Text).ToString
+                i1 = DateAdd(Microsoft.VisualBasic.DateInterval.Year, -1, CDate(Main.LblFecaja.Text)).ToString
                 i1 = Inicio_del_Año(i1)
                 i2 = Fin_del_Año(i1)
             Case "POR RANGO"
@@ -381,7 +381,7 @@ Partial Public Class Compraspro
 
     End Sub
 
-    Private Sub Date1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Date1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles date1.KeyPress
         ' Enter moves to date2 only when date2 is enabled; otherwise focus stays on date1.
         If e.KeyChar = Chr(13) Then
             If date2.Enabled = True Then
@@ -390,17 +390,17 @@ Partial Public Class Compraspro
         End If
     End Sub
 
-    Private Sub Date2_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Date2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles date2.KeyPress
         If e.KeyChar = Chr(13) Then
             Me.cmbcriterio.Focus()
         End If
     End Sub
 
-    Private Sub Date2_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub Date2_ValueChanged(sender As Object, e As EventArgs) Handles date2.ValueChanged
         Seleccionar()
     End Sub
 
-    Private Sub Date1_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub Date1_ValueChanged(sender As Object, e As EventArgs) Handles date1.ValueChanged
         Seleccionar()
     End Sub
 

@@ -45,7 +45,7 @@ Public Class Correo
             msg.Bcc.Clear()
             msg.IsBodyHtml = True
 
-            If Not String.Equals(msgoculto, "") Then
+            If Not String.IsNullOrEmpty(msgoculto) Then
                 msg.Bcc.Add(msgoculto)
             End If
 
@@ -71,7 +71,7 @@ Public Class Correo
 
     Friend Function Save_Correo(what_save As String) As Boolean
         Try
-            FileOpen(1, RutaMain.ToString & EmpFolder & "data\smail1.dbf", OpenMode.Output)
+            FileOpen(1, RutaMain.ToString & EmpFolder & "Data\smail1.dbf", OpenMode.Output)
             PrintLine(1, "Ü" & what_save)
             FileClose(1)
             Return True
@@ -84,7 +84,7 @@ Public Class Correo
     Friend Function Open_Correo() As String
         Dim there As String = "", Read As String
         Try
-            FileOpen(1, RutaMain.ToString & EmpFolder & "data\smail1.dbf", OpenMode.Input)
+            FileOpen(1, RutaMain.ToString & EmpFolder & "Data\smail1.dbf", OpenMode.Input)
             While Not EOF(1)
                 Read = LineInput(1)
                 there = Mid(Read, 2)

@@ -70,7 +70,7 @@ Partial Public Class Egresosmultip
                                 Clientes.txtrif.Text, Clientes.txtdir.Text, Clientes.txttel.Text, "Disminución de Saldo a Favor Cliente", 0, (-CDbl(lblpagado.Text)), 0, 0, 0, 0, 0, 0, _
                                 0, 0, 0, 0, 0, 0, Iva1, Iva2, Iva3, Iva4, 0, 0, 0, 0, 0, DevMonedaValorcambioDeCobroDBL(Monex1.ToString), DevMonedaValorcambioDeCobroDBL(Monex2.ToString), _
                                 "CONTADO", Main.LblFecaja.Text, "", 0, "", "", "", "", (-CDbl(lblpagado.Text)), 0, 0, simbol, Val(lblpgo.Tag), 0, _
-                                "", 0, Mone.ToString, "", 0, 0) Then
+                                "", 0, Mone.ToString, "", 0, 0, 0) Then
 
                         MsgBox("¡Egreso Registrado correctamente!", MsgBoxStyle.Information, "Pagos realizados")
                         referenciarPA = "SAL"
@@ -358,6 +358,7 @@ Partial Public Class Egresosmultip
                 Emisiones.lblpm0nc.Text = saldoschange(22)
                 Emisiones.lblpm1nc.Text = saldoschange(23)
                 Emisiones.lblpm2nc.Text = saldoschange(24)
+            Case 7 'pago de compras
                 '******************************
                 '******************************
                 '******************************

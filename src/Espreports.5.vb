@@ -18,8 +18,8 @@ Partial Public Class Espreports
         If dataR8 = "" Then dataR8 = "Caja Unica"
         If nuserlo = "Caja Unica" Then nuserlo = ""
         ' The session key is the user key joined directly to the terminal name with no separator.
-        Dim cTrans() As String = Split(GetUserTransSess(nuserlo & nequipol, ndate), vbNewLine) 'Transacciones combinadas Salvado en BD punto de venta
-        Dim cCuadrecajaU() As String = Split(GetUserCuadreCaja(nuserlo, ndate), vbNewLine) 'cuadres combinado para un usuario y dia mas el x22
+        Dim cTrans() As String = Split(aloma.GetUserTransSess(nuserlo & nequipol, ndate), vbNewLine) 'Transacciones combinadas Salvado en BD punto de venta
+        Dim cCuadrecajaU() As String = Split(aloma.GetUserCuadreCaja(nuserlo, ndate), vbNewLine) 'cuadres combinado para un usuario y dia mas el x22
         ' The month-year key comes from the main form's cash date label, not from ndate, so both
         ' must point to the same day. Converting the label text to Date follows the current
         ' culture.
@@ -30,10 +30,10 @@ Partial Public Class Espreports
         ' The last argument picks the payment kind: 0 transfers, 1 cheques, 2 other currency, 3
         ' mobile. The sections below print them in a different order: transfers, mobile, other
         ' currency, cheques.
-        Dim ncuenta1() As String = Split(GetUserOtherPay(nuserlo, nFecha, ndate, 0), vbNewLine) 'Pagos otros (transferencias)
-        Dim ncuenta2() As String = Split(GetUserOtherPay(nuserlo, nFecha, ndate, 1), vbNewLine) 'Pagos cheques
-        Dim ncuenta3() As String = Split(GetUserOtherPay(nuserlo, nFecha, ndate, 2), vbNewLine) 'Pagos cuenta Otra moneda
-        Dim ncuenta4() As String = Split(GetUserOtherPay(nuserlo, nFecha, ndate, 3), vbNewLine) 'Pago movil
+        Dim ncuenta1() As String = Split(aloma.GetUserOtherPay(nuserlo, nFecha, ndate, 0), vbNewLine) 'Pagos otros (transferencias)
+        Dim ncuenta2() As String = Split(aloma.GetUserOtherPay(nuserlo, nFecha, ndate, 1), vbNewLine) 'Pagos cheques
+        Dim ncuenta3() As String = Split(aloma.GetUserOtherPay(nuserlo, nFecha, ndate, 2), vbNewLine) 'Pagos cuenta Otra moneda
+        Dim ncuenta4() As String = Split(aloma.GetUserOtherPay(nuserlo, nFecha, ndate, 3), vbNewLine) 'Pago movil
         Dim Myrhtm As New HTM_print
         ' Slashes and dashes are removed from the user key to build the file name. Each run for
         ' the same user writes to the same file.

@@ -8,7 +8,6 @@ Imports System.Math
 Partial Public Class Facturacion
 
 
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' PrintPage handler that runs once per page. ItemsImpresos, ItemsActuales, Cory and Page1 are
@@ -78,7 +77,7 @@ Partial Public Class Facturacion
         ' allows about two lines. NoClip lets extra lines draw below instead of being cut. The
         ' cursor still advances by only two line steps.
         Dim rectangle1 As New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, rectangle1, EscrDir)
+        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, rectangle1, EscrDir)
 
 
         Cory = Cory + (MgTop * 2)

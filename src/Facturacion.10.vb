@@ -136,14 +136,14 @@ Partial Public Class Facturacion
 
                 Cory += incremento
 
-                ev.Graphics.DrawString("Paciente:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
-                ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
+                ev.Graphics.DrawString("Paciente:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
+                ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
                 Cory += incremento
-                ev.Graphics.DrawString("Carta Aval", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
-                ev.Graphics.DrawString(Left(CartaAval1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
+                ev.Graphics.DrawString("Carta Aval", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
+                ev.Graphics.DrawString(Left(CartaAval1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
                 Cory += incremento
-                ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
-                ev.Graphics.DrawString(Left(cintervencion1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
+                ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + CorX, Cory)
+                ev.Graphics.DrawString(Left(cintervencion1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + CorX + 90, Cory)
 
 
             End If
@@ -154,8 +154,8 @@ Partial Public Class Facturacion
 
 
             If Plt_Opciones(69) = 0 Then
-                ev.Graphics.DrawString("Descripción", New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory)
-                ev.Graphics.DrawString("Total Conceptos " & MonedaSe.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, MyStringFormat)
+                ev.Graphics.DrawString("Descripción", New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory)
+                ev.Graphics.DrawString("Total Conceptos " & MonedaSe.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, MyStringFormat)
                 Cory += incremento2
             End If
 
@@ -165,7 +165,7 @@ Partial Public Class Facturacion
                 If ItemsImpresos > MaximoTotal Then Exit While
 
 
-                fuente = New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Regular)
+                fuente = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
 
                 Dim Texxto As String
 

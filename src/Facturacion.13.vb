@@ -10,7 +10,6 @@ Imports System
 Imports TfhkaNet.IF
 
 Partial Public Class Facturacion
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Prints one page per call. Paging state lives in shared fields: ItemsImpresos is the next row
@@ -50,7 +49,7 @@ Partial Public Class Facturacion
         If Plt_Opciones(8) = 1 Then ev.Graphics.DrawString("Orden de Entrega # " & NNotadeEntrega, New System.Drawing.Font("Arial", 12, FontStyle.Bold), Brushes.Black, Plt_Opciones(23), Cory, centrar)
 
         Cory += AltoLinea + 5
-        ev.Graphics.DrawString("Fecha Emisión: " & FechaEmite1.ToString, New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, centrar)
+        ev.Graphics.DrawString("Fecha Emisión: " & FechaEmite1.ToString, New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, centrar)
 
         Cory += AltoLinea + 5
         If Cond_pago1 = True Then
@@ -59,25 +58,25 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString("Condición de Pago: CONTADO", tfont, Brushes.Black, Plt_Opciones(23), Cory, centrar)
         End If
         Cory += AltoLinea
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
         ev.Graphics.DrawString(ClienteSTR.ToString, tfont, Brushes.Black, Plt_Opciones(22) + 80, Cory, centrar)
 
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
         ev.Graphics.DrawString(clinti1.ToString, tfont, Brushes.Black, Plt_Opciones(22) + 85, Cory)
 
         Cory += AltoLinea
 
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
         ev.Graphics.DrawString(IDpais.ToString & ":", tfont, Brushes.Black, Plt_Opciones(22) + 80, Cory, centrar)
 
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
         ev.Graphics.DrawString(cii1.ToString, tfont, Brushes.Black, Plt_Opciones(22) + 85, Cory)
         Dim POSIX As Integer = 280
         If tili1.ToString <> Nothing Then
-            tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+            tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
             ev.Graphics.DrawString("Telefono:", tfont, Brushes.Black, Plt_Opciones(22) + POSIX, Cory, centrar)
 
-            tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+            tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
             ev.Graphics.DrawString(Strings.Left(tili1.ToString, 30), tfont, Brushes.Black, Plt_Opciones(22) + (POSIX + 5), Cory)
             ' Once a phone is printed, the vendedor label moves right from 280 to 560 so the two
             ' do not overlap.
@@ -86,24 +85,24 @@ Partial Public Class Facturacion
 
         If vendedor1.ToString <> Nothing And Plt_Opciones(5) = 1 Then
 
-            tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+            tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
             ev.Graphics.DrawString("Vendedor:", tfont, Brushes.Black, Plt_Opciones(22) + POSIX, Cory, centrar)
 
-            tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+            tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
             ev.Graphics.DrawString(Strings.Left(vendedor1.ToString, 25), tfont, Brushes.Black, Plt_Opciones(22) + (POSIX + 5), Cory)
 
         End If
 
         Cory += AltoLinea
 
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
         ev.Graphics.DrawString("Dirección:", tfont, Brushes.Black, Plt_Opciones(22) + 80, Cory, centrar)
 
-        tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+        tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
         Dim r2 As New Rectangle(Plt_Opciones(22) + 85, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
         ' The address wraps inside a box two font sizes tall, but Cory advances by only one font
         ' size here.
-        ev.Graphics.DrawString(diri1.ToString, New System.Drawing.Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, r2, StrFor)
+        ev.Graphics.DrawString(diri1.ToString, New System.Drawing.Font("Arial", Plt_Opciones(47)), Brushes.Black, r2, StrFor)
         Cory += Val(Plt_Opciones(47))
 
         Dim DibujoLinea As Boolean = False
@@ -112,9 +111,9 @@ Partial Public Class Facturacion
             Cory += AltoLinea
             DibujoLinea = True
             If CajasBulticos1.ToString <> "" And Me.EtipoDoc = 0 Then
-                tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+                tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
                 ev.Graphics.DrawString("Bultos:", tfont, Brushes.Black, Plt_Opciones(22) + POSIX, Cory, centrar)
-                tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+                tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
                 ev.Graphics.DrawString(CajasBulticos1.ToString, tfont, Brushes.Black, Plt_Opciones(22) + (POSIX + 5), Cory)
                 POSIX = 230
             End If
@@ -127,9 +126,9 @@ Partial Public Class Facturacion
             If DibujoLinea = False Then Cory += 20
 
             If Transportes1.ToString <> Nothing Then
-                tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular)
+                tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular)
                 ev.Graphics.DrawString("Transporte: ", tfont, Brushes.Black, Plt_Opciones(22) + POSIX, Cory, centrar)
-                tfont = New System.Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold)
+                tfont = New System.Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold)
                 ev.Graphics.DrawString(Strings.Left(Transportes1.ToString, 50), tfont, Brushes.Black, Plt_Opciones(22) + (POSIX + 5), Cory)
             End If
 

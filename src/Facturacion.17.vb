@@ -65,12 +65,12 @@ Partial Public Class Facturacion
         ' The address wraps inside a box two font sizes tall, and the next step moves down three.
         ' With size 9, the box is 18 high and the step is 27.
         Dim caja As New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, caja, drawFormat)
+        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, caja, drawFormat)
 
         Cory += Val(Plt_Opciones(47)) * 3
         ev.Graphics.DrawString("Despacho:", New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
         Dim caja1 As New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-        ev.Graphics.DrawString(diri2.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, caja1, drawFormat)
+        ev.Graphics.DrawString(diri2.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, caja1, drawFormat)
         Cory += Val(Plt_Opciones(47))
         Dim TransportectrA As Boolean = False
         If Plt_Opciones(7) = 1 Then

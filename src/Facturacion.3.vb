@@ -3,15 +3,7 @@ Imports System.Drawing.Printing
 Partial Public Class Facturacion
     ' classe formato imp
     'Encabezado del Doc
-    Dim det_pago1, clinti1, cii1, diri1, tili1, FechaEmite1, FechaVence1, FechaAfecta1,
-        Lahora1, vendedor1, icorreo1, itipocon1, clintiTercerosSTR, ciiTercerosStr, CartaAval1, Cartafecha1,
-        ciipaciente1, cpaciente1, chistoria1, cintervencion1, Transportes1 As StringBuilder,
-        CajasBulticos1 As StringBuilder, MontosPagos1 As StringBuilder, NdocAfectado1 As StringBuilder, mensajeNuevo1 As StringBuilder,
-        MonedaSe As StringBuilder, NserieLocal As StringBuilder
-    Dim MontoApagar1 As Double, montoSub As Double, prdes1 As Double, Tot_Desc1 As Double, prRec1 As Double, Tot_Recargo1 As Double,
-        Mipago1 As Double, B1 As Double, B2 As Double, B3 As Double, B4 As Double, Be As Double, I1 As Double, I2 As Double,
-        I3 As Double, LocalTaxIGTF As Double, MontoApagaraTerceros As Double, B1t As Double, B2t As Double, B3t As Double, B4t As Double,
-        Bet As Double, I1t As Double, I2t As Double, I3t As Double
+    Dim MontoApagar1 As Double
     ''' <summary>
     ''' Builds and prints a debit note. It returns True only after every copy is printed or the PDF
     ''' is generated, and False otherwise, including for an unknown layout name. All inputs are

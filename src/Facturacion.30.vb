@@ -323,7 +323,7 @@ Partial Public Class Facturacion
                     ' The width is converted to Integer only after halving picw, so the barcode's
                     ' centre sits 60 units past the margin width.
                     Dim DifHorizontal As Integer = CType(ev.MarginBounds.Width + 60 - (picw / 2), Integer)
-                    ev.Graphics.DrawImage(ModuloCodbarras.ReturnCodeBarCode128(PedNum1, False), CorX + DifHorizontal, Cory, CType(picw, Integer), CType(pich, Integer))
+                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(PedNum1, False), CorX + DifHorizontal, Cory, CType(picw, Integer), CType(pich, Integer))
                     Cory += (pich)
                 Catch ex As Exception
                 End Try

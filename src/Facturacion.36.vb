@@ -37,32 +37,32 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(det_pago1.ToString & " # " & PedNum1, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, Plt_Opciones(23), Cory, s)
         End If
         Cory += Ali
-        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, s)
+        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, s)
 
         Cory += Ali
         Cory += Ali
-        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
-        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
+        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         Cory += Ali
-        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
-        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
+        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         If tili1.ToString <> Nothing Then
-            ev.Graphics.DrawString("Telefono:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory)
-            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory)
+            ev.Graphics.DrawString("Telefono:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory)
+            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory)
         End If
         If vendedor1.ToString <> Nothing And Plt_Opciones(5) = 1 Then
-            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory)
-            ev.Graphics.DrawString(VB.Left(vendedor1.ToString, 25), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory)
+            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory)
+            ev.Graphics.DrawString(VB.Left(vendedor1.ToString, 25), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory)
         End If
 
         Cory += Ali
 
 
-        ev.Graphics.DrawString("Dirección:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
+        ev.Graphics.DrawString("Dirección:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 80, Cory, s)
         ' The address box is two font sizes tall and runs from x + 90 to the right edge at
         ' Plt_Opciones(23).
         Dim rect1 As New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, rect1, FormatoTEXTOIZQ)
+        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, rect1, FormatoTEXTOIZQ)
         Cory += Val(Plt_Opciones(47))
         Dim YaHizoDatosVend As Boolean = False
 
@@ -70,8 +70,8 @@ Partial Public Class Facturacion
             Cory += Ali
             YaHizoDatosVend = True
             If CajasBulticos1.ToString <> Nothing Then
-                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory)
+                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory)
             End If
         End If
         If Plt_Opciones(7) = 1 Then
@@ -79,8 +79,8 @@ Partial Public Class Facturacion
             ' rather than Ali.
             If YaHizoDatosVend = False Then Cory += 20
             If Transportes1.ToString <> Nothing Then
-                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory)
-                ev.Graphics.DrawString(VB.Left(Transportes1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory)
+                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory)
+                ev.Graphics.DrawString(VB.Left(Transportes1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory)
             End If
         End If
         Cory += Ali

@@ -72,57 +72,57 @@ Partial Public Class Facturacion
             If Plt_Opciones(8) = 1 Then ev.Graphics.DrawString(tipoDoc & nfact, New Font("Arial", 12, FontStyle.Bold), Brushes.Black, Plt_Opciones(23), Cory, formato)
             Cory += margencasillas + 5  'MAYO 2023
 
-            ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas
+            ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas
             If EtipoDoc = 0 Then
                 If Cond_pago1 Then
-                    ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas 'Fecha de Venc
+                    ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas 'Fecha de Venc
                 Else
-                    ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas ' Fecha de Venc
+                    ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas ' Fecha de Venc
                 End If
             Else
-                ev.Graphics.DrawString(tipoDoc & " Vinculada a la " & ModMain.DocSTR.ToString() & " " & NdocAfectado1.ToString() & ", de Fecha: " & FechaAfecta1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas
+                ev.Graphics.DrawString(tipoDoc & " Vinculada a la " & ModMain.DocSTR.ToString() & " " & NdocAfectado1.ToString() & ", de Fecha: " & FechaAfecta1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato) : Cory += margencasillas
             End If
 
 
-            ev.Graphics.DrawString(ModMain.ClienteSTR.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(clinti1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
-            Cory += margencasillas : ev.Graphics.DrawString(ModMain.IDpais.ToString() & ":", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(cii1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString(ModMain.ClienteSTR.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(clinti1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            Cory += margencasillas : ev.Graphics.DrawString(ModMain.IDpais.ToString() & ":", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(cii1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             ' Comparing a String with Nothing in VB is the same as comparing with "", so empty
             ' values are skipped.
-            If Not tili1.ToString() = Nothing Then : ev.Graphics.DrawString("Telefono:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory) : ev.Graphics.DrawString(tili1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory) : End If
-            If Not vendedor1.ToString() = Nothing And Plt_Opciones(5) = 1 Then : ev.Graphics.DrawString("Vendedor:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(vendedor1.ToString(), 25), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory) : End If
-            Cory += margencasillas : ev.Graphics.DrawString("Dirección:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            If Not tili1.ToString() = Nothing Then : ev.Graphics.DrawString("Telefono:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory) : ev.Graphics.DrawString(tili1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory) : End If
+            If Not vendedor1.ToString() = Nothing And Plt_Opciones(5) = 1 Then : ev.Graphics.DrawString("Vendedor:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(vendedor1.ToString(), 25), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory) : End If
+            Cory += margencasillas : ev.Graphics.DrawString("Dirección:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
             ' The address box runs from 90 right of the label to Plt_Opciones(23), two font sizes
             ' high, so long addresses wrap inside it.
             Dim rectDireccion As Rectangle = New Rectangle((Plt_Opciones(22) + 90), Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-            ev.Graphics.DrawString(diri1.ToString(), New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, rectDireccion, System) : Cory += margencasillas
+            ev.Graphics.DrawString(diri1.ToString(), New Font("Arial", Plt_Opciones(47)), Brushes.Black, rectDireccion, System) : Cory += margencasillas
 
 
             Dim bandBultosDoc As Boolean = False ' Bultos y Transporte
             If Plt_Opciones(6) = 1 Then ' Bultos
                 Cory += margencasillas
                 bandBultosDoc = True
-                If Not CajasBulticos1.ToString() = Nothing Then : ev.Graphics.DrawString("Bultos: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(CajasBulticos1.ToString(), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory) : End If
+                If Not CajasBulticos1.ToString() = Nothing Then : ev.Graphics.DrawString("Bultos: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(CajasBulticos1.ToString(), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory) : End If
             End If
             If Plt_Opciones(7) = 1 Then ' Transporte
                 ' Without the bales line, the transport line still needs its own row, using a
                 ' fixed 20 instead of margencasillas.
                 If Not bandBultosDoc Then : Cory += 20 : End If
-                If Not Transportes1.ToString() = Nothing Then : ev.Graphics.DrawString("Transporte: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Transportes1.ToString(), 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory) : End If
+                If Not Transportes1.ToString() = Nothing Then : ev.Graphics.DrawString("Transporte: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Transportes1.ToString(), 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory) : End If
             End If
 
             'Mod Abril 2023
             If ciipaciente1.ToString.Length > 2 Then
                 ' The patient, guarantee letter and intervention lines print only when
                 ' ciipaciente1 is longer than 2 characters.
-                Cory += margencasillas : ev.Graphics.DrawString("Paciente:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
-                Cory += margencasillas : ev.Graphics.DrawString("Carta Aval", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString(), 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
-                Cory += margencasillas : ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString(), 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+                Cory += margencasillas : ev.Graphics.DrawString("Paciente:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+                Cory += margencasillas : ev.Graphics.DrawString("Carta Aval", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString(), 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+                Cory += margencasillas : ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory) : ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString(), 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             End If
 
 
             ' One row plus Plt_Opciones(18) extra rows of space before the item columns.
             Cory += margencasillas : Cory += margencasillas * Plt_Opciones(18)
-            fuente = New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold)
+            fuente = New Font("Arial", Plt_Opciones(48), FontStyle.Bold)
             If Plt_Opciones(69) = 0 Then ' sin encabezados columnas
 
                 ev.Graphics.DrawString("Cantidad", fuente, Brushes.Black, Plt_Opciones(33), Cory, formato)
@@ -200,7 +200,7 @@ Partial Public Class Facturacion
                     End If
                     ' The size is restored so the subtotal and tax on this row do not use the
                     ' small discount font.
-                    fuente = New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Regular)
+                    fuente = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
                     If Plt_Opciones(31) = 1 Then ev.Graphics.DrawString(My_Formati(LTmonedaCH(LocalVmoneda1, preT, MonedaSe.ToString()), decTot, 1), fuente, Brushes.Black, Plt_Opciones(38), Cory, formato)
                 End If
                 If Plt_Opciones(32) = 1 Then

@@ -229,17 +229,17 @@ Partial Public Class Facturacion
         If ciipaciente1.ToString.Length > 2 Then
             Cory += RetX
 
-            ev.Graphics.DrawString("Paciente:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString("Paciente:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
 
-            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
-
-            Cory += RetX
-            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString(), 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
 
             Cory += RetX
-            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString(), 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString(), 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+
+            Cory += RetX
+            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString(), 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
 
         End If
 

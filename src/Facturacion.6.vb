@@ -81,49 +81,49 @@ Partial Public Class Facturacion
 
         Cory += FtopDatos + 5
 
-        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
+        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
         Cory += FtopDatos
         ' Only the main document shows payment terms. Notes show instead the document and date
         ' they are linked to.
         If EtipoDoc = 0 Then
 
             If Cond_pago1 Then
-                ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
+                ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
             Else
-                ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
+                ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
             End If
         Else
-            ev.Graphics.DrawString("" & Titulo & " Vinculada a la " & ModMain.DocSTR.ToString & " " & NdocAfectado1.ToString & ", de Fecha: " & FechaAfecta1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
+            ev.Graphics.DrawString("" & Titulo & " Vinculada a la " & ModMain.DocSTR.ToString & " " & NdocAfectado1.ToString & ", de Fecha: " & FechaAfecta1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, formato1)
         End If
         Cory += FtopDatos
 
-        ev.Graphics.DrawString(ModMain.ClienteSTR.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+        ev.Graphics.DrawString(ModMain.ClienteSTR.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         Cory += FtopDatos
-        ev.Graphics.DrawString("" & ModMain.IDpais.ToString & ":", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString("" & ModMain.IDpais.ToString & ":", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
 
-        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
 
         ' In VB, comparing a string with Nothing treats Nothing as "". The row is therefore drawn
         ' only when the text is non-empty.
         If tili1.ToString <> Nothing Then
-            ev.Graphics.DrawString("Telefono:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory)
-            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory)
+            ev.Graphics.DrawString("Telefono:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory)
+            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 330, Cory)
         End If
         If vendedor1.ToString <> Nothing And Plt_Opciones(5) = 1 Then
-            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory)
-            ev.Graphics.DrawString(Strings.Left(vendedor1.ToString, 25), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory)
+            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 500, Cory)
+            ev.Graphics.DrawString(Strings.Left(vendedor1.ToString, 25), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory)
         End If
 
         Cory += FtopDatos
-        ev.Graphics.DrawString("Dirección:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString("Dirección:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
 
         ' The address box runs from the value column to the right edge at option 23. It is two
         ' font heights tall, so a long address wraps onto a second line and does not push the next
         ' rows down.
         rerc = New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
 
-        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, rerc, AciaDerecha)
+        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, rerc, AciaDerecha)
         Cory += FtopDatos
         ' When the packages row has already advanced Cory, the transport entry shares that row at
         ' a larger x offset instead of taking a new one.
@@ -132,8 +132,8 @@ Partial Public Class Facturacion
             Cory += FtopDatos
             sin_banco = True
             If CajasBulticos1.ToString <> Nothing Then
-                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory)
+                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory)
             End If
         End If
         If Plt_Opciones(7) = 1 Then
@@ -142,8 +142,8 @@ Partial Public Class Facturacion
             End If
             If Transportes1.ToString <> Nothing Then
 
-                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory)
-                ev.Graphics.DrawString(Strings.Left(Transportes1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory)
+                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 130, Cory)
+                ev.Graphics.DrawString(Strings.Left(Transportes1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 230, Cory)
             End If
         End If
 
@@ -151,14 +151,14 @@ Partial Public Class Facturacion
         ' longer than two characters.
         If ciipaciente1.ToString.Length > 2 Then
             Cory += FtopDatos
-            ev.Graphics.DrawString("Paciente:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString("Paciente:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             Cory += FtopDatos
-            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Strings.Left(CartaAval1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Strings.Left(CartaAval1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             Cory += FtopDatos
-            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Strings.Left(cintervencion1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
+            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Strings.Left(cintervencion1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
 
         End If
 
@@ -168,9 +168,9 @@ Partial Public Class Facturacion
         ' Option 18 adds that many blank header rows before the item column titles.
         Cory += FtopDatos * Plt_Opciones(18)
 
-        ev.Graphics.DrawString("Descripción", New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory)
+        ev.Graphics.DrawString("Descripción", New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory)
 
-        ev.Graphics.DrawString("Total Conceptos " & MonedaSe.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, formato1)
+        ev.Graphics.DrawString("Total Conceptos " & MonedaSe.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, formato1)
 
 
         Cory = Cory + ArticuloAlto
@@ -185,7 +185,7 @@ Partial Public Class Facturacion
             If ItemsImpresos > MaximoTotal Then
                 Exit While
             End If
-            f = New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Regular)
+            f = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
 
             nom_departamento = VirtualGrid(8, ItemsImpresos).Value
             ' A numeric value in column 8 is a department code and is replaced by its name. An

@@ -94,10 +94,10 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(Tipdocu1 & " Vinculada a la " & DocSTR.ToString & " " & NdocAfectado1.ToString & ", de Fecha: " & FechaAfecta1.ToString, New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, dr)
         End If
         Cory = Cory + (Filah1)
-        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
         ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         Cory = Cory + (Filah1)
-        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
         ev.Graphics.DrawString(cii1.ToString, New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         If (tili1.ToString <> vbNullString) Then
             ev.Graphics.DrawString("Telefono:", New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 250, Cory)
@@ -108,7 +108,7 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(vendedor1.ToString, 25), New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 580, Cory)
         End If
         Cory = Cory + (Filah1)
-        ev.Graphics.DrawString("Dirección:", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString("Dirección:", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
         ' The address wraps inside a box from the value column to Plt_Opciones(23), two font sizes
         ' tall, so longer text is cut off.
         Dim RectangleNew As New Rectangle(Plt_Opciones(22) + 90, Cory, Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), CInt(Val(Plt_Opciones(47)) * 2))
@@ -120,7 +120,7 @@ Partial Public Class Facturacion
             Cory = Cory + (Filah1)
             band1 = True
             If (CajasBulticos1.ToString <> vbNullString) Then
-                ev.Graphics.DrawString("Bultos: ", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+                ev.Graphics.DrawString("Bultos: ", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
                 ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 50, Cory)
             End If
 
@@ -138,13 +138,13 @@ Partial Public Class Facturacion
         ' The patient block prints only when the patient ID is longer than two characters.
         If (ciipaciente1.ToString.Length > 2) Then
             Cory = Cory + (Filah1)
-            ev.Graphics.DrawString("Paciente:", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString("Paciente:", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
             ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             Cory = Cory + (Filah1)
-            ev.Graphics.DrawString("Carta Aval", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString("Carta Aval", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString, 50), New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
             Cory = Cory + (Filah1)
-            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", (Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", (Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString, 50), New Font("Arial", CInt(Val(Plt_Opciones(47))), FontStyle.Bold), Brushes.Black, Plt_Opciones(22) + 90, Cory)
         End If
         Cory = Cory + (Filah1)
@@ -658,7 +658,7 @@ Partial Public Class Facturacion
                     Dim posmedia1 As Integer = (ev.MarginBounds.Width + 60) / 2 - Anchu1 / 2
                     ' Any failure while building or drawing the barcode is swallowed, so the page
                     ' still completes without it.
-                    ev.Graphics.DrawImage(ReturnCodeBarCode128(PedNum1, False), CorX + posmedia1, mmty1, Anchu1, Altura1)
+                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(PedNum1, False), CorX + posmedia1, mmty1, Anchu1, Altura1)
                 Catch ex As Exception
                 End Try
             End If

@@ -86,47 +86,47 @@ Partial Public Class Facturacion
 
         Cory += EsPANTALLA + 5
 
-        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
+        ev.Graphics.DrawString("Fecha: " & FechaEmite1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
         Cory += EsPANTALLA
         ' Only invoices show the payment terms. Notes show the document they are linked to and its
         ' date.
         If EtipoDoc = 0 Then
             If Cond_pago1 Then
-                ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
+                ev.Graphics.DrawString("Condición de Pago: CREDITO,   Vence: " & FechaVence1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
             Else
-                ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
+                ev.Graphics.DrawString("Condición de Pago: CONTADO,   Vence: " & FechaVence1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
             End If
         Else
-            ev.Graphics.DrawString(NTipo & " Vinculada a la " & DocSTR.ToString & " " & NdocAfectado1.ToString & ", de Fecha: " & FechaAfecta1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
+            ev.Graphics.DrawString(NTipo & " Vinculada a la " & DocSTR.ToString & " " & NdocAfectado1.ToString & ", de Fecha: " & FechaAfecta1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(23), Cory, sf)
         End If
         Cory += EsPANTALLA
 
-        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
+        ev.Graphics.DrawString(ClienteSTR.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString(clinti1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
 
         Cory += EsPANTALLA
-        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
+        ev.Graphics.DrawString(IDpais.ToString & ":", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString(cii1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
 
         ' In VB, an empty string compares equal to Nothing, so an empty phone number skips both
         ' the label and the value.
         If tili1.ToString <> Nothing Then
-            ev.Graphics.DrawString("Telefono:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 250, Cory)
-            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 330, Cory)
+            ev.Graphics.DrawString("Telefono:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 250, Cory)
+            ev.Graphics.DrawString(tili1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 330, Cory)
         End If
         ' The seller name is cut to 25 characters and printed only when Plt_Opciones(5) is 1.
         If vendedor1.ToString <> Nothing And Plt_Opciones(5) = 1 Then
-            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 500, Cory)
-            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(vendedor1.ToString, 25), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 580, Cory)
+            ev.Graphics.DrawString("Vendedor:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 500, Cory)
+            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(vendedor1.ToString, 25), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 580, Cory)
         End If
 
         Cory += EsPANTALLA
 
-        ev.Graphics.DrawString("Dirección:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+        ev.Graphics.DrawString("Dirección:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
         ' The rectangle sets the wrap width, from the value column to the header's right edge.
         ' Because sf1 has NoClip, wrapped lines past its height are still drawn.
         Dim rect As New Rectangle(Plt_Opciones(22) + 90, (Cory), Val(Plt_Opciones(23)) - Val(Plt_Opciones(22) + 90), Val(Plt_Opciones(47)) * 2)
-        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Val(Plt_Opciones(47))), Brushes.Black, rect, sf1)
+        ev.Graphics.DrawString(diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, rect, sf1)
         Cory += EsPANTALLA
         ' jd records that the Bultos row already advanced the cursor, so Transporte shares that
         ' line at +130. Without Bultos, Transporte moves down 20 by itself.
@@ -135,8 +135,8 @@ Partial Public Class Facturacion
             Cory += EsPANTALLA
             jd = True
             If CajasBulticos1.ToString <> Nothing Then
-                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 50, Cory)
+                ev.Graphics.DrawString("Bultos: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+                ev.Graphics.DrawString(CajasBulticos1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 50, Cory)
             End If
         End If
 
@@ -145,8 +145,8 @@ Partial Public Class Facturacion
                 Cory += 20
             End If
             If Transportes1.ToString <> Nothing Then
-                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 130, Cory)
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Transportes1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 230, Cory)
+                ev.Graphics.DrawString("Transporte: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, CInt(Plt_Opciones(22)) + 130, Cory)
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Transportes1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 230, Cory)
             End If
         End If
 
@@ -154,14 +154,14 @@ Partial Public Class Facturacion
         ' than 2 characters. Each text is cut to 50 characters.
         If ciipaciente1.ToString.Length > 2 Then
             Cory += EsPANTALLA
-            ev.Graphics.DrawString("Paciente:", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
+            ev.Graphics.DrawString("Paciente:", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(cpaciente1.ToString & "," & ciipaciente1.ToString, New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
             Cory += EsPANTALLA
-            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
+            ev.Graphics.DrawString("Carta Aval", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
             Cory += EsPANTALLA
-            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
-            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString, 50), New Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
+            ev.Graphics.DrawString("Intervencion: ", New Font("Arial", Plt_Opciones(47), FontStyle.Regular), Brushes.Black, Plt_Opciones(22), Cory)
+            ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString, 50), New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, CInt(Plt_Opciones(22)) + 90, Cory)
         End If
 
         Cory += EsPANTALLA
@@ -171,18 +171,18 @@ Partial Public Class Facturacion
         ' Column titles print only when Plt_Opciones(69) is 0. Item columns use the same x
         ' positions either way.
         If Plt_Opciones(69) = 0 Then
-            ev.Graphics.DrawString("Cantidad", New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory, sf)
+            ev.Graphics.DrawString("Cantidad", New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(33), Cory, sf)
             If Plt_Opciones(27) = 1 Then
-                ev.Graphics.DrawString("Código", New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(34), Cory)
+                ev.Graphics.DrawString("Código", New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(34), Cory)
             End If
-            ev.Graphics.DrawString("Descripción", New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(35), Cory)
+            ev.Graphics.DrawString("Descripción", New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(35), Cory)
             If Plt_Opciones(29) = 1 Then
-                ev.Graphics.DrawString(GarantiaCampo.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(36), Cory)
+                ev.Graphics.DrawString(GarantiaCampo.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(36), Cory)
             End If
-            ev.Graphics.DrawString("Precio " & MonedaSe.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(37), Cory, sf)
-            ev.Graphics.DrawString("Sub Total " & MonedaSe.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, sf)
+            ev.Graphics.DrawString("Precio " & MonedaSe.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(37), Cory, sf)
+            ev.Graphics.DrawString("Sub Total " & MonedaSe.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(38), Cory, sf)
             If Plt_Opciones(32) = 1 Then
-                ev.Graphics.DrawString(IVApais.ToString, New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Bold), Brushes.Black, Plt_Opciones(39), Cory, sf)
+                ev.Graphics.DrawString(IVApais.ToString, New Font("Arial", Plt_Opciones(48), FontStyle.Bold), Brushes.Black, Plt_Opciones(39), Cory, sf)
             End If
             Cory += FilaMinima
         End If
@@ -195,7 +195,7 @@ Partial Public Class Facturacion
                 Exit Do
             End If
 
-            TFont = New Font("Arial", Val(Plt_Opciones(48)), FontStyle.Regular)
+            TFont = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
             ' Quantity, price, amount and tax are drawn only for lines with a quantity above zero,
             ' so zero-quantity lines print only their text. CDbl throws if column 0 holds
             ' non-numeric text.

@@ -165,31 +165,31 @@ Partial Public Class Facturacion
             ' when the patient id has more than 2 characters.
             If (ciipaciente1.ToString.Length > 2) Then
                 Cory += inc
-                ev.Graphics.DrawString("Paciente:", New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular),
+                ev.Graphics.DrawString("Paciente:", New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular),
                                  Brushes.Black,
                              Plt_Opciones(22) + CorX,
                             Cory)
-                ev.Graphics.DrawString(cpaciente1.ToString + "," + ciipaciente1.ToString, New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold),
+                ev.Graphics.DrawString(cpaciente1.ToString + "," + ciipaciente1.ToString, New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
                                  Brushes.Black,
                              Plt_Opciones(22) + CorX + 90,
                             Cory)
 
                 Cory += inc
-                ev.Graphics.DrawString("Carta Aval", New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular),
+                ev.Graphics.DrawString("Carta Aval", New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular),
                                 Brushes.Black,
                             Plt_Opciones(22) + CorX,
                            Cory)
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString, 50), New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold),
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CartaAval1.ToString, 50), New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
                                     Brushes.Black,
                                 Plt_Opciones(22) + CorX + 90,
                                Cory)
 
                 Cory += inc
-                ev.Graphics.DrawString("Intervencion: ", New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Regular),
+                ev.Graphics.DrawString("Intervencion: ", New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular),
                                 Brushes.Black,
                                 Plt_Opciones(22) + CorX,
                                Cory)
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString, 50), New Drawing.Font("Arial", Val(Plt_Opciones(47)), FontStyle.Bold),
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Left(cintervencion1.ToString, 50), New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
                                  Brushes.Black,
                              Plt_Opciones(22) + CorX + 90,
                             Cory)
@@ -617,14 +617,14 @@ Partial Public Class Facturacion
 
                     End If
                     ' The IGTF row appears only when its base is above zero. The amount comes from
-                    ' DevCalculoTotalIGTF_TotalApagar over that base and the total due.
+                    ' DevCalculoTotalIGTF over that base.
                     If LocalTaxIGTF > 0 Then
                         Cory += inc
                         ev.Graphics.DrawString("BASE IMP. IGTF AL 03 % " & Format(LTmonedaCH(LocalVmoneda1, LocalTaxIGTF, MonedaSe.ToString), "#,##0.00"), New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Regular),
                                  Brushes.Black,
                              Plt_Opciones(54),
                             Cory)
-                        ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, DevCalculoTotalIGTF_TotalApagar(LocalTaxIGTF, MontoApagar1), MonedaSe.ToString), "#,##0.00"), New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
+                        ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, DevCalculoTotalIGTF(LocalTaxIGTF), MonedaSe.ToString), "#,##0.00"), New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
                                  Brushes.Black,
                              Plt_Opciones(25),
                             Cory, formatoDer)

@@ -377,7 +377,7 @@ Public Class FiscalPrinters_CorpEcrs
     ''' field's grid column and MsizesDatos its width as a percentage of isizes. Both arrays are
     ''' read with the same index, so MsizesDatos needs at least as many items as MatricesDatos.
     ''' </summary>
-    Friend Function QUO_PrintCosas(ByVal isizes As Short, ByVal HeadersSTR As String, ByVal TituloSTR As String, ByVal MatricesDatos() As Integer, ByVal MsizesDatos() As Integer, ByVal Dblinea) As Boolean
+    Friend Function QUO_PrintCosas(ByVal isizes As Short, ByVal HeadersSTR As String, ByVal TituloSTR As String, ByVal MatricesDatos() As Integer, ByVal MsizesDatos() As Integer, ByVal Dblinea As Object) As Boolean
 
         Dim LineabyLineaDGV As DataGridView
         LineabyLineaDGV = Dblinea

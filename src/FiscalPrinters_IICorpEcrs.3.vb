@@ -55,123 +55,123 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             DTPDfiscal.LineaDNF("Inicio: " & x(2), 0, 0, 0)
             DTPDfiscal.LineaDNF("Cierre: " & x(3), 0, 0, 0)
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
-            If DevMonedaValorcambioInternaDBL(Monex1) > 0 Then
+            If DevMonedaValorcambioInternaDBL(Monex1.ToString) > 0 Then
                 ' Each amount line is exactly isizes wide. The label is padded or cut to isizes -
                 ' 18 characters, then one space follows, then the value is right-aligned in 17
                 ' characters. With isizes 40 that gives 22 + 1 + 17 = 40. A value longer than 17
                 ' characters loses its leftmost characters. An isizes below 18 makes Left throw,
                 ' which ends in the Catch.
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("TASA DE CAMBIO " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & My_Formati(DevMonedaValorcambioInternaDBL(Monex1), decTot, 1), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("TASA DE CAMBIO " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & My_Formati(DevMonedaValorcambioInternaDBL(Monex1.ToString), decTot, 1), 17), 0, 0, 0)
             End If
-            If DevMonedaValorcambioInternaDBL(Monex2) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("TASA DE CAMBIO " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & My_Formati(DevMonedaValorcambioInternaDBL(Monex2), decTot, 1), 17), 0, 0, 0)
+            If DevMonedaValorcambioInternaDBL(Monex2.ToString) > 0 Then
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("TASA DE CAMBIO " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & My_Formati(DevMonedaValorcambioInternaDBL(Monex2.ToString), decTot, 1), 17), 0, 0, 0)
             End If
 
 
             ' A single separator goes under the rate lines, and only when at least one rate line
             ' was printed, so no double dash line appears.
-            If DevMonedaValorcambioInternaDBL(Monex1) > 0 Or DevMonedaValorcambioInternaDBL(Monex2) > 0 Then
+            If DevMonedaValorcambioInternaDBL(Monex1.ToString) > 0 Or DevMonedaValorcambioInternaDBL(Monex2.ToString) > 0 Then
                 DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             End If
             'Fondo de caja
             If CDbl(x(4)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(4), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(4), 17), 0, 0, 0)
             End If
             If CDbl(x(5)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(5), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(5), 17), 0, 0, 0)
             End If
             If CDbl(x(6)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(6), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Fondo de Caja en " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(6), 17), 0, 0, 0)
             End If
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             If CDbl(x(7)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(7), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(7), 17), 0, 0, 0)
             End If
             If CDbl(x(8)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(8), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(8), 17), 0, 0, 0)
             End If
             If CDbl(x(9)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(9), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Saldo Efectivo en " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(9), 17), 0, 0, 0)
             End If
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             DTPDfiscal.LineaDNF("- TOTAL DE TRANSACIONES -", 0, 0, 0)
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             'Ingresos
-            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(13), 17), 0, 0, 0)
+            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(13), 17), 0, 0, 0)
             If CDbl(x(14)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(14), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(14), 17), 0, 0, 0)
             End If
             If CDbl(x(15)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(15), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Ingresos " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(15), 17), 0, 0, 0)
             End If
             'Salidas
-            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(16), 17), 0, 0, 0)
+            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(16), 17), 0, 0, 0)
             If CDbl(x(17)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(17), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(17), 17), 0, 0, 0)
             End If
             If CDbl(x(18)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(18), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total Salidas " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(18), 17), 0, 0, 0)
             End If
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             DTPDfiscal.LineaDNF("- CUADRE DE CAJA -", 0, 0, 0)
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
             If CDbl(x(19)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(19), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(19), 17), 0, 0, 0)
             End If
             If CDbl(x(20)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(20), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(20), 17), 0, 0, 0)
             End If
             If CDbl(x(21)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(21), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Efectivo " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(21), 17), 0, 0, 0)
             End If
             If CDbl(x(22)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(22), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(22), 17), 0, 0, 0)
             End If
             If CDbl(x(23)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(23), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(23), 17), 0, 0, 0)
             End If
             If CDbl(x(24)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(24), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Débito " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(24), 17), 0, 0, 0)
             End If
             If CDbl(x(25)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(25), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(25), 17), 0, 0, 0)
             End If
             If CDbl(x(26)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(26), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(26), 17), 0, 0, 0)
             End If
             If CDbl(x(27)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(27), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tarjetas Crédito " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(27), 17), 0, 0, 0)
             End If
             If CDbl(x(28)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(28), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(28), 17), 0, 0, 0)
             End If
             If CDbl(x(29)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(29), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(29), 17), 0, 0, 0)
             End If
             If CDbl(x(30)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(30), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Transferencias " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(30), 17), 0, 0, 0)
             End If
             If CDbl(x(31)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Por Cobrar" & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(31), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Por Cobrar" & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(31), 17), 0, 0, 0)
             End If
             If CDbl(x(32)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Notas de Crédito " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(32), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Notas de Crédito " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(32), 17), 0, 0, 0)
             End If
             If CDbl(x(33)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Cheques " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(33), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Cheques " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(33), 17), 0, 0, 0)
             End If
             If CDbl(x(34)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Retenciones " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(34), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Retenciones " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(34), 17), 0, 0, 0)
             End If
             DTPDfiscal.LineaDNF(New String("-", isizes), 0, 0, 0)
-            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(36), 17), 0, 0, 0)
+            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(36), 17), 0, 0, 0)
             If CDbl(x(10)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Monex1 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(10), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Monex1.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(10), 17), 0, 0, 0)
             End If
             If CDbl(x(11)) > 0 Then
-                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Monex2 & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(11), 17), 0, 0, 0)
+                DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Total cuadre " & Monex2.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(11), 17), 0, 0, 0)
             End If
-            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Totalizado todo en " & Mone & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(12), 17), 0, 0, 0)
+            DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Totalizado todo en " & Mone.ToString & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & " " & x(12), 17), 0, 0, 0)
             ret = DTPDfiscal.CerrarDNF()
             ' Zero from CerrarDNF counts as success. Otherwise the status is read and
             ' QUO_StatusErroRCMD decides the result.

@@ -1,9 +1,5 @@
 Partial Public Class FiscalPrinters_Pnp
 
-    Private Const STX As String = "002"
-    Private Const ETX As String = "003"
-    Private Const SEC As String = "032"
-    Private Const SEP As String = "028"
 
     Private Function ReporteZ() As String
         Try

@@ -1,6 +1,5 @@
 Partial Public Class FiscalPrinters_Pnp
     'modelo tanca
-    Const STX As String = "002" '// Inicio de Texto 
 
 
     'modelo tanca

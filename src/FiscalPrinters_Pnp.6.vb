@@ -5,7 +5,6 @@ Partial Public Class FiscalPrinters_Pnp
     ''' numeric text, so "002" goes out as byte 2. SEP is byte 28, the same Chr(28) used to split
     ''' replies.
     ''' </summary>
-    Const STX As String = "002"
 
     ''' <summary>
     ''' Sends one barcode command frame and returns "OK||" or "ER|code|text", always three

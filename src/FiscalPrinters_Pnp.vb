@@ -1,5 +1,4 @@
 Partial Public Class FiscalPrinters_Pnp
-    Const STX As String = "002"
     Dim SerialesAdd As New System.Text.StringBuilder
     Dim Yesisopne As Boolean = False
 

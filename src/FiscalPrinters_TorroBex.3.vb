@@ -8,7 +8,6 @@ Partial Public Class FiscalPrinters_TorroBex
     ''' value, so "002" is sent as byte 2. Changing one to a non-numeric string makes the conversion
     ''' throw.
     ''' </summary>
-    Private Const STX As String = "002"
 
     ''' <summary>
     ''' Both dates lose their slashes and their day and year swap places, so "25/12/24" becomes

@@ -11,7 +11,6 @@ Partial Public Class FiscalPrinters_TorroBex
     ''' Each constant is stored into Byte arrays, where VB converts the decimal text to its value:
     ''' STX 2, ETX 3, SEC 32 and SEP 28. Mostrarqueenvio prints bytes in the same three-digit form.
     ''' </summary>
-    Private Const STX As String = "002"
 
     ''' <summary>
     ''' Sends command 77 with the single character nNcarac. Returns "OK|" followed by reply fields

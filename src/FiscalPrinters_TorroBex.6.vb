@@ -1,7 +1,6 @@
 Imports System.Text
 Partial Public Class FiscalPrinters_TorroBex
     'maquina Fiscal
-    Private Const STX As String = "002"
     Private Function RepMemoriaAuditoriaxNumero(Nnum1 As String, Nnum2 As String, Ncle As String) As String
         Dim bnum1() As Byte = DevolverTextoFormateado(Nnum1)
         Dim bnum2() As Byte = DevolverTextoFormateado(Nnum2)

@@ -9,10 +9,6 @@ Partial Public Class FiscalPrinters_TorroBex
 
 #Region "Variables de Impresoras Ragu"
 
-    Private Const STX As String = "002" 'Abre fiscal
-    Private Const ETX As String = "003" 'Cierra Fiscal
-    Private Const SEC As String = "032"
-    Private Const SEP As String = "028"
     Private SerialesAdd As New StringBuilder
     Private Yesisopne As Boolean = False
 #End Region

@@ -96,7 +96,7 @@ Partial Public Class Gastos
                         DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & StatusHizo, "", "", "", "", "", "")
                     End If
 
-                    If StatusHizo <> StatusFac And f1 < MyData.Rows.Count - 1 Then
+                    If StatusHizo <> StatusFac Then
                         Dim TcambioPROM As Double = TotalHizoPesos / TotalFilasSuma
                         Dim TBsPROM As Double = PriceInDifMoneyDownS(TotalHizoBs, TcambioPROM)
 
@@ -104,7 +104,7 @@ Partial Public Class Gastos
                         DBPrepara.Rows.Add("", "", "", "", "", "", "", "", "", "")
 
                         StatusHizo = StatusFac
-                        If f1 < MyData.Rows.Count - 1 Then DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & StatusHizo, "", "", "", "", "", "")
+                        DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & StatusHizo, "", "", "", "", "", "")
                         TotalHizoDls += TotalHizoBs
                         TotalHizoBs = 0
                         TotalHizoPesos = 0

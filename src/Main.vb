@@ -140,7 +140,7 @@ Partial Public Class Main
 
             Try
                 MyAdapter.Fill(MyData)
-                MyAdapter.Fill(MyData)
+                If MyData.Rows.Count = 0 AndAlso Fixstartday() Then MyAdapter.Fill(MyData)
                 If MyData.Rows.Count > 0 Then
                     lblhora.Tag = Trim(MyData.Rows(0).Item("dotros").ToString)
                     Dim Mstati As String

@@ -9,7 +9,10 @@ Imports Clinicas.ModMain
 ''' this instance and are mirrored in the shared Ndatamerchant buffer.
 ''' </summary>
 Public Class Merchan_coincoinx
-    Const DirWebLonmin As String = "https://app.coincoinx.com"
+    ''' <summary>
+    ''' The gateway address, taken from the merchant settings (AbreConfInicial); it ends with "/".
+    ''' </summary>
+    Friend Shared DirWebLonmin As String = ""
     Dim LuKeyID As String = ""
     Dim LuPublicKeyID As String = ""
     ''' <summary>
@@ -644,7 +647,7 @@ Public Class Merchan_coincoinx
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining Or Runtime.CompilerServices.MethodImplOptions.NoOptimization)>
     Friend Function AbreConfInicial() As Boolean
         ' Only the last line of the file counts, and its first character is dropped, matching the
-        ' "x" that CierraConfVpos writes before the data. The rest is KeyID|PublicKeyID|phone.
+        ' "x" that CierraConfVpos writes before the data. The rest is KeyID|PublicKeyID|phone|gateway address.
         Dim LocDir As String = RutaLocal.ToString & "clmalm114.dat"
         If Not My.Computer.FileSystem.FileExists(LocDir) Then
             Return False
@@ -665,6 +668,7 @@ Public Class Merchan_coincoinx
                 LuKeyID = telema(0)
                 LuPublicKeyID = telema(1)
                 PhoneNumberVinculed = telema(2)
+                If UBound(telema) > 2 Then DirWebLonmin = telema(3)
 
             End If
             FileClose(1)
@@ -680,7 +684,7 @@ Public Class Merchan_coincoinx
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining Or Runtime.CompilerServices.MethodImplOptions.NoOptimization)>
     Friend Function CierraConfVpos(nptovpos As String) As Boolean
         Try
-            ' Output mode replaces the whole file. nptovpos must be KeyID|PublicKeyID|phone for
+            ' Output mode replaces the whole file. nptovpos must be KeyID|PublicKeyID|phone|address for
             ' AbreConfInicial to read it back.
             FileOpen(1, RutaLocal.ToString & "clmalm114.dat", OpenMode.Output)
             PrintLine(1, "x" & nptovpos)
@@ -790,9 +794,9 @@ Public Class Merchan_coincoinx
             PrintLine(1, lineatitula)
             FileClose(1)
 
-            ' The second character is dropped, so "C:\...\12.txt" is returned as "C\...\12.txt".
+            ' The drive colon is taken out, so "C:\...\12.txt" is returned as "C\...\12.txt".
             ' Imprime_Voucher strips ":" the same way before passing a path to ReciboAllPos.
-            DETALLYLINES = Left(fileName, 1) & Mid(fileName, 3)
+            DETALLYLINES = Replace(fileName, ":", "")
 
             Return DETALLYLINES
         Catch ex As Exception
@@ -858,7 +862,7 @@ Public Class Merchan_coincoinx
 
                 If largolis > 1 Then MsgBox(Loperastr & I + 1 & "/" & largolis & " Pago Movi", MsgBoxStyle.Information, "Operación en Proceso")
                 Dim LuResulPost As String = ""
-                LuResulPost = Compra_PagoMovil(NMontolocal, lacedul, UsuarioDiario, 0, Detallestr)
+                LuResulPost = Compra_PagoMovil(NMontolocal, lacedul, OperadorDiariodeTurno, 0, Detallestr)
                 Dim LuEnume As String() = Split(LuResulPost, "|")
                 If LuEnume(0) = "201" Then 'Aprobado
                     estavez += 1

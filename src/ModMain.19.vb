@@ -53,7 +53,7 @@ Partial Module ModMain
         End Try
     End Function
 
-    Friend Function CargarUnPedidoCl(ByVal eNumeroP As Integer, ByVal enquelugar) As Boolean
+    Friend Function CargarUnPedidoCl(ByVal eNumeroP As Integer, ByVal enquelugar As Object) As Boolean
         ' A failed connection returns False.
         If ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = False Then Exit Function
         MyData = New DataTable

@@ -6,12 +6,22 @@ Imports Clinicas.ClsMain.ClsCentral
 
 Module ModMain
 
-    Friend Ser_localHost As String
-    Friend UserD3xDRoot As String
-    Friend PassD3xDRoot As String
-    Friend RutaMain As System.Text.StringBuilder
-    Friend EmpFolder As String
-    Friend DBGlobal As String
+    Friend Property UserD3xDRoot As String
+        Get
+            Return UserDordaBexRoot
+        End Get
+        Set(value As String)
+            UserDordaBexRoot = value
+        End Set
+    End Property
+    Friend Property PassD3xDRoot As String
+        Get
+            Return PassDordaBexRoot
+        End Get
+        Set(value As String)
+            PassDordaBexRoot = value
+        End Set
+    End Property
 
     Public decTot As Short
 

@@ -497,6 +497,8 @@ Friend Function VerificarPermisosdeRutasyRed() As Boolean
                MsgBoxStyle.Exclamation, "Permiso denegado de Escritura")
         Return False
     End If
+    ' A company whose folder is missing gets its folder tree.
+    If Not My.Computer.FileSystem.DirectoryExists(RutaMain.ToString & EmpFolder) Then MakeFoldersVersion(RutaMain.ToString & EmpFolder)
     Return True
 End Function
 Friend Sub VerificarModulos()   '::: Activo Y Desactivo los modos de trabajo 

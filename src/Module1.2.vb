@@ -47,7 +47,7 @@ Partial Module Module1
         ' The backup name is RifEmpresa plus a fixed text plus the first three characters of the
         ' time with colons removed. With a time shown as "14:35:20" that gives "143"; the time
         ' text follows the current culture's format.
-        MakeAccionBackup("", DBGlobal, RifEmpresa.ToString & "ANTES-Actualizar-time-" & Left(Replace(TimeOfDay, ":", ""), 3))
+        MakeAccionBackup("", DBGlobal, RifEmpresa.ToString & "ANTES-Actualizar-time-" & Left(Replace(DateAndTime.TimeOfDay, ":", ""), 3))
         System.Threading.Thread.Sleep(400)
 
         '2022-05-28

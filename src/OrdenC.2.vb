@@ -30,7 +30,7 @@ Partial Public Class OrdenC
         db1.Rows.Clear()
     End Sub
 
-    Private Sub Orden_Load(sender As Object, e As EventArgs)
+    Private Sub Orden_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Label23.BackColor = MyColorD3xD
         Label4.BackColor = MyColorD3xD
         Label19.Text = IDpais.ToString

@@ -253,7 +253,7 @@ Partial Public Class OrdenC
         txtsearch.Focus()
     End Sub
 
-    Private Sub orden_Shown(sender As Object, e As System.EventArgs)
+    Private Sub orden_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         txtrifprov.Focus()
     End Sub
     Private Sub SalirToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles SalirToolStripMenuItem.Click

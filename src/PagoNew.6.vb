@@ -199,7 +199,7 @@ Partial Public Class PagoNew
     Friend Sub AdjudicarCredito(nifo As Short, siigtf As Byte)
         LblDaysCredit.Text = nifo
         ' Due date is the cash date plus nifo days, for example 30 days after the cash date.
-        lblfechavence.Text = DateAdd(DateInterval.Day, nifo, eformatTime(Main.LblFecaja.Text))
+        lblfechavence.Text = DateAdd(DateInterval.Day, nifo, CDate(eformatTime(Main.LblFecaja.Text)))
         ' Once IGTF applies to payments, the credit row keeps it. SumaPagos then rebuilds the flag
         ' from column 21.
         If siAplicaIGTFenpagos Then siigtf = 1

@@ -46,12 +46,7 @@ Partial Public Class PagoNew
     Friend WithEvents LblNombreTerceros As System.Windows.Forms.Label
     Friend WithEvents LblRifTerceros As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' ReadOnly with no initializer: only this declaration or a constructor of this class can
-    ''' assign it, so it stays Nothing unless a constructor sets it. Assigning it from an ordinary
-    ''' method will not compile.
-    ''' </summary>
-    ReadOnly Esther As Prod_listados
+    ReadOnly Esther As New Prod_listados
     ''' <summary>
     ''' Byte: 0 to 255, no negative values.
     ''' </summary>

@@ -192,8 +192,8 @@ Partial Class Pagos
                                                                    ventas.lbldesc.Text, ventas.lblprr.Text, ventas.lblrecarga.Text, _
                                                                    False, txtnombrecaja.Text, txtrifcaja.Text, txtdircaja.Text, txttelcaja.Text, _
                                                                    lblfechae.Text, lblfechavence.Text, cmbvende.Text, "", "", _
-                                                                   lblpagado.Text, "", ventas.lblpedido.Text, ventas.lblb1.Text, ventas.lblb2.Text, ventas.lblb3.Text, ventas.lblb4.Text, ventas.lblb5.Text, _
-                                                                   ventas.lblex.Text, ventas.lbli1.Text, ventas.lbli2.Text, ventas.lbli3.Text, ventas.lbli4.Text, laTipoMone, False)
+                                                                   lblpagado.Text, "", ventas.lblpedido.Text, ventas.lblb1.Text, ventas.lblb2.Text, ventas.lblb3.Text, ventas.lblb4.Text, _
+                                                                   ventas.lblex.Text, ventas.lbli1.Text, ventas.lbli2.Text, ventas.lbli3.Text, laTipoMone, False)
                     End If
                 End If
             End If
@@ -258,12 +258,13 @@ Partial Class Pagos
             ' formatosdatos has the same 13 slots.
             Dim imprimepagos() As Double = {lblcash.Text, lbltdebit.Text, lbltcredit.Text, lblotros.Text, lblespecial.Text, lblcheque.Text, lblutilizado.Text, lblreteniva.Text, 0, lblpmovil.Text, 0, 0, 0}
             Dim formatosdatos() As String = {"", "", "", "", "", "", "", "", "", "", "", "", ""}
-            Call New Facturacion().FCTMake("1", ImpFact.ToString, tipoFact.ToString, lblpgo.Text, ventas.db1, _
-                                                  lblsub.Text, ventas.lbltotalatercerosmas.Text, lblfinal.Text, ventas.lbldpor.Text, ventas.lbldesc.Text, ventas.lblprr.Text, ventas.lblrecarga.Text, ppago, _
-                                                  txtnombrecaja.Text, txtrifcaja.Text, txtdircaja.Text, txttelcaja.Text, txtemail.Text, _
+            Call New Facturacion().FCTMake("1", ImpFact.ToString, tipoFact.ToString, lblpgo.Text, "", ventas.db1, _
+                                                  lblsub.Text, lblfinal.Text, ventas.lbltotAterceros.Text, ventas.lbldpor.Text, ventas.lbldesc.Text, ventas.lblprr.Text, ventas.lblrecarga.Text, ppago, _
+                                                  txtnombrecaja.Text, txtrifcaja.Text, txtdircaja.Text, txttelcaja.Text, txtemail.Text, Val(lblidcl.Text), "", "", cmbcontribuye.Text, cmbjuridica.Text, cmbidentifica.Text, _
                                                   lblfechae.Text, lblfechavence.Text, cmbvende.Text, txtcarta.Text, txtcartaemite.Text, txtcipaciente.Text, txtpnombre.Text, txtphistoria.Text, txtinterv.Text, _
-                                                  lblpagado.Text, Val(ventas.lblpedido.Text), ventas.lblb1.Text, ventas.lblb2.Text, ventas.lblb3.Text, ventas.lblb4.Text, ventas.lblb5.Text, ventas.lblex.Text, ventas.lbltotAterceros.Text, _
-                                                  ventas.lbli1.Text, ventas.lbli2.Text, ventas.lbli3.Text, ventas.lbli4.Text, ventas.lblmoneda.Text, DevMonedaValorcambioDeCobroDBL(ventas.lblmoneda.Text), imprimepagos, formatosdatos, ventas.lblivaret.Text, ventas.lblislr.Text, lagrupa, lblcaligtf.Text, True)
+                                                  imprimepagos, formatosdatos, lblpagado.Text, "", Val(ventas.lblpedido.Text), New Double() {ventas.lblb1.Text, ventas.lblb2.Text, ventas.lblb3.Text, ventas.lblb4.Text, ventas.lblex.Text}, _
+                                                  New Double() {ventas.lbli1.Text, ventas.lbli2.Text, ventas.lbli3.Text}, New Double() {0, 0, 0, 0, 0}, New Double() {0, 0, 0}, ventas.lblmoneda.Text, DevMonedaValorcambioDeCobroDBL(ventas.lblmoneda.Text), _
+                                                  ventas.lblivaret.Text, ventas.lblislr.Text, "", "", PrepararFormatoTimeFree(Main.lblhora.Text), lagrupa, lblcaligtf.Text, "", 0, True)
         End If
     End Sub
 

@@ -1,7 +1,7 @@
 Partial Friend Class Pagos
     Inherits System.Windows.Forms.Form
 
-    Dim bralania As Prod_listados
+    Dim bralania As New Prod_listados
     Private Sub InformarPago(ByVal ilo As Short)
         ' In exact mode the chosen method receives the whole final amount. Otherwise a dialog
         ' opens so a partial amount can be entered for that method.

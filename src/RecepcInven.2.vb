@@ -41,7 +41,7 @@ Partial Public Class RecepcInven
         SumaRecepción()
     End Sub
 
-    Private Sub Recepción_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Recepción_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblstatusret.BackColor = MyColorDordaBex
         Label4.BackColor = MyColorDordaBex
         Label19.Text = IDpais.ToString
@@ -525,7 +525,7 @@ Partial Public Class RecepcInven
         txtcant.BackColor = System.Drawing.SystemColors.Window
     End Sub
 
-    Private Sub Recepción_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Recepción_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ToolStrip1.Focus()
     End Sub
 

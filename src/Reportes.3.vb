@@ -47,7 +47,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeInventarios(mes0, False)
             End If
-            If Inf_InvMensual(mes0, 0) = True Then
+            If Aloma.Inf_InvMensual(mes0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "0"
@@ -65,7 +65,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProdVendidosporDia(mes0, 0) = True Then
+            If Aloma.Inf_ProdVendidosporDia(mes0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -84,7 +84,7 @@ Partial Public Class Reportes
             ' Keys 4, 5, 6 and 110 share this flow with modes 3, 2, 1 and 0. The monthly set 17,
             ' 18, 19 and 109 uses ReportePorDepartamento and Rep_EpropositoMensual, without the
             ' extra product rebuild.
-            If Inf_DepMarProv_diario(mes0, 3) = True Then
+            If Aloma.Inf_DepMarProv_diario(mes0, 3) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
@@ -92,7 +92,7 @@ Partial Public Class Reportes
                 ' report and before the purpose step. A past day uses the stored "dd-MM-yyyy" data
                 ' unchanged.
                 If mes0 = "Itempo" Then ReportedeProductosVendidosDiario(mes0)
-                If Rep_PrepararPropositoDiario(mes0, 0) = True Then
+                If Aloma.Rep_PrepararPropositoDiario(mes0, 0) = True Then
                     ' Tag gets the same mode passed to Inf_DepMarProv_diario for this key: 3 here,
                     ' 2 for key 5 and 1 for key 6. It is set together with the hint text, and only
                     ' when the purpose step returns True.
@@ -111,12 +111,12 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartDiario(mes0, 2)
             End If
-            If Inf_DepMarProv_diario(mes0, 2) = True Then
+            If Aloma.Inf_DepMarProv_diario(mes0, 2) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
                 If mes0 = "Itempo" Then ReportedeProductosVendidosDiario(mes0)
-                If Rep_PrepararPropositoDiario(mes0, 0) = True Then
+                If Aloma.Rep_PrepararPropositoDiario(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 2
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -132,12 +132,12 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartDiario(mes0, 1)
             End If
-            If Inf_DepMarProv_diario(mes0, 1) = True Then
+            If Aloma.Inf_DepMarProv_diario(mes0, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
                 If mes0 = "Itempo" Then ReportedeProductosVendidosDiario(mes0)
-                If Rep_PrepararPropositoDiario(mes0, 0) = True Then
+                If Aloma.Rep_PrepararPropositoDiario(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 1
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -154,7 +154,7 @@ Partial Public Class Reportes
             ' The second argument pairs with the key shape: 0 goes with a "dd-MM-yyyy" day (keys 7
             ' and 26), and 1 with an "MM-yyyy" month (keys 20 and 27). The third argument is the
             ' only difference between 7 and 26, and between 20 and 27.
-            If Inf_RemovidosFromSeald(x1, 0, 0) = True Then
+            If Aloma.Inf_RemovidosFromSeald(x1, 0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "27"
@@ -197,7 +197,7 @@ Partial Public Class Reportes
         If key1 = 9 Then
             ' This key has no separators, "ddMMyyyy", so 7 March gives "0703yyyy". Istodaymismo is
             ' not consulted here.
-            If Inf_VendedoresDiario(Format(fecha1.Day, "00") & Format(fecha1.Month, "00") & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_VendedoresDiario(Format(fecha1.Day, "00") & Format(fecha1.Month, "00") & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -246,7 +246,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReporteDevueltos_ProductosVendidosDiario(mes0)
             End If
-            If Inf_ProdDevueltosporDia(mes0) = True Then
+            If Aloma.Inf_ProdDevueltosporDia(mes0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -262,7 +262,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReporteDevueltos_ServiciosVendidosDiario(mes0)
             End If
-            If Inf_ServiciosDevueltosporDia(mes0) = True Then
+            If Aloma.Inf_ServiciosDevueltosporDia(mes0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -278,7 +278,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeServiciosVendidosDiario(mes0)
             End If
-            If Inf_ServiciosVendidosporDia(mes0) = True Then
+            If Aloma.Inf_ServiciosVendidosporDia(mes0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "18"
@@ -295,7 +295,7 @@ Partial Public Class Reportes
                 ReportedeInventarios(mes0, False)
             End If
             ' Same as key 1 except that mode 1 is passed to Inf_InvMensual.
-            If Inf_InvMensual(mes0, 1) = True Then
+            If Aloma.Inf_InvMensual(mes0, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "0"
@@ -311,7 +311,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeServicios(mes0)
             End If
-            If Inf_de_Servicios(mes0) = True Then
+            If Aloma.Inf_de_Servicios(mes0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "18"
@@ -358,11 +358,11 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartamento(mes0, 3)
             End If
-            If Inf_DepMarProv_mensual(mes0, 3) = True Then
+            If Aloma.Inf_DepMarProv_mensual(mes0, 3) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
-                If Rep_EpropositoMensual(mes0, 0) = True Then
+                If Aloma.Rep_EpropositoMensual(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 3
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -378,11 +378,11 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartamento(mes0, 2)
             End If
-            If Inf_DepMarProv_mensual(mes0, 2) = True Then
+            If Aloma.Inf_DepMarProv_mensual(mes0, 2) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
-                If Rep_EpropositoMensual(mes0, 0) = True Then
+                If Aloma.Rep_EpropositoMensual(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 2
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -398,11 +398,11 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartamento(mes0, 1)
             End If
-            If Inf_DepMarProv_mensual(mes0, 1) = True Then
+            If Aloma.Inf_DepMarProv_mensual(mes0, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
-                If Rep_EpropositoMensual(mes0, 0) = True Then
+                If Aloma.Rep_EpropositoMensual(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 1
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -416,7 +416,7 @@ Partial Public Class Reportes
             Dim x1 As String
             x1 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
 
-            If Inf_RemovidosFromSeald(x1, 1, 0) = True Then
+            If Aloma.Inf_RemovidosFromSeald(x1, 1, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "27"
@@ -513,7 +513,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeInventarios(mes0, False)
             End If
-            If Inf_ProductosMostSealedMonth(mes0, True) = True Then
+            If Aloma.Inf_ProductosMostSealedMonth(mes0, True) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "10"
@@ -543,7 +543,7 @@ Partial Public Class Reportes
             ' second argument means no day filter, and the empty third means no user filter. Key
             ' 68 adds a "dd/MM/yyyy" day, and keys 72 and 73 add the picked user.
             Dim mes1 As String = Format(fecha1.Month, "00") & CStr(fecha1.Year)
-            If Inf_Seguridad(mes1, "", "") = True Then
+            If Aloma.Inf_Seguridad(mes1, "", "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "11"
@@ -558,7 +558,7 @@ Partial Public Class Reportes
             Dim x1 As String
             x1 = Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
 
-            If Inf_RemovidosFromSeald(x1, 0, 1) = True Then
+            If Aloma.Inf_RemovidosFromSeald(x1, 0, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "27"
@@ -573,7 +573,7 @@ Partial Public Class Reportes
             Dim x1 As String
             x1 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
 
-            If Inf_RemovidosFromSeald(x1, 1, 1) = True Then
+            If Aloma.Inf_RemovidosFromSeald(x1, 1, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "27"
@@ -593,7 +593,7 @@ Partial Public Class Reportes
                 ' misses the rebuilt data.
                 ReportedeInventarios("Dai-imag" & mes0, False)
             End If
-            If Inf_InvMensual("Dai-imag" & mes0, 0) = True Then
+            If Aloma.Inf_InvMensual("Dai-imag" & mes0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "0"
@@ -610,7 +610,7 @@ Partial Public Class Reportes
                 ' Makes exactly the same calls as key 13.
                 ReportedeServiciosVendidosDiario(mes0)
             End If
-            If Inf_ServiciosVendidosporDia(mes0) = True Then
+            If Aloma.Inf_ServiciosVendidosporDia(mes0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "18"
@@ -663,7 +663,7 @@ Partial Public Class Reportes
             End If
             ' Same as key 23 with False as the second argument; keys 60 and 65 are the daily
             ' counterparts.
-            If Inf_ProductosMostSealedMonth(mes0, False) = True Then
+            If Aloma.Inf_ProductosMostSealedMonth(mes0, False) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "10"
@@ -680,7 +680,7 @@ Partial Public Class Reportes
             ' for 55 and 5 for 101. The sixth value is 1 only with a seller code (keys 99 and
             ' 100). The last value is 1 for key 88 and 2 for key 89. Label1 is "3" for all of
             ' these.
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 0) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -692,7 +692,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 34 Then 'Movimientos de rango mensual
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 1, 0, "", 0) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 1, 0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -704,7 +704,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 35 Then 'Servicios vendidos en rango
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 2, 0, "", 0) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 2, 0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -719,7 +719,7 @@ Partial Public Class Reportes
             ' The month key has no separator, "MMyyyy". Keys 36 to 39 pass kinds 3, 1, 0 and 2
             ' with an empty day. Keys 40 to 43 pass the same kinds with a "dd/MM/yyyy" day, still
             ' alongside the month key.
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 3, "") = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 3, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -730,7 +730,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 37 Then 'extra productoS
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 1, "") = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 1, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -741,7 +741,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 38 Then 'extra Servicios
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 0, "") = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 0, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -752,7 +752,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 39 Then 'extra Servicios
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 2, "") = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 2, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -764,7 +764,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 40 Then 'extra productos DIARIO
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 3, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 3, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -775,7 +775,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 41 Then 'extra productoS
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 1, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 1, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -786,7 +786,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 42 Then 'extra Servicios
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 0, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 0, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -797,7 +797,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 43 Then 'extra Servicios
-            If Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 2, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_Prod_Ing_Ajus(Format(fecha1.Month, "00") & CStr(fecha1.Year), 2, Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "4"
@@ -813,7 +813,7 @@ Partial Public Class Reportes
             Dim xx = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             ' The month key here is "MM-yyyy" while the day uses slashes, "dd/MM/yyyy". Key 53
             ' passes an empty day for the whole month.
-            If Inf_de_ServiciosCTRLS(mes0, xx, 0) = True Then
+            If Aloma.Inf_de_ServiciosCTRLS(mes0, xx, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "14"
@@ -829,7 +829,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProdVendidosporDia(mes0, 1) = True Then
+            If Aloma.Inf_ProdVendidosporDia(mes0, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -845,7 +845,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProdVendidosporDia(mes0, 2) = True Then
+            If Aloma.Inf_ProdVendidosporDia(mes0, 2) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -861,7 +861,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProdVendidosporDia(mes0, 3) = True Then
+            If Aloma.Inf_ProdVendidosporDia(mes0, 3) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "1"
@@ -877,7 +877,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_LotesAll_List(True, True) = True Then
+            If Aloma.Rep_LotesAll_List(True, True) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "9"
@@ -891,7 +891,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_LotesAll_List(False, False) = True Then
+            If Aloma.Rep_LotesAll_List(False, False) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "9"
@@ -906,7 +906,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_Product_VenceAgota_list(0) = True Then
+            If Aloma.Rep_Product_VenceAgota_list(0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "9"
@@ -920,7 +920,7 @@ Partial Public Class Reportes
         If key1 = 51 Then
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
             Dim xx = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
-            If Inf_de_ServiciosCTRLS(mes0, xx, 2) = True Then
+            If Aloma.Inf_de_ServiciosCTRLS(mes0, xx, 2) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "14"
@@ -934,7 +934,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_Product_VenceAgota_list(1) = True Then
+            If Aloma.Rep_Product_VenceAgota_list(1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "9"
@@ -946,7 +946,7 @@ Partial Public Class Reportes
         End If
         If key1 = 53 Then 'informe de servicios mensual
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-            If Inf_de_ServiciosCTRLS(mes0, "", 0) = True Then
+            If Aloma.Inf_de_ServiciosCTRLS(mes0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "14"
@@ -961,7 +961,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_TallasyColores_List(0) = True Then
+            If Aloma.Rep_TallasyColores_List(0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 ' An Integer is assigned to Text here. VB converts it implicitly, so 25 becomes
@@ -975,7 +975,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 55 Then 'rango de documentos con propositos especiales vendidos
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 4, 0, "", 0) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 4, 0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -987,7 +987,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 56 Then 'Gerencia Vancas
-            If Inf_PreparaGerenAdmin(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_PreparaGerenAdmin(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "5"
@@ -999,7 +999,7 @@ Partial Public Class Reportes
         End If
         If key1 = 57 Then 'Informe de Cheques Ingresados
             Dim mes1 As String = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-            If Inf_ChequesInt(mes1, 0) = True Then
+            If Aloma.Inf_ChequesInt(mes1, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "6"
@@ -1011,7 +1011,7 @@ Partial Public Class Reportes
         End If
         If key1 = 58 Then 'Informe de Cheques Egresados
             Dim mes1 As String = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-            If Inf_ChequesInt(mes1, 1) = True Then
+            If Aloma.Inf_ChequesInt(mes1, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "6"
@@ -1028,7 +1028,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProductosMostSealedDay(mes0, True) = True Then
+            If Aloma.Inf_ProductosMostSealedDay(mes0, True) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "10"
@@ -1048,7 +1048,7 @@ Partial Public Class Reportes
                 ReportedeProduccionInventarios(mes0)
             End If
             If ReportedeProduccionInventarios("temp1") = True Then
-                If Inf_InvProduccMensual(mes0, 0) = True Then
+                If Aloma.Inf_InvProduccMensual(mes0, 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "8"
@@ -1064,7 +1064,7 @@ Partial Public Class Reportes
         If key1 = 62 Then 'Gerencia Saldos de Vancas
             ' Keys 62 and 63 differ only in the first argument, 0 or 1; the day is passed as
             ' "dd-MM-yyyy".
-            If Inf_PreparaGerenAdmiSaldos(0, Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_PreparaGerenAdmiSaldos(0, Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "44"
@@ -1075,7 +1075,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 63 Then 'Gerencia Saldos de Vancas
-            If Inf_PreparaGerenAdmiSaldos(1, Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_PreparaGerenAdmiSaldos(1, Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "44"
@@ -1088,7 +1088,7 @@ Partial Public Class Reportes
         If key1 = 64 Then 'Seguridado por mensual
             ' The month is "MM-yyyy" with an empty day; key 66 adds a "dd/MM/yyyy" day, and keys
             ' 69 and 70 follow the same shape.
-            If Inf_EspecialesAll(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), "") = True Then
+            If Aloma.Inf_EspecialesAll(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "12"
@@ -1104,7 +1104,7 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportedeProductosVendidosDiario(mes0)
             End If
-            If Inf_ProductosMostSealedDay(mes0, False) = True Then
+            If Aloma.Inf_ProductosMostSealedDay(mes0, False) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "10"
@@ -1115,7 +1115,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 66 Then 'Seguridado por diario
-            If Inf_EspecialesAll(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Inf_EspecialesAll(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "12"
@@ -1127,7 +1127,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 68 Then 'Seguridado por diario
-            If Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), "") = True Then
+            If Aloma.Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "11"
@@ -1139,7 +1139,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 69 Then 'CONSUMOS PROPIOS OTROS DIARIO
-            If Rep_ConsumosPropios(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
+            If Aloma.Rep_ConsumosPropios(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "19"
@@ -1151,7 +1151,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 70 Then 'CONSUMOS PROPIOS OTROS Mensual
-            If Rep_ConsumosPropios(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), "") = True Then
+            If Aloma.Rep_ConsumosPropios(Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "19"
@@ -1166,7 +1166,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_Product_AuditoriaEXT() = True Then
+            If Aloma.Rep_Product_AuditoriaEXT() = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "21"
@@ -1184,7 +1184,7 @@ Partial Public Class Reportes
             ' the dialog is skipped and the branch ends in the error message.
             If listasimple.PrepararListados(12) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
-                If Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), yumanyitemp) = True Then
+                If Aloma.Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), yumanyitemp) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "11"
@@ -1206,7 +1206,7 @@ Partial Public Class Reportes
             yumanyitemp = ""
             If listasimple.PrepararListados(12) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
-                If Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), "", yumanyitemp) = True Then
+                If Aloma.Inf_Seguridad(Format(fecha1.Month, "00") & CStr(fecha1.Year), "", yumanyitemp) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "11"
@@ -1228,7 +1228,7 @@ Partial Public Class Reportes
             ' fecha2 with the current culture.
             Dim ini0 As String = "01/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             Dim fin0 As String = Fin_del_Mes(CStr(fecha2))
-            If Rep_XZ(ini0, fin0, "", "", Mone.ToString()) = True Then
+            If Aloma.Rep_XZ(ini0, fin0, "", "", Mone.ToString()) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "28"
@@ -1244,7 +1244,7 @@ Partial Public Class Reportes
             ' "dd/MM/yyyy".
             Dim ini0 As String = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             Dim fin0 As String = Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year)
-            If Rep_XZ(ini0, fin0, "", "", Mone.ToString()) = True Then
+            If Aloma.Rep_XZ(ini0, fin0, "", "", Mone.ToString()) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "28"
@@ -1267,7 +1267,7 @@ Partial Public Class Reportes
                 MsgBox("Este reporte solo aplica al dia de hoy o mensual, no disponible para dias anteriores", MsgBoxStyle.Exclamation, "Reporte fuera de fecha")
                 Return False
             End If
-            If Rep_GerencialInventarioAll(mes0) = True Then
+            If Aloma.Rep_GerencialInventarioAll(mes0) = True Then
                 Web1.MdiParent = Main
                 Web1.Show()
                 Return True
@@ -1278,7 +1278,7 @@ Partial Public Class Reportes
         If key1 = 77 Then 'Saldos Y Pendientes mensual
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
             ' Reads the stored month directly; no rebuild runs, even for the current month.
-            If Rep_GerencialInventarioAll(mes0) = True Then
+            If Aloma.Rep_GerencialInventarioAll(mes0) = True Then
                 Web1.MdiParent = Main
                 Web1.Show()
                 Return True
@@ -1289,7 +1289,7 @@ Partial Public Class Reportes
 
         If key1 = 78 Then 'INFORME DE TRANSACCIONES EN CAJAS
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-            If Inf_RepTranscajasMoney(mes0, "") = True Then
+            If Aloma.Inf_RepTranscajasMoney(mes0, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 ' Text receives the Integer 30, which is converted implicitly to "30".
@@ -1306,7 +1306,7 @@ Partial Public Class Reportes
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
             ' The day keeps dashes here, "dd-MM-yyyy", while the month is "MM-yyyy". Day filters
             ' in keys 66 and 86 use slashes instead.
-            If Inf_RepTranscajasMoney(mes0, dia0) = True Then
+            If Aloma.Inf_RepTranscajasMoney(mes0, dia0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 30
@@ -1331,7 +1331,7 @@ Partial Public Class Reportes
             End If
             If areports = True Then
                 Dim ddia As String = Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-                If Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 0) = True Then
+                If Aloma.Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " + yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 30
@@ -1360,7 +1360,7 @@ Partial Public Class Reportes
                 End If
             End If
             If areports = True Then
-                If Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 1) = True Then
+                If Aloma.Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 1) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " + yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 30
@@ -1388,7 +1388,7 @@ Partial Public Class Reportes
             If uk(0) <> "" Then
                 ' The customer code goes in as the seventh argument, with the sixth at 0. Keys 99
                 ' and 100 pass a seller code with the sixth at 1.
-                If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, uk(0), 0) = True Then
+                If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, uk(0), 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " + uk(1)
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "3"
@@ -1411,7 +1411,7 @@ Partial Public Class Reportes
             ListaClientes.ShowDialog()
             Dim uk() As String = Split(yumanyitemp & "|", "|")
             If uk(0) <> "" Then
-                If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, uk(0), 0) = True Then
+                If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, uk(0), 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " + uk(1)
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "3"
@@ -1443,7 +1443,7 @@ Partial Public Class Reportes
             End If
             If areports = True Then
                 Dim spreports As New Espreports
-                If Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 0) = True Then
+                If Aloma.Inf_RepVitacoPorCajasUserMoneyI(ddia, yumanyitemp, 0) = True Then
                     ' The detail is one pipe-separated record, read from Lreports labels right
                     ' after the report call returns True. Its fields are "Histórico", the day,
                     ' lblp4 to lblp19, a literal 0, lblp20 to lblp22, then lblp1 to lblp3.
@@ -1466,7 +1466,7 @@ Partial Public Class Reportes
 
         If key1 = 85 Then
             mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-            If Inf_RepTasasChange(mes0, "") = True Then
+            If Aloma.Inf_RepTasasChange(mes0, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 32
@@ -1482,7 +1482,7 @@ Partial Public Class Reportes
             Dim dia0 = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             ' The month is "MM-yyyy" and the day "dd/MM/yyyy"; key 85 passes an empty day for the
             ' whole month.
-            If Inf_RepTasasChange(mes0, dia0) = True Then
+            If Aloma.Inf_RepTasasChange(mes0, dia0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 32
@@ -1498,7 +1498,7 @@ Partial Public Class Reportes
             Dim ddia = Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year)
             ' Range bounds use slashes, "dd/MM/yyyy". Keys 97 and 98 pass the same bounds to
             ' Inf_ReporteDctoComisionesXProductos with modes 0 and 1.
-            If Inf_ReporteDescuentosGral(dia0, ddia, 0) = True Then
+            If Aloma.Inf_ReporteDescuentosGral(dia0, ddia, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 33
@@ -1511,7 +1511,7 @@ Partial Public Class Reportes
 
         If key1 = 88 Then
             ' Same range call as key 33, with the last argument at 1; key 89 uses 2.
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 1) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -1522,7 +1522,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 89 Then 'Reporte de Fidelizacion
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 2) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 0, "", 2) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -1540,7 +1540,7 @@ Partial Public Class Reportes
                 ' Keys 90 to 92 pass modes 0, 1 and 2 with an empty day, covering the whole month.
                 ' Keys 93 to 95 repeat those modes with a "dd/MM/yyyy" day. All six need a user
                 ' picked from list 12.
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 0) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1560,7 +1560,7 @@ Partial Public Class Reportes
             If listasimple.PrepararListados(12) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
                 mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 1) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 1) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1580,7 +1580,7 @@ Partial Public Class Reportes
             If listasimple.PrepararListados(12) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
                 mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 2) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, "", 2) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1601,7 +1601,7 @@ Partial Public Class Reportes
             If yumanyitemp <> "" Then
                 mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
                 Dim ddia As String = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 0) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1622,7 +1622,7 @@ Partial Public Class Reportes
             If yumanyitemp <> "" Then
                 mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
                 Dim ddia As String = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 1) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 1) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1643,7 +1643,7 @@ Partial Public Class Reportes
             If yumanyitemp <> "" Then
                 mes0 = Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
                 Dim ddia As String = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
-                If Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 2) = True Then
+                If Aloma.Inf_RepPayOtherListUser(mes0, yumanyitemp, ddia, 2) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = 20
@@ -1663,7 +1663,7 @@ Partial Public Class Reportes
             If Istodaymismo = False Then
                 Return False
             End If
-            If Rep_Product_ByDetermination() = True Then
+            If Aloma.Rep_Product_ByDetermination() = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "34"
@@ -1677,7 +1677,7 @@ Partial Public Class Reportes
         If key1 = 97 Then 'INFORME DE DESCUENTOS
             Dim dia0 = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             Dim ddia = Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year)
-            If Inf_ReporteDctoComisionesXProductos(dia0, ddia, 0) = True Then
+            If Aloma.Inf_ReporteDctoComisionesXProductos(dia0, ddia, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 26
@@ -1691,7 +1691,7 @@ Partial Public Class Reportes
         If key1 = 98 Then 'INFORME DE DESCUENTOS
             Dim dia0 = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
             Dim ddia = Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year)
-            If Inf_ReporteDctoComisionesXProductos(dia0, ddia, 1) = True Then
+            If Aloma.Inf_ReporteDctoComisionesXProductos(dia0, ddia, 1) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = 26
@@ -1708,7 +1708,7 @@ Partial Public Class Reportes
             ' at 1, and the fifth follows keys 33 (0) and 34 (1).
             If listasimple.PrepararListados(22) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
-                If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 1, yumanyitemp, 0) = True Then
+                If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 0, 1, yumanyitemp, 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "3"
@@ -1728,7 +1728,7 @@ Partial Public Class Reportes
             yumanyitemp = ""
             If listasimple.PrepararListados(22) = True Then listasimple.ShowDialog()
             If yumanyitemp <> "" Then
-                If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 1, 1, yumanyitemp, 0) = True Then
+                If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 1, 1, yumanyitemp, 0) = True Then
                     Lreports.lbltitulor.Text = lbltitulo.Text & " " & yumanyitemp
                     Lreports.MdiParent = Main
                     Lreports.Label1.Text = "3"
@@ -1744,7 +1744,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 101 Then
-            If Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 5, 0, "", 0) = True Then
+            If Aloma.Inf_EPrepareRangoFullNew(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", "", 5, 0, "", 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "3"
@@ -1763,7 +1763,7 @@ Partial Public Class Reportes
             Return True
         End If
         If key1 = 103 Then 'Reporte gerencial
-            If Rep_GerencialValorizadoInventarAll() = True Then
+            If Aloma.Rep_GerencialValorizadoInventarAll() = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "35"
@@ -1775,7 +1775,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 104 Then 'informe de clientes en general
-            If Rep_ClientesAll_List(3) = True Then
+            If Aloma.Rep_ClientesAll_List(3) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "36"
@@ -1787,7 +1787,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 105 Then 'informe de descuentos efectuados por impuesto del igtf
-            If Inf_ReporteDocsIGTF(Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year), Mone.ToString) = True Then
+            If Aloma.Inf_ReporteDocsIGTF(Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "/" & Format(fecha2.Month, "00") & "/" & CStr(fecha2.Year), Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "38"
@@ -1800,7 +1800,7 @@ Partial Public Class Reportes
 
         'relacion detallada entre productos y servicos por documentos
         If key1 = 106 Then
-            If Rep_ReportedeProductosAndServicesVendidosInDoc(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", Mone.ToString) = True Then
+            If Aloma.Rep_ReportedeProductosAndServicesVendidosInDoc(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), "", Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "39"
@@ -1813,7 +1813,7 @@ Partial Public Class Reportes
 
         'Saldos Y Pendientes DIARIOS 
         If key1 = 107 Then
-            If Rep_SaldosInventariosDiarios(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), Mone.ToString) = True Then
+            If Aloma.Rep_SaldosInventariosDiarios(Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year), Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year), Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "43"
@@ -1827,7 +1827,7 @@ Partial Public Class Reportes
         If key1 = 108 Then 'errores en facturación fiscales
             ' The key is the year, then the month without padding, then YoSoy. March gives "yyyy3"
             ' followed by YoSoy, and November gives "yyyy11".
-            If Inf_ErroresFact(CStr(fecha1.Year) & CStr(fecha1.Month) & YoSoy) = True Then
+            If Aloma.Inf_ErroresFact(CStr(fecha1.Year) & CStr(fecha1.Month) & YoSoy) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "11"
@@ -1845,11 +1845,11 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartamento(mes0, 0)
             End If
-            If Inf_DepMarProv_mensual(mes0, 0) = True Then
+            If Aloma.Inf_DepMarProv_mensual(mes0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
-                If Rep_EpropositoMensual(mes0, 0) = True Then
+                If Aloma.Rep_EpropositoMensual(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 1
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -1865,12 +1865,12 @@ Partial Public Class Reportes
                 mes0 = "Itempo"
                 ReportePorDepartDiario(mes0, 0)
             End If
-            If Inf_DepMarProv_diario(mes0, 0) = True Then
+            If Aloma.Inf_DepMarProv_diario(mes0, 0) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "16"
                 If mes0 = "Itempo" Then ReportedeProductosVendidosDiario(mes0)
-                If Rep_PrepararPropositoDiario(mes0, 0) = True Then
+                If Aloma.Rep_PrepararPropositoDiario(mes0, 0) = True Then
                     Lreports.lblmor.Tag = 3
                     Lreports.lblmor.Text = "Doble Click sobre la Registro Seleccionado para ver mas detalles"
                 End If
@@ -1886,7 +1886,7 @@ Partial Public Class Reportes
             ' CStr formats the dates as the current culture's short date and adds the time when it
             ' is not midnight. These helpers therefore get a different text shape from the fixed
             ' formats used elsewhere. Keys 111 and 112 differ only in mode 0 or 1.
-            If Inf_ProductosMasVendidosInDoc(CStr(fecha1), CStr(fecha2), 0, Mone.ToString) = True Then
+            If Aloma.Inf_ProductosMasVendidosInDoc(CStr(fecha1), CStr(fecha2), 0, Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "45"
@@ -1899,7 +1899,7 @@ Partial Public Class Reportes
 
         '----------------------------------------------
         If key1 = 112 Then
-            If Inf_ProductosMasVendidosInDoc(CStr(fecha1), CStr(fecha2), 1, Mone.ToString) = True Then
+            If Aloma.Inf_ProductosMasVendidosInDoc(CStr(fecha1), CStr(fecha2), 1, Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "45"
@@ -1931,7 +1931,7 @@ Partial Public Class Reportes
             End If
             ' Closing the search without a pick returns False with no message.
             If yumanyitemp = "" Then Return False
-            If Inf_ProductoVendidoenRango(CStr(fecha1), CStr(fecha2), yumanyitemp, Mone.ToString) = True Then
+            If Aloma.Inf_ProductoVendidoenRango(CStr(fecha1), CStr(fecha2), yumanyitemp, Mone.ToString) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "47"
@@ -1947,7 +1947,7 @@ Partial Public Class Reportes
             ' The key is the month without padding, then the year, then "5". March gives "3yyyy5"
             ' and December gives "12yyyy5". Key 115 adds a "dd/MM/yyyy" day, and key 116 uses the
             ' same key shape.
-            If Inf_TrazasLog(CStr(fecha1.Month) & CStr(fecha1.Year) & "5", "", "") = True Then
+            If Aloma.Inf_TrazasLog(CStr(fecha1.Month) & CStr(fecha1.Year) & "5", "", "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "48"
@@ -1959,7 +1959,7 @@ Partial Public Class Reportes
         End If
         If key1 = 115 Then 'diario
             Dim mes1 As String = Format(fecha1.Day, "00") & "/" & Format(fecha1.Month, "00") & "/" & CStr(fecha1.Year)
-            If Inf_TrazasLog(CStr(fecha1.Month) & CStr(fecha1.Year) & "5", mes1, "") = True Then
+            If Aloma.Inf_TrazasLog(CStr(fecha1.Month) & CStr(fecha1.Year) & "5", mes1, "") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "48"
@@ -1971,7 +1971,7 @@ Partial Public Class Reportes
         End If
 
         If key1 = 116 Then
-            If Inf_auditoriadeCambios(CStr(fecha1.Month) & CStr(fecha1.Year) & "5") = True Then
+            If Aloma.Inf_auditoriadeCambios(CStr(fecha1.Month) & CStr(fecha1.Year) & "5") = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "48"
@@ -1982,7 +1982,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 117 Then
-            If Inf_auditoriaBaseDatosOutside(CStr(fecha1), CStr(fecha2)) = True Then
+            If Aloma.Inf_auditoriaBaseDatosOutside(CStr(fecha1), CStr(fecha2)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "49"
@@ -1993,7 +1993,7 @@ Partial Public Class Reportes
             End If
         End If
         If key1 = 118 Then
-            If Inf_auditoriaBaseDatosOutsideCriticos(CStr(fecha1), CStr(fecha2)) = True Then
+            If Aloma.Inf_auditoriaBaseDatosOutsideCriticos(CStr(fecha1), CStr(fecha2)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "49"
@@ -2006,7 +2006,7 @@ Partial Public Class Reportes
 
         'Recuento Manual de productos
         If key1 = 119 Then
-            If Inf_ProductConteoManualDiario(CStr(fecha1)) = True Then
+            If Aloma.Inf_ProductConteoManualDiario(CStr(fecha1)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "50"
@@ -2018,7 +2018,7 @@ Partial Public Class Reportes
         End If
         If key1 = 120 Then
             ' Makes exactly the same call as key 119.
-            If Inf_ProductConteoManualDiario(CStr(fecha1)) = True Then
+            If Aloma.Inf_ProductConteoManualDiario(CStr(fecha1)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "50"
@@ -2033,7 +2033,7 @@ Partial Public Class Reportes
         If key1 = 121 Then
             Dim mes1 As String = Format(fecha1.Day, "00") & "-" & Format(fecha1.Month, "00") & "-" & CStr(fecha1.Year)
             Dim mesj As String = Format(fecha2.Day, "00") & "-" & Format(fecha2.Month, "00") & "-" & CStr(fecha2.Year)
-            If Inf_ProductSealedEstruturated(CStr(fecha1), CStr(fecha2)) = True Then
+            If Aloma.Inf_ProductSealedEstruturated(CStr(fecha1), CStr(fecha2)) = True Then
                 Lreports.lbltitulor.Text = lbltitulo.Text
                 Lreports.MdiParent = Main
                 Lreports.Label1.Text = "50"

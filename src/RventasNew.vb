@@ -22,4 +22,10 @@ Partial Public Class RventasNew
     Dim Slrow1 As Integer
     Dim Slrow2 As Integer
     Dim Page1 As Integer
+    ''' <summary>
+    ''' The print types that ImprimirAlla (documents) and ImprimirAqui (summaries) take, and the
+    ''' grouping that Otr_ReportedeMovtoProdMarcasClasffi takes.
+    ''' </summary>
+    Private Const rTDocto As Int16 = 0, rTFiscal As Int16 = 2, rTResumelocal As Int16 = 3, rTResumeminimo As Int16 = 4
+    Private Const tpMarca As Byte = 0, tpClasificacion As Byte = 1
 End Class

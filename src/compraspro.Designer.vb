@@ -628,8 +628,8 @@ Partial Public Class compraspro
     Friend WithEvents Label155 As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel33 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Label247 As System.Windows.Forms.Label
-    Friend WithEvents GrpTyC As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents GrpLote As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GrpTyC As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpLote As System.Windows.Forms.GroupBox
     Friend WithEvents Label178 As System.Windows.Forms.Label
     Friend WithEvents Label34 As System.Windows.Forms.Label
     Friend WithEvents Panel12 As System.Windows.Forms.Panel
@@ -666,18 +666,8 @@ Partial Public Class compraspro
     Friend WithEvents TlSeePayWay As System.Windows.Forms.ToolStripButton
     Friend WithEvents cmbDefinitionDeuda As System.Windows.Forms.ComboBox
 
-    Dim SUMASt() As Double
     Dim slrow As Integer
     Dim slrow1 As Integer
-    Dim PrEdit As Boolean
-    Dim edondition As Boolean
-    Dim esther As Prod_listados
-    Dim siloimporta As Boolean
-    Dim KeepLock As Boolean
-    Dim Indedicion As Boolean
-    Dim LimitarEdit As Boolean
-    Dim inAnonimusMode As Boolean
-    Dim PreAplicado As Boolean
     Dim SiaplicaronUnaCompra As Boolean
     Dim ExpePreciomenor As Boolean
     Dim alertarFalla As Boolean

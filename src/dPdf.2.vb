@@ -205,7 +205,7 @@ Partial Public Class dPdf
             cb.Stroke()
             y = y - 10
             cb.SetFontAndSize(font1, 12)
-            cb.SetColorFill(BaseColor.LIGHT_GRAY)
+            cb.SetColorFill(BaseColor.LightGray)
 
             ' The watermark is drawn once at 45 degrees before the rows, so it sits under the item
             ' text and appears only on the first page.

@@ -28,7 +28,7 @@ Partial Public Class dPdf
 
         Dim Ok_pdf As Object
 
-        Dim Doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4_LANDSCAPE.Rotate(), 0, 0, 0, 0)
+        Dim Doc As New iTextSharp.text.Document(iTextSharp.text.PageSize.A4.Rotate(), 0, 0, 0, 0)
 
         Dim pdfW As iTextSharp.text.pdf.PdfWriter
 
@@ -55,7 +55,7 @@ Partial Public Class dPdf
             vgX = 0
             ' PDF y runs upward from the bottom, so every line below subtracts from vgY. The
             ' page-break code must reset vgY with this same expression.
-            vgY = iTextSharp.text.PageSize.A4_LANDSCAPE.Rotate().Height
+            vgY = iTextSharp.text.PageSize.A4.Rotate().Height
 
             Dim T_i As Integer = 0
 
@@ -383,7 +383,7 @@ Partial Public Class dPdf
 
                     pdfp.BeginText()
                     vgX = 0
-                    vgY = iTextSharp.text.PageSize.A4_LANDSCAPE.Rotate().Height
+                    vgY = iTextSharp.text.PageSize.A4.Rotate().Height
 
                     pdfp.SetColorFill(iTextSharp.text.BaseColor.BLACK)
                     vgY = vgY - 12

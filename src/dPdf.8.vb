@@ -10,7 +10,7 @@ Partial Public Class dPdf
     Friend Function RetencionISLR_PDF(ByVal NombreArchivo As String, ByVal T_titulo As String, ByVal T_Totales() As Double, ByVal Obji As Object) As Object
         ' Margins are zero, so every x/y below is an absolute point from the bottom-left corner,
         ' and RegY counts down from the page height.
-        Dim mDoc As iTextSharp.text.Document = New Document(PageSize.A4_LANDSCAPE.Rotate, 0, 0, 0, 0) 'Creamos el documento
+        Dim mDoc As iTextSharp.text.Document = New Document(PageSize.A4.Rotate(), 0, 0, 0, 0) 'Creamos el documento
         Dim mWriter As PdfWriter 'Por un método de la clase PdfWriter crearemos un objeto que nos servirá para escribir físicamente el documento PDF en disco.
         Dim mBarcode39 As PdfContentByte 'Creamos un objeto PdfContentByte para obtener la capa de contenido
         Dim BF As BaseFont, BFN As BaseFont
@@ -20,7 +20,7 @@ Partial Public Class dPdf
         Try
             mWriter = PdfWriter.GetInstance(mDoc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
             mDoc.Open() : mBarcode39 = mWriter.DirectContent : mDoc.NewPage()
-            mBarcode39.BeginText() : Regx = 0 : RegY = PageSize.A4_LANDSCAPE.Rotate.Height
+            mBarcode39.BeginText() : Regx = 0 : RegY = PageSize.A4.Rotate().Height
             Dim T, Row As Integer
             T = 0
             Row = Obji.Rows.Count - 1
@@ -155,7 +155,7 @@ Partial Public Class dPdf
                     ' page's content holds a balanced BeginText/EndText pair. A new page starts
                     ' with default graphics state, so the colour and font are set again.
                     mBarcode39.EndText() : mDoc.NewPage() : mBarcode39.BeginText() : Regx = 0
-                    RegY = PageSize.A4_LANDSCAPE.Rotate.Height : mBarcode39.SetColorFill(BaseColor.BLACK) : RegY = RegY - 12
+                    RegY = PageSize.A4.Rotate().Height : mBarcode39.SetColorFill(BaseColor.BLACK) : RegY = RegY - 12
                     mBarcode39.SetFontAndSize(BF, 6)
                 End If
             Loop Until T > Row

@@ -6,8 +6,6 @@ Partial Public Class dPdf
     ''' Legal wording printed verbatim on the vouchers.
     ''' </summary>
     Private Const Tit_ret_IVA As String = "COMPROBANTE DE RETENCIÓN DE IMPUESTO AL VALOR AGREGADO I.V.A."
-    Private Const Law_ret_IVA As String = "Ley IVA - Articulo 11: La administración Tributaria podrá designar como responsables del pago del impuesto, en calidad de agentes de retención, a quienes por sus funciones públicas o por razón de sus actividades privadas intervengan en operaciones gravadas con el impuesto establecido en este decreto con Rango, Valor y Fuerza de Ley."
-    Private Const Law_ret_prov As String = "Este comprobante se emite cumpliendo con lo establecido en el Articulo N°. 16 de la providencia de Administrativa SNAT/2025/000054, de fecha 02 de Julio 2025, Publicada en Gaceta Oficial N° 43.171 del 16 de julio de 2025"
     Private Const Law_ret_mcpal As String = "Ley Orgánica de Coordinación y Armonización de las Potestades Tributarias de los estados y municipios, publicada en Gaceta Oficial No. 6.755 Extraordinario del 10 de agosto de 2023"
 
 

@@ -56,7 +56,9 @@ Partial Public Class Etiquet
                         sparte(6) = DevTaxNameSTR(1)
                     End If
                 End If
-                n = UBound(sparte)
+                ' Only as many values as the grid has columns are passed on: Mono's grid
+                ' refuses the extra ones that the padding adds.
+                n = Math.Min(UBound(sparte), Db1.ColumnCount - 1)
                 ReDim nildato(n)
                 For slimit = 0 To n Step 1
                     nildato(slimit) = sparte(slimit)

@@ -292,6 +292,8 @@ Partial Public Class PagoNew
             EscribeInVisorPublicity(False, "", "", "")
         End If
 
+        ' The change left as balance in favour (Tpay_asigSaldoFavor) is credited once the document is issued.
+        If LblLineaSaldoaFavor.Text <> "" Then Saldo_AfavorClientes(TxtRif.Text, CDbl(Split(LblLineaSaldoaFavor.Text, "|")(2)), 0, "+", 0)
         ventas.ListoII(tipoDocumento, lbltipodevenTa.Text.ToUpper, opcionaxiliar, lblfechavence.Text, idvende2, nomvende2, lblcaligtf.Text, MetValCredit)
         ' PlugDoneExit is set before Close, so it is already True while the form is closing.
         PlugDoneExit = True : Me.Close() : ventas.txtsearch.Focus() : ventas.Show()

@@ -27,10 +27,10 @@ Public Module TestDb
             End Using
             built = True
         End If
-        Clinicas.ModMain.Ser_localHost = Server
-        Clinicas.ModMain.DBGlobal = Database
-        Clinicas.ModMain.UserDordaBexRoot = User
-        Clinicas.ModMain.PassDordaBexRoot = Password
+        Global.Clinicas.ModMain.Ser_localHost = Server
+        Global.Clinicas.ModMain.DBGlobal = Database
+        Global.Clinicas.ModMain.UserDordaBexRoot = User
+        Global.Clinicas.ModMain.PassDordaBexRoot = Password
     End Sub
 
     ''' <summary>Runs one statement on the test database and returns the first column of the first row.</summary>

@@ -1,0 +1,14 @@
+Partial Public Class Produce
+    Private Sub Produce_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Cargar()
+    End Sub
+
+    Private Sub txtbuscar_TextChanged(sender As Object, e As EventArgs) Handles txtbuscar.TextChanged
+        FiltrarListado(db1, txtbuscar.Text)
+    End Sub
+
+    Friend Sub Cargar()
+        LlenarListado(db1, "select pcode as Codigo, pdescribe as Descripcion, pproduce as Produce, pproducido as Producido from productos where pproduce>0 order by pdescribe")
+        FiltrarListado(db1, txtbuscar.Text)
+    End Sub
+End Class

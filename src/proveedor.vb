@@ -1,0 +1,101 @@
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Supplier record and list. FindProvee fills the record by id (modo 0) or RIF (modo 1); the
+''' callers read it back from txtrif, txtproveedor, txtdir, txttel and lblIdProveedor.
+''' lblaccion names the caller: 1 purchases, 4 expenses, 6 purchase orders, 9 service orders take the pick themselves.
+''' </summary>
+Partial Public Class proveedor
+    Private Sub proveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Listar()
+    End Sub
+
+    Private Sub Listar()
+        LlenarListado(db1, "select sproid as Id, srif as RIF, snombre as Nombre, stelefono as Telefono, sdireccion as Direccion, ssaldo as Saldo from proveedores order by snombre")
+        FiltrarListado(db1, txtbuscar.Text)
+    End Sub
+
+    Private Sub txtbuscar_TextChanged(sender As Object, e As EventArgs) Handles txtbuscar.TextChanged
+        FiltrarListado(db1, txtbuscar.Text)
+    End Sub
+
+    Friend Function FindProvee(ByVal bfind As String, ByVal modo As Short) As Boolean
+        Dim tabla As New DataTable
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB()
+                cn.Open()
+                Dim filtro As String = If(modo = 0, "sproid=@b", "replace(replace(srif,'-',''),'.','')=@b")
+                Using cmd As New MySqlCommand("select sproid,srif,snombre,sdireccion,stelefono from proveedores where " & filtro, cn)
+                    cmd.Parameters.AddWithValue("@b", If(modo = 0, CObj(Val(bfind)), CObj(Replace(Replace(bfind, "-", ""), ".", ""))))
+                    Using da As New MySqlDataAdapter(cmd)
+                        da.Fill(tabla)
+                    End Using
+                End Using
+            End Using
+        Catch ex As Exception
+            Errores_locales("SQL", ex.Message, "Buscando proveedor")
+        End Try
+        If tabla.Rows.Count = 0 Then
+            lblIdProveedor.Text = ""
+            Return False
+        End If
+        lblIdProveedor.Text = tabla.Rows(0)("sproid").ToString
+        txtrif.Text = tabla.Rows(0)("srif").ToString
+        txtproveedor.Text = tabla.Rows(0)("snombre").ToString
+        txtdir.Text = tabla.Rows(0)("sdireccion").ToString
+        txttel.Text = tabla.Rows(0)("stelefono").ToString
+        Return True
+    End Function
+
+    Private Sub btnbuscar_Click(sender As Object, e As EventArgs) Handles btnbuscar.Click
+        If Not FindProvee(txtrif.Text, 1) Then MsgBox("¡Proveedor no registrado!", MsgBoxStyle.Information, "Proveedores")
+    End Sub
+
+    Private Sub btnguardar_Click(sender As Object, e As EventArgs) Handles btnguardar.Click
+        If Trim(txtrif.Text) = "" Or Trim(txtproveedor.Text) = "" Then
+            MsgBox("¡Indique el RIF y el nombre del proveedor!", MsgBoxStyle.Exclamation, "Proveedores")
+            Exit Sub
+        End If
+        Dim sql As String = If(Val(lblIdProveedor.Text) > 0,
+            "UPDATE proveedores SET srif=@rif,snombre=@nom,sdireccion=@dir,stelefono=@tel where sproid=@id",
+            "INSERT INTO proveedores(srif,snombre,sdireccion,stelefono,ssaldo) VALUES(@rif,@nom,@dir,@tel,0)")
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB()
+                cn.Open()
+                Using cmd As New MySqlCommand(sql, cn)
+                    cmd.Parameters.AddWithValue("@rif", Trim(txtrif.Text).ToUpper)
+                    cmd.Parameters.AddWithValue("@nom", Trim(txtproveedor.Text).ToUpper)
+                    cmd.Parameters.AddWithValue("@dir", txtdir.Text)
+                    cmd.Parameters.AddWithValue("@tel", txttel.Text)
+                    cmd.Parameters.AddWithValue("@id", Val(lblIdProveedor.Text))
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            FindProvee(txtrif.Text, 1)
+            Listar()
+            MsgBox("¡Proveedor guardado!", MsgBoxStyle.Information, "Proveedores")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Proveedores")
+        End Try
+    End Sub
+
+    Private Sub db1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles db1.CellClick
+        If db1.CurrentRow IsNot Nothing Then FindProvee(db1.CurrentRow.Cells("Id").Value.ToString, 0)
+    End Sub
+
+    Private Sub btnelegir_Click(sender As Object, e As EventArgs) Handles btnelegir.Click, db1.DoubleClick
+        If Val(lblIdProveedor.Text) = 0 Then Exit Sub
+        yumanyitemp = lblIdProveedor.Text
+        Select Case Val(lblaccion.Text)
+            Case 1
+                Compraspro.BuscarProveedor(lblIdProveedor.Text, 1)
+            Case 4
+                Gastos.BuscarProveedor(lblIdProveedor.Text, 1)
+            Case 6
+                OrdenC.LocalProveedores(txtrif.Text)
+            Case 9
+                OrderServices.LocalProveedores(txtrif.Text)
+        End Select
+        If Modal Then Close()
+    End Sub
+End Class

@@ -1,0 +1,105 @@
+-- Payments (PagoNew, PagoCtrlNew, Pagos, MediosPagosAdd): the payment lines of each document, the
+-- company's payment means, and what the payment screens read of customers, patients and their
+-- guarantee letters.
+
+-- Payment lines: document (sidped, stipodoc), means (sidvinccpay, category stipopago), currency,
+-- amount in the local currency (smontoa) and in its own (smontob), rate, open (sstatuspayme 0),
+-- money out (sdebehaber), IGTF (scontar), the cashier (suser) and station (sidequipo).
+CREATE TABLE IF NOT EXISTS ispagos (sidpayme INT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE ispagos
+  ADD COLUMN IF NOT EXISTS sidpayme INT AUTO_INCREMENT PRIMARY KEY,
+  ADD COLUMN IF NOT EXISTS sidped INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sidvinccpay TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS stipopago TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS smoneda TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS smontoa DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS smontob DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS stcambio DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sambito BOOL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sdatepayme DATE,
+  ADD COLUMN IF NOT EXISTS sdatepay DATE,
+  ADD COLUMN IF NOT EXISTS sstatuspayme BOOL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sdebehaber BOOL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS scontar TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sref VARCHAR(20) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS stime_reg VARCHAR(8) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS sidbank TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sidbankget TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sdeta VARCHAR(20) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS sdetb VARCHAR(20) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS sphone VARCHAR(12) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS sfree TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sinborrable BOOL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS stipodoc TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sidcomplent INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS sidrelation INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS suser VARCHAR(50) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS sidequipo INT DEFAULT 0;
+
+-- The company's payment means: name, currency (0 local, 1 Monex1, 2 Monex2), category (as
+-- Prod_listados.DevCategoriaMedioPagoSTR), 0 takes in and gives out money, 1 only takes in, 2
+-- only gives out.
+CREATE TABLE IF NOT EXISTS fmediospagos (mpidcode INT NOT NULL PRIMARY KEY);
+ALTER TABLE fmediospagos
+  ADD COLUMN IF NOT EXISTS mpnombre VARCHAR(20) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS mpmoneda TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS mpcategoria TINYINT DEFAULT 1,
+  ADD COLUMN IF NOT EXISTS mpemiteorecibe TINYINT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS mautopago BOOL DEFAULT 0;
+
+CREATE TABLE IF NOT EXISTS clientes (cid INT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE clientes
+  ADD COLUMN IF NOT EXISTS crif VARCHAR(22),
+  ADD COLUMN IF NOT EXISTS cnombre VARCHAR(150),
+  ADD COLUMN IF NOT EXISTS ciafavor DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS ciafavor1 DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS ciafavor2 DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS ccompras DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS cultimacompra DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS cfechaulcompra DATE,
+  ADD COLUMN IF NOT EXISTS cfechabloquea DATE;
+
+CREATE TABLE IF NOT EXISTS pacientes (cid INT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE pacientes
+  ADD COLUMN IF NOT EXISTS crif VARCHAR(22),
+  ADD COLUMN IF NOT EXISTS cnombre VARCHAR(150),
+  ADD COLUMN IF NOT EXISTS chistoria VARCHAR(30);
+
+-- Guarantee letters of the patients' insurers.
+CREATE TABLE IF NOT EXISTS acartas (aval VARCHAR(30));
+ALTER TABLE acartas
+  ADD COLUMN IF NOT EXISTS aval VARCHAR(30),
+  ADD COLUMN IF NOT EXISTS aidpaciente INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS afecha DATE,
+  ADD COLUMN IF NOT EXISTS vfecha DATE,
+  ADD COLUMN IF NOT EXISTS ainterviene VARCHAR(100),
+  ADD COLUMN IF NOT EXISTS aseguro VARCHAR(100);
+
+CREATE TABLE IF NOT EXISTS deudacustomerlist (lyo INT AUTO_INCREMENT PRIMARY KEY);
+ALTER TABLE deudacustomerlist
+  ADD COLUMN IF NOT EXISTS lidcliente INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS ltotaldeuda DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS ltotalpagado DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS lfechavence DATE;
+
+CREATE TABLE IF NOT EXISTS ventas (fpedid INT DEFAULT 0);
+ALTER TABLE ventas ADD COLUMN IF NOT EXISTS ffctcontrol VARCHAR(20);
+
+CREATE TABLE IF NOT EXISTS productos (pcode VARCHAR(15) NOT NULL PRIMARY KEY);
+ALTER TABLE productos ADD COLUMN IF NOT EXISTS prestinge INT DEFAULT 0;
+
+CREATE TABLE IF NOT EXISTS vendedores (vidvende INT NOT NULL PRIMARY KEY);
+ALTER TABLE vendedores ADD COLUMN IF NOT EXISTS vnombre VARCHAR(70);
+
+CREATE TABLE IF NOT EXISTS employes (emrif VARCHAR(22) NOT NULL PRIMARY KEY);
+ALTER TABLE employes
+  ADD COLUMN IF NOT EXISTS emdeudaactual DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS emfechafalta DATE;
+
+-- Petty cash funds, moved by the incomes and expenses of PagoCtrlNew (AddFondoValor).
+CREATE TABLE IF NOT EXISTS fondocajachican (vdecovi INT DEFAULT 10);
+ALTER TABLE fondocajachican
+  ADD COLUMN IF NOT EXISTS vcash1 DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS vcash2 DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS vcash3 DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS vclose DOUBLE DEFAULT 0;

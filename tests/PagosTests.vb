@@ -1,0 +1,261 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+
+Namespace Global.Clinicas.Tests
+
+    ''' <summary>
+    ''' Payments: a sale paid in several means and currencies (MediosPagosAdd, PagoNew), the change
+    ''' and the balance in favour, the internal incomes of PagoCtrlNew, the old payment screen Pagos
+    ''' and the merchant platforms (MchSePotocols) against the gateway stand-in.
+    ''' </summary>
+    Public Class PagosTests
+
+        ''' <summary>
+        ''' Acts on the modal windows a call opens: Accion gets each one (it returns True when it
+        ''' dealt with it); message boxes are closed and their titles kept.
+        ''' </summary>
+        Private Class Modales
+            Implements IDisposable
+            Private ReadOnly reloj As New Timer With {.Interval = 100}
+            Private ReadOnly Accion As Func(Of Form, Boolean)
+            Public ReadOnly Titulos As New List(Of String)
+
+            Public Sub New(ByVal NAccion As Func(Of Form, Boolean))
+                Accion = NAccion
+                AddHandler reloj.Tick, AddressOf Atender
+                reloj.Start()
+            End Sub
+
+            Private Sub Atender(sender As Object, e As EventArgs)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+                    If Not f.Modal Then Continue For
+                    Console.Error.WriteLine("MODAL " & f.GetType().Name & " [" & f.Text & "]")
+                    If Accion Is Nothing OrElse Not Accion(f) Then
+                        Titulos.Add(f.Text)
+                        f.Close()
+                    End If
+                    Exit For
+                Next
+            End Sub
+
+            Public Sub Dispose() Implements IDisposable.Dispose
+                reloj.Dispose()
+            End Sub
+        End Class
+
+        ''' <summary>
+        ''' Fresh payment data: cash in Bs and in USD (rate 40), a debit card that only takes money
+        ''' in, a sale of 100 in ventas and a customer with 50 in favour.
+        ''' </summary>
+        Private Shared Sub Preparar()
+            TestDb.Open()
+            TestDb.Exec("DELETE FROM ispagos; DELETE FROM fmediospagos; DELETE FROM clientes; DELETE FROM ventas; DELETE FROM fondocajachican")
+            TestDb.Exec("INSERT INTO fmediospagos (mpidcode,mpnombre,mpmoneda,mpcategoria,mpemiteorecibe) VALUES " &
+                        "(1,'Efectivo',0,1,0),(2,'Efectivo USD',1,1,0),(3,'Debito',0,2,1)")
+            TestDb.Exec("INSERT INTO clientes (crif,cnombre,ciafavor) VALUES ('V12345678','ANA PEREZ',50)")
+            ModMain.decTot = 2
+            ModMain.PvpEnOtraMOneda = True
+            ModMain.Mone.Length = 0 : ModMain.Mone.Append("Bs")
+            ModMain.Monex1.Length = 0 : ModMain.Monex1.Append("USD")
+            ModMain.Vmonexa1 = 40
+            Global.Clinicas.My.MyProject.Forms.Main.LblFecaja.Text = Today.ToShortDateString()
+            Global.Clinicas.My.MyProject.Forms.ventas.Lbltotalventa.Text = "100"
+        End Sub
+
+        ''' <summary>
+        ''' Takes one payment of order Pedido with MediosPagosAdd as PagoNew's Button7 does (Accion
+        ''' 2 gives change out), picking the means by its position.
+        ''' </summary>
+        Private Shared Sub Pagar(ByVal Pedido As Integer, ByVal Falta As Double, ByVal Medio As Integer, ByVal Monto As String,
+                                 Optional ByVal Accion As Byte = 1, Optional ByVal Saldo As Double = 0)
+            Dim d As New MediosPagosAdd
+            d.PrepararlosPagos(1, "FCT", Saldo, Pedido, Falta, 0, "", "V12345678", Accion, Accion = 2, Accion = 2, 0, 0, 0, 0, "Venta", 0, False, "CAJERO", "CAJA1", False, False, False)
+            d.Show()
+            d.CmbMedio.SelectedIndex = Medio
+            d.TxtMonto.Text = Monto
+            d.BtnAgregar.PerformClick()
+            d.Dispose()
+        End Sub
+
+        Private Shared Function Filas(ByVal Pedido As Integer) As Long
+            Return CLng(TestDb.Scalar("SELECT count(*) FROM ispagos WHERE sidped=" & Pedido))
+        End Function
+
+        <Fact>
+        Public Sub UnaVentaSePagaEnDosMonedasYMediosYQuedaExacta()
+            Preparar()
+            Pagar(501, 100, 1, "2")
+            Pagar(501, 20, 2, "20")
+            Assert.Equal(80.0, CDbl(TestDb.Scalar("SELECT smontoa FROM ispagos WHERE sidped=501 AND smoneda=1")))
+            Assert.Equal(1L, CLng(TestDb.Scalar("SELECT scontar FROM ispagos WHERE sidped=501 AND smoneda=1")))
+            Dim p As New PagoNew
+            p.LblPedidoE.Tag = 501
+            p.Show()
+            Application.DoEvents()
+            Assert.Equal(2, p.DbPagos.RowCount)
+            Assert.Equal(100.0, CDbl(p.LblPagado.Text))
+            Assert.Equal("Pago Exacto", p.Label4.Text)
+            Assert.Equal("Mixto", p.lblpgo.Text)
+            p.Dispose()
+        End Sub
+
+        <Fact>
+        Public Sub SoloElEfectivoPasaDeLoQueFaltaYElVueltoNoPasaDeLoQueSeDebe()
+            Preparar()
+            Using m As New Modales(Nothing)
+                Pagar(502, 100, 2, "150")
+                Pagar(502, 100, 0, "120")
+                Pagar(502, 20, 0, "30", 2)
+                Assert.Equal({"Monto superior", "Monto superior"}, m.Titulos.ToArray())
+            End Using
+            Assert.Equal(1L, Filas(502))
+            Dim p As New PagoNew
+            p.LblPedidoE.Tag = 502
+            p.Show()
+            Application.DoEvents()
+            Assert.Equal("Vuelto o Cambio", p.Label4.Text)
+            Assert.Equal(20.0, CDbl(p.LblFalta.Text))
+            Assert.True(p.BtnVuelto.Enabled)
+            p.Dispose()
+            Pagar(502, 20, 0, "20", 2)
+            Assert.Equal(100.0, CDbl(TestDb.Scalar("SELECT sum(if(sdebehaber,-smontoa,smontoa)) FROM ispagos WHERE sidped=502")))
+        End Sub
+
+        <Fact>
+        Public Sub ElSaldoAFavorSeDescuentaAlPagarYVuelveAlBorrarElPago()
+            Preparar()
+            Using m As New Modales(Nothing)
+                Pagar(503, 100, 0, "30", 1, 50)
+                Assert.Equal(20.0, CDbl(TestDb.Scalar("SELECT ciafavor FROM clientes WHERE crif='V12345678'")))
+                Pagar(503, 70, 0, "25", 1, 20)
+                Assert.Equal({"Saldo insuficiente"}, m.Titulos.ToArray())
+            End Using
+            Dim id As Integer = CInt(TestDb.Scalar("SELECT sidpayme FROM ispagos WHERE sidped=503 AND sdetb='SALDOFAVC'"))
+            Assert.True(ModMain.Inst_Borrar_Pago(id, 0))
+            Assert.Equal(50.0, CDbl(TestDb.Scalar("SELECT ciafavor FROM clientes WHERE crif='V12345678'")))
+            Assert.Equal(0L, Filas(503))
+        End Sub
+
+        <Fact>
+        Public Sub UnIngresoDeCajaChicaSeRegistraConSusPagosYLosCierra()
+            Preparar()
+            Dim pasos As Integer = 0
+            Using m As New Modales(Function(f)
+                                       If TypeOf f Is MediosPagosAdd Then
+                                           Dim d = CType(f, MediosPagosAdd)
+                                           d.CmbMedio.SelectedIndex = 0 : d.TxtMonto.Text = "35" : d.BtnAgregar.PerformClick()
+                                           Return True
+                                       ElseIf TypeOf f Is PagoCtrlNew Then
+                                           Dim c = CType(f, PagoCtrlNew)
+                                           pasos += 1
+                                           If pasos = 1 Then c.Button7.PerformClick() Else c.Button1.PerformClick()
+                                           Return True
+                                       End If
+                                       Return False
+                                   End Function)
+                ModMain.PrepararDocsIngresosNew(5, 1, 35, "Aumento de fondo", "Fondo", "0", Today.ToShortDateString(), 0, 0, 0, 0, 0, False, 0, "", 0, "CAJERO", "CAJA1", 40, False)
+            End Using
+            Dim ctrl As Integer = CInt(TestDb.Scalar("SELECT sidped FROM ispagos LIMIT 1"))
+            Assert.Equal(35.0, CDbl(TestDb.Scalar("SELECT ftotal FROM ventas WHERE ftipo='ADM' AND fpedid=" & ctrl)))
+            Assert.Equal(1L, CLng(TestDb.Scalar("SELECT count(*) FROM ispagos WHERE sstatuspayme=1 AND sidped=" & ctrl)))
+            Assert.Equal(35.0, CDbl(TestDb.Scalar("SELECT vcash1 FROM fondocajachican")))
+        End Sub
+
+        <Fact>
+        Public Sub LoQueSaleCuentaEnNegativoYSoloSeMarcanLosPagosDelDocumento()
+            Preparar()
+            ModMain.Inst_Pago(7, 4, 1, 1, "Efectivo", 0, 50, 50, 0, "", "", False, 0, 0, False, "CAJERO", "CAJA1")
+            ModMain.Inst_Pago(7, 4, 1, 1, "Efectivo", 0, 20, 20, 0, "", "", True, 0, 0, False, "CAJERO", "CAJA1")
+            ModMain.Inst_Pago(8, 4, 1, 1, "Efectivo", 0, 5, 5, 0, "", "", False, 0, 0, False, "CAJERO", "CAJA1")
+            Assert.Equal(30.0, ModMain.TotalPagosPendientes(7, 4))
+            Assert.True(ModMain.Inst_Marcar_PagosPorPedidos(7, Today.ToShortDateString(), True, 4))
+            Assert.Equal(0.0, ModMain.TotalPagosPendientes(7, 4))
+            Assert.Equal(5.0, ModMain.TotalPagosPendientes(8, 4))
+        End Sub
+
+        <Fact>
+        Public Sub LaPantallaPagosSumaEfectivoYTarjetaYMuestraLoQueFalta()
+            Preparar()
+            Using m As New Modales(Function(f)
+                                       Dim d = TryCast(f, PagoMedioDialogo)
+                                       If d Is Nothing Then Return False
+                                       d.TxtMonto.Text = If(TypeOf d Is checkpaid, "60", "40")
+                                       d.TxtReferencia.Text = "R77"
+                                       d.BtnAceptar.PerformClick()
+                                       Return True
+                                   End Function)
+                Dim p = Global.Clinicas.My.MyProject.Forms.Pagos
+                p.Show()
+                Application.DoEvents()
+                p.rbmultiple.Checked = True
+                p.btncash.PerformClick()
+                Assert.Equal(60.0, CDbl(p.lblpagado.Text))
+                Assert.StartsWith("Falta", p.lbldetcambio.Text)
+                p.btndebit.PerformClick()
+                Assert.Equal("1*" & ModMain.My_Formati(40, 2) & "*R77*Aprobado*|", p.lbldet_tdebit.Text)
+                Assert.Equal(100.0, CDbl(p.lblpagado.Text))
+                Assert.StartsWith("Sin Cambio", p.lbldetcambio.Text)
+                p.Dispose()
+            End Using
+        End Sub
+
+        ''' <summary>The gateway stand-in on a free port of this machine, named in the merchant settings.</summary>
+        Private Shared Function Pasarela() As MerchantService
+            Dim l As New TcpListener(IPAddress.Loopback, 0)
+            l.Start()
+            Dim puerto As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+            l.Stop()
+            Dim carpeta As String = Path.Combine(Path.GetTempPath(), "merch" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+            Directory.CreateDirectory(carpeta)
+            ModMain.RutaLocal.Length = 0 : ModMain.RutaLocal.Append(carpeta)
+            Dim s As New MerchantService("http://localhost:" & puerto & "/")
+            s.Iniciar()
+            Assert.True(New Merchan_coincoinx().CierraConfVpos("K1|P1|04140000000|http://localhost:" & puerto & "/"))
+            Return s
+        End Function
+
+        <Fact>
+        Public Sub LaConsolaMerchantHaceElPrecierreDelLote()
+            Preparar()
+            Dim s = Pasarela()
+            Dim f As New MerchantOtp
+            f.Show()
+            f.CmbPasarella.SelectedItem = "Megasoft"
+            GetType(MerchantOtp).GetField("NroPosPlat", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, CByte(2))
+            f.OrdenarAqui()
+            Assert.True(f.grpacciones.Enabled)
+            f.cmbop.SelectedItem = "Precierre de Lote"
+            f.DevolverParametrodeFunciones()
+            Using m As New Modales(Nothing)
+                f.tlexecute.PerformClick()
+            End Using
+            Assert.Equal("Satisfactoria", f.Label4.Text)
+            Assert.StartsWith("200", f.txtanswer.Text.Replace("Resultado" & vbNewLine, ""))
+            f.Dispose()
+            s.Detener()
+        End Sub
+
+        <Fact>
+        Public Sub UnaCompraConTarjetaSeApruebaYSoloSeAnulaConSuReferencia()
+            Preparar()
+            Dim s = Pasarela()
+            Dim plataforma As New MchSePotocols
+            Dim respuesta As String
+            Using m As New Modales(Function(f)
+                                       If TypeOf f Is Tpay_GetDatosCard Then CType(f, Tpay_GetDatosCard).BtnProcesar.PerformClick() : Return True
+                                       Return False
+                                   End Function)
+                respuesta = plataforma.Compra_TarjetasN(1, 25, "V12345678", 0, "P1", "CAJERO", 0)
+                Dim campos() As String = Split(respuesta, "|")
+                Assert.Equal("201", campos(0))
+                Assert.Equal("199", plataforma.Anulacion_CompraN(1, "999999", 25, "", 0).Split("|"c)(0))
+                Assert.Equal("201", plataforma.Anulacion_CompraN(1, campos(4), 25, "", 0).Split("|"c)(0))
+                Assert.Equal({"Error de Validación"}, m.Titulos.ToArray())
+            End Using
+            Assert.StartsWith("199", plataforma.Compra_TarjetasN(0, 25, "V1", 0, "P1", "CAJERO", 0))
+            s.Detener()
+        End Sub
+    End Class
+End Namespace

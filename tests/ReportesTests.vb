@@ -1,0 +1,230 @@
+Imports System.IO
+
+''' <summary>
+''' The reports: the sales report (RventasNew), the historic reports (Reportes and the
+''' ReportsAll it draws in Lreports), notifications (Espreports), guarantee letters
+''' (CartasListados) and the product search in branches (SucFilialConsult).
+''' </summary>
+Public Class ReportesTests
+
+    ''' <summary>Closes the modal windows a step opens, keeping their titles and preview pages.</summary>
+    Private Class Dialogos
+        Implements IDisposable
+        Private ReadOnly reloj As New Timer With {.Interval = 100}
+        Public ReadOnly Titulos As New List(Of String)
+        Public Paginas As Integer
+
+        Public Sub New()
+            AddHandler reloj.Tick, AddressOf Cerrar
+            reloj.Start()
+        End Sub
+
+        Private Sub Cerrar(sender As Object, e As EventArgs)
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If Not f.Modal Then Continue For
+                Dim vista = TryCast(f, PrintPreviewDialog)
+                If vista IsNot Nothing Then
+                    Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
+                    If hojas Is Nothing Then Continue For
+                    Paginas = hojas.Length
+                End If
+                Titulos.Add(f.Text)
+                f.Close()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            reloj.Dispose()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly Hoy As Date = Today
+    Private Shared carpeta As String
+
+    ''' <summary>The test database and a fresh data folder, with the settings the start reads.</summary>
+    Private Shared Sub Preparar()
+        TestDb.Open()
+        ModMain.decTot = 2 : ModMain.Iva1 = 16
+        ModMain.Mone.Length = 0 : ModMain.Mone.Append("Bs")
+        ModMain.Monex1.Length = 0 : ModMain.Monex1.Append("USD")
+        carpeta = Path.Combine(Path.GetTempPath(), "rep" & Guid.NewGuid().ToString("N")) & "/"
+        For Each sub1 In {"Data", "Servicios"}
+            Directory.CreateDirectory(carpeta & ModMain.EmpFolder.Replace("\", "/") & sub1)
+        Next
+        Directory.CreateDirectory(carpeta & "Update")
+        ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(carpeta)
+        ModMain.RutaLocal.Length = 0 : ModMain.RutaLocal.Append(carpeta)
+        Global.Clinicas.My.MyProject.Forms.Main.LblFecaja.Text = Hoy.ToShortDateString()
+    End Sub
+
+    ''' <summary>Three documents of today (two invoices and a credit note) and one of yesterday.</summary>
+    Private Shared Sub Ventas()
+        TestDb.Exec("DELETE FROM ventas")
+        Dim d As String = Hoy.ToString("yyyy-MM-dd"), a As String = Hoy.AddDays(-1).ToString("yyyy-MM-dd")
+        TestDb.Exec("INSERT INTO ventas (fpedid,fnumero,fdate,fhora,ftipo,fcondicion,ftotal,fbase1,fiva1,fclienten,fclienterif,fuser,fequipo,fidvende,fameri) VALUES " &
+                    "(1,'0001','" & d & "','08:00','FCT','CONTADO',116,100,16,'ANA','V1','ADMIN','CAJA1',7,10)," &
+                    "(2,'0002','" & d & "','09:00','FCT','CREDITO',232,200,32,'LUIS','V2','ADMIN','CAJA1',8,10)," &
+                    "(3,'0003','" & d & "','10:00','NCD','CONTADO',-58,-50,-8,'ANA','V1','ADMIN','CAJA1',7,10)," &
+                    "(4,'0004','" & a & "','10:00','FCT','CONTADO',1160,1000,160,'EVA','V3','ADMIN','CAJA1',7,10)")
+    End Sub
+
+    Private Shared Function Fila(ByVal grid As DataGridView, ByVal col As Integer, ByVal valor As String) As Integer
+        For i = 0 To grid.RowCount - 1
+            If CStr(grid.Item(col, i).Value) = valor Then Return i
+        Next
+        Return -1
+    End Function
+
+    <Fact>
+    Public Sub ReporteDeDocumentos_MuestraLosDelDiaConSusTotales()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
+        Assert.Equal(3, f.Db1.RowCount)
+        Assert.Equal("3", f.lte1.Text)
+        ' The credit note subtracts: 100 + 200 - 50.
+        Assert.Equal(ModMain.My_Formati(250, 2, 1), f.lte3.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteDeDocumentos_EnOtraMonedaDivideEntreLaTasa()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        Assert.True(f.CargarRepDocs("Todos", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "HOY", "Todos", False, False, "USD", 0))
+        Assert.Equal(ModMain.My_Formati(23.2, 2, 1), f.Db1.Item(8, Fila(f.Db1, 3, "0002")).Value)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteDeDocumentos_PorVendedorFiltraPorSuId()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.lblCriterio.Text = "Vendedor" : f.TxtCriterio.Tag = 8
+        Assert.True(f.CargarRepDocs("Todos", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "HOY", "Vendedor", False, False, ModMain.Mone.ToString, 0))
+        Assert.Equal(1, f.Db1.RowCount)
+        Assert.Equal("0002", f.Db1.Item(3, 0).Value)
+        f.lblCriterio.Text = "Todos"
+    End Sub
+
+    <Fact>
+    Public Sub ReporteDeDocumentos_MarcaElDocumentoAlterado()
+        Preparar() : Ventas()
+        TestDb.Exec("UPDATE ventas SET fempty3=256, fdetallepago=SHA2(CONCAT(fpedid,'_',ftotal),256)")
+        TestDb.Exec("UPDATE ventas SET ftotal=1 WHERE fpedid=2")
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        Using d As New Dialogos
+            Assert.True(f.CargarRepDocs("Todos", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "HOY", "Todos", False, False, ModMain.Mone.ToString, 0))
+            Assert.Contains("Intrusión reconocida en la Base de Datos", d.Titulos)
+        End Using
+        Assert.Equal("OK", f.Db1.Item(36, Fila(f.Db1, 3, "0001")).Value)
+        Assert.Equal("Alterado", f.Db1.Item(36, Fila(f.Db1, 3, "0002")).Value)
+    End Sub
+
+    <Fact>
+    Public Sub ReporteDeDocumentos_SeImprimeEnVistaPrevia()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
+        Using d As New Dialogos
+            f.ImprimirAlla(0, False)
+            Assert.Equal(1, d.Paginas)
+        End Using
+    End Sub
+
+    ''' <summary>Opens one report of the historic list as the user does: the code, then Enter.</summary>
+    Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
+        Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
+        r.CargarParametros()
+        r.cmbramgo.Text = rango
+        r.date1.Value = fecha : r.date2.Value = fecha
+        r.AReportes_List(rango, categoria)
+        r.lblprivilegio.Text = codigo : r.lblloubica.Text = "1"
+        Global.Clinicas.My.MyProject.Forms.Lreports.dbh.Rows.Clear()
+        r.SegundaMuestra()
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub Historicos_ReporteXZDelDiaCuentaLasOperaciones()
+        Preparar() : Ventas()
+        AbrirReporte("Día", 5, 75, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Dim i As Integer = Fila(g, 0, "Total de Operaciones")
+        Assert.True(i >= 0)
+        Assert.Equal("3", CStr(g.Item(1, i).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_InventarioDelMesListaLosProductos()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pdepartamento,pmedida,pexiste,pentradasx,psalidasx,pajustadox,pcosto,pventa1) VALUES " &
+                    "('A1','GASA','MATERIAL','UNIDAD',8,10,2,0,1,2),('B2','JERINGA','MATERIAL','UNIDAD',5,5,0,0,1,2)")
+        AbrirReporte("Mes", 1, 1, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(2, g.RowCount)
+        Assert.Equal("10", CStr(g.Item(10, Fila(g, 0, "A1")).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_ReporteDeOtroDiaQueNoExisteAvisa()
+        Preparar()
+        Using d As New Dialogos
+            AbrirReporte("Día", 1, 50, Hoy.AddDays(-3))
+            Assert.Contains("Sin Respuesta del Reporte", d.Titulos)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Notificaciones_ListanLosProductosAgotados()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pdepartamento,pmedida,pexiste,pagotado,pden) VALUES " &
+                    "('A1','GASA','MATERIAL','UNIDAD',1,5,0),('B2','JERINGA','MATERIAL','UNIDAD',50,5,0)")
+        Dim n As New Espreports
+        n.RepNoticiasfind()
+        Dim html As String = File.ReadAllText(Directory.GetFiles(carpeta & "Update", "tdnw*.htm").Single())
+        Assert.Contains("Existen 1 Productos que alcanzaron la existencia agotada", html)
+        Assert.Contains("GASA", html)
+        Assert.DoesNotContain("JERINGA", html)
+    End Sub
+
+    <Fact>
+    Public Sub CartasAval_ListaLasDelMesYBuscaPorNumero()
+        Preparar()
+        TestDb.Exec("DELETE FROM acartas")
+        Dim d As String = Hoy.ToString("yyyy-MM-dd")
+        TestDb.Exec("INSERT INTO acartas (aval,aidpaciente,afecha,vfecha,ainterviene,aseguro) VALUES " &
+                    "('CA-100',1,'" & d & "','" & d & "','CIRUGIA','SEGUROS A'),('CB-200',2,'" & d & "','" & d & "','CONSULTA','SEGUROS B')," &
+                    "('CA-300',3,'" & Hoy.AddYears(-1).ToString("yyyy-MM-dd") & "','" & d & "','CONSULTA','SEGUROS B')")
+        Dim c = Global.Clinicas.My.MyProject.Forms.CartasListados
+        c.PrepararEntorno(0, 0)
+        c.Show()
+        Application.DoEvents()
+        Assert.Equal(2, c.Db1.RowCount)
+        c.TxtBuscar.Text = "CA"
+        c.Tlfind.PerformClick()
+        Assert.Equal(1, c.Db1.RowCount)
+        Assert.Equal("CA-100", c.Db1.Item(2, 0).Value)
+        c.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Sucursales_MuestranLaExistenciaDelProducto()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM sucursal")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pexiste,pventa1,pmoneydif) VALUES ('A1','GASA',7,2.5,0)")
+        TestDb.Exec("INSERT INTO sucursal (idsuc,suc_name,suc_ip,suc_equipo,suc_observa) VALUES (1,'SEDE ESTE','" & TestDb.Server & "','" & TestDb.Database & "','')," &
+                    "(2,'SEDE OESTE','" & TestDb.Server & "','NO_EXISTE','')")
+        ModMain.SucurYes = 1 : ModMain.FilialEYes = 0
+        Dim s As New SucFilialConsult
+        s.LblProductoConsulta.Tag = "A1"
+        s.Show()
+        Application.DoEvents()
+        Assert.Equal(1, s.Db1.RowCount)
+        Assert.Equal("GASA", s.Db1.Item(1, 0).Value)
+        Assert.Equal("7", s.Db1.Item(2, 0).Value)
+        Assert.Equal("SEDE ESTE", s.Db1.Item(5, 0).Value)
+        s.Close()
+    End Sub
+
+End Class
