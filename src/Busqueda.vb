@@ -26,6 +26,7 @@ Partial Public Class Busqueda
             Case "Recepcion"
                 RecepcInven.BuscarPorProductosOC(codigo)
             Case "Traslados"
+                Traslados.TxtBuscartraslado.Text = codigo
                 Traslados.Buscar_ProdTraslados(codigo)
             Case "Etiquetas"
                 Etiquet.BuscaEnProductos(codigo)

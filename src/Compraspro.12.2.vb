@@ -37,7 +37,7 @@ Partial Public Class Compraspro
                     ' can read up to index 34. A "*" line still needs at least 26 fields of its
                     ' own to reach index 55.
                     Info2 = Split(Linea + StrDup(30, vbTab), vbTab)
-                    ' Info holds 57 values, so db3 needs at least that many columns for Rows.Add.
+                    ' Info holds 57 values; only as many as db3 has columns go into the row.
                     Dim Info() As String = New String(56) {}
                     ' A leading "*" marks the current layout, copied straight across for indexes 0
                     ' to 55. Lines without it use the old layout and are remapped below.
@@ -145,6 +145,7 @@ Partial Public Class Compraspro
                     If IsNumeric(Info(44)) Then Info(44) = My_Formati(Info(44), decTot, 1)
                     If IsNumeric(Info(45)) Then Info(45) = My_Formati(Info(45), decTot, 1)
                     If IsNumeric(Info(46)) Then Info(46) = My_Formati(Info(46), decTot, 1)
+                    ReDim Preserve Info(db3.ColumnCount - 1)
                     db3.Rows.Add(Info)
                 End If
             Loop Until Linea Is Nothing

@@ -245,7 +245,7 @@ Partial Class Compraspro
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24.0!))
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 24.0!))
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 190.0!))
-        Me.TableLayoutPanel6.Size = New System.Drawing.Size(813, 582)
+        Me.TableLayoutPanel6.Size = New System.Drawing.Size(813, 1164)
         Me.TableLayoutPanel6.TabIndex = 0
         '
         'Panel6

@@ -56,6 +56,8 @@ Partial Public Class Departamentos
     Private Sub btnelegir_Click(sender As Object, e As EventArgs) Handles btnelegir.Click, db1.DoubleClick
         If db1.CurrentRow Is Nothing Then Exit Sub
         yumanyitemp = db1.CurrentRow.Cells("Codigo").Value.ToString
+        ' lblllamada 6: the advanced product editor lists the products of the pick.
+        If Val(lblllamada.Text) = 6 Then accmore.lbliddepart.Text = yumanyitemp : accmore.Linkdeacciones(db1.CurrentRow.Cells("Nombre").Value.ToString)
         Close()
     End Sub
 End Class

@@ -156,7 +156,7 @@ Partial Public Class Facturacion
             ' The row is drawn before this test, so the page can end up to one row height inside
             ' the last 85 units above the bottom margin. Because the test comes after drawing, at
             ' least one row must exist at index ItemsImpresos whenever this handler runs.
-            If Cory >= ev.MarginBounds.Bottom - 85 OrElse ItemsImpresos >= MaximoTotal Then Exit While
+            If Cory >= ev.MarginBounds.Bottom - 85 OrElse ItemsImpresos > MaximoTotal Then Exit While
 
         End While
 

@@ -35,7 +35,8 @@ Public Class ListOc
         slrow = dbhistoric.CurrentRow.Index
     End Sub
     Private Sub dbhistoric_DoubleClick(sender As Object, e As EventArgs) Handles dbhistoric.DoubleClick
-        hacer()
+        ' hacer closes and disposes the list, so it runs once the grid has finished its double click.
+        BeginInvoke(New MethodInvoker(AddressOf hacer))
     End Sub
     Private Sub dbhistoric_KeyPress(sender As Object, e As KeyPressEventArgs) Handles dbhistoric.KeyPress
         If dbhistoric.Rows.Count = 0 Then Exit Sub
@@ -132,7 +133,7 @@ Public Class ListOc
                                          MyData.Rows(I).Item("onombreprov").ToString.ToUpper,
                                          Replace(MyData.Rows(I).Item("orifprov").ToString(), "-", ""),
                                          MyData.Rows(I).Item("oidprov").ToString,
-                                         MyData.Rows(I).Item("omoneda").ToString, sttu, MyData.Rows(I).Item("oidea").ToString})
+                                         sttu, MyData.Rows(I).Item("omoneda").ToString, MyData.Rows(I).Item("oidea").ToString})
 
                     ' Colours match the status-bar legend: 2 green (applied), 3 yellow (partial),
                     ' 4 blue (stock loaded, document pending). Status 0 rows keep the default

@@ -21,13 +21,6 @@ Partial Public Class MerchantSettings
     Private Sub BtnGuardar_Click(sender As Object, e As EventArgs) Handles BtnGuardar.Click
         Dim Direccion As String = Trim(TxtDireccion.Text)
         If Not Direccion.EndsWith("/") Then Direccion &= "/"
-        Dim Valida As Uri = Nothing
-        If Not Uri.TryCreate(Direccion, UriKind.Absolute, Valida) OrElse Not Valida.Scheme.StartsWith("http") Then
-            MsgBox("¡La dirección del servicio Merchant no es válida!", MsgBoxStyle.Exclamation, Text) : TxtDireccion.Focus() : Exit Sub
-        End If
-        If Trim(TxtLlave.Text) = "" Or Trim(TxtLlavePublica.Text) = "" Then
-            MsgBox("¡Debe indicar las llaves del comercio!", MsgBoxStyle.Exclamation, Text) : Exit Sub
-        End If
         Dim Linea As String = Trim(TxtLlave.Text) & "|" & Trim(TxtLlavePublica.Text) & "|" & Trim(TxtTelefono.Text) & "|" & Direccion
         If Not New Merchan_coincoinx().CierraConfVpos(Replace(Linea, vbCrLf, "")) Then
             MsgBox("¡No se pudo guardar la configuración!", MsgBoxStyle.Exclamation, Text) : Exit Sub

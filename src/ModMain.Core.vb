@@ -90,9 +90,9 @@ Partial Module ModMain
                     Using rd As MySqlDataReader = cmd.ExecuteReader
                         While rd.Read
                             Dim cols() As String = {"cimpfact", "ctipofact", "cimporde", "ctipoorde", "cimpguia", "ctipoguia", "cimppedi", "ctipopedi", "cimppres",
-                                                    "cimpreci", "ctiporecibo", "cpfpuerto", "cgavpuerto", "cgavtipo", "cdispuerto", "cdistipo", "chuellastipo", "cnombrecaja", "cipfollow"}
+                                                    "cimpreci", "ctiporecibo", "cpfpuerto", "cgavpuerto", "cgavtipo", "cdispuerto", "cdistipo", "chuellastipo", "cnombrecaja", "cipfollow", "ctipoordencompra"}
                             Dim vars() As StringBuilder = {ImpFact, tipoFact, ImpOrde, tipoOrde, ImpGuia, tipoguia, ImpPedi, tipoPedi, ImpPres,
-                                                           ImpReci, tipoRecibo, PFpuerto, GavPuerto, GavTipo, DisPuerto, DisTipo, HuellasTipo, NombreCajaLocal, NdataPrintIPFollow}
+                                                           ImpReci, tipoRecibo, PFpuerto, GavPuerto, GavTipo, DisPuerto, DisTipo, HuellasTipo, NombreCajaLocal, NdataPrintIPFollow, TipoOrdenCompra}
                             For i As Integer = 0 To cols.Length - 1
                                 vars(i).Length = 0
                                 vars(i).Append(rd.GetString(cols(i)))

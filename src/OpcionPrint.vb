@@ -37,7 +37,11 @@ Public Class OpcionPrint
 
     Private Sub Imprimir(ByVal iNorma As Boolean, ByVal nhorizontal As Boolean)
         Dim doc As New PrintDocument
-        doc.DefaultPageSettings.Landscape = nhorizontal
+        If nhorizontal Then
+            ' The paper is turned by swapping its sides, which the preview also draws that way.
+            Dim papel As PaperSize = doc.DefaultPageSettings.PaperSize
+            doc.DefaultPageSettings.PaperSize = New PaperSize(papel.PaperName, papel.Height, papel.Width)
+        End If
         AddHandler doc.BeginPrint, AddressOf Reiniciar
         AddHandler doc.PrintPage, AddressOf ImprimirPagina
         Try
@@ -62,11 +66,17 @@ Public Class OpcionPrint
         Return arr(k)
     End Function
 
+    ' Drawn at a point (Mono's printers drop text laid out in a rectangle), cut to the column width.
     Private Sub Celda(ByVal g As Graphics, ByVal texto As String, ByVal fuente As Font, ByVal x As Single, ByVal y As Single, ByVal ancho As Single, ByVal derecha As Boolean)
         If ancho <= 0 Then Exit Sub
-        Dim sf As New StringFormat With {.Trimming = StringTrimming.Character, .FormatFlags = StringFormatFlags.NoWrap}
-        If derecha Then sf.Alignment = StringAlignment.Far
-        g.DrawString(texto, fuente, Brushes.Black, New RectangleF(x, y, ancho, fuente.GetHeight(g)), sf)
+        While texto.Length > 0 AndAlso g.MeasureString(texto, fuente).Width > ancho
+            texto = texto.Substring(0, texto.Length - 1)
+        End While
+        If derecha Then
+            g.DrawString(texto, fuente, Brushes.Black, x + ancho, y, New StringFormat With {.Alignment = StringAlignment.Far})
+        Else
+            g.DrawString(texto, fuente, Brushes.Black, x, y)
+        End If
     End Sub
 
     Private Sub ImprimirPagina(ByVal sender As Object, ByVal e As PrintPageEventArgs)
@@ -98,7 +108,7 @@ Public Class OpcionPrint
             End If
             For k = 0 To UBound(Cols)
                 If Cols(k) < Grid.ColumnCount Then
-                    Dim v As Object = Grid.Item(Cols(k), FilaAct).Value
+                    Dim v As Object = Grid.Item(Cols(k), FilaAct).FormattedValue
                     Celda(g, If(v Is Nothing, "", v.ToString), FuenteDato, xs(k), y, Valor(Anchos, k), Valor(Alineas, k) = 1)
                 End If
             Next

@@ -413,8 +413,8 @@ Partial Public Class RecepcInven
                     MyData.Rows(yrows)!onombreprov.ToString.ToUpper,
                     Replace(MyData.Rows(yrows)!orifprov.ToString, "-", ""),
                     MyData.Rows(yrows)!oidprov.ToString,
-                    MyData.Rows(yrows)!omoneda.ToString,
                     nstatus,
+                    MyData.Rows(yrows)!omoneda.ToString,
                     MyData.Rows(yrows)!oidea.ToString)
                     ' Status colors: 2 is light green, 3 is light yellow, 4 is light blue, and
                     ' others are left uncolored.

@@ -128,7 +128,7 @@ Partial Public Class ReportsAll
                         End If
                     End If
                     ' Adds the four taxable bases, the exempt amount and fbase4t.
-                    Dim V1 As Double = Reemplazardecimales(MyData.Rows(i).Item("fbase1").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase2").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase3").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase4").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fexento").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase4t").ToString())
+                    Dim V1 As Double = CDbl(Reemplazardecimales(MyData.Rows(i).Item("fbase1").ToString())) + Reemplazardecimales(MyData.Rows(i).Item("fbase2").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase3").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase4").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fexento").ToString()) + Reemplazardecimales(MyData.Rows(i).Item("fbase4t").ToString())
 
                     If cc Then
                         ' Column 7 takes the document's stored rate fameri, the divisor for the

@@ -83,7 +83,7 @@ Partial Public Class ReportsAll
             MyCommand.Parameters.AddWithValue("@rifcliente", Trim(Replace(Replace(NIDCliente, "-", ""), ".", "")))
         End If
         '------------------------------------------------------------------------------------------------
-        MyCommand.CommandText = "select fpedid, fdate, ftipo, fpdesc,fche,fameri from ventas where " & WSQL & strCli & " and fclienten<>'Anulado' Order By fdate Desc;"
+        MyCommand.CommandText = "select fpedid, fdate, ftipo, fpdesc,fche,fameri,fclienterif,fclienten,fvende from ventas where " & WSQL & strCli & " and fclienten<>'Anulado' Order By fdate Desc;"
         Try
             MyAdapter.SelectCommand = MyCommand
             MyAdapter.Fill(MyData)
@@ -92,14 +92,16 @@ Partial Public Class ReportsAll
             MyCommand.Parameters.Clear()
             If MyData.Rows.Count > 0 Then
                 For i = 0 To MyData.Rows.Count - 1
-                    ' Cell layout is 0 date, 1 ftipo, 2 fpedid, 3 fpdesc, 4 fche, 5 fameri.
+                    ' Cell layout is 0 date, 1 ftipo, 2 fpedid, 3 fpdesc, 4 fche, 5 fameri, 6 client ID, 7 client,
+                    ' 8 seller.
                     GridTransfer.Rows.Add(New Object() {
                                       CDate(FechaFormatedCustomFromYMD(MyData.Rows(i)("fdate").ToString)),
                                       MyData.Rows(i)("ftipo").ToString,
                                       MyData.Rows(i)("fpedid").ToString,
                                       CDbl(Reemplazardecimales(MyData.Rows(i)("fpdesc").ToString)),
                                       CDbl(Reemplazardecimales(MyData.Rows(i)("fche").ToString)),
-                                      CDbl(Reemplazardecimales(MyData.Rows(i)("fameri").ToString))
+                                      CDbl(Reemplazardecimales(MyData.Rows(i)("fameri").ToString)),
+                                      MyData.Rows(i)("fclienterif").ToString, MyData.Rows(i)("fclienten").ToString, MyData.Rows(i)("fvende").ToString
                                       })
                 Next i
             End If
@@ -128,11 +130,11 @@ Partial Public Class ReportsAll
         For i = 0 To GridTransfer.Rows.Count() - 1
             mPedido = Val(GridTransfer.Rows(i).Cells(2).Value)
             nDate = GridTransfer.Rows(i).Cells(0).Value
-            nCliente = GridTransfer.Rows(i).Cells(1).Value
+            nCliente = GridTransfer.Rows(i).Cells(7).Value
             nRifcliente = GridTransfer.Rows(i).Cells(6).Value
-            nVendedor = GridTransfer.Rows(i).Cells(25).Value
+            nVendedor = GridTransfer.Rows(i).Cells(8).Value
             nContar = nContar + Inf_ProductosAndServiciosVendidosInDoc(mPedido, GridTransfer.Rows(i).Cells(3).Value,
-                        GridTransfer.Rows(i).Cells(4).Value, GridTransfer.Rows(i).Cells(5).Value, Nmoneda, nDate, GridTransfer.Rows(i).Cells(5).Value, nVendedor, nRifcliente)
+                        GridTransfer.Rows(i).Cells(4).Value, GridTransfer.Rows(i).Cells(5).Value, Nmoneda, nDate, nCliente, nVendedor, nRifcliente)
         Next
         '----------------------------------
         Suma_Inf_ProdVendidosEnRangoX2(Nmoneda)

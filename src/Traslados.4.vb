@@ -284,12 +284,11 @@ Partial Public Class Traslados
         End Try
     End Function
     ''' <summary>
-    ''' Copies row Nrowl of DbTrasl into DbResultadoTR by column position. The array bound is
-    ''' inclusive, so it has one slot more than the column count.
+    ''' Copies row Nrowl of DbTrasl into DbResultadoTR by column position, one value a column.
     ''' </summary>
     Sub IncluirItemPerfecto(ByVal Nrowl As Integer)
         Dim myprof As Integer
-        Dim valores(DbTrasl.Columns.Count) As String
+        Dim valores(DbTrasl.Columns.Count - 1) As String
         For myprof = 0 To DbTrasl.Columns.Count - 1
             valores(myprof) = DbTrasl.Item(myprof, Nrowl).Value
         Next

@@ -322,6 +322,8 @@ Partial Public Class Traslados
                 If VB.Left(Laread, 1) = "ƒ" Then
                     ArchArr = UnEncryptStr(Mid(Laread, 2), "4789")
                     Dim aResult() As String = Split(ArchArr, vbTab)
+                    ' Each cell was saved followed by a tab: the empty field after the last one goes.
+                    ReDim Preserve aResult(DbTrasl.ColumnCount - 1)
                     DbTrasl.Rows.Add(aResult)
                 ElseIf VB.Left(Laread, 1) = "Ø" Then
                     LlenarListas()

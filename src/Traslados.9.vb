@@ -140,7 +140,7 @@ Partial Public Class Traslados
         End If
     End Function
 
-    Private Function TraerDatosSucursal(ByVal Nid As Integer) As Boolean
+    Friend Function TraerDatosSucursal(ByVal Nid As Integer) As Boolean
         ' If the connection fails the function returns False.
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then
             Exit Function

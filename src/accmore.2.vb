@@ -9,7 +9,7 @@ Partial Public Class accmore
     ''' Closing is cancelled while TipTon is True, so the form stays open until the running
     ''' operation clears that flag.
     ''' </summary>
-    Private Sub accmore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub accmore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If TipTon = True Then
             MsgBox("¡No puede cerrar, hasta finalizar la operación!", MsgBoxStyle.Exclamation, "Salir de funciones")
             e.Cancel = True
@@ -19,7 +19,7 @@ Partial Public Class accmore
         End If
     End Sub
 
-    Private Sub accmore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub accmore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblacciones.BackColor = MyColorD3xD
         ' Columns are built before anything else on the form uses the grid, because the rest of
         ' the screen and the print column lists address cells by these fixed positions.

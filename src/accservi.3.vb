@@ -282,7 +282,7 @@ Partial Public Class accservi
     ''' </summary>
     Public Function Reemplazalos(ByVal ab As String, ByVal cd As String) As Int32
         Dim bcd As Integer = 0
-        For x = 0 To dbchargue.RowCount - 1
+        For x As Integer = 0 To dbchargue.RowCount - 1
             If CBool(dbchargue(0, x).Value) Then
                 Dim pos As Int32 = InStr(CStr(dbchargue(2, x).Value).ToUpper, ab.ToUpper, vbBinaryCompare)
                 If pos > 0 Then
@@ -302,7 +302,7 @@ Partial Public Class accservi
         Dim bcd As Integer = 0
         pb1.Maximum = dbchargue.RowCount
         pb1.Value = 0
-        For x = 0 To dbchargue.RowCount - 1
+        For x As Integer = 0 To dbchargue.RowCount - 1
             If CBool(dbchargue(0, x).Value) Then
                 dbchargue(21, x).Value = ab
                 bcd += 1
@@ -320,7 +320,7 @@ Partial Public Class accservi
         Dim bcd As Integer = 0
         pb1.Maximum = dbchargue.RowCount
         pb1.Value = 0
-        For x = 0 To dbchargue.RowCount - 1
+        For x As Integer = 0 To dbchargue.RowCount - 1
             If CBool(dbchargue(0, x).Value) Then
                 dbchargue(22, x).Value = ab
                 bcd += 1
@@ -337,7 +337,7 @@ Partial Public Class accservi
     ''' </summary>
     Public Function Impuestalos(ByVal ab As String) As Int32
         Dim bcd As Integer = 0
-        For x = 0 To dbchargue.RowCount - 1
+        For x As Integer = 0 To dbchargue.RowCount - 1
             If CBool(dbchargue(0, x).Value) Then
                 dbchargue(4, x).Value = ab.ToUpper
                 bcd += 1

@@ -93,6 +93,29 @@ Partial Public Class gastos
         Sumarcompra()
     End Sub
 
+    ''' <summary>
+    ''' Codes 0, 1, 2, 4 and 5 round-trip with TipoDocCompraGastosINT; 3 and any unknown code become
+    ''' "Otro Documento", which maps back to 3. Labels must match exactly, accents included, or the
+    ''' reverse lookup returns 3.
+    ''' </summary>
+    Friend Function TipoDocCompraGastosSTR(ByVal into As Short) As String
+        If into = 0 Then Return "Factura"
+        If into = 1 Then Return "Nota de Crédito"
+        If into = 2 Then Return "Recibo"
+        If into = 4 Then Return "Nota de Débito"
+        If into = 5 Then Return "Nota de Entrega"
+        Return "Otro Documento"
+    End Function
+
+    Friend Function TipoDocCompraGastosINT(ByVal into As String) As Integer
+        If into = "Factura" Then Return 0
+        If into = "Nota de Crédito" Then Return 1
+        If into = "Recibo" Then Return 2
+        If into = "Nota de Débito" Then Return 4
+        If into = "Nota de Entrega" Then Return 5
+        Return 3
+    End Function
+
     Private Sub AgregarPagoyRegistrar()
         '*****Reportando los pagos al proveedor . . .
         Dim sign As String = "+" : Dim mot As String = ""

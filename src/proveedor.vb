@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Supplier record and list. FindProvee fills the record by id (modo 0) or RIF (modo 1); the
 ''' callers read it back from txtrif, txtproveedor, txtdir, txttel and lblIdProveedor.
-''' lblaccion names the caller: 1 purchases, 4 expenses, 6 purchase orders, 9 service orders take the pick themselves.
+''' lblaccion names the caller: 1 purchases, 4 expenses, 5 the advanced product editor, 6 purchase orders, 9 service orders take the pick themselves.
 ''' </summary>
 Partial Public Class proveedor
     Private Sub proveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -95,6 +95,9 @@ Partial Public Class proveedor
                 OrdenC.LocalProveedores(txtrif.Text)
             Case 9
                 OrderServices.LocalProveedores(txtrif.Text)
+            Case 5
+                accmore.lbliddepart.Text = lblIdProveedor.Text
+                accmore.Linkdeacciones(txtproveedor.Text)
         End Select
         If Modal Then Close()
     End Sub

@@ -277,7 +277,7 @@ Partial Public Class ventas
         InforMarDevolucionesFromVentas(db1, e.Row.Index, Val(lblpedido.Text), Val(lblidcl.Text), 0)
     End Sub
 
-    Private Sub db1_UserDeletedRow(sender As Object, e As DataGridViewRowEventArgs) Handles db1.UserDeletedRow
+    Private Sub db1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles db1.RowsRemoved
         AutosumaFac()
     End Sub
 #End Region

@@ -21,6 +21,7 @@ Namespace Global.Clinicas.Tests
             Private ReadOnly reloj As New Timer With {.Interval = 100}
             Private ReadOnly Accion As Func(Of Form, Boolean)
             Public ReadOnly Titulos As New List(Of String)
+            Private ReadOnly Ocupadas As New HashSet(Of Form)
 
             Public Sub New(ByVal NAccion As Func(Of Form, Boolean))
                 Accion = NAccion
@@ -28,14 +29,19 @@ Namespace Global.Clinicas.Tests
                 reloj.Start()
             End Sub
 
+            ' The action runs from the message loop, not inside the timer's tick, so a window it
+            ' opens in turn is served too.
             Private Sub Atender(sender As Object, e As EventArgs)
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
                     If Not f.Modal Then Continue For
-                    Console.Error.WriteLine("MODAL " & f.GetType().Name & " [" & f.Text & "]")
-                    If Accion Is Nothing OrElse Not Accion(f) Then
-                        Titulos.Add(f.Text)
-                        f.Close()
-                    End If
+                    If Not Ocupadas.Add(f) Then Exit For
+                    f.BeginInvoke(New Action(Sub()
+                                                 If Accion Is Nothing OrElse Not Accion(f) Then
+                                                     Titulos.Add(f.Text)
+                                                     f.Close()
+                                                 End If
+                                                 Ocupadas.Remove(f)
+                                             End Sub))
                     Exit For
                 Next
             End Sub
@@ -157,6 +163,7 @@ Namespace Global.Clinicas.Tests
                                    End Function)
                 ModMain.PrepararDocsIngresosNew(5, 1, 35, "Aumento de fondo", "Fondo", "0", Today.ToShortDateString(), 0, 0, 0, 0, 0, False, 0, "", 0, "CAJERO", "CAJA1", 40, False)
             End Using
+            Global.Clinicas.My.MyProject.Forms.MediosPagosAdd.Dispose()
             Dim ctrl As Integer = CInt(TestDb.Scalar("SELECT sidped FROM ispagos LIMIT 1"))
             Assert.Equal(35.0, CDbl(TestDb.Scalar("SELECT ftotal FROM ventas WHERE ftipo='ADM' AND fpedid=" & ctrl)))
             Assert.Equal(1L, CLng(TestDb.Scalar("SELECT count(*) FROM ispagos WHERE sstatuspayme=1 AND sidped=" & ctrl)))
@@ -198,6 +205,8 @@ Namespace Global.Clinicas.Tests
                 Assert.Equal(100.0, CDbl(p.lblpagado.Text))
                 Assert.StartsWith("Sin Cambio", p.lbldetcambio.Text)
                 p.Dispose()
+                Global.Clinicas.My.MyProject.Forms.checkpaid.Dispose()
+                Global.Clinicas.My.MyProject.Forms.Tpay_CardsAll.Dispose()
             End Using
         End Sub
 
@@ -252,9 +261,10 @@ Namespace Global.Clinicas.Tests
                 Assert.Equal("201", campos(0))
                 Assert.Equal("199", plataforma.Anulacion_CompraN(1, "999999", 25, "", 0).Split("|"c)(0))
                 Assert.Equal("201", plataforma.Anulacion_CompraN(1, campos(4), 25, "", 0).Split("|"c)(0))
-                Assert.Equal({"Error de Validación"}, m.Titulos.ToArray())
+                Assert.Equal({"Error de Validación "}, m.Titulos.ToArray())
             End Using
             Assert.StartsWith("199", plataforma.Compra_TarjetasN(0, 25, "V1", 0, "P1", "CAJERO", 0))
+            Global.Clinicas.My.MyProject.Forms.Tpay_GetDatosCard.Dispose()
             s.Detener()
         End Sub
     End Class

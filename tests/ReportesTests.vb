@@ -130,14 +130,15 @@ Public Class ReportesTests
         End Using
     End Sub
 
-    ''' <summary>Opens one report of the historic list as the user does: the code, then Enter.</summary>
+    ''' <summary>Opens one report of the historic list as the user does: the period, the category, the report.</summary>
     Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
         Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
         r.CargarParametros()
         r.cmbramgo.Text = rango
         r.date1.Value = fecha : r.date2.Value = fecha
         r.AReportes_List(rango, categoria)
-        r.lblprivilegio.Text = codigo : r.lblloubica.Text = "1"
+        Dim item = r.LvReportes.Items.Cast(Of ListViewItem)().Single(Function(x) x.SubItems(1).Text = CStr(codigo))
+        r.lblprivilegio.Text = item.SubItems(1).Text : r.lblloubica.Text = item.SubItems(3).Text
         Global.Clinicas.My.MyProject.Forms.Lreports.dbh.Rows.Clear()
         r.SegundaMuestra()
         Return r
@@ -163,6 +164,21 @@ Public Class ReportesTests
         Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
         Assert.Equal(2, g.RowCount)
         Assert.Equal("10", CStr(g.Item(10, Fila(g, 0, "A1")).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_ItemsEnDocumentosDelMesConClienteYVendedor()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM docventas")
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_taxid,dv_taxvalue,dv_dateseals,dv_freenow) VALUES " &
+                    "(1,'A1',2,'GASA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'B2',4,'JERINGA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        TestDb.Exec("UPDATE ventas SET fvende='PEDRO' WHERE fpedid=2")
+        AbrirReporte("Mes", 5, 106, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Dim i As Integer = Fila(g, 0, "B2")
+        Assert.Equal("LUIS", CStr(g.Item(19, i).Value))
+        Assert.Equal("V2", CStr(g.Item(20, i).Value))
+        Assert.Equal("PEDRO", CStr(g.Item(21, i).Value))
     End Sub
 
     <Fact>

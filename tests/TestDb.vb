@@ -1,5 +1,8 @@
 Imports System.IO
 
+' The tests share one database and the program's default form instances, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The test database: D3CLINIC_TEST on this machine's MariaDB, built once per run from
 ''' src/schema/*.sql, with the program's connection settings pointed at it.
