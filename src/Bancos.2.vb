@@ -7,7 +7,7 @@ Imports System.Net.Mail
 Partial Public Class Bancos
     Inherits System.Windows.Forms.Form
 
-    Private Sub Bancos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Bancos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Label13.Text = Monex1.ToString
         Me.Label10.Text = Monex2.ToString
         Me.Label12.Text = Mone.ToString

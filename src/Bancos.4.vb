@@ -318,7 +318,7 @@ Partial Public Class Bancos
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub Bancos_Shown(sender As Object, e As System.EventArgs)
+    Private Sub Bancos_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         db1.Focus()
     End Sub
     Private Sub Txtnc_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtnc.KeyPress

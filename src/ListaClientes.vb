@@ -37,6 +37,9 @@ Partial Public Class ListaClientes
                 OrderServices.LocalCliente(rif)
             Case "Agregar Resultados a Medicos Add"
                 MedicosAdd.FindMedicos(rif, 1)
+            Case "Agregar Resultados a Cuentas"
+                Cuenta.LblCriterioFinal.Tag = Val(yumanyitemp)
+                Cuenta.LblCriterioFinal.Text = Celda("Nombre", "cnombre")
             Case "Listado de clientes"
                 Clientes.MdiParent = Main
                 Clientes.Show()

@@ -36,7 +36,7 @@ Partial Public Class MediosPagosAdd
         Accion = NAccion : Salida = NSalida Or NAccion = 2 : PermiteSobreGiro = SobreGiro
         Operador = NOperador : Estacion = NEstacion
         MonedaFija = If(CondicionarMoneda, MonedaCondicion, -1)
-        LblConcepto.Text = Concepto
+        LblConcepto.Text = Concepto : TxtReferencia.Text = ""
         LblFalta.Text = If(Salida, "Monto a entregar ", "Falta ") & Mone.ToString & " " & My_Formati(MontoFalta, decTot, 1)
         CargarMedios()
     End Sub

@@ -46,11 +46,13 @@ Public Class OpcionPrint
         AddHandler doc.PrintPage, AddressOf ImprimirPagina
         Try
             If iNorma Then
-                Dim dlg As New PrintDialog With {.Document = doc, .UseEXDialog = True}
-                If dlg.ShowDialog() = DialogResult.OK Then doc.Print()
+                Using dlg As New PrintDialog With {.Document = doc, .UseEXDialog = True}
+                    If dlg.ShowDialog() = DialogResult.OK Then doc.Print()
+                End Using
             Else
-                Dim pre As New PrintPreviewDialog With {.Document = doc}
-                pre.ShowDialog()
+                Using pre As New PrintPreviewDialog With {.Document = doc}
+                    pre.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)

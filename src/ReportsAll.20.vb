@@ -195,9 +195,8 @@ Partial Public Class ReportsAll
                 Dim DMone As Double = VirtualGrid.Item(7, xx).Value
 
                 Dim TasaA As Double = VirtualGrid.Item(8, xx).Value
-                ' The third argument is the last four characters of the date as text in the
-                ' current culture, followed by a backslash.
-                Dim monto As Double = MontoGlobalDctComixProd(VirtualGrid.Item(1, xx).Value, VirtualGrid.Item(3, xx).Value, Right(CStr(CDate(VirtualGrid.Item(0, xx).Value)), 4) + "\", ndesoorec)
+                ' The third argument is the document's date, which its item lines carry.
+                Dim monto As Double = MontoGlobalDctComixProd(VirtualGrid.Item(1, xx).Value, VirtualGrid.Item(3, xx).Value, CStr(CDate(VirtualGrid.Item(0, xx).Value)), ndesoorec)
                 ' Documents whose lines add up to no discount or commission are left out of the
                 ' report.
                 If monto > 0 Then
@@ -230,9 +229,9 @@ Partial Public Class ReportsAll
     Public Function MontoGlobalDctComixProd(ByVal nfile As String, ByVal ante As String, ByVal ndate As String, ByVal ndesoorec As Int16) As Double
         Dim I As Int32
         Dim DgridVirt As New DataGridView
-        ' The loop below reads columns 4, 16 and 17, so the grid needs at least 18 columns before
-        ' the items are loaded.
-        For I = 0 To 27
+        ' Each item line fills 34 cells, so the grid gets the same 35 columns as the other reader
+        ' of Inf_CargarLosItemsHereNew; the loop below reads columns 4, 16 and 17.
+        For I = 0 To 34
             DgridVirt.Columns.Add(CStr(I), "c" + I.ToString())
         Next
         ' Without this the grid would count an empty new row in RowCount and the loop would read

@@ -81,7 +81,7 @@ Partial Public Class SessionsFrm
             MsgBox("¡No existe una sesión activa de este operador en esta estación!", MsgBoxStyle.Exclamation, Text)
             Exit Sub
         Else
-            hecho = IniciarPausarFinalizarOperadorEstacion(CByte(Modo), sesion, operador, estacion, ahora, 0)
+            hecho = IniciarPausarFinalizarOperadorEstacion(CByte(If(Modo = 3, 0, Modo)), sesion, operador, estacion, ahora, 0)
             If hecho And operador = OperadorDiariodeTurno And estacion = EstacionDiarioTurno Then
                 OperadorDiariodeTurno = ""
                 EstacionDiarioTurno = ""

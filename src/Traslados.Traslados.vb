@@ -32,14 +32,14 @@ Partial Public Class Traslados
         Sumar(DbResultadoTR, LblItemsTR, LblQuantyTR, LblCostosTR)
     End Sub
 
-    ' The rows that left their origin (status 1, or 4 when they did not arrive) leave the list;
-    ' what stays is what could not be moved.
+    ' The rows that left their origin (status 1, or 4 when they did not arrive) leave the list,
+    ' whose totals become those of what moved (DbResultadoTR), as the transfer's header takes them.
     Private Sub RecalcularLosItemsBuenos()
         For i As Integer = DbTrasl.Rows.Count - 1 To 0 Step -1
             Dim st As Integer = CInt(Val(DbTrasl.Item(37, i).Value))
             If st = 1 Or st = 4 Then DbTrasl.Rows.RemoveAt(i)
         Next
-        Suma_trasladoPrepara()
+        Sumar(DbResultadoTR, LblItems, LblCantidades, LblCostostrasladar)
     End Sub
 
     Friend Function ComprobarCodigoEnLista(ByVal cod As String) As Boolean

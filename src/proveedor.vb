@@ -8,6 +8,7 @@ Imports MySql.Data.MySqlClient
 Partial Public Class proveedor
     Private Sub proveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Listar()
+        If Val(Tag) > 0 Then FindProvee(CStr(Tag), 0)
     End Sub
 
     Private Sub Listar()
@@ -95,6 +96,9 @@ Partial Public Class proveedor
                 OrdenC.LocalProveedores(txtrif.Text)
             Case 9
                 OrderServices.LocalProveedores(txtrif.Text)
+            Case 8
+                Cuenta.LblCriterioFinal.Tag = Val(lblIdProveedor.Text)
+                Cuenta.LblCriterioFinal.Text = txtproveedor.Text
             Case 5
                 accmore.lbliddepart.Text = lblIdProveedor.Text
                 accmore.Linkdeacciones(txtproveedor.Text)

@@ -182,6 +182,32 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_DescuentosPorProductosSumanLosDeCadaDocumento()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM docventas")
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_dctos,dv_dateseals,dv_freenow) VALUES " &
+                    "(2,'B2',2,'JERINGA',50,10,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'A1',1,'GASA',100,0,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        AbrirReporte("Día", 5, 97, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(ModMain.My_Formati(10, 2, 1), CStr(g.Item(7, Fila(g, 1, "2")).Value))
+        Assert.Equal(-1, Fila(g, 1, "1"))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_TallasYColoresDetallanCadaProducto()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM tycolorfull") : TestDb.Exec("DELETE FROM tyctallavinc")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida,pexiste,pdeposito1,ptallais,pcosto,pventa1) VALUES ('A1','BATA','UNIDAD',3,2,1,5,9),('B2','GORRO','UNIDAD',0,0,1,5,9)")
+        TestDb.Exec("INSERT INTO tycolorfull (tcfcod,tcftalla,tfccolor,tfexiste) VALUES ('A1',1,0,3),('A1',2,0,2)")
+        TestDb.Exec("INSERT INTO tyctallavinc (taid,tatipo) VALUES (1,'M'),(2,'L')")
+        AbrirReporte("Día", 1, 54, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(3, g.RowCount)
+        Assert.Equal(ModMain.My_Formati(5, 2, 1), CStr(g.Item(5, Fila(g, 0, "A1")).Value))
+        Assert.Equal("L", CStr(g.Item(2, 2).Value))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_ReporteDeOtroDiaQueNoExisteAvisa()
         Preparar()
         Using d As New Dialogos
