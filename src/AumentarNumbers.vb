@@ -11,12 +11,7 @@ Partial Module ModMain
         Dim Posicion As Integer = "abcdefghijklmnñopqrstuvwxyz".IndexOf(iSec)
         If Posicion < 0 Then Return 0
         Dim Columna As String = "corre" & (Posicion + 1)
-        Dim conStr As New MySqlConnectionStringBuilder
-        conStr.Server = Ser_localHost
-        conStr.Database = DBGlobal
-        conStr.UserID = UserD3xDRoot
-        conStr.Password = PassD3xDRoot
-        Using con As New MySqlConnection(conStr.ToString)
+        Using con As MySqlConnection = NuevaConexionDB()
             con.Open()
             Dim micommand As New MySqlCommand("update correlos set " & Columna & "=ifnull(" & Columna & ",0)" & Cambio & "; select " & Columna & " from correlos limit 1;", con)
             Dim numero As Object = micommand.ExecuteScalar()

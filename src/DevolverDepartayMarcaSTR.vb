@@ -8,12 +8,7 @@ Partial Module ModMain
     ''' </summary>
     Private Function LineaConsultar(ByVal Sentencia As String, ByVal TipoLinea As Integer, ByVal Valor As Object) As Object
         Try
-            Dim conStr As New MySqlConnectionStringBuilder
-            conStr.Server = Ser_localHost
-            conStr.Database = DBGlobal
-            conStr.UserID = UserD3xDRoot
-            conStr.Password = PassD3xDRoot
-            Using con As New MySqlConnection(conStr.ToString)
+            Using con As MySqlConnection = NuevaConexionDB()
                 con.Open()
                 Dim micommand As New MySqlCommand(Sentencia, con)
                 micommand.Parameters.AddWithValue("@valor", Valor)

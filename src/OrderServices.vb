@@ -28,7 +28,7 @@ Partial Public Class OrderServices
     ''' </summary>
     Private slrow%, imaxlejos%
     ''' <summary>
-    ''' Both fields are Integer by the % suffix and start at 0.
+    ''' Integer by the % suffix; starts at 0.
     ''' </summary>
-    Private nclaseexport%, siotronuevo%
+    Private nclaseexport%
 End Class

@@ -34,20 +34,10 @@ Partial Public Class ventas
         Return CDbl(My_Formati(Valor, decTot, 0))
     End Function
 
-    Private Shared Function NuevaConexion() As MySqlConnection
-        Dim conStr As New MySqlConnectionStringBuilder
-        conStr.Server = Ser_localHost
-        conStr.Database = DBGlobal
-        conStr.UserID = UserD3xDRoot
-        conStr.Password = PassD3xDRoot
-        Dim con As New MySqlConnection(conStr.ToString)
-        con.Open()
-        Return con
-    End Function
-
     Private Shared Function Consultar(ByVal Sentencia As String, ByVal Valor As Object) As DataTable
         Dim Tabla As New DataTable
-        Using con As MySqlConnection = NuevaConexion()
+        Using con As MySqlConnection = NuevaConexionDB()
+            con.Open()
             Dim micommand As New MySqlCommand(Sentencia, con)
             micommand.Parameters.AddWithValue("@valor", Valor)
             Using Adaptador As New MySqlDataAdapter(micommand)
@@ -389,7 +379,8 @@ Partial Public Class ventas
 
     Private Sub BorrarPedido(ByVal ConIndice As Boolean)
         Try
-            Using con As MySqlConnection = NuevaConexion()
+            Using con As MySqlConnection = NuevaConexionDB()
+                con.Open()
                 Dim Sentencia As String = "delete from pedidos where jid=@valor;"
                 If ConIndice Then Sentencia &= " delete from listadopedidos where jid=@valor;"
                 Dim micommand As New MySqlCommand(Sentencia, con)
@@ -449,7 +440,8 @@ Partial Public Class ventas
         End If
         GuardaVenta_New(db1, Pedido, TipoDocumento, Fecha, Num(lbldpor.Text), Tasa, 0)
         Try
-            Using con As MySqlConnection = NuevaConexion()
+            Using con As MySqlConnection = NuevaConexionDB()
+                con.Open()
                 For Each Fila As DataGridViewRow In db1.Rows
                     Dim micommand As New MySqlCommand("update productos set pexiste=pexiste-@q, psalidasx=psalidasx+@q, ptotalsalidas=ptotalsalidas+@t, phoy=phoy+@q, ptotalhoy=ptotalhoy+@t where pcode=@c;" &
                                                       " update servicios set ssalidasx=ssalidasx+@q, stotalsalidas=stotalsalidas+@t where scode=@c;", con)

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 Namespace Clinicas.Tests
 
@@ -13,12 +14,13 @@ Namespace Clinicas.Tests
         ''' <summary>
         ''' Answers the modal windows that a call opens: a message box with a Yes button gets
         ''' Respuesta, the box asking the units of a package gets UnidadesEmpaque, the others are
-        ''' closed. Keeps their titles.
+        ''' closed. Keeps their titles and the number of pages each print preview laid out.
         ''' </summary>
         Private Class Dialogos
             Implements IDisposable
             Private ReadOnly reloj As New Timer With {.Interval = 100}
             Public ReadOnly Titulos As New List(Of String)
+            Public ReadOnly Paginas As New List(Of Integer)
             Public Respuesta As String = "Yes"
             Public UnidadesEmpaque As String = "12"
 
@@ -30,6 +32,13 @@ Namespace Clinicas.Tests
             Private Sub Responder(sender As Object, e As EventArgs)
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not f.Modal OrElse Not f.Visible Then Continue For
+                    Dim vista = TryCast(f, PrintPreviewDialog)
+                    If vista IsNot Nothing Then
+                        ' The pages are laid out on the preview's first paint.
+                        Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
+                        If hojas Is Nothing Then Continue For
+                        Paginas.Add(hojas.Length)
+                    End If
                     Titulos.Add(f.Text)
                     Dim caja = TryCast(f, empaque)
                     If caja IsNot Nothing Then
@@ -62,7 +71,7 @@ Namespace Clinicas.Tests
             ModMain.Monex1.Length = 0 : ModMain.Monex2.Length = 0
             ModMain.IVApais.Length = 0 : ModMain.IVApais.Append("IVA")
             ModMain.IDpais.Length = 0 : ModMain.IDpais.Append("RIF")
-            ModMain.yesIva = False
+            ModMain.yesIva = False : ModMain.IsContribuyente = True
             ModMain.WhitoutSafe = True : ModMain.Quien_es = "25"
             ModMain.UsuarioEnMemoriaTemporal = "admin"
             carpeta = Path.Combine(Path.GetTempPath(), "compras" & Guid.NewGuid().ToString("N")) & "/"
@@ -105,26 +114,30 @@ Namespace Clinicas.Tests
         Public Sub UnaCompraAplicadaSubeLasExistenciasYActualizaCostosYPrecios()
             Using d As New Dialogos
                 Dim f = Abrir()
-                Documento(f, "F100", "00-100")
-                Assert.Equal(1, f.TabC2.SelectedIndex)
-                Agregar(f, "JER5", 7, 20)
-                Agregar(f, "GASA", 3, 4)
-                Assert.Equal(2, f.db3.RowCount)
-                Dim compra As String = f.lblcompran.Text
-                Assert.Equal(174.4, CDbl(TestDb.Scalar("SELECT buy_total FROM lista_compras WHERE buy_codigo=" & compra)), 2)
-                Assert.True(File.Exists(carpeta & "Base/Servicios/" & compra & ".dat"))
-                Assert.Equal(10.0, Existencia("JER5"))
+                Try
+                    Documento(f, "F100", "00-100")
+                    Assert.Equal(1, f.TabC2.SelectedIndex)
+                    Agregar(f, "JER5", 7, 20)
+                    Agregar(f, "GASA", 3, 4)
+                    Assert.Equal(2, f.db3.RowCount)
+                    Dim compra As String = f.lblcompran.Text
+                    Assert.Equal(174.4, CDbl(f.lbltotalcompra.Text), 2)
+                    Assert.True(File.Exists(carpeta & "Base/Servicios/" & compra & ".dat"))
+                    Assert.Equal(10.0, Existencia("JER5"))
 
-                f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
-                Assert.Contains("Compras", d.Titulos)
-                Assert.Equal(30.0, Existencia("JER5"))
-                Assert.Equal(9.0, Existencia("GASA"))
-                Assert.Equal(7.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='JER5'")))
-                Assert.Equal(10.5, CDbl(TestDb.Scalar("SELECT pventa1 FROM productos WHERE pcode='JER5'")), 2)
-                Assert.Equal("DROGUERIA CENTRAL", TestDb.Scalar("SELECT pproveedor FROM productos WHERE pcode='GASA'"))
-                Assert.Equal(1L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
-                Assert.Equal(22.4, CDbl(TestDb.Scalar("SELECT lbiva1 FROM lbcompras WHERE lbref=" & compra)), 2)
-                f.Close()
+                    f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
+                    Assert.Contains("Compras", d.Titulos)
+                    Assert.Equal(30.0, Existencia("JER5"))
+                    Assert.Equal(9.0, Existencia("GASA"))
+                    Assert.Equal(7.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='JER5'")))
+                    Assert.Equal(10.5, CDbl(TestDb.Scalar("SELECT pventa1 FROM productos WHERE pcode='JER5'")), 2)
+                    Assert.Equal("DROGUERIA CENTRAL", TestDb.Scalar("SELECT pproveedor FROM productos WHERE pcode='GASA'"))
+                    Assert.Equal(1L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
+                    Assert.Equal(174.4, CDbl(TestDb.Scalar("SELECT buy_total FROM lista_compras WHERE buy_codigo=" & compra)), 2)
+                    Assert.Equal(22.4, CDbl(TestDb.Scalar("SELECT lbiva1 FROM lbcompras WHERE lbref=" & compra)), 2)
+                Finally
+                    f.Close()
+                End Try
             End Using
         End Sub
 
@@ -132,31 +145,34 @@ Namespace Clinicas.Tests
         Public Sub UnaCompraGuardadaSeAbreYAlBorrarlaAplicadaDevuelveLasExistencias()
             Using d As New Dialogos
                 Dim f = Abrir()
-                Documento(f, "F200", "00-200")
-                Agregar(f, "JER5", 7, 20)
-                Agregar(f, "GASA", 3, 4)
-                Dim compra As String = f.lblcompran.Text
-                f.tlsalvar.PerformClick()
-                Assert.Equal("", f.lblcompran.Text)
-                Assert.Equal(0, f.db3.RowCount)
-                Assert.Equal(10.0, Existencia("JER5"))
+                Try
+                    Documento(f, "F200", "00-200")
+                    Agregar(f, "JER5", 7, 20)
+                    Agregar(f, "GASA", 3, 4)
+                    Dim compra As String = f.lblcompran.Text
+                    f.tlsalvar.PerformClick()
+                    Assert.True(String.IsNullOrEmpty(f.lblcompran.Text))
+                    Assert.Equal(0, f.db3.RowCount)
+                    Assert.Equal(10.0, Existencia("JER5"))
 
-                Assert.True(f.MontarCompraVisual(compra))
-                Assert.Equal(2, f.db3.RowCount)
-                Assert.Equal("JER5", f.db3.Item(2, 0).Value)
-                Assert.Equal("Sin Aplicar", f.lblestaaplicada.Text)
-                f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
-                Assert.Equal(30.0, Existencia("JER5"))
+                    Assert.True(f.MontarCompraVisual(compra))
+                    Assert.Equal(2, f.db3.RowCount)
+                    Assert.Equal("JER5", f.db3.Item(2, 0).Value)
+                    Assert.Equal("Sin Aplicar", f.lblestaaplicada.Text)
+                    f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
+                    Assert.Equal(30.0, Existencia("JER5"))
 
-                Assert.True(f.MontarCompraVisual(compra))
-                Assert.Equal("Aplicada", f.lblestaaplicada.Text)
-                f.EliminarCompraAplicadaYQuitarLosProductosDelInventarioToolStripMenuItem.PerformClick()
-                Assert.Equal(10.0, Existencia("JER5"))
-                Assert.Equal(5.0, Existencia("GASA"))
-                Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
-                Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lbcompras")))
-                Assert.False(File.Exists(carpeta & "Base/Servicios/" & compra & ".dat"))
-                f.Close()
+                    Assert.True(f.MontarCompraVisual(compra))
+                    Assert.Equal("Aplicada", f.lblestaaplicada.Text)
+                    f.EliminarCompraAplicadaYQuitarLosProductosDelInventarioToolStripMenuItem.PerformClick()
+                    Assert.Equal(10.0, Existencia("JER5"))
+                    Assert.Equal(5.0, Existencia("GASA"))
+                    Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
+                    Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lbcompras")))
+                    Assert.False(File.Exists(carpeta & "Base/Servicios/" & compra & ".dat"))
+                Finally
+                    f.Close()
+                End Try
             End Using
         End Sub
 
@@ -164,16 +180,19 @@ Namespace Clinicas.Tests
         Public Sub UnaNotaDeCreditoDevuelveMercanciaYQuedaEnNegativoEnElLibro()
             Using d As New Dialogos
                 Dim f = Abrir()
-                Documento(f, "NC1", "00-300", ModMain.TipoDocCompraGastosSTR(1), "F100")
-                Agregar(f, "JER5", 6, 4)
-                Dim nota As String = f.lblcompran.Text
-                f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
-                Assert.Equal(6.0, Existencia("JER5"))
-                Assert.Equal(6.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='JER5'")))
-                Assert.Equal(1L, CLng(TestDb.Scalar("SELECT lbtipo FROM lbcompras WHERE lbref=" & nota)))
-                Assert.Equal(-27.84, CDbl(TestDb.Scalar("SELECT lbtotal FROM lbcompras WHERE lbref=" & nota)), 2)
-                Assert.Equal("F100", TestDb.Scalar("SELECT lbnafec FROM lbcompras WHERE lbref=" & nota))
-                f.Close()
+                Try
+                    Documento(f, "NC1", "00-300", ModMain.TipoDocCompraGastosSTR(1), "F100")
+                    Agregar(f, "JER5", 6, 4)
+                    Dim nota As String = f.lblcompran.Text
+                    f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
+                    Assert.Equal(6.0, Existencia("JER5"))
+                    Assert.Equal(6.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='JER5'")))
+                    Assert.Equal(1L, CLng(TestDb.Scalar("SELECT lbtipo FROM lbcompras WHERE lbref=" & nota)))
+                    Assert.Equal(-27.84, CDbl(TestDb.Scalar("SELECT lbtotal FROM lbcompras WHERE lbref=" & nota)), 2)
+                    Assert.Equal("F100", TestDb.Scalar("SELECT lbnafec FROM lbcompras WHERE lbref=" & nota))
+                Finally
+                    f.Close()
+                End Try
             End Using
         End Sub
 
@@ -181,33 +200,56 @@ Namespace Clinicas.Tests
         Public Sub LaCompraPorCajasConLoteEntraEnUnidadesYLaAplicadaAlFinalDelDiaEsperaAlCierre()
             Using d As New Dialogos
                 Dim f = Abrir()
-                Documento(f, "F400", "00-400")
-                f.txtsearch.Text = "GASA"
-                Assert.True(f.Buscar_producto_enCompras("GASA", 0))
-                f.cmbunidas.Text = "CAJA"
-                Assert.Equal("12", f.lblderiva.Text)
-                f.txtcosto.Text = "24"
-                f.txtexistencia.Text = "1"
-                f.txtdeposito1.Text = "2"
-                f.txtlote.Text = "l-9"
-                f.AplicarFormula()
-                f.CalculoPreciosVenta()
-                f.PulsarBotondeAgregar()
-                Assert.Equal(3.0, CDbl(f.db3.Item(1, 0).Value))
-                Dim compra As String = f.lblcompran.Text
+                Try
+                    Documento(f, "F400", "00-400")
+                    f.txtsearch.Text = "GASA"
+                    Assert.True(f.Buscar_producto_enCompras("GASA", 0))
+                    f.cmbunidas.Text = "CAJA"
+                    Assert.Equal("12", f.lblderiva.Text)
+                    f.txtcosto.Text = "24"
+                    f.txtexistencia.Text = "1"
+                    f.txtdeposito1.Text = "2"
+                    f.txtlote.Text = "l-9"
+                    f.AplicarFormula()
+                    f.CalculoPreciosVenta()
+                    f.PulsarBotondeAgregar()
+                    Assert.Equal(3.0, CDbl(f.db3.Item(1, 0).Value))
+                    Dim compra As String = f.lblcompran.Text
 
-                f.AplicarAutomaticamenteAlFinalizarElDíaToolStripMenuItem.PerformClick()
-                Assert.Equal(2L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
-                Assert.Equal(5.0, Existencia("GASA"))
+                    f.AplicarAutomaticamenteAlFinalizarElDíaToolStripMenuItem.PerformClick()
+                    Assert.Equal(2L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
+                    Assert.Equal(5.0, Existencia("GASA"))
 
-                Assert.Equal(1, f.LeerComprasPorAplicarCompletas())
-                Assert.Equal(17.0, Existencia("GASA"))
-                Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT pdeposito1 FROM productos WHERE pcode='GASA'")))
-                Assert.Equal(2.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='GASA'")))
-                Assert.Equal(12.0, CDbl(TestDb.Scalar("SELECT lexiste FROM lotes WHERE lpcode='GASA' AND lpcombo='L-9'")))
-                Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT lexiste1 FROM lotes WHERE lpcode='GASA' AND lpcombo='L-9'")))
-                Assert.Equal(1L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
-                f.Close()
+                    Assert.Equal(1, f.LeerComprasPorAplicarCompletas())
+                    Assert.Equal(17.0, Existencia("GASA"))
+                    Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT pdeposito1 FROM productos WHERE pcode='GASA'")))
+                    Assert.Equal(2.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='GASA'")))
+                    Assert.Equal(12.0, CDbl(TestDb.Scalar("SELECT lexiste FROM lotes WHERE lpcode='GASA' AND lpcombo='L-9'")))
+                    Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT lexiste1 FROM lotes WHERE lpcode='GASA' AND lpcombo='L-9'")))
+                    Assert.Equal(1L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
+                Finally
+                    f.Close()
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub LasLineasYElHistoricoDeComprasSeImprimen()
+            Using d As New Dialogos
+                Dim f = Abrir()
+                Try
+                    Documento(f, "F600", "00-600")
+                    Agregar(f, "JER5", 7, 20)
+                    Agregar(f, "GASA", 3, 4)
+                    f.imprimirtodos(1, False)
+                    f.tlsalvar.PerformClick()
+                    Assert.Equal(1, f.Dbcompra.RowCount)
+                    f.imprimirtodos(0, False)
+                    Assert.Equal(2, d.Paginas.Count)
+                    Assert.True(d.Paginas.All(Function(n) n = 1))
+                Finally
+                    f.Close()
+                End Try
             End Using
         End Sub
 
@@ -215,30 +257,33 @@ Namespace Clinicas.Tests
         Public Sub LosErroresDelDocumentoYDeLasLineasNoGuardanNada()
             Using d As New Dialogos
                 Dim f = Abrir()
-                Documento(f, "", "00-500")
-                Assert.Equal(0, f.TabC2.SelectedIndex)
-                f.txtnumfac.Text = "F500"
-                f.txtcontrol.Text = ""
-                f.btnfinpaso1.PerformClick()
-                Assert.Equal(0, f.TabC2.SelectedIndex)
-                f.txtcontrol.Text = "00-500"
-                f.btnfinpaso1.PerformClick()
-                Assert.Equal(1, f.TabC2.SelectedIndex)
+                Try
+                    Documento(f, "", "00-500")
+                    Assert.Equal(0, f.TabC2.SelectedIndex)
+                    f.txtnumfac.Text = "F500"
+                    f.txtcontrol.Text = ""
+                    f.btnfinpaso1.PerformClick()
+                    Assert.Equal(0, f.TabC2.SelectedIndex)
+                    f.txtcontrol.Text = "00-500"
+                    f.btnfinpaso1.PerformClick()
+                    Assert.Equal(1, f.TabC2.SelectedIndex)
 
-                f.PulsarBotondeAgregar()
-                Agregar(f, "JER5", 7, 0)
-                Assert.Equal(0, f.db3.RowCount)
-                Assert.False(f.Buscar_producto_enCompras("NOEXISTE", 0))
-                Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
+                    f.PulsarBotondeAgregar()
+                    Agregar(f, "JER5", 7, 0)
+                    Assert.Equal(0, f.db3.RowCount)
+                    Assert.False(f.Buscar_producto_enCompras("NOEXISTE", 0))
+                    Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
 
-                Agregar(f, "JER5", 7, 1)
-                f.tlsalvar.PerformClick()
-                Documento(f, "F500", "00-500")
-                Assert.Equal(0, f.TabC2.SelectedIndex)
-                Assert.Equal(1L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
-                Assert.Contains("Existe una posible dualidad con esta compra", d.Titulos)
-                f.tlcancel.PerformClick()
-                f.Close()
+                    Agregar(f, "JER5", 7, 1)
+                    f.tlsalvar.PerformClick()
+                    Documento(f, "F500", "00-500")
+                    Assert.Equal(0, f.TabC2.SelectedIndex)
+                    Assert.Equal(1L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
+                    Assert.Contains("Existe una posible dualidad con esta compra", d.Titulos)
+                    f.tlcancel.PerformClick()
+                Finally
+                    f.Close()
+                End Try
             End Using
         End Sub
 
