@@ -14,7 +14,7 @@ Partial Public Class Devolucion
             MsgBox("¡Indique el número de pedido del documento!", MsgBoxStyle.Exclamation, Text)
             Exit Sub
         End If
-        Dim filas As Integer = LlenarListado(db1, "select dv_code as Codigo, dv_describe as Detalle, dv_qty as Cantidad, dv_priceunit as Precio, dv_devueltos as Devueltos " &
+        Dim filas As Integer = LlenarListado(db1, "select dv_code as Codigo, dv_details as Detalle, dv_qty as Cantidad, dv_priceunit as Precio, dv_devueltos as Devueltos " &
                                              "from docventas where dv_idpedido=@p0 and dv_freenow=@p1", CInt(Val(txtpedido.Text)), CInt(DevTipoDocumentoSoloPagosByte(cmbtipo.Text)))
         Dim total As Double = 0
         For Each fila As DataGridViewRow In db1.Rows

@@ -13,11 +13,12 @@ Partial Public Class Libros
 
     Friend Sub PreparoCriterio(ByVal Nmoving As String)
         Dim hoy As Date = If(IsDate(Main.LblFecaja.Text), CDate(Main.LblFecaja.Text), Today)
-        Select Case Nmoving
+        Select Case UCase(Nmoving)
             Case "HOY"
                 date1.Value = hoy : date2.Value = hoy
             Case "MES"
-                date1.Value = New Date(hoy.Year, hoy.Month, 1) : date2.Value = date1.Value.AddMonths(1).AddDays(-1)
+                ' The month of date1, which callers set before asking for a month's book.
+                date1.Value = New Date(date1.Value.Year, date1.Value.Month, 1) : date2.Value = date1.Value.AddMonths(1).AddDays(-1)
             Case "AÑO"
                 date1.Value = New Date(hoy.Year, 1, 1) : date2.Value = New Date(hoy.Year, 12, 31)
         End Select

@@ -103,6 +103,11 @@ Partial Module ModMain
                             OperaStar = rd.GetBoolean("coperastar")
                             StartEmpresa = rd.GetBoolean("cstartempresa")
                             WhitoutSafe = rd.GetBoolean("cwhitoutsafe")
+                            prohibirfact = rd.GetBoolean("cprohibirfact")
+                            exigecontrolN = rd.GetBoolean("cexigecontrol")
+                            guiaObli = rd.GetBoolean("cguiaobli")
+                            Serfact = rd.GetBoolean("cserfact")
+                            PREPARAsERIAL = rd.GetBoolean("cpreparaserial")
                         End While
                     End Using
                 End Using

@@ -142,7 +142,7 @@ Namespace Clinicas.Tests
         End Sub
 
         <Fact>
-        Public Sub UnaCompraGuardadaSeAbreYAlBorrarlaAplicadaDevuelveLasExistencias()
+        Public Sub UnaCompraGuardadaSeAbreSeEditaYAlBorrarlaAplicadaDevuelveLasExistencias()
             Using d As New Dialogos
                 Dim f = Abrir()
                 Try
@@ -157,15 +157,21 @@ Namespace Clinicas.Tests
 
                     Assert.True(f.MontarCompraVisual(compra))
                     Assert.Equal(2, f.db3.RowCount)
-                    Assert.Equal("JER5", f.db3.Item(2, 0).Value)
+                    Assert.Equal("GASA", f.db3.Item(2, 1).Value)
                     Assert.Equal("Sin Aplicar", f.lblestaaplicada.Text)
+                    f.tledit.PerformClick()
+                    f.tlremoveitem.PerformClick()
+                    f.tlsalvar.PerformClick()
+                    Assert.True(f.MontarCompraVisual(compra))
+                    Assert.Equal(1, f.db3.RowCount)
+                    Assert.Equal(12.0, CDbl(TestDb.Scalar("SELECT buy_total FROM lista_compras WHERE buy_codigo=" & compra)), 2)
                     f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
-                    Assert.Equal(30.0, Existencia("JER5"))
+                    Assert.Equal(10.0, Existencia("JER5"))
+                    Assert.Equal(9.0, Existencia("GASA"))
 
                     Assert.True(f.MontarCompraVisual(compra))
                     Assert.Equal("Aplicada", f.lblestaaplicada.Text)
                     f.EliminarCompraAplicadaYQuitarLosProductosDelInventarioToolStripMenuItem.PerformClick()
-                    Assert.Equal(10.0, Existencia("JER5"))
                     Assert.Equal(5.0, Existencia("GASA"))
                     Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_compras")))
                     Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lbcompras")))
