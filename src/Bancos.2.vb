@@ -307,7 +307,7 @@ Partial Public Class Bancos
             ' becomes 1234.5 and then "1234.5". A new row always starts with bcredito, bdebito and
             ' blineas at 0.
             If CrearVarios("INSERT INTO banco(bcuenta,bbanco,btitular,btipo,btotal,bcredito,bdebito,botros,blineas,bmoneid,instru1,instru2,instru3,instru4)" _
-              & " VALUES('" & MySqlHelper.EscapeString(txtnc.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txtbc.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txttitul.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txttipo.Text) & "'," & Replace(CDbl(Me.txtdisponible.Text), ",", ".") & ",0,0,'" & MySqlHelper.EscapeString(Replace(txtobserva.Text, "'", "")) & "',0," & DevMonedaID(cmbmoneda.Text) & "," & CType(Me.chkins1.CheckState, Integer) & "," & CType(Me.chkins2.CheckState, Integer) & "," & CType(Me.chkins3.CheckState, Integer) & "," & CType(Me.chkinst4.CheckState, Integer) & ");", 0) Then
+              & " VALUES('" & MySqlHelper.EscapeString(txtnc.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txtbc.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txttitul.Text.ToUpper) & "','" & MySqlHelper.EscapeString(txttipo.Text) & "'," & Replace(CDbl(Me.txtdisponible.Text), ",", ".") & ",0,0,'" & MySqlHelper.EscapeString(txtobserva.Text.Replace("'", "")) & "',0," & DevMonedaID(cmbmoneda.Text) & "," & CType(Me.chkins1.CheckState, Integer) & "," & CType(Me.chkins2.CheckState, Integer) & "," & CType(Me.chkins3.CheckState, Integer) & "," & CType(Me.chkinst4.CheckState, Integer) & ");", 0) Then
                 MsgBox("¡Cuenta creada Satisfactoriamente!", MsgBoxStyle.Information, "Mis Cuentas")
             Else
                 ' On failure the form stays in edit mode so the data can be corrected and saved

@@ -40,7 +40,7 @@ Partial Public Class OrderServices
         ClearOrden()
         Clear1()
     End Sub
-    Private Sub OrderServices_Load(sender As Object, e As EventArgs)
+    Private Sub OrderServices_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Label19.Text = IDpais.ToString
         Label2.Text = Mone.ToString
         Label5.Text = "Total"
@@ -491,7 +491,7 @@ Partial Public Class OrderServices
         txtconcepto.BackColor = System.Drawing.SystemColors.Window
     End Sub
 
-    Private Sub orden_Shown(sender As Object, e As EventArgs)
+    Private Sub orden_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Txtordensita.Focus()
     End Sub
 

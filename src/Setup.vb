@@ -1,1 +1,296 @@
-' claimed
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' General configuration. The global tabs show and save the company's row of fijos (hdecov 10),
+''' which CargarSetupValues loads for the whole program; the local tabs this station's row of
+''' conflocal, which CONF_LOCAL_OPEN loads; the Correlativos tab the document numbers of correlos
+''' (one letter a document, see AumentarNumbers). The values come locked: "Modificar Valores"
+''' unlocks them, "Guardar los Cambios y Salir" writes them and loads them again.
+''' </summary>
+Partial Class Setup
+
+    ' Control and column of each global setting (fijos).
+    Private Function Globales() As Object()()
+        Return {
+            New Object() {txtnameenpresa, "hempresaf"}, New Object() {txtrifempresa, "hregistro"}, New Object() {txtdireccione, "hdireccion"},
+            New Object() {txttelefonoe, "htelefono"}, New Object() {txtotrose, "hotros"}, New Object() {TxtCodeUniqEmpresa, "hback4"},
+            New Object() {TxtmensajeFacturayNotas, "hmensaje1"}, New Object() {txtmensajepresup, "hmensaje2"}, New Object() {txtMensajeGuiaDespacho, "hamensaje3"},
+            New Object() {TxtMensajeInAlldocsFiscales, "hmenfiscal1"}, New Object() {TxtMensajeINAlldocs, "hmenfiscal2"}, New Object() {txtrecip, "hmil"},
+            New Object() {TxtGarantia, "hmonsim"}, New Object() {cmbmoneda, "hfmone1"},
+            New Object() {txtiva1, "hiva1"}, New Object() {txtiva2, "hiva2"}, New Object() {txtiva3, "hiva3"}, New Object() {TxtUnidadTributaria, "hiva4"},
+            New Object() {txtmireten, "hivareten"}, New Object() {txtmax1, "hvmone2"}, New Object() {txtmax2, "hvmone3"},
+            New Object() {txtdescuento, "hmasdesc"}, New Object() {Nutotales, "hndect"}, New Object() {nmaxdocs, "hse9"}, New Object() {nsobregiro1, "hinv17"},
+            New Object() {cmbuseriva, "htipocontribuye"}, New Object() {CmbCreditLimit, "hinv8"}, New Object() {cmbcontrasenaitems, "hse1"},
+            New Object() {CmbSucursales, "hinv14"}, New Object() {cmbfiliales, "hinv34"},
+            New Object() {chkimprimealfinal, "himprire"}, New Object() {chkexigevende, "hvende"}, New Object() {chkempty1, "hvacio1"},
+            New Object() {ChkMultiDctos, "hinv28"}, New Object() {chkpreciossiniva, "hinv1"}, New Object() {chkrefeshow, "hinv2"},
+            New Object() {chkexigirseriales, "hinv3"}, New Object() {chkimpuesto, "hinv4"}, New Object() {chkduplicatecode, "hinv5"},
+            New Object() {chkservicios, "hinv6"}, New Object() {chkmenos, "hinv9"}, New Object() {chkpvp2, "hinv10"}, New Object() {chkexigecliente, "hinv11"},
+            New Object() {chkmarcashow, "hinv12"}, New Object() {chkventasbajocosto, "hinv13"}, New Object() {chkenddays, "hinv15"},
+            New Object() {chkfacturaaterceros, "hinv16"}, New Object() {chkagrupados, "hinv18"}, New Object() {chkSiPvpOtra, "hinv19"},
+            New Object() {chkaplicarbloqueocompras, "hinv21"}, New Object() {chkclavecompras, "hinv22"}, New Object() {chklotesinsecuencia, "hinv23"},
+            New Object() {chktasacambioprod, "hinv25"}, New Object() {ChkMenuTactil, "hinv29"}, New Object() {ChKCuentasenDivisas, "hinv30"},
+            New Object() {chkexigirpiezasinproducts, "hinv32"}, New Object() {ChkCaptahuella, "hinv35"}, New Object() {chkExigeRefPaysAll, "hback3"},
+            New Object() {chkdescuentos, "hse2"}, New Object() {chkpediracc, "hse4"}, New Object() {chkparkingctrl, "hse5"}, New Object() {ChkSmsCheck, "hse7"},
+            New Object() {chknte, "hse8"}, New Object() {chkCambioVuelto, "hback1"}, New Object() {chkenviar, "hinter"}, New Object() {chkenviainicio, "hinter2"},
+            New Object() {chkenviafinal, "hinter3"}, New Object() {chkvpos, "hsilotes"}}
+    End Function
+
+    ' Control and column of each setting of this station (conflocal).
+    Private Function Locales() As Object()()
+        Return {
+            New Object() {cmfacturaaqui, "cimpfact"}, New Object() {txtimpresorafact, "ctipofact"}, New Object() {nucopiafact, "cncopias1"},
+            New Object() {cmborden, "cimporde"}, New Object() {txtimpresoraorden, "ctipoorde"}, New Object() {nuordene, "cncopias2"},
+            New Object() {cmbguiatraslado, "cimpguia"}, New Object() {txtimpresoratraslado, "ctipoguia"}, New Object() {cmbpedido, "cimppedi"},
+            New Object() {txtimpresorapedi, "ctipopedi"}, New Object() {impresorapres2, "cimppres"}, New Object() {cmbrecip, "cimpreci"},
+            New Object() {cmbtiporecibos, "ctiporecibo"}, New Object() {CmbOrdenCompra, "ctipoordencompra"}, New Object() {Txtpuertoprinter, "cpfpuerto"},
+            New Object() {TxtfiscalIP, "cipfollow"}, New Object() {txtpuertogaveta, "cgavpuerto"}, New Object() {cmbgavetamodelo, "cgavtipo"},
+            New Object() {txtpuertodisplay, "cdispuerto"}, New Object() {cmbdisplay, "cdistipo"}, New Object() {CmbLectorHuellas, "chuellastipo"},
+            New Object() {TxtCajaLocal, "cnombrecaja"}, New Object() {chkstartday, "cclavebeginday"}, New Object() {chkeste1, "cstartempresa"},
+            New Object() {chknomasclave, "cwhitoutsafe"}}
+    End Function
+
+    ' The counters of the Correlativos tab, in the order of their letters.
+    Private Const LetrasCorrelativos As String = "abcdefghijklmnñopqrs"
+    Private Function Correlativos() As TextBox()
+        Return {txtfacn, txtnotafn, txtdebfn, TxtNotadeentrega, txtformafn, TxtNumcompras, txtrecibefn, txtpresfn, txtpedidos, txtventafn,
+                txttiquetepos, txttrasfn, txtajustafn, txtordencfn, txthojaserfn, txtlistadespfn, txtinternofn, txtguiadespacho, txtcongnaciones, txtrecepcionmercancia}
+    End Function
+
+    ' Settings typed as numbers, and combo boxes that keep the position of the choice.
+    Private Function Numericos() As Control()
+        Return {txtiva1, txtiva2, txtiva3, TxtUnidadTributaria, txtmireten, txtmax1, txtmax2, TxtCodeUniqEmpresa}
+    End Function
+    Private Function PorPosicion() As Control()
+        Return {cmbuseriva, CmbCreditLimit, cmbcontrasenaitems, CmbSucursales, cmbfiliales}
+    End Function
+
+    Private Sub Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim listas As New Prod_listados
+        listas.Country_list_integred(cmbcountry)
+        cmbuseriva.Items.AddRange({"Contribuyente Ordinario", "Contribuyente Especial"})
+        CmbCreditLimit.Items.AddRange({"Sin límite de crédito", "Límite en " & Mone.ToString, "Límite en " & Monex1.ToString, "Límite en " & Monex2.ToString})
+        cmbcontrasenaitems.Items.AddRange({"Sin contraseña", "Exigir contraseña"})
+        CmbSucursales.Items.AddRange({"No usar sucursales", "Usar sucursales"})
+        cmbfiliales.Items.AddRange({"No usar empresas filiales", "Usar empresas filiales"})
+        For Each pais As String In cmbcountry.Items
+            Dim moneda As String = listas.Dev_Data_Integrated_Countries(listas.Dev_Code_Countries_IntegratedINT(pais)).monedaSimboloCortoPaisSTR
+            If Not cmbmoneda.Items.Contains(moneda) Then cmbmoneda.Items.Add(moneda)
+        Next
+        For Each combo As ComboBox In {cmfacturaaqui, cmfacturaaquiAlterna}
+            combo.Items.AddRange({"Forma Libre Carta", "Forma Libre Vertical Doble", "Forma Libre Horizontal Doble", "Forma Libre Moderna", "Documento Virtual en PDF"})
+        Next
+        lblmonedaa.Text = Monex1.ToString
+        lblmonedab.Text = Monex2.ToString
+        Label69.Text = NumVersion
+        Me.Location = New Point(4, 6)
+        LeerValores()
+        Bloquear(True)
+    End Sub
+
+    Private Sub Bloquear(ByVal truep As Boolean)
+        For Each par As Object() In Globales().Concat(Locales())
+            CType(par(0), Control).Enabled = Not truep
+        Next
+        For Each caja As TextBox In Correlativos()
+            caja.Enabled = Not truep
+        Next
+        cmbcountry.Enabled = Not truep
+        butsavec.Enabled = Not truep
+        btncancel.Enabled = Not truep
+        tlsave.Enabled = Not truep
+        tlmodif.Enabled = truep
+    End Sub
+
+    ' Shows the stored values: fijos, the row of this station in conflocal (else the default row
+    ' with no name) and the counters.
+    Private Sub LeerValores()
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB()
+                cn.Open()
+                Using cmd As New MySqlCommand("select * from fijos where hdecov=10", cn)
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        If rd.Read() Then
+                            For Each par As Object() In Globales()
+                                Poner(par(0), rd(CStr(par(1))))
+                            Next
+                            lblbasever.Text = rd("hdbmysqlversion").ToString
+                            If Microsoft.VisualBasic.Left(rd("hregistro").ToString, 1) = "%" Then txtrifempresa.Text = RifEmpresa.ToString
+                            Dim codigo As Integer = CInt(Val(rd("hback2").ToString))
+                            Dim listas As New Prod_listados
+                            If codigo <= 1 Then codigo = listas.Dev_Code_Countries_IntegratedINT(rd("hcountry").ToString)
+                            cmbcountry.Text = listas.Dev_Data_Integrated_Countries(codigo).nombrPaisSTR
+                            MostrarPais()
+                        End If
+                    End Using
+                End Using
+                Using cmd As New MySqlCommand("select * from conflocal where cequipo='' or cequipo=@equipo order by cequipo", cn)
+                    cmd.Parameters.AddWithValue("@equipo", YoSoy)
+                    Using rd As MySqlDataReader = cmd.ExecuteReader()
+                        While rd.Read()
+                            For Each par As Object() In Locales()
+                                Poner(par(0), rd(CStr(par(1))))
+                            Next
+                        End While
+                    End Using
+                End Using
+            End Using
+        Catch ex As Exception
+            MsgBox("¡No se pudo leer la configuración!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Configuración")
+        End Try
+        LeerCorrelativos()
+    End Sub
+
+    Private Sub LeerCorrelativos()
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB(), cmd As New MySqlCommand("select * from correlos limit 1", cn)
+                cn.Open()
+                Using rd As MySqlDataReader = cmd.ExecuteReader()
+                    If rd.Read() Then
+                        For i As Integer = 0 To LetrasCorrelativos.Length - 1
+                            Correlativos()(i).Text = Val(rd("corre" & ("abcdefghijklmnñopqrstuvwxyz".IndexOf(LetrasCorrelativos(i)) + 1)).ToString)
+                        Next
+                    End If
+                End Using
+            End Using
+        Catch ex As Exception
+            Errores_locales("SQL", ex.Message, "Leyendo correlativos")
+        End Try
+    End Sub
+
+    Private Sub Poner(ByVal ctl As Control, ByVal valor As Object)
+        Dim numero As Double = 0
+        If IsDBNull(valor) Then valor = "" Else If IsNumeric(valor) Then numero = CDbl(valor)
+        If TypeOf ctl Is CheckBox Then
+            CType(ctl, CheckBox).Checked = numero <> 0
+        ElseIf TypeOf ctl Is NumericUpDown Then
+            Dim nu As NumericUpDown = ctl
+            nu.Value = Math.Min(nu.Maximum, Math.Max(nu.Minimum, CDec(numero)))
+        ElseIf PorPosicion().Contains(ctl) Then
+            Dim combo As ComboBox = ctl
+            combo.SelectedIndex = If(numero >= 0 And numero < combo.Items.Count, CInt(numero), -1)
+        ElseIf Numericos().Contains(ctl) Then
+            ctl.Text = numero.ToString
+        Else
+            ctl.Text = valor.ToString
+        End If
+    End Sub
+
+    Private Function Tomar(ByVal ctl As Control) As Object
+        If TypeOf ctl Is CheckBox Then Return If(CType(ctl, CheckBox).Checked, 1, 0)
+        If TypeOf ctl Is NumericUpDown Then Return CType(ctl, NumericUpDown).Value
+        If PorPosicion().Contains(ctl) Then Return Math.Max(CType(ctl, ComboBox).SelectedIndex, 0)
+        If Numericos().Contains(ctl) Then Return CDbl(ctl.Text)
+        Return Trim(ctl.Text)
+    End Function
+
+    Private Sub MostrarPais()
+        Dim listas As New Prod_listados
+        Dim pais As DataCountryIntegred = listas.Dev_Data_Integrated_Countries(listas.Dev_Code_Countries_IntegratedINT(cmbcountry.Text))
+        lblidcountry.Text = pais.codigoNumPaisSTR
+        lblelifisc.Text = pais.nombreIdentificaPaisRifNitSTR
+        lblmonesimbol1.Text = pais.monedaSimboloCortoPaisSTR
+        lbltaxname.Text = pais.nombreIMpuestoSTR
+    End Sub
+
+    Private Sub cmbcountry_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbcountry.SelectedIndexChanged
+        MostrarPais()
+    End Sub
+
+    Private Sub cmbuseriva_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbuseriva.SelectedIndexChanged
+        lblidcontribuye.Text = Math.Max(cmbuseriva.SelectedIndex, 0)
+    End Sub
+
+    Private Sub tlmodif_Click(sender As Object, e As EventArgs) Handles tlmodif.Click
+        Bloquear(False)
+        txtnameenpresa.Focus()
+    End Sub
+
+    Private Sub tlexit_Click(sender As Object, e As EventArgs) Handles tlexit.Click
+        Close()
+    End Sub
+
+    Private Sub tlsave_Click(sender As Object, e As EventArgs) Handles tlsave.Click
+        If Trim(txtnameenpresa.Text) = "" Then
+            MsgBox("¡Debe indicar el nombre de la empresa!", MsgBoxStyle.Exclamation, "Datos incompletos")
+            TabGlobal.SelectTab(TabPage1)
+            txtnameenpresa.Focus()
+            Exit Sub
+        End If
+        For Each caja As Control In Numericos()
+            If Not IsNumeric(caja.Text) Then
+                MsgBox("¡El valor debe ser numérico!", MsgBoxStyle.Exclamation, "Datos incorrectos")
+                caja.Focus()
+                Exit Sub
+            End If
+        Next
+        Dim listas As New Prod_listados
+        Dim pais As DataCountryIntegred = listas.Dev_Data_Integrated_Countries(listas.Dev_Code_Countries_IntegratedINT(cmbcountry.Text))
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB()
+                cn.Open()
+                Using cmd As New MySqlCommand("", cn)
+                    Dim campos As New List(Of String)
+                    For Each par As Object() In Globales()
+                        campos.Add(par(1) & "=@" & par(1))
+                        cmd.Parameters.AddWithValue("@" & par(1), Tomar(par(0)))
+                    Next
+                    cmd.CommandText = "UPDATE fijos SET " & String.Join(",", campos) & ",hcountry=@hcountry,hback2=@hback2 WHERE hdecov=10"
+                    cmd.Parameters.AddWithValue("@hcountry", pais.codigoCortoStrPaisSTR)
+                    cmd.Parameters.AddWithValue("@hback2", CInt(pais.codigoNumPaisSTR))
+                    cmd.ExecuteNonQuery()
+                End Using
+                Using cmd As New MySqlCommand("", cn)
+                    Dim nombres As New List(Of String), valores As New List(Of String)
+                    For Each par As Object() In Locales()
+                        nombres.Add(par(1))
+                        valores.Add("@" & par(1))
+                        cmd.Parameters.AddWithValue("@" & par(1), Tomar(par(0)))
+                    Next
+                    cmd.CommandText = "INSERT INTO conflocal(cequipo," & String.Join(",", nombres) & ") VALUES(@equipo," & String.Join(",", valores) & ") ON DUPLICATE KEY UPDATE " &
+                        String.Join(",", nombres.Select(Function(n) n & "=VALUES(" & n & ")"))
+                    cmd.Parameters.AddWithValue("@equipo", YoSoy)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+        Catch ex As Exception
+            MsgBox("¡No se pudo guardar la configuración!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Configuración")
+            Exit Sub
+        End Try
+        CargarSetupValues()
+        CONF_LOCAL_OPEN()
+        MsgBox("¡Configuración almacenada satisfactoriamente!", MsgBoxStyle.Information, "Configuración")
+        Close()
+    End Sub
+
+    Private Sub butsavec_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles butsavec.LinkClicked
+        For Each caja As TextBox In Correlativos()
+            If Not IsNumeric(caja.Text) OrElse CDbl(caja.Text) < 0 Then
+                MsgBox("¡El correlativo debe ser un número!", MsgBoxStyle.Exclamation, "Datos incorrectos")
+                caja.Focus()
+                Exit Sub
+            End If
+        Next
+        Dim campos As New List(Of String)
+        Try
+            Using cn As MySqlConnection = NuevaConexionDB(), cmd As New MySqlCommand("", cn)
+                For i As Integer = 0 To LetrasCorrelativos.Length - 1
+                    Dim columna As String = "corre" & ("abcdefghijklmnñopqrstuvwxyz".IndexOf(LetrasCorrelativos(i)) + 1)
+                    campos.Add(columna & "=@" & columna)
+                    cmd.Parameters.AddWithValue("@" & columna, CInt(Correlativos()(i).Text))
+                Next
+                cmd.CommandText = "UPDATE correlos SET " & String.Join(",", campos)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            MsgBox("¡Correlativos almacenados!", MsgBoxStyle.Information, "Correlativos")
+        Catch ex As Exception
+            MsgBox("¡No se pudieron guardar los correlativos!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Correlativos")
+        End Try
+        LeerCorrelativos()
+    End Sub
+
+    Private Sub btncancel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles btncancel.LinkClicked
+        LeerCorrelativos()
+    End Sub
+End Class

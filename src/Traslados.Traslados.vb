@@ -72,7 +72,7 @@ Partial Public Class Traslados
         Dim costo As Double = Numero(lblcostofull.Text)
         DbTrasl.Rows.Add(lblcodigo.Text, lbldescribe.Text, Ncant, lblcostofct.Text, lblcostofull.Text, My_Formati(Ncant * costo, decTot, 1),
                          cmborigena.Text, cmbdestino.Text, lblreferencia.Text, lbltipounidad.Text, lblserial.Text, "", lblnlote.Text, lblfechalote.Text,
-                         Val(lbllATALLA.Text), Val(lblelcolor.Text), txttip.Text, NcantP, NcantP - Ncant, My_Formati(NcantP * costo, decTot, 1),
+                         lbllATALLA.Text, lblelcolor.Text, txttip.Text, NcantP, NcantP - Ncant, My_Formati(NcantP * costo, decTot, 1),
                          My_Formati((NcantP - Ncant) * costo, decTot, 1), lblmonedal.Text, lblprc1.Text, lblprc2.Text, lblpvp1.Text, lblgan1.Text,
                          lblpvp2.Text, lblgan2.Text, lblpvp3.Text, lblgan3.Text, lblpvp4.Text, lblgan4.Text, lblpvp5.Text, lblgan5.Text, "Y",
                          lbldeparta.Text, lblsubdeparta.Text, 0)

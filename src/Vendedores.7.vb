@@ -176,7 +176,7 @@ Partial Public Class Vendedores
         If cmdsalvar.Enabled = True Then Return
         Dim LintAnsw As String
 
-        LintAnsw = MsgBox("¿Desea Eliminar este Vendedor?" & vbCrLf & "#" & Val(LblIdVende.Text) & ", " & Left(Txtvendedor.Text, 30) & "...", vbYesNo + vbQuestion, "Eliminar Vendedor")
+        LintAnsw = MsgBox("¿Desea Eliminar este Vendedor?" & vbCrLf & "#" & Val(LblIdVende.Text) & ", " & Microsoft.VisualBasic.Left(Txtvendedor.Text, 30) & "...", vbYesNo + vbQuestion, "Eliminar Vendedor")
         ' 7 is the No answer.
         If LintAnsw = 7 Then Return
         HrespA = False

@@ -206,7 +206,7 @@ Partial Public Class empleados
         Slrow2 = dbnomina.CurrentRow.Index
     End Sub
 
-    Private Sub empleados_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub empleados_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         TextBox1.Focus()
     End Sub
     Friend Sub lempBorrar()

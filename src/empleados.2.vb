@@ -21,7 +21,7 @@ Partial Public Class empleados
         tlPrepararpagos.Enabled = truep
         tlnuevoemp.Enabled = truep
     End Sub
-    Private Sub Empleados_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Empleados_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Label86.BackColor = MyColorDordaBex
         Label2.Text = IDpais.ToString
         ' Mone is appended to each amount caption so totals show the local currency.

@@ -233,6 +233,7 @@ Public Class OrdenesTests
                 l.lblque.Text = "Por " & ModMain.IDpais.ToString & " proveedor"
                 l.txtbuscar.Text = "J-1234"
                 Disparar(l.txtbuscar.Control, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                Assert.Equal(1, l.dbhistoric.RowCount)
                 Assert.Equal("1", l.dbhistoric(1, 0).Value)
             Finally
                 l.Close()
