@@ -7,4 +7,4 @@ scripts/setup.sh
 dotnet build tests/Clinicas.Tests.vbproj -c Release -nologo -v q
 RUNNER=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)/xunit.console.exe
 export LANG=es_ES.UTF-8 MONO_IOMAP=all
-xvfb-run -a mono "$RUNNER" tests/bin/Release/net48/Clinicas.Tests.dll -noshadow "$@"
+xvfb-run -a mono "$RUNNER" tests/bin/Release/net48/Clinicas.Tests.dll -noshadow -noappdomain "$@"

@@ -90,7 +90,7 @@ Partial Public Class empleados
                 ' throws, and the function returns False with only the rows read so far in the
                 ' grid.
                 campos = Split(LineInput(1) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0) + vbTab + CStr(0), vbTab)
-                Dim fila(35) As String
+                Dim fila(33) As String
                 fila(0) = campos(0)
                 fila(1) = campos(1)
                 fila(2) = campos(2)

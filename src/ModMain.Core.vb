@@ -38,7 +38,11 @@ Partial Module ModMain
         Try
             Dim carpeta As String = IO.Path.GetDirectoryName(Nruta)
             If carpeta <> "" Then My.Computer.FileSystem.CreateDirectory(carpeta)
-            My.Computer.FileSystem.WriteAllText(Nruta, Ndato & vbCrLf, True)
+            ' Written as the program's own readers (FileOpen and LineInput) read it: no byte order mark.
+            Dim n As Integer = FreeFile()
+            FileOpen(n, Nruta, OpenMode.Append)
+            PrintLine(n, Ndato)
+            FileClose(n)
             Return True
         Catch ex As Exception
             Return False

@@ -42,7 +42,7 @@ Partial Public Class Traslados
         Sumar(DbResultadoTR, LblItems, LblCantidades, LblCostostrasladar)
     End Sub
 
-    Friend Function ComprobarCodigoEnLista(ByVal cod As String) As Boolean
+    Private Function ComprobarCodigoEnLista(ByVal cod As String) As Boolean
         For Each r As DataGridViewRow In DbTrasl.Rows
             If CStr(r.Cells(0).Value) = cod Then Return True
         Next

@@ -271,7 +271,7 @@ Partial Public Class Vendedores
         ElseIf Cmbmoving.Text = "AYER" Then
             ' Assigning Date1.Text or Date2.Text raises ValueChanged, which runs Seleccionar.
             ' Seleccionar therefore runs several times before the final call below.
-            Date1.Text = DateAdd(DateInterval.Day, -1, CDate(Main.LblFecaja.Text)).ToString
+            Date1.Value = DateAdd(DateInterval.Day, -1, CDate(Main.LblFecaja.Text))
             Date2.Text = Date1.Text
         ElseIf Cmbmoving.Text = "EL DIA" Then
             Date2.Text = Date1.Text
@@ -281,7 +281,7 @@ Partial Public Class Vendedores
             Date1.Text = Main.LblFecaja.Text
             Date2.Text = Date1.Text
         ElseIf Cmbmoving.Text = "MES ANTERIOR" Then
-            Date1.Text = DateAdd(DateInterval.Month, -1, CDate(Main.LblFecaja.Text)).ToString
+            Date1.Value = DateAdd(DateInterval.Month, -1, CDate(Main.LblFecaja.Text))
             Date2.Text = Date1.Text
         ElseIf Cmbmoving.Text = "MES" Then
             Date2.Text = Date1.Text
@@ -291,7 +291,7 @@ Partial Public Class Vendedores
             Date1.Text = Main.LblFecaja.Text
             Date2.Text = Date1.Text
         ElseIf Cmbmoving.Text = "AÑO ANTERIOR" Then
-            Date1.Text = DateAdd(DateInterval.Year, -1, CDate(Main.LblFecaja.Text)).ToString
+            Date1.Value = DateAdd(DateInterval.Year, -1, CDate(Main.LblFecaja.Text))
             Date2.Text = Date1.Text
         ElseIf Cmbmoving.Text = "POR RANGO" Then
             Date1.Enabled = True

@@ -35,12 +35,10 @@ Partial Public Class Vendedores
             For i = 0 To VirtualGridBackup.RowCount - 1 Step 1
                 Dim neto0 As Double = VirtualGridBackup.Item(10, i).Value
                 Dim ibruto0 As Double = VirtualGridBackup.Item(11, i).Value
-                ' The folder passed is the last four characters of the date's string form plus a
-                ' backslash, so it depends on the current culture's date format. Columns 10 and 11
-                ' of the backup are passed as the rates for Monex1 and Monex2, and column 12 as
-                ' the general discount.
+                ' The document's date picks its lines. Columns 10 and 11 of the backup are passed
+                ' as the rates for Monex1 and Monex2, and column 12 as the general discount.
                 cResult = cResult + TodoVendidoEnRango(VirtualGridBackup.Item(2, i).Value, VirtualGridBackup.Item(4, i).Value, _
-                Strings.Right(CDate(VirtualGridBackup.Item(1, i).Value), 4) & "\", _
+                VirtualGridBackup.Item(1, i).Value, _
                 VirtualGridBackup.Item(12, i).Value, False, ncuales, idvendedor, neto0, ibruto0)
             Next i
             If cResult > 0 Then
@@ -93,8 +91,9 @@ Partial Public Class Vendedores
         Dim i As Integer
         If prepararfinal = False Then
             Dim VirtualGrid2 As New DataGridView
-            ' Columns 0 to 27; the loop below reads up to column 26.
-            For i = 0 To 27 Step 1
+            ' Columns 0 to 33, the 34 cells Find_ItemsHereOnDocuments fills; the loop below reads
+            ' up to column 26.
+            For i = 0 To 33 Step 1
                 VirtualGrid2.Columns.Add(i, "c" & i)
             Next
             VirtualGrid2.AllowUserToAddRows = False
@@ -420,7 +419,7 @@ Partial Public Class Vendedores
                 ' An Int16 holds the count, so more than 32767 items in one document throws and
                 ' the Catch returns False.
                 Dim itot As Int16 = TodoVendidoEnRango(VirtualGridBackup.Item(2, i).Value, VirtualGridBackup.Item(4, i).Value, _
-                Strings.Right(CDate(VirtualGridBackup.Item(1, i).Value), 4) & "\", _
+                VirtualGridBackup.Item(1, i).Value, _
                 VirtualGridBackup.Item(12, i).Value, False, 4, idvendedor, neto0, ibruto0)
                 If itot > 0 Then
                     Dim t As Integer

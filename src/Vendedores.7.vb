@@ -481,6 +481,8 @@ Partial Public Class Vendedores
                     ' Lines starting with "{" hold one grid row, tab separated, as written by
                     ' SalvaUltimoPago.
                     Dim filas() As String = Split(Mid(linea, 2), vbTab)
+                    ' One value a column: the line also ends with a tab.
+                    ReDim Preserve filas(DbClonar.ColumnCount - 1)
                     DbClonar.Rows.Add(filas)
                 End If
             Loop

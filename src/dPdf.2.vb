@@ -55,7 +55,7 @@ Partial Public Class dPdf
         Try
             ' FileMode.Create overwrites an existing file. FileShare.None keeps it locked until
             ' doc.Close.
-            writer = PdfWriter.GetInstance(doc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            writer = PdfWriter.GetInstance(doc, NuevoArchivo(NombreArchivo))
             doc.Open()
             cb = writer.DirectContent
             doc.NewPage()
@@ -547,6 +547,7 @@ Partial Public Class dPdf
             End If
             Return False
         Finally
+            CerrarArchivo()
             cb = Nothing
             writer = Nothing
             doc = Nothing

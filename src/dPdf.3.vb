@@ -48,7 +48,7 @@ Partial Public Class dPdf
 
             ' FileMode.Create overwrites an existing file. FileShare.None makes this fail if the
             ' file is open elsewhere, which ends in the Catch and returns False.
-            docW = PdfWriter.GetInstance(doc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            docW = PdfWriter.GetInstance(doc, NuevoArchivo(NombreArchivo))
             doc.Open()
             docCD = docW.DirectContent
             doc.NewPage()
@@ -864,6 +864,7 @@ Partial Public Class dPdf
             End If
             Return False
         Finally
+            CerrarArchivo()
             docCD = Nothing
             docW = Nothing
             doc = Nothing

@@ -34,7 +34,7 @@ Partial Public Class dPdf
         Try
             ' FileMode.Create overwrites an existing file. FileShare.None keeps other programs
             ' from opening it while it is written.
-            usadoc = PdfWriter.GetInstance(imifiledoc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            usadoc = PdfWriter.GetInstance(imifiledoc, NuevoArchivo(NombreArchivo))
             imifiledoc.Open()
             contentodoc = usadoc.DirectContent
             imifiledoc.NewPage()
@@ -258,6 +258,7 @@ Partial Public Class dPdf
             End If
             PDFListadosFiles = False
         Finally
+            CerrarArchivo()
             contentodoc = Nothing
             usadoc = Nothing
             imifiledoc = Nothing
@@ -289,7 +290,7 @@ Partial Public Class dPdf
         Dim grd As DataGridView = Obji
 
         Try
-            usadoc = PdfWriter.GetInstance(imifiledoc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            usadoc = PdfWriter.GetInstance(imifiledoc, NuevoArchivo(NombreArchivo))
             imifiledoc.Open()
             contentodoc = usadoc.DirectContent
             imifiledoc.NewPage()
@@ -552,6 +553,7 @@ Partial Public Class dPdf
             End If
             PDFCatalogoFiles = False
         Finally
+            CerrarArchivo()
             contentodoc = Nothing
             usadoc = Nothing
             imifiledoc = Nothing

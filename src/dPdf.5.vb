@@ -59,7 +59,7 @@ Partial Public Class dPdf
             ' FileMode.Create overwrites an existing file. FileShare.None keeps it locked until
             ' doc.Close, and a file already open elsewhere makes this throw, so the method returns
             ' False.
-            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New System.IO.FileStream(NombreArchivo, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None))
+            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, NuevoArchivo(NombreArchivo))
             doc.Open()
             cb = writer.DirectContent
             doc.NewPage()
@@ -529,6 +529,7 @@ Partial Public Class dPdf
             Return False
 
         Finally
+            CerrarArchivo()
             cb = Nothing
             writer = Nothing
             doc = Nothing

@@ -41,7 +41,7 @@ Partial Public Class dPdf
         ' lands in the Catch branch.
         Try
             ' Creamos una instancia del objeto FileStream para crear el archivo
-            Escritor = PdfWriter.GetInstance(Doc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            Escritor = PdfWriter.GetInstance(Doc, NuevoArchivo(NombreArchivo))
             ' Abrimos el archivo
             Doc.Open()
             ' Con PDFWriter obtenemos el contenido del documento PDF
@@ -467,6 +467,7 @@ Partial Public Class dPdf
             End If
             Return False
         Finally
+            CerrarArchivo()
             Contenido = Nothing
             Escritor = Nothing
             Doc = Nothing
@@ -488,7 +489,7 @@ Partial Public Class dPdf
         Dim Factu As New Facturacion
         Try
             ' Creamos una instancia del objeto FileStream para crear el archivo
-            Escritor = PdfWriter.GetInstance(Doc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            Escritor = PdfWriter.GetInstance(Doc, NuevoArchivo(NombreArchivo))
             ' Abrimos el archivo
             Doc.Open()
             ' Con PDFWriter obtenemos el contenido del documento PDF
@@ -660,6 +661,7 @@ Partial Public Class dPdf
             End If
             Return False
         Finally
+            CerrarArchivo()
             Contenido = Nothing
             Escritor = Nothing
             Doc = Nothing

@@ -46,7 +46,7 @@ Partial Public Class dPdf
         Try
             ' FileMode.Create overwrites an existing file. FileShare.None makes this fail while
             ' another program holds the file, and that ends in the Catch with False.
-            pdfW = iTextSharp.text.pdf.PdfWriter.GetInstance(Doc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            pdfW = iTextSharp.text.pdf.PdfWriter.GetInstance(Doc, NuevoArchivo(NombreArchivo))
             Doc.Open()
             pdfp = pdfW.DirectContent
             Doc.NewPage()
@@ -485,6 +485,7 @@ Partial Public Class dPdf
             End If
             Ok_pdf = False
         Finally
+            CerrarArchivo()
             pdfp = Nothing
             pdfW = Nothing
             Doc = Nothing

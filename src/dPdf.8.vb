@@ -18,7 +18,7 @@ Partial Public Class dPdf
         Dim Fila As Integer = 1
 
         Try
-            mWriter = PdfWriter.GetInstance(mDoc, New FileStream(NombreArchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            mWriter = PdfWriter.GetInstance(mDoc, NuevoArchivo(NombreArchivo))
             mDoc.Open() : mBarcode39 = mWriter.DirectContent : mDoc.NewPage()
             mBarcode39.BeginText() : Regx = 0 : RegY = PageSize.A4.Rotate().Height
             Dim T, Row As Integer
@@ -209,6 +209,7 @@ Partial Public Class dPdf
             End If
             Return False
         Finally
+            CerrarArchivo()
             ' Return values are already set when Finally runs, so clearing these locals does not
             ' change the result.
             mBarcode39 = Nothing : mWriter = Nothing : mDoc = Nothing

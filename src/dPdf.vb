@@ -9,7 +9,21 @@ Partial Public Class dPdf
     Private Const Law_ret_mcpal As String = "Ley Orgánica de Coordinación y Armonización de las Potestades Tributarias de los estados y municipios, publicada en Gaceta Oficial No. 6.755 Extraordinario del 10 de agosto de 2023"
 
 
+    ' iTextSharp.LGPLv2.Core leaves open the stream that a PdfWriter writes to when its document
+    ' closes, so each PDF's file is kept here and closed when the function that writes it ends.
+    Private pdfArchivo As IO.FileStream
+
     Public Sub New()
+    End Sub
+
+    Private Function NuevoArchivo(ByVal NombreArchivo As String) As IO.FileStream
+        pdfArchivo = New IO.FileStream(NombreArchivo, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+        Return pdfArchivo
+    End Function
+
+    Private Sub CerrarArchivo()
+        If pdfArchivo IsNot Nothing Then pdfArchivo.Dispose()
+        pdfArchivo = Nothing
     End Sub
 
     ''' <summary>

@@ -18,7 +18,7 @@ Partial Public Class empleados
             lafecha = eformatTime(lafechacalculo)
             ' The text is built day first, so CDate reads it as the 1st of the month only under a
             ' day-month-year culture. The same applies to the 16th and the 15th below.
-            deldate.Text = CDate("01" & "/" & lafecha.Month & "/" & lafecha.Year).ToString
+            deldate.Value = CDate("01" & "/" & lafecha.Month & "/" & lafecha.Year)
             aldate.Text = Fin_del_Mes(lafecha)
             lblperiodo.Text = 1
             txtacumulamonth.Text = 0
@@ -28,7 +28,7 @@ Partial Public Class empleados
             ' marks it as half 2.
             If Val(TXTPERIODITO.Text) = 1 Then
                 lafecha = eformatTime(lafechacalculo)
-                deldate.Text = CDate("16" & "/" & lafecha.Month & "/" & lafecha.Year).ToString
+                deldate.Value = CDate("16" & "/" & lafecha.Month & "/" & lafecha.Year)
                 aldate.Text = Fin_del_Mes(lafecha)
                 lblperiodo.Text = 2
             Else
@@ -37,8 +37,8 @@ Partial Public Class empleados
                 ' that month; for example, a date of 20 January gives 4 February and a period of 1
                 ' to 15 February.
                 Dim lafecha2 As Date = DateAdd(DateInterval.Day, 15, lafecha)
-                deldate.Text = CDate("01" & "/" & lafecha2.Month & "/" & lafecha2.Year).ToString
-                aldate.Text = CDate("15" & "/" & lafecha2.Month & "/" & lafecha2.Year).ToString
+                deldate.Value = CDate("01" & "/" & lafecha2.Month & "/" & lafecha2.Year)
+                aldate.Value = CDate("15" & "/" & lafecha2.Month & "/" & lafecha2.Year)
                 lblperiodo.Text = 1
                 txtacumulamonth.Text = 0
             End If
@@ -57,7 +57,7 @@ Partial Public Class empleados
             ' The end date is seven days after the start date, so a start on the 3rd ends on the
             ' 10th.
             Dim lafecha2 As Date = DateAdd(DateInterval.Day, 7, CDate(deldate.Text))
-            aldate.Text = lafecha2.ToString
+            aldate.Value = lafecha2
         End If
     End Sub
 
@@ -66,7 +66,7 @@ Partial Public Class empleados
     ''' becomes an empty string.
     ''' </summary>
     Private Shared Function TextoSql(ByVal valor As String) As String
-        Return MySqlHelper.EscapeString(Replace(If(valor, ""), "'", ""))
+        Return MySqlHelper.EscapeString(If(Replace(If(valor, ""), "'", ""), ""))
     End Function
 
     Private Sub cmdsalvar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tlsalvar.Click

@@ -52,7 +52,7 @@ Public Module TestDb
     End Sub
 
     Private Function SchemaFolder() As String
-        Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim d As New DirectoryInfo(Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location))
         While d IsNot Nothing
             Dim s As String = Path.Combine(d.FullName, "src", "schema")
             If Directory.Exists(s) Then Return s

@@ -83,6 +83,15 @@ ALTER TABLE ventas
   ADD COLUMN IF NOT EXISTS fvende VARCHAR(70),
   ADD COLUMN IF NOT EXISTS fdatepago DATE;
 
+-- The lines of those documents, as the products view of the commissions reads them.
+CREATE TABLE IF NOT EXISTS docventas (dv_idpedido INT DEFAULT 0);
+ALTER TABLE docventas
+  ADD COLUMN IF NOT EXISTS dv_freenow INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS dv_dateseals DATE,
+  ADD COLUMN IF NOT EXISTS dv_litros DOUBLE DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS dv_grados INT DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS dv_especie VARCHAR(30) DEFAULT '';
+
 -- Medical specialties and what the specialties screen shows of the doctors.
 CREATE TABLE IF NOT EXISTS especialities (
   especiality_code INT NOT NULL PRIMARY KEY,
