@@ -212,6 +212,7 @@ Partial Class OrderServices
         '
         'Txtordensita
         '
+        Me.Txtordensita.AutoSize = False
         Me.Txtordensita.Size = New System.Drawing.Size(60, 25)
         Me.Txtordensita.Name = "Txtordensita"
         '
@@ -829,6 +830,7 @@ Partial Class OrderServices
         '
         'tlcmbbox
         '
+        Me.tlcmbbox.AutoSize = False
         Me.tlcmbbox.Size = New System.Drawing.Size(200, 25)
         Me.tlcmbbox.Name = "tlcmbbox"
         '

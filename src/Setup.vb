@@ -5,7 +5,8 @@ Imports MySql.Data.MySqlClient
 ''' which CargarSetupValues loads for the whole program; the local tabs this station's row of
 ''' conflocal, which CONF_LOCAL_OPEN loads; the Correlativos tab the document numbers of correlos
 ''' (one letter a document, see AumentarNumbers). The values come locked: "Modificar Valores"
-''' unlocks them, "Guardar los Cambios y Salir" writes them and loads them again.
+''' unlocks them, "Guardar los Cambios y Salir" writes them and loads them again. The counters
+''' are only shown: the tab sends their changes to the partner support panel.
 ''' </summary>
 Partial Class Setup
 
@@ -89,15 +90,12 @@ Partial Class Setup
     End Sub
 
     Private Sub Bloquear(ByVal truep As Boolean)
+        ' The company's name and fiscal id stay as registered.
         For Each par As Object() In Globales().Concat(Locales())
             CType(par(0), Control).Enabled = Not truep
-        Next
-        For Each caja As TextBox In Correlativos()
-            caja.Enabled = Not truep
+            If TypeOf par(0) Is TextBox AndAlso par(0) IsNot txtnameenpresa AndAlso par(0) IsNot txtrifempresa Then CType(par(0), TextBox).ReadOnly = truep
         Next
         cmbcountry.Enabled = Not truep
-        butsavec.Enabled = Not truep
-        btncancel.Enabled = Not truep
         tlsave.Enabled = Not truep
         tlmodif.Enabled = truep
     End Sub
@@ -211,12 +209,6 @@ Partial Class Setup
     End Sub
 
     Private Sub tlsave_Click(sender As Object, e As EventArgs) Handles tlsave.Click
-        If Trim(txtnameenpresa.Text) = "" Then
-            MsgBox("¡Debe indicar el nombre de la empresa!", MsgBoxStyle.Exclamation, "Datos incompletos")
-            TabGlobal.SelectTab(TabPage1)
-            txtnameenpresa.Focus()
-            Exit Sub
-        End If
         For Each caja As Control In Numericos()
             If Not IsNumeric(caja.Text) Then
                 MsgBox("¡El valor debe ser numérico!", MsgBoxStyle.Exclamation, "Datos incorrectos")
@@ -261,36 +253,5 @@ Partial Class Setup
         CONF_LOCAL_OPEN()
         MsgBox("¡Configuración almacenada satisfactoriamente!", MsgBoxStyle.Information, "Configuración")
         Close()
-    End Sub
-
-    Private Sub butsavec_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles butsavec.LinkClicked
-        For Each caja As TextBox In Correlativos()
-            If Not IsNumeric(caja.Text) OrElse CDbl(caja.Text) < 0 Then
-                MsgBox("¡El correlativo debe ser un número!", MsgBoxStyle.Exclamation, "Datos incorrectos")
-                caja.Focus()
-                Exit Sub
-            End If
-        Next
-        Dim campos As New List(Of String)
-        Try
-            Using cn As MySqlConnection = NuevaConexionDB(), cmd As New MySqlCommand("", cn)
-                For i As Integer = 0 To LetrasCorrelativos.Length - 1
-                    Dim columna As String = "corre" & ("abcdefghijklmnñopqrstuvwxyz".IndexOf(LetrasCorrelativos(i)) + 1)
-                    campos.Add(columna & "=@" & columna)
-                    cmd.Parameters.AddWithValue("@" & columna, CInt(Correlativos()(i).Text))
-                Next
-                cmd.CommandText = "UPDATE correlos SET " & String.Join(",", campos)
-                cn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-            MsgBox("¡Correlativos almacenados!", MsgBoxStyle.Information, "Correlativos")
-        Catch ex As Exception
-            MsgBox("¡No se pudieron guardar los correlativos!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Correlativos")
-        End Try
-        LeerCorrelativos()
-    End Sub
-
-    Private Sub btncancel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles btncancel.LinkClicked
-        LeerCorrelativos()
     End Sub
 End Class

@@ -399,9 +399,9 @@ Partial Public Class empleados
             txa8.Text = phrase(28)
             txa8.Text = phrase(29)
 
-            numax1.Text = phrase(30)
-            numax2.Text = phrase(31)
-            numax3.Text = phrase(32)
+            numax1.Value = Val(phrase(30))
+            numax2.Value = Val(phrase(31))
+            numax3.Value = Val(phrase(32))
 
             cmcal1.Text = phrase(33)
             cmcal2.Text = phrase(34)
@@ -413,7 +413,7 @@ Partial Public Class empleados
             cmcal8.Text = phrase(40)
 
             If Not IsNumeric(phrase(41)) Then phrase(41) = 0
-            numax4.Text = phrase(41)
+            numax4.Value = Val(phrase(41))
 
             iidx = 0
 

@@ -29,33 +29,40 @@ Public Class CajaBancosTests
         End Sub
 
         Private Sub Responder(sender As Object, e As EventArgs)
-            Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal)
-            If f Is Nothing Then Exit Sub
             vistos.RemoveWhere(Function(x) Not x.Visible)
-            If Not (TypeOf f Is SessionsFrm Or TypeOf f Is TdeudaAjuste Or TypeOf f Is EgresoGastoExt Or TypeOf f Is ListaClientes Or TypeOf f Is proveedor) Then
-                Titulos.Add(f.Text)
-                f.DialogResult = DialogResult.Yes
+            Dim modales = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+            Dim mensaje = modales.FirstOrDefault(Function(x) Not (TypeOf x Is SessionsFrm Or TypeOf x Is TdeudaAjuste Or TypeOf x Is EgresoGastoExt Or TypeOf x Is ListaClientes Or TypeOf x Is proveedor))
+            If mensaje IsNot Nothing Then
+                Titulos.Add(mensaje.Text)
+                mensaje.DialogResult = DialogResult.Yes
                 Exit Sub
             End If
+            Dim f As Form = modales.LastOrDefault()
+            If f Is Nothing Then Exit Sub
             If Not vistos.Add(f) Then f.Close() : Exit Sub
             Select Case True
                 Case TypeOf f Is SessionsFrm
                     Dim s = DirectCast(f, SessionsFrm)
                     If s.cmboperador.Text = "" Then s.cmboperador.Text = "ana" : s.cmbestacion.Text = "CAJA 1"
-                    s.txtclave.Text = "clave" : s.btnaplicar.PerformClick()
+                    s.txtclave.Text = "clave" : Pulsar(s.btnaplicar)
                 Case TypeOf f Is TdeudaAjuste
                     Dim t = DirectCast(f, TdeudaAjuste)
-                    t.txtmonto.Text = Monto : t.btnaceptar.PerformClick()
+                    t.txtmonto.Text = Monto : Pulsar(t.btnaceptar)
                 Case TypeOf f Is EgresoGastoExt
                     Dim g = DirectCast(f, EgresoGastoExt)
-                    g.txtconcepto.Text = Concepto : g.txtmonto.Text = Monto : g.btnaceptar.PerformClick()
+                    g.txtconcepto.Text = Concepto : g.txtmonto.Text = Monto : Pulsar(g.btnaceptar)
                 Case TypeOf f Is ListaClientes
                     Dim l = DirectCast(f, ListaClientes)
                     l.db1.CurrentCell = l.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Nombre").Value.ToString = Elegir).Cells(0)
-                    l.btnadd.PerformClick()
+                    Pulsar(l.btnadd)
                 Case Else
                     f.Close()
             End Select
+        End Sub
+
+        ''' <summary>Clicks after this tick ends, so a message the click shows is answered too.</summary>
+        Private Shared Sub Pulsar(b As Button)
+            b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -97,6 +104,16 @@ Public Class CajaBancosTests
     ''' <summary>Raises an event of a control as the user's action would (a click on a grid, say).</summary>
     Private Shared Sub Disparar(c As Control, metodo As String)
         GetType(Control).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Brings forward the tabs that hold a control, as the user does before using it.</summary>
+    Private Shared Sub Pestana(c As Object)
+        Dim p As Control = If(TypeOf c Is ToolStripItem, DirectCast(c, ToolStripItem).Owner, c)
+        While p IsNot Nothing
+            If TypeOf p Is TabPage Then DirectCast(p.Parent, TabControl).SelectedTab = DirectCast(p, TabPage)
+            p = p.Parent
+        End While
+        Application.DoEvents()
     End Sub
 
     Private Shared Function Mostrar(Of T As Form)(f As T) As T
@@ -194,6 +211,7 @@ Public Class CajaBancosTests
     End Sub
 
     Private Shared Sub Contar(f As CajaInfp, medio As String, monto As String)
+        Pestana(f.BtnAddMedio)
         f.CmbMedio.SelectedItem = f.CmbMedio.Items.Cast(Of String)().First(Function(x) x.StartsWith(medio & "--"))
         f.TxtMonto.Text = monto
         f.BtnAddMedio.PerformClick()
@@ -205,6 +223,7 @@ Public Class CajaBancosTests
         Cobros()
         Using d As New Dialogos
             Dim f = Estacion()
+            Pestana(f.BtnAddMedio)
             f.TlEditCuadre.PerformClick()
             Contar(f, "EFECTIVO", "950")
             Contar(f, "TARJETA", "500")
@@ -229,6 +248,7 @@ Public Class CajaBancosTests
         Cobros()
         Using d As New Dialogos
             Dim f = Estacion()
+            Pestana(f.BtnAddMedio)
             f.TlEditCuadre.PerformClick()
             Contar(f, "EFECTIVO", "0")
             Contar(f, "EFECTIVO", "900")
@@ -269,6 +289,8 @@ Public Class CajaBancosTests
             Assert.Equal(M(200), f.lblentra1.Text)
             Assert.Equal(M(35.5), f.lblsale1.Text)
             Cerrar(f)
+            Global.Clinicas.My.MyProject.Forms.TdeudaAjuste.Dispose()
+            Global.Clinicas.My.MyProject.Forms.EgresoGastoExt.Dispose()
         End Using
     End Sub
 
@@ -287,14 +309,19 @@ Public Class CajaBancosTests
                     "(0,1,1,'C-1'," & hoy & "," & vence & ",0,2000,500,1,5),(1,2,1,'G-1'," & hoy & "," & vencio & ",0,800,0,1,6)")
     End Sub
 
+    ''' <summary>Opens the accounts list as Main's menus do: 0 receivables, 1 and 2 payables of clients and suppliers.</summary>
+    Private Shared Function Cuentas(tipo As Byte) As Cuenta
+        Dim f = Global.Clinicas.My.MyProject.Forms.Cuenta
+        f.PreparaEntornodeCuentas(tipo, 0, "", 0, 0)
+        Return Mostrar(f)
+    End Function
+
     <Fact>
     Public Sub CuentasPorCobrarListanLoPendienteYFiltranPorCliente()
         Datos()
         Deudas()
         Using d As New Dialogos
-            Global.Clinicas.My.MyProject.Forms.Main.CToolStripMenuItem.PerformClick()
-            Dim f = Global.Clinicas.My.MyProject.Forms.Cuenta
-            Application.DoEvents()
+            Dim f = Cuentas(0)
             Assert.Equal(2, f.Db1.Rows.Count)
             Assert.Equal(M(1500), f.lbltsubtotal.Text)
             Assert.Equal(M(1250), f.lbltotalfull.Text)
@@ -315,10 +342,7 @@ Public Class CajaBancosTests
         Datos()
         Deudas()
         Using d As New Dialogos
-            Dim main = Global.Clinicas.My.MyProject.Forms.Main
-            main.PorPagarToolStripMenuItem1.PerformClick()
-            Dim f = Global.Clinicas.My.MyProject.Forms.Cuenta
-            Application.DoEvents()
+            Dim f = Cuentas(2)
             Assert.Equal({"DROGUERIA NORTE", "INSUMOS SUR"}, f.Db1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(1).Value.ToString).OrderBy(Function(x) x).ToArray())
             Assert.Equal(M(2300), f.lbltotalfull.Text)
             ' Filtering by supplier with none picked asks for the criterion and keeps the list.
@@ -327,9 +351,7 @@ Public Class CajaBancosTests
             Assert.Contains("Criterio no definido", d.Titulos)
             Assert.Equal(2, f.Db1.Rows.Count)
             f.Close()
-            main.PorPagarToolStripMenuItem.PerformClick()
-            f = Global.Clinicas.My.MyProject.Forms.Cuenta
-            Application.DoEvents()
+            f = Cuentas(1)
             Assert.Equal(1, f.Db1.Rows.Count)
             Assert.Equal("LUIS GOMEZ", f.Db1.Item(1, 0).Value)
             Assert.Equal(M(150), f.lbltotalfull.Text)
@@ -341,13 +363,11 @@ Public Class CajaBancosTests
 
 #Region "Bancos"
 
-    ''' <summary>Opens the banks screen from Main's menu and types a new account.</summary>
+    ''' <summary>Opens the banks screen as Main's menu does and types a new account.</summary>
     Private Shared Function NuevaCuenta(numero As String, banco As String, observa As String, saldo As String) As Bancos
         Dim f = Global.Clinicas.My.MyProject.Forms.Bancos
-        If Not f.Visible Then
-            Global.Clinicas.My.MyProject.Forms.Main.mnucheqdep.PerformClick()
-            Application.DoEvents()
-        End If
+        If Not f.Visible Then Mostrar(f)
+        Pestana(f.txtnc)
         f.tlnuevo.PerformClick()
         f.txtnc.Text = numero : f.txtbc.Text = banco : f.txttipo.Text = "CORRIENTE"
         f.txttitul.Text = "CLINICA DEMO" : f.txtobserva.Text = observa : f.txtdisponible.Text = saldo
@@ -356,6 +376,7 @@ Public Class CajaBancosTests
     End Function
 
     Private Shared Sub Movimiento(f As Bancos, boton As ToolStripButton, concepto As String, referencia As String, monto As String)
+        Pestana(f.db2)
         boton.PerformClick()
         f.cmbopera.Text = concepto : f.txtref.Text = referencia : f.txtmontobs.Text = monto
         f.btnadd.PerformClick()

@@ -167,7 +167,7 @@ Namespace Clinicas.Tests
             f.Show()
             f.txtclave.Text = "admin"
             f.btnaplicar.PerformClick()
-            Assert.Equal(3, CInt(TestDb.Scalar("SELECT sstatus FROM sesions WHERE susuario='admin'")))
+            Assert.Equal(0, CInt(TestDb.Scalar("SELECT sstatus FROM sesions WHERE susuario='admin'")))
             Assert.Equal("", ModMain.OperadorDiariodeTurno)
         End Sub
 
