@@ -8,7 +8,7 @@ dotnet build src/Clinicas.vbproj -c Release -nologo -v q
 cd src/bin/Release/net48
 # The settings file's folders: PATH1 (data), PATH2 (copies) and PATH3 (where the backup finds
 # mysqldump.exe and mysql.exe).
-mkdir -p Datos/copias mysql
+mkdir -p Datos/copias mysql Update
 ln -sf "$(command -v mariadb-dump || command -v mysqldump)" mysql/mysqldump.exe
 ln -sf "$(command -v mariadb || command -v mysql)" mysql/mysql.exe
 export LANG=es_ES.UTF-8 MONO_IOMAP=all
