@@ -18,6 +18,13 @@ if [ ${#need[@]} -gt 0 ]; then
   $SUDO apt-get update -qq
   DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y -qq "${need[@]}" >/dev/null
 fi
+# The program names its tables in mixed case, as on the Windows MySQL servers it was written
+# for, so the server compares table and database names without case.
+CNF=/etc/mysql/mariadb.conf.d/99-clinicas.cnf
+[ -f $CNF ] || printf '[mysqld]\nlower_case_table_names=1\n' | $SUDO tee $CNF >/dev/null
+if [ "$($SUDO mysql -uroot -N -e 'select @@lower_case_table_names' 2>/dev/null)" = "0" ]; then
+  $SUDO service mariadb restart >/dev/null 2>&1 || true
+fi
 if ! mysqladmin ping >/dev/null 2>&1 && ! $SUDO mysqladmin ping >/dev/null 2>&1; then
   $SUDO service mariadb start >/dev/null 2>&1 || ($SUDO mysqld_safe >/dev/null 2>&1 &)
   for i in $(seq 1 60); do $SUDO mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done

@@ -138,9 +138,9 @@ Partial Public Class Gastos
         Dim ovo As String
         Call Seguro(33, "Eliminar Gastos aplicado")
         If HrespA = False Then Exit Sub
-        ovo = "DELETE FROM lista_gastos WHERE GREF=" & Val(LblCompran.Text)
+        ovo = "DELETE FROM LISTA_GASTOS WHERE GREF=" & Val(LblCompran.Text)
 
-        ' The linked lbcompras rows are deleted only after the lista_gastos delete succeeds.
+        ' The linked lbcompras rows are deleted only after the LISTA_GASTOS delete succeeds.
         If CrearVarios(ovo, 0) = True Then
             ovo = "delete from lbcompras where lbref=" & Val(LblCompran.Text)
             Call CrearVarios(ovo, 1)
@@ -321,7 +321,7 @@ Partial Public Class Gastos
                     If Jarra(ultiCount) <> "" Then
                         ' References get the next "f" sequence number in the order read, newest
                         ' date first, and an update counts only when CrearVarios reports success.
-                        If CrearVarios("Update lista_gastos Set gref ='" & AumentarNumbers("f"c) & "' WHERE GREF='" & Jarra(ultiCount) & "';", 1) = True Then
+                        If CrearVarios("Update LISTA_GASTOS Set gref ='" & AumentarNumbers("f"c) & "' WHERE GREF='" & Jarra(ultiCount) & "';", 1) = True Then
 
                             TotalCount = TotalCount + 1
 

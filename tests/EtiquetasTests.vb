@@ -189,6 +189,8 @@ Public Class EtiquetasTests
 
     <Fact>
     Public Sub AbreLasEtiquetasQueDejaUnaCompra()
+        ' A label with no tax takes the exempt name when the company is no taxpayer.
+        ModMain.IsContribuyente = False
         Dim f = Abrir()
         ModMain.EtiquetaGuarda(Today.ToShortDateString(), "GASA01" & vbTab & "GASA ESTERIL" & vbTab & "1.25" & vbTab & "12" & vbTab & "REF: *1-55*" & vbTab & Today.ToShortDateString() & vbTab & "", "Compra 1 55")
         ModMain.EtiquetaGuarda(Today.ToShortDateString(), "SINEX" & vbTab & "GUANTES" & vbTab & "3" & vbTab & "6" & vbTab & "REF: *1-55*" & vbTab & Today.ToShortDateString() & vbTab & ModMain.DevTaxNameSTR(1), "Compra 1 55")
