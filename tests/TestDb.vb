@@ -9,12 +9,14 @@ Imports System.IO
 ''' </summary>
 Public Module TestDb
     Public Const Server As String = "127.0.0.1"
-    Public Const Database As String = "D3CLINIC_TEST"
+    ' CLINICAS_TEST_DB names another database, so that two test runs can share the server.
+    Public ReadOnly Database As String = If(Environment.GetEnvironmentVariable("CLINICAS_TEST_DB"), "D3CLINIC_TEST")
     Public Const User As String = "clinicas"
     Public Const Password As String = "clinicas"
     Private built As Boolean = False
 
-    Public Function ConnectionString(Optional ByVal db As String = Database) As String
+    Public Function ConnectionString(Optional ByVal db As String = Nothing) As String
+        If db Is Nothing Then db = Database
         Return "server=" & Server & ";user id=" & User & ";password=" & Password & ";database=" & db & ";Allow User Variables=True"
     End Function
 
