@@ -9,61 +9,33 @@ Partial Class Devolucion
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents l1 As System.Windows.Forms.Label
-    Friend WithEvents txtpedido As System.Windows.Forms.TextBox
-    Friend WithEvents l2 As System.Windows.Forms.Label
-    Friend WithEvents cmbtipo As System.Windows.Forms.ComboBox
+    Friend WithEvents txtdocumento As System.Windows.Forms.TextBox
     Friend WithEvents btnbuscar As System.Windows.Forms.Button
-    Friend WithEvents lbltotal As System.Windows.Forms.Label
-    Friend WithEvents db1 As System.Windows.Forms.DataGridView
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.l1 = New System.Windows.Forms.Label()
-        Me.txtpedido = New System.Windows.Forms.TextBox()
-        Me.l2 = New System.Windows.Forms.Label()
-        Me.cmbtipo = New System.Windows.Forms.ComboBox()
+        Me.txtdocumento = New System.Windows.Forms.TextBox()
         Me.btnbuscar = New System.Windows.Forms.Button()
-        Me.lbltotal = New System.Windows.Forms.Label()
-        Me.db1 = New System.Windows.Forms.DataGridView()
         Me.SuspendLayout()
         Me.l1.Name = "l1"
-        Me.l1.Location = New System.Drawing.Point(10, 8)
-        Me.l1.Size = New System.Drawing.Size(380, 23)
-        Me.l1.Text = "Pedido"
-        Me.txtpedido.Name = "txtpedido"
-        Me.txtpedido.Location = New System.Drawing.Point(400, 8)
-        Me.txtpedido.Size = New System.Drawing.Size(380, 23)
-        Me.l2.Name = "l2"
-        Me.l2.Location = New System.Drawing.Point(10, 38)
-        Me.l2.Size = New System.Drawing.Size(380, 23)
-        Me.l2.Text = "Tipo"
-        Me.cmbtipo.Name = "cmbtipo"
-        Me.cmbtipo.Location = New System.Drawing.Point(400, 38)
-        Me.cmbtipo.Size = New System.Drawing.Size(380, 23)
+        Me.l1.Location = New System.Drawing.Point(10, 13)
+        Me.l1.Size = New System.Drawing.Size(120, 23)
+        Me.l1.Text = "Factura N°"
+        Me.txtdocumento.Name = "txtdocumento"
+        Me.txtdocumento.Location = New System.Drawing.Point(130, 10)
+        Me.txtdocumento.Size = New System.Drawing.Size(150, 23)
         Me.btnbuscar.Name = "btnbuscar"
-        Me.btnbuscar.Location = New System.Drawing.Point(10, 68)
-        Me.btnbuscar.Size = New System.Drawing.Size(380, 23)
+        Me.btnbuscar.Location = New System.Drawing.Point(290, 9)
+        Me.btnbuscar.Size = New System.Drawing.Size(100, 25)
         Me.btnbuscar.Text = "Buscar"
-        Me.lbltotal.Name = "lbltotal"
-        Me.lbltotal.Location = New System.Drawing.Point(400, 68)
-        Me.lbltotal.Size = New System.Drawing.Size(380, 23)
-        Me.lbltotal.Text = ""
-        Me.db1.Name = "db1"
-        Me.db1.AllowUserToAddRows = False
-        Me.db1.ReadOnly = True
-        Me.db1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.db1.Location = New System.Drawing.Point(10, 103)
-        Me.db1.Size = New System.Drawing.Size(770, 300)
         Me.Controls.Add(Me.l1)
-        Me.Controls.Add(Me.txtpedido)
-        Me.Controls.Add(Me.l2)
-        Me.Controls.Add(Me.cmbtipo)
+        Me.Controls.Add(Me.txtdocumento)
         Me.Controls.Add(Me.btnbuscar)
-        Me.Controls.Add(Me.lbltotal)
-        Me.Controls.Add(Me.db1)
-        Me.ClientSize = New System.Drawing.Size(790, 418)
+        Me.AcceptButton = Me.btnbuscar
+        Me.ClientSize = New System.Drawing.Size(400, 45)
         Me.Name = "Devolucion"
-        Me.Text = "Devoluciones"
+        Me.Text = "Devoluciones - Notas de Crédito"
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -41,14 +41,14 @@ Partial Class Historias
         Me.db1.AllowUserToAddRows = False
         Me.db1.ReadOnly = True
         Me.db1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.db1.Location = New System.Drawing.Point(10, 73)
+        Me.db1.Location = New System.Drawing.Point(10, 168)
         Me.db1.Size = New System.Drawing.Size(770, 300)
         Me.Controls.Add(Me.l1)
         Me.Controls.Add(Me.lblpaciente)
         Me.Controls.Add(Me.txthistoria)
         Me.Controls.Add(Me.btnguardar)
         Me.Controls.Add(Me.db1)
-        Me.ClientSize = New System.Drawing.Size(790, 388)
+        Me.ClientSize = New System.Drawing.Size(790, 483)
         Me.Name = "Historias"
         Me.Text = "Historias"
         Me.ResumeLayout(False)

@@ -6,7 +6,6 @@ Partial Public Class Historias
     Friend Sub PrepararEntorno(ByVal Nmodo As Integer, ByVal Nid As Integer)
         txthistoria.Multiline = True
         txthistoria.Height = 120
-        txthistoria.Width = 580
         LlenarListado(db1, "select * from pacientes")
         lblpaciente.Text = ""
     End Sub

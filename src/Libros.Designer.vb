@@ -75,9 +75,11 @@ Partial Class Libros
         Me.cmbmoving.Location = New System.Drawing.Point(400, 8)
         Me.cmbmoving.Size = New System.Drawing.Size(380, 23)
         Me.date1.Name = "date1"
+        Me.date1.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.date1.Location = New System.Drawing.Point(10, 38)
         Me.date1.Size = New System.Drawing.Size(380, 23)
         Me.date2.Name = "date2"
+        Me.date2.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.date2.Location = New System.Drawing.Point(400, 38)
         Me.date2.Size = New System.Drawing.Size(380, 23)
         Me.btnmostrar.Name = "btnmostrar"

@@ -9,6 +9,8 @@ Partial Public Class Libros
         If cmbmodo.Text = "" Then cmbmodo.SelectedIndex = 0
         If cmbmoving.Text = "" Then cmbmoving.Text = "MES"
         elblp1.Text = "Documentos" : elblp2.Text = "Total" : elblp3.Text = "Exento" : elblp4.Text = "Base" : elblp5.Text = "Impuesto"
+        ' The period the caller set before the list had its items.
+        PreparoCriterio(cmbmoving.Text)
     End Sub
 
     Friend Sub PreparoCriterio(ByVal Nmoving As String)

@@ -170,7 +170,7 @@ Partial Module ModMain
     ' Delivery notes (NTE) that no invoice has taken yet.
     Friend Function ListarOrdenesEntregaPorFacturar() As Integer
         Try
-            Return ContarFilas("select count(*) from ventas where ftipo='NTE' and (fncd='' or fncd is null)")
+            Return ContarFilas("select count(*) from ventas where ftipo='NTE' and (fncd='' or fncd is null or fncd='0')")
         Catch ex As Exception
             Return 0
         End Try
@@ -336,12 +336,12 @@ Partial Module ModMain
     ''' </summary>
     Friend Function MakeAccionBackup(ByVal Nruta As String, ByVal Ndb As String, ByVal Nnombre As String) As String
         If Nruta = "" Then Nruta = RutaBackup.ToString
-        ' The folder ends with a separator; the file name is joined the platform's way because the
-        ' path goes to another program.
-        Dim archivo As String = IO.Path.Combine(Nruta.TrimEnd("\"c, "/"c), Replace(Nnombre, "/", "") & "-" & Today.ToString("yyyyMMdd") & dataBback)
+        ' The folder ends with a separator; the tool and the file go to another program, which takes
+        ' them with the platform's separators only.
+        Dim archivo As String = IO.Path.Combine(Nruta.Replace("\"c, IO.Path.DirectorySeparatorChar).TrimEnd("\"c, "/"c), Replace(Nnombre, "/", "") & "-" & Today.ToString("yyyyMMdd") & dataBback)
         Try
             My.Computer.FileSystem.CreateDirectory(Nruta)
-            Dim pinfo As New ProcessStartInfo(RutaMysqlS.ToString & "mysqldump.exe",
+            Dim pinfo As New ProcessStartInfo(Replace(RutaMysqlS.ToString & "mysqldump.exe", "\", IO.Path.DirectorySeparatorChar),
                 "--host=" & Ser_localHost & " --user=" & UserD3xDRoot & " --password=" & PassD3xDRoot & " --routines --result-file=""" & archivo & """ " & Ndb)
             pinfo.UseShellExecute = False
             pinfo.CreateNoWindow = True

@@ -8,7 +8,7 @@ Partial Public Class PorFacturar
     End Sub
 
     Friend Sub Cargar()
-        LlenarListado(db1, "select fpedid as Pedido, fnumero as Numero, fdate as Fecha, fclienten as Cliente, ftotal as Total from ventas where ftipo='NTE' and (fncd='' or fncd is null) order by fdate")
+        LlenarListado(db1, "select fpedid as Pedido, fnumero as Numero, fdate as Fecha, fclienten as Cliente, ftotal as Total from ventas where ftipo='NTE' and (fncd='' or fncd is null or fncd='0') order by fdate")
         FiltrarListado(db1, txtbuscar.Text)
     End Sub
 End Class

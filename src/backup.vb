@@ -35,7 +35,7 @@ Partial Public Class backup
 
     Private Function RestaurarCopia(ByVal Narchivo As String) As Boolean
         Try
-            Dim pinfo As New ProcessStartInfo(RutaMysqlS.ToString & "mysql.exe",
+            Dim pinfo As New ProcessStartInfo(Replace(RutaMysqlS.ToString & "mysql.exe", "\", IO.Path.DirectorySeparatorChar),
                 "--host=" & Ser_localHost & " --user=" & UserD3xDRoot & " --password=" & PassD3xDRoot & " " & DBGlobal)
             pinfo.UseShellExecute = False
             pinfo.CreateNoWindow = True

@@ -57,6 +57,8 @@ Partial Public Class proveedor
             MsgBox("¡Indique el RIF y el nombre del proveedor!", MsgBoxStyle.Exclamation, "Proveedores")
             Exit Sub
         End If
+        ' The RIF names the supplier: a RIF already saved updates that supplier, a new one adds one.
+        lblIdProveedor.Text = Split(ObtenerDatosdeProveedores(Trim(txtrif.Text), 0) & "|", "|")(0)
         Dim sql As String = If(Val(lblIdProveedor.Text) > 0,
             "UPDATE proveedores SET srif=@rif,snombre=@nom,sdireccion=@dir,stelefono=@tel where sproid=@id",
             "INSERT INTO proveedores(srif,snombre,sdireccion,stelefono,ssaldo) VALUES(@rif,@nom,@dir,@tel,0)")

@@ -30,10 +30,6 @@ Partial Public Class ventas
         Return 0
     End Function
 
-    Private Shared Function Redondo(ByVal Valor As Double) As Double
-        Return CDbl(My_Formati(Valor, decTot, 0))
-    End Function
-
     Private Shared Function Consultar(ByVal Sentencia As String, ByVal Valor As Object) As DataTable
         Dim Tabla As New DataTable
         Using con As MySqlConnection = NuevaConexionDB()
@@ -165,17 +161,7 @@ Partial Public Class ventas
             Return False
         End If
         Dim Cantidad As Double = 1
-        Dim Articulo As DataTable = Consultar("select pcode as codigo, pdescribe as detalle, piva as iva, pmedida as medida, pgarantia as garantia, pdepaid as depa, plinid as subdepa, pcosto as costo, pextras as extras, preferencia as ref, pcomision as comision, pexiste as existe, 0 as servicio from productos where pcode=@valor and pden<>1", Codigo)
-        If Articulo.Rows.Count = 0 Then
-            Dim Asociado As DataTable = Consultar("select pcodemain, pqtyby from pseudoprod where pcodeasoc=@valor", Codigo)
-            If Asociado.Rows.Count > 0 Then
-                If Num(Asociado.Rows(0)("pqtyby")) > 0 Then Cantidad = Num(Asociado.Rows(0)("pqtyby"))
-                Articulo = Consultar("select pcode as codigo, pdescribe as detalle, piva as iva, pmedida as medida, pgarantia as garantia, pdepaid as depa, plinid as subdepa, pcosto as costo, pextras as extras, preferencia as ref, pcomision as comision, pexiste as existe, 0 as servicio from productos where pcode=@valor and pden<>1", Asociado.Rows(0)("pcodemain").ToString)
-            End If
-        End If
-        If Articulo.Rows.Count = 0 And Not DesactivarCTRS Then
-            Articulo = Consultar("select scode as codigo, sdescribe as detalle, siva as iva, smedida as medida, '' as garantia, 0 as depa, 0 as subdepa, scosto as costo, sextras as extras, '' as ref, scomision as comision, 0 as existe, 1 as servicio from servicios where scode=@valor", Codigo)
-        End If
+        Dim Articulo As DataTable = BuscarArticulo(Codigo, Cantidad)
         If Articulo.Rows.Count = 0 Then
             Dim Sentencia As String = "select pcode, pdescribe from productos where pdescribe like @valor and pden<>1"
             If Not DesactivarCTRS Then Sentencia &= " union select scode, sdescribe from servicios where sdescribe like @valor"
@@ -199,21 +185,45 @@ Partial Public Class ventas
                 Return False
             End If
         End If
-        Dim Precio As Double
-        If Servicio Then
-            Precio = DevPrecioPVP_Servicio(CodigoReal, 1)
-        Else
-            Precio = DevPrecioPVP_Producto(CodigoReal, 1)
-        End If
-        Dim Impuesto As String = DevTaxNameSTR(Val(Dato("iva").ToString))
-        If SinImp Then Impuesto = DevTaxNameSTR(0)
-        db1.Rows.Add(Cantidad, CodigoReal, Dato("detalle").ToString, Precio, 0, Impuesto, Dato("medida").ToString, Dato("garantia").ToString,
+        Dim Impuesto As String = Dato("impuesto").ToString
+        db1.Rows.Add(Cantidad, CodigoReal, Dato("detalle").ToString, Num(Dato("precio")), 0, Impuesto, Dato("medida").ToString, Dato("garantia").ToString,
                      Val(Dato("depa").ToString), Dato("extras").ToString, "", Num(Dato("costo")), 0, 0, "", 0, 0, Num(Dato("comision")), "", "",
                      0, 0, "", 1, "", DevTaxNowValorDbl(Impuesto), 0, 0, Dato("ref").ToString, Val(Dato("subdepa").ToString), 0, 0, "", Cantidad)
         AutosumaFac()
         txtsearch.Clear()
         txtsearch.Focus()
         Return True
+    End Function
+
+    ''' <summary>
+    ''' The product or service whose code is given, as a table of one row with its price (precio)
+    ''' and tax name (impuesto, exempt when SinImp); a barcode of pseudoprod stands for its main
+    ''' product and sets Cantidad to the quantity it holds. The table is empty when no code fits.
+    ''' </summary>
+    Friend Shared Function BuscarArticulo(ByVal Codigo As String, ByRef Cantidad As Double) As DataTable
+        Cantidad = 1
+        Dim Articulo As DataTable = Consultar("select pcode as codigo, pdescribe as detalle, piva as iva, pmedida as medida, pgarantia as garantia, pdepaid as depa, plinid as subdepa, pcosto as costo, pextras as extras, preferencia as ref, pcomision as comision, pexiste as existe, 0 as servicio from productos where pcode=@valor and pden<>1", Codigo)
+        If Articulo.Rows.Count = 0 Then
+            Dim Asociado As DataTable = Consultar("select pcodemain, pqtyby from pseudoprod where pcodeasoc=@valor", Codigo)
+            If Asociado.Rows.Count > 0 Then
+                If Num(Asociado.Rows(0)("pqtyby")) > 0 Then Cantidad = Num(Asociado.Rows(0)("pqtyby"))
+                Articulo = Consultar("select pcode as codigo, pdescribe as detalle, piva as iva, pmedida as medida, pgarantia as garantia, pdepaid as depa, plinid as subdepa, pcosto as costo, pextras as extras, preferencia as ref, pcomision as comision, pexiste as existe, 0 as servicio from productos where pcode=@valor and pden<>1", Asociado.Rows(0)("pcodemain").ToString)
+            End If
+        End If
+        If Articulo.Rows.Count = 0 And Not DesactivarCTRS Then
+            Articulo = Consultar("select scode as codigo, sdescribe as detalle, siva as iva, smedida as medida, '' as garantia, 0 as depa, 0 as subdepa, scosto as costo, sextras as extras, '' as ref, scomision as comision, 0 as existe, 1 as servicio from servicios where scode=@valor", Codigo)
+        End If
+        Articulo.Columns.Add("precio", GetType(Double))
+        Articulo.Columns.Add("impuesto", GetType(String))
+        For Each Dato As DataRow In Articulo.Rows
+            If Num(Dato("servicio")) = 1 Then
+                Dato("precio") = DevPrecioPVP_Servicio(Dato("codigo").ToString, 1)
+            Else
+                Dato("precio") = DevPrecioPVP_Producto(Dato("codigo").ToString, 1)
+            End If
+            Dato("impuesto") = DevTaxNameSTR(If(SinImp, 0, Val(Dato("iva").ToString)))
+        Next
+        Return Articulo
     End Function
 
     Private Function CantidadEnVenta(ByVal Codigo As String) As Double
@@ -274,69 +284,31 @@ Partial Public Class ventas
 
 #Region "Totales"
     ''' <summary>
-    ''' Works the totals out of the grid: each line is quantity by price less its discount; the
-    ''' global discount and surcharge percentages (lbldpor, lblprr) apply to the own lines and are
-    ''' spread over their tax bases; lines marked for third parties (column 27) total apart.
+    ''' Shows the totals of the grid (TotalesVenta) with the global discount and surcharge
+    ''' percentages of lbldpor and lblprr.
     ''' </summary>
     Public Sub AutosumaFac()
-        Dim SubTotal, DescProductos, Costo, Piezas As Double
-        Dim Bases(4), BasesT(4) As Double
-        For Each Fila As DataGridViewRow In db1.Rows
-            Dim Cantidad As Double = Num(Fila.Cells(0).Value)
-            Dim Precio As Double = Num(Fila.Cells(3).Value)
-            Dim Linea As Double = Redondo(Cantidad * Precio * (1 - Num(Fila.Cells(16).Value) / 100))
-            Fila.Cells(4).Value = Linea
-            DescProductos += Cantidad * Precio - Linea
-            Costo += Cantidad * Num(Fila.Cells(11).Value)
-            Piezas += Num(Fila.Cells(33).Value)
-            ' IVA1 to IVA3 and PERCIBIDO take bases 0 to 3; any other tax name is exempt.
-            Dim Casilla As Integer = DevTaxNameINT(CStr(Fila.Cells(5).Value))
-            If Casilla >= 1 And Casilla <= 4 Then Casilla -= 1 Else Casilla = 4
-            If Num(Fila.Cells(27).Value) = 1 Then
-                BasesT(Casilla) += Linea
-            Else
-                Bases(Casilla) += Linea
-                SubTotal += Linea
-            End If
-        Next
-        Dim Descuento As Double = Redondo(SubTotal * Num(lbldpor.Text) / 100)
-        Dim Recargo As Double = Redondo((SubTotal - Descuento) * Num(lblprr.Text) / 100)
-        Dim Factor As Double = 1
-        If SubTotal > 0 Then Factor = (SubTotal - Descuento + Recargo) / SubTotal
-        Dim Tasas() As Double = {Iva1, Iva2, Iva3}
-        Dim Impuesto(2), ImpuestoT(2) As Double
-        For i As Integer = 0 To 4
-            Bases(i) = Redondo(Bases(i) * Factor)
-        Next
-        For i As Integer = 0 To 2
-            Impuesto(i) = Redondo(Bases(i) * Tasas(i) / 100)
-            ImpuestoT(i) = Redondo(BasesT(i) * Tasas(i) / 100)
-        Next
-        Dim Impuestos As Double = Impuesto(0) + Impuesto(1) + Impuesto(2)
-        Dim BaseTerceros As Double = BasesT(0) + BasesT(1) + BasesT(2) + BasesT(3) + BasesT(4)
-        Dim TotalTerceros As Double = BaseTerceros + ImpuestoT(0) + ImpuestoT(1) + ImpuestoT(2)
-        Dim Total As Double = SubTotal - Descuento + Recargo + Impuestos
-
+        Dim t As New TotalesVenta(db1, Num(lbldpor.Text), Num(lblprr.Text))
         Dim f = Function(Valor As Double) My_Formati(Valor, decTot, 0)
-        LBLSUBtotal.Text = f(SubTotal)
-        lbldesc.Text = f(Descuento)
-        lblrecarga.Text = f(Recargo)
-        lblb1.Text = f(Bases(0)) : lblb2.Text = f(Bases(1)) : lblb3.Text = f(Bases(2)) : lblb4.Text = f(Bases(3)) : lblex.Text = f(Bases(4))
-        lbli1.Text = f(Impuesto(0)) : lbli2.Text = f(Impuesto(1)) : lbli3.Text = f(Impuesto(2))
-        lblB1T.Text = f(BasesT(0)) : lblb2T.Text = f(BasesT(1)) : lblb3T.Text = f(BasesT(2)) : lblb4T.Text = f(BasesT(3)) : lblexT.Text = f(BasesT(4))
-        lbli1T.Text = f(ImpuestoT(0)) : lbli2T.Text = f(ImpuestoT(1)) : lbli3T.Text = f(ImpuestoT(2))
-        lblimpuestos.Text = f(Impuestos)
+        LBLSUBtotal.Text = f(t.SubTotal)
+        lbldesc.Text = f(t.Descuento)
+        lblrecarga.Text = f(t.Recargo)
+        lblb1.Text = f(t.Bases(0)) : lblb2.Text = f(t.Bases(1)) : lblb3.Text = f(t.Bases(2)) : lblb4.Text = f(t.Bases(3)) : lblex.Text = f(t.Bases(4))
+        lbli1.Text = f(t.Impuesto(0)) : lbli2.Text = f(t.Impuesto(1)) : lbli3.Text = f(t.Impuesto(2))
+        lblB1T.Text = f(t.BasesT(0)) : lblb2T.Text = f(t.BasesT(1)) : lblb3T.Text = f(t.BasesT(2)) : lblb4T.Text = f(t.BasesT(3)) : lblexT.Text = f(t.BasesT(4))
+        lbli1T.Text = f(t.ImpuestoT(0)) : lbli2T.Text = f(t.ImpuestoT(1)) : lbli3T.Text = f(t.ImpuestoT(2))
+        lblimpuestos.Text = f(t.Impuestos)
         lbliva.Text = Iva1
-        lbltotAterceros.Text = f(BaseTerceros)
-        lblTotalTerceros.Text = f(TotalTerceros)
-        Lbltotalventa.Text = f(Total)
-        lbltotalatercerosmas.Text = f(Total + TotalTerceros)
-        lbldesproTot.Text = f(DescProductos)
-        lbltotcosto.Text = f(Costo)
-        lblQtyPiezas.Text = Piezas
+        lbltotAterceros.Text = f(t.BaseTerceros)
+        lblTotalTerceros.Text = f(t.TotalTerceros)
+        Lbltotalventa.Text = f(t.Total)
+        lbltotalatercerosmas.Text = f(t.Total + t.TotalTerceros)
+        lbldesproTot.Text = f(t.DescProductos)
+        lbltotcosto.Text = f(t.Costo)
+        lblQtyPiezas.Text = t.Piezas
         Dim Tasa As Double = DevMonedaValorcambioDeCobroDBL(lblmoneda.Text)
         lbltasa.Text = ""
-        If Tasa > 0 Then lbltasa.Text = "Tasa " & Tasa & ": " & lblmoneda.Text & " " & My_Formati(LTmonedaCH(Tasa, Total + TotalTerceros, lblmoneda.Text), decTot, 1)
+        If Tasa > 0 Then lbltasa.Text = "Tasa " & Tasa & ": " & lblmoneda.Text & " " & My_Formati(LTmonedaCH(Tasa, t.Total + t.TotalTerceros, lblmoneda.Text), decTot, 1)
     End Sub
 
     Private Sub EnMonedaAToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnMonedaAToolStripMenuItem.Click, EnMonedaBToolStripMenuItem.Click

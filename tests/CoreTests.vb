@@ -217,11 +217,12 @@ Public Class CoreTests
         Dim antes As String = ModMain.RutaMysqlS.ToString
         Dim herramientas As String = Carpeta(), destino As String = Carpeta()
         Try
-            ModMain.RutaMysqlS.Length = 0 : ModMain.RutaMysqlS.Append(herramientas)
+            ' Written as the settings file writes them, with Windows separators.
+            ModMain.RutaMysqlS.Length = 0 : ModMain.RutaMysqlS.Append(herramientas.Replace("/", "\"))
             Assert.Equal("", ModMain.MakeAccionBackup(destino, ModMain.DBGlobal, "J-1"))
             Dim enlace As New Process With {.StartInfo = New ProcessStartInfo("ln", "-s /usr/bin/mysqldump " & herramientas & "mysqldump.exe") With {.UseShellExecute = False}}
             enlace.Start() : enlace.WaitForExit()
-            Dim archivo As String = ModMain.MakeAccionBackup(destino, ModMain.DBGlobal, "J-1")
+            Dim archivo As String = ModMain.MakeAccionBackup(destino.Replace("/", "\"), ModMain.DBGlobal, "J-1")
             Assert.StartsWith(destino & "J-1-", archivo)
             Assert.Contains("CREATE TABLE `fijos`", File.ReadAllText(archivo))
         Finally
@@ -246,6 +247,49 @@ Public Class CoreTests
         Assert.Equal("V-7", c.txtrif.Text)
         Assert.Equal("0251-7", c.txttel.Text)
         Assert.Equal("ana@correo.test", c.txtcorreo.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SavingANewRifAddsTheRecordInsteadOfOverwritingTheLoadedOne()
+        TestDb.Open()
+        TestDb.Exec("DELETE FROM proveedores") : TestDb.Exec("DELETE FROM clientes")
+        TestDb.Exec("INSERT INTO proveedores(sproid,srif,snombre) VALUES(1,'J-11111111-1','DROGUERIA UNO')")
+        TestDb.Exec("INSERT INTO clientes(cid,crif,cnombre) VALUES(7,'V-7','ANA')")
+        Dim p As New proveedor, c As New Clientes
+        Using d As New Dialogos
+            p.Show() : c.Show()
+            p.FindProvee("1", 0) : p.txtrif.Text = "J-22222222-2" : p.txtproveedor.Text = "Lab Dos"
+            p.btnguardar.PerformClick()
+            c.FindCliente("7", 0) : c.txtrif.Text = "V-8" : c.txtnombre.Text = "Luis"
+            c.btnguardar.PerformClick()
+            c.txttel.Text = "0251-8"
+            c.btnguardar.PerformClick()
+            p.Close() : c.Close()
+        End Using
+        Assert.Equal("DROGUERIA UNO", TestDb.Scalar("SELECT snombre FROM proveedores WHERE sproid=1"))
+        Assert.Equal("LAB DOS", TestDb.Scalar("SELECT snombre FROM proveedores WHERE srif='J-22222222-2'"))
+        Assert.Equal("ANA", TestDb.Scalar("SELECT cnombre FROM clientes WHERE cid=7"))
+        Assert.Equal(2L, CLng(TestDb.Scalar("SELECT count(*) FROM clientes")))
+        Assert.Equal("0251-8", TestDb.Scalar("SELECT ctelefono FROM clientes WHERE crif='V-8'"))
+    End Sub
+
+    <Fact>
+    Public Sub BooksOpenOnTheMonthOfTheWorkingDate()
+        Dim mainAntes As String = ModMain.RutaMain.ToString
+        ModMain.WhitoutSafe = True : ModMain.Quien_es = "25admin"
+        ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(Carpeta())
+        Global.Clinicas.My.MyProject.Forms.Main.LblFecaja.Text = New Date(2026, 3, 5).ToShortDateString()
+        Try
+            ModMain.Seguridad(38, "")
+            Dim l As Libros = Global.Clinicas.My.MyProject.Forms.Libros
+            ' Main is not shown here, so its child's Load is raised as showing it would.
+            GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {EventArgs.Empty})
+            Assert.Equal(New Date(2026, 3, 1), l.date1.Value.Date)
+            Assert.Equal(New Date(2026, 3, 31), l.date2.Value.Date)
+            l.Close()
+        Finally
+            ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(mainAntes)
+        End Try
     End Sub
 
     <Fact>
