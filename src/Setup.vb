@@ -81,6 +81,14 @@ Partial Class Setup
         For Each combo As ComboBox In {cmfacturaaqui, cmfacturaaquiAlterna}
             combo.Items.AddRange({"Forma Libre Carta", "Forma Libre Vertical Doble", "Forma Libre Horizontal Doble", "Forma Libre Moderna", "Documento Virtual en PDF"})
         Next
+        ' The fiscal printers that Fiscales drives (FiscalesClass), by the names it dispatches on.
+        For Each modelo As String In {"BIXOLON SRP-280", "BIXOLON SRP-350", "BIXOLON SRP-812", "ACLAS PP9", "ACLAS PP9 PLUS", "OKI", "Dascom Tally 1125",
+                                      "Dascom Tally 1140", "Dascom Tally 1125_OLD", "Dascom DT230", "Custom Kube", "HKA 112", "HKA 80", "HKA 20", "Pantum 3100DL",
+                                      "STAR HSP7000", "PNP PFII 220", "pnpd DT01", "PNP PFII 300", "Rigazsa", "Bematech MP-2100", "Bematech MP-4000",
+                                      "Solux SX-MP-4200", "Vmax 280", "Vmax 223/224", "Vmax 580", "Vmax ISC-880", "Vmax Toshiba 6145", "Vmax 801", "Vmax 300",
+                                      "Sewoo SLK-TS400FP", "Sewoo SLK-T212FP", "Devtech DTP-80I", "LANNEREL R1"}
+            cmfacturaaqui.Items.Add("Impresora Fiscal " & modelo)
+        Next
         lblmonedaa.Text = Monex1.ToString
         lblmonedab.Text = Monex2.ToString
         Label69.Text = NumVersion

@@ -108,6 +108,19 @@ Namespace Global.Clinicas.Tests
         End Sub
 
         <Fact>
+        Public Sub UnClienteNuevoDeLaVentaQuedaGuardadoConSuCompra()
+            Preparar()
+            TestDb.Exec("DELETE FROM clientes WHERE crif='V11222333'")
+            Dim p As New PagoNew
+            p.LblNcliente.Text = "Luis Mora" : p.TxtDirv.Text = "Av. 1" : p.TxtTelV.Text = "0414" : p.LblEmail.Text = "luis@correo.ve"
+            p.LblFinal.Text = "63"
+            Assert.True(p.BuscaroCrearCustomer("V-11.222.333"))
+            Assert.Equal("LUIS MORA", CStr(TestDb.Scalar("SELECT cnombre FROM clientes WHERE crif='V11222333'")))
+            Assert.Equal(63.0, CDbl(TestDb.Scalar("SELECT ccompras FROM clientes WHERE crif='V11222333'")))
+            p.Dispose()
+        End Sub
+
+        <Fact>
         Public Sub SoloElEfectivoPasaDeLoQueFaltaYElVueltoNoPasaDeLoQueSeDebe()
             Preparar()
             Using m As New Modales(Nothing)

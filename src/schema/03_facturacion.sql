@@ -88,7 +88,7 @@ ALTER TABLE clientes
   ADD COLUMN IF NOT EXISTS cvendesimp TINYINT DEFAULT 0,
   ADD COLUMN IF NOT EXISTS cfechabloquea DATE,
   ADD COLUMN IF NOT EXISTS cfechamaxlim INT DEFAULT 0,
-  ADD COLUMN IF NOT EXISTS cinterndtas VARCHAR(70) DEFAULT '',
+  ADD COLUMN IF NOT EXISTS cinterndtas VARCHAR(255) DEFAULT '',
   ADD COLUMN IF NOT EXISTS civacio1 VARCHAR(30) DEFAULT '';
 
 -- The sale while it is being paid: the order index and its lines.
