@@ -11,7 +11,7 @@ Partial Public Class CajaChica
         Next
         cmbmes.SelectedIndex = 0
         Dim fondos As New DataGridView
-        If LlenarListado(fondos, "select vcash1, vcash2, vcash3, vclose from fondocajachican where vdecovi=10") > 0 Then
+        If LlenarListado(fondos, "select vcash1, vcash2, vcash3 from fondocajachican where vdecovi=10") > 0 Then
             Dim r As DataRow = CType(fondos.DataSource, DataTable).Rows(0)
             lbltotal.Text = Mone.ToString & " " & My_Formati(CDbl(r("vcash1")), decTot, 1) & "  " & Monex1.ToString & " " & My_Formati(CDbl(r("vcash2")), decTot, 1) &
                             "  " & Monex2.ToString & " " & My_Formati(CDbl(r("vcash3")), decTot, 1)

@@ -1,14 +1,10 @@
 Partial Public Class CostosFijos
     Private Sub CostosFijos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Cargar()
-    End Sub
-
-    Private Sub txtbuscar_TextChanged(sender As Object, e As EventArgs) Handles txtbuscar.TextChanged
+        LlenarListado(db1, "select * from costosfijos")
         FiltrarListado(db1, txtbuscar.Text)
     End Sub
 
-    Friend Sub Cargar()
-        LlenarListado(db1, "select * from costosfijos")
+    Private Sub txtbuscar_TextChanged(sender As Object, e As EventArgs) Handles txtbuscar.TextChanged
         FiltrarListado(db1, txtbuscar.Text)
     End Sub
 End Class

@@ -5,10 +5,6 @@ Imports MySql.Data.MySqlClient
 ' account list of the open Gastos screen.
 Partial Public Class CuentaCont
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Private Sub CuentaCont_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ListarCuentas()
         txtcuenta.Focus()

@@ -14,7 +14,6 @@ Partial Public Class Departamentos
     End Sub
 
     Private Sub Departamentos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        If cmbtipo.Items.Count = 0 Then IniciaLocal(TipoLinea)
         Listar()
     End Sub
 

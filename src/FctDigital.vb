@@ -45,7 +45,7 @@ Public Class FctDigital
         Dim respuesta As String = api.PostRestApi("post", url, New List(Of ParametroRestApi),
                                                   New List(Of ParametroRestApi), JsonConvert.SerializeObject(documento))
         Dim partes() As String = Split(respuesta, "|", 2)
-        If partes.Length < 2 OrElse (partes(0) <> "200" And partes(0) <> "201" And partes(0) <> "OK" And partes(0) <> "Created") Then Return False
+        If partes.Length < 2 OrElse (partes(0) <> "200" And partes(0) <> "201") Then Return False
         Try
             Dim numero As String = CStr(JsonConvert.DeserializeObject(Of Dictionary(Of String, Object))(partes(1))("numero"))
             If numero = "" Then Return False

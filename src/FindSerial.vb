@@ -4,10 +4,6 @@ Imports MySql.Data.MySqlClient
 ' product (Txtpedidito holds its code) or a given lot (Txtpedidito holds the lot), as lblquien says.
 Partial Public Class FindSerial
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     Private Sub BtnBuscar_Click(sender As Object, e As EventArgs) Handles BtnBuscar.Click
         Dim campo As String = "dv_seriales"
         If lblquien.Text = "Productos" Then campo = "dv_code"

@@ -16,8 +16,8 @@ Partial Public Class Historias
 
     Private Sub db1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles db1.CellClick
         If db1.CurrentRow Is Nothing Then Exit Sub
-        lblpaciente.Tag = db1.CurrentRow.Cells(0).Value.ToString
-        lblpaciente.Text = db1.CurrentRow.Cells(Math.Min(2, db1.ColumnCount - 1)).Value.ToString
+        lblpaciente.Tag = db1.CurrentRow.Cells("cid").Value.ToString
+        lblpaciente.Text = db1.CurrentRow.Cells("cnombre").Value.ToString
         txthistoria.Text = If(My.Computer.FileSystem.FileExists(Archivo()), IO.File.ReadAllText(Archivo()), "")
     End Sub
 

@@ -36,14 +36,7 @@ Partial Module ModMain
     ''' </summary>
     Friend Function ExisteCartaFind(ByVal Aval As String, ByVal IdPaciente As Integer) As Boolean
         Try
-            Using cn As MySqlConnection = NuevaConexionDB()
-                cn.Open()
-                Using cmd As New MySqlCommand("select count(*) from acartas where aval=@aval and aidpaciente=@id", cn)
-                    cmd.Parameters.AddWithValue("@aval", Aval)
-                    cmd.Parameters.AddWithValue("@id", IdPaciente)
-                    Return CInt(cmd.ExecuteScalar()) > 0
-                End Using
-            End Using
+            Return ContarFilas("select count(*) from acartas where aval=@p0 and aidpaciente=@p1", Aval, IdPaciente) > 0
         Catch ex As Exception
             Return False
         End Try

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Customer, patient or professional list; chkopcion.Text says which list and where the pick
-''' goes: the calling screen's own lookup by RIF, the customer record, or yumanyitemp.
+''' goes: the calling screen's own lookup by RIF or criterion, the customer record, or yumanyitemp.
 ''' </summary>
 Partial Public Class ListaClientes
     Private Sub ListaClientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -12,7 +12,6 @@ Partial Public Class ListaClientes
             Case Else
                 LlenarListado(db1, "select cid as Id, crif as RIF, cnombre as Nombre, ctelefono as Telefono, cdireccion as Direccion from clientes order by cnombre")
         End Select
-        FiltrarListado(db1, TextBox1.Text)
     End Sub
 
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
@@ -37,6 +36,10 @@ Partial Public Class ListaClientes
                 OrderServices.LocalCliente(rif)
             Case "Agregar Resultados a Medicos Add"
                 MedicosAdd.FindMedicos(rif, 1)
+            Case "Agregar Resultados a Reportes H"
+                Reportes.yumanyitemp = rif & "|" & Celda("Nombre", "cnombre")
+            Case "Agregar Resultados a rventasnew"
+                RventasNew.TxtCriterio.Text = rif
             Case "Agregar Resultados a Cuentas"
                 Cuenta.LblCriterioFinal.Tag = Val(yumanyitemp)
                 Cuenta.LblCriterioFinal.Text = Celda("Nombre", "cnombre")

@@ -5,7 +5,6 @@
 Partial Public Class ListadoServicios
     Private Sub ListadoServicios_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LlenarListado(db1, "select scode as Codigo, sdescribe as Descripcion, sventa1 as Precio from servicios order by sdescribe")
-        FiltrarListado(db1, TextBox1.Text)
     End Sub
 
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged

@@ -61,11 +61,7 @@ Partial Public Class MchSePotocols
             If Mensaje = "" Then Mensaje = Cx.DevStrSecond(Pares(1), 1)
             Campos = Split(Cx.PreparaErrAnswer(199, Mensaje), "|")
         End If
-        If Plataforma = 2 Then
-            If Campos(0) = "201" Then Campos(0) = "200"
-            Campos(2) = Campos(1)
-        End If
-        Return Join(Campos, "|")
+        Return Formato(Plataforma, Join(Campos, "|"))
     End Function
 
     ' An operation that the gateway carries out by itself, without a card or phone to read.
@@ -79,7 +75,7 @@ Partial Public Class MchSePotocols
         Return RespuestaMerchant(Cliente, Plataforma, Operacion.ToUpper, Cliente.Set_PaymentPost("merchant/" & Operacion, Datos))
     End Function
 
-    Private Function Formato(ByVal Plataforma As Integer, ByVal Respuesta As String) As String
+    Private Shared Function Formato(ByVal Plataforma As Integer, ByVal Respuesta As String) As String
         If Plataforma <> 2 Then Return Respuesta
         Dim Campos() As String = Split(Respuesta, "|")
         If Campos(0) = "201" Then Campos(0) = "200"

@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 
 Partial Module ModMain
     ' Version printed at the foot of the sellers' reports.
-    Friend Const NumVersion As String = "1.1.18"
+    Friend Const NumVersion As String = localVert
 
     ''' <summary>
     ''' Creates, or rewrites when its number already stands, the header of an inventory adjustment

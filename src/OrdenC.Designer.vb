@@ -4,8 +4,6 @@ Partial Class OrdenC
     'Controles y diseño de la Orden de Compra.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container()
-        Me.tpl1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.ArchivoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalirToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -27,12 +25,7 @@ Partial Class OrdenC
         Me.tlfind = New System.Windows.Forms.ToolStripButton()
         Me.lblordennro = New System.Windows.Forms.ToolStripLabel()
         Me.ToolStripButton6 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton4 = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripButton5 = New System.Windows.Forms.ToolStripDropDownButton()
         Me.ToolStripButton8 = New System.Windows.Forms.ToolStripButton()
-        Me.ExportarAExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExportarComoPaginaWebToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExportarAPDFToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.txtrifprov = New System.Windows.Forms.TextBox()
         Me.Button10 = New System.Windows.Forms.Button()
@@ -112,7 +105,7 @@ Partial Class OrdenC
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlnew, Me.tlsave, Me.tlcancel, Me.tledit, Me.TlEditProd, Me.tldevol1, Me.tlquitartodo, Me.t1, Me.t2, Me.Txtordensita, Me.t3, Me.t4, Me.tlfind, Me.lblordennro, Me.ToolStripButton6, Me.ToolStripButton4, Me.ToolStripButton5, Me.ToolStripButton8})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tlnew, Me.tlsave, Me.tlcancel, Me.tledit, Me.TlEditProd, Me.tldevol1, Me.tlquitartodo, Me.t1, Me.t2, Me.Txtordensita, Me.t3, Me.t4, Me.tlfind, Me.lblordennro, Me.ToolStripButton6, Me.ToolStripButton8})
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.tlnew.Name = "tlnew"
         Me.tlnew.Text = "Nuevo"
@@ -149,17 +142,9 @@ Partial Class OrdenC
         Me.lblordennro.Text = "0"
         Me.ToolStripButton6.Name = "ToolStripButton6"
         Me.ToolStripButton6.Text = "Imprimir"
-        Me.ToolStripButton4.Name = "ToolStripButton4"
-        Me.ToolStripButton4.Text = "Correo"
-        Me.ToolStripButton5.Name = "ToolStripButton5"
-        Me.ToolStripButton5.Text = "Exportar"
         Me.ToolStripButton8.Name = "ToolStripButton8"
         Me.ToolStripButton8.Text = "Salir"
         Me.Txtordensita.Size = New System.Drawing.Size(50, 25)
-        Me.ToolStripButton5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportarAExcelToolStripMenuItem, Me.ExportarComoPaginaWebToolStripMenuItem, Me.ExportarAPDFToolStripMenuItem})
-        Me.ExportarAExcelToolStripMenuItem.Text = "Exportar a Excel"
-        Me.ExportarComoPaginaWebToolStripMenuItem.Text = "Exportar como página Web"
-        Me.ExportarAPDFToolStripMenuItem.Text = "Exportar a PDF"
         Me.Label19.Location = New System.Drawing.Point(8, 60)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(50, 20)

@@ -1,14 +1,9 @@
 Partial Public Class Pacientes
     Private Sub Pacientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Cargar()
+        LlenarListado(db1, "select * from pacientes")
     End Sub
 
     Private Sub txtbuscar_TextChanged(sender As Object, e As EventArgs) Handles txtbuscar.TextChanged
-        FiltrarListado(db1, txtbuscar.Text)
-    End Sub
-
-    Friend Sub Cargar()
-        LlenarListado(db1, "select * from pacientes")
         FiltrarListado(db1, txtbuscar.Text)
     End Sub
 End Class

@@ -64,12 +64,6 @@ Partial Public Class PagoMedioDialogo
         If Hallados.Length > 0 Then Hallados(0).Text = Valor
     End Sub
 
-    Protected Function Leer(ByVal Nombre As String) As String
-        Dim Hallados() As Control = FormaOrigen().Controls.Find(Nombre, True)
-        If Hallados.Length > 0 Then Return Hallados(0).Text
-        Return ""
-    End Function
-
     ''' <summary>
     ''' Writes the payment on the screen that opened the dialog. Amounts in another currency also
     ''' go to that currency's label (lblespecial1, lblotr1 ...).

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 ''' <summary>
 ''' Open debts with suppliers (deudasupplierlist). PrepararEntorno lists those of one supplier
 ''' (all when 0); ProcesarDoc adds one debt by id; Pagar settles the selected one.
@@ -32,7 +30,7 @@ Partial Public Class PagoProveedores
         Dim saldo As Double = 0
         Dim t As DataTable = TryCast(db1.DataSource, DataTable)
         If t IsNot Nothing Then
-            For Each r As DataRow In t.Rows
+            For Each r As DataRow In t.Select()
                 saldo += CDbl(r("Saldo"))
             Next
         End If
@@ -47,19 +45,10 @@ Partial Public Class PagoProveedores
         If db1.CurrentRow Is Nothing Then Exit Sub
         Dim id As Integer = CInt(db1.CurrentRow.Cells("Id").Value)
         If MsgBox("¿Pagar el saldo del documento " & db1.CurrentRow.Cells("Documento").Value.ToString & "?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Text) = MsgBoxResult.No Then Exit Sub
-        Try
-            Using cn As MySqlConnection = NuevaConexionDB()
-                cn.Open()
-                Using cmd As New MySqlCommand("UPDATE deudasupplierlist SET ltotalpagado=ltotaldeuda, lstatus=1, lfechapagoultima=@f where lyo=@id", cn)
-                    cmd.Parameters.AddWithValue("@f", FechaFormatedYMD(If(Fecha = "", Main.LblFecaja.Text, Fecha)))
-                    cmd.Parameters.AddWithValue("@id", id)
-                    cmd.ExecuteNonQuery()
-                End Using
-            End Using
-            db1.Rows.Remove(db1.CurrentRow)
-            Totalizar()
-        Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Text)
-        End Try
+        If Not Inst_AbonarDevolverDeudaSupplierDocs(id, CDbl(db1.CurrentRow.Cells("Saldo").Value), If(Fecha = "", Main.LblFecaja.Text, Fecha), True) Then
+            MsgBox("¡No se pudo registrar el pago!", MsgBoxStyle.Exclamation, Text) : Exit Sub
+        End If
+        CType(db1.CurrentRow.DataBoundItem, DataRowView).Delete()
+        Totalizar()
     End Sub
 End Class

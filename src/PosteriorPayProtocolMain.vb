@@ -14,7 +14,6 @@ Partial Module ModMain
     Friend Sub PosteriorPayProtocolMain(ByVal Filas As String, ByVal Concepto As String, ByVal Operador As String, ByVal IdPersona As Integer,
                                         ByVal ChequesConfirmados As Boolean, ByVal TipoTransaccion As Integer, ByVal NroPago As Integer,
                                         ByVal AvisarCheques As Boolean, ByVal ParaQuien As Int16, ByVal Referencia As String)
-        Dim Listas As New Prod_listados
         For Each Fila As String In Split(Filas, "/Ñi/")
             Dim c() As String = Split(Fila, "|Dá|")
             If c.Length < 6 OrElse c(0) = "" Then Continue For
@@ -24,7 +23,7 @@ Partial Module ModMain
             Dim n As String = CStr(Math.Min(IdMoneda, 2) + 1)
             Dim Medio As Integer = 20
             For m As Integer = 0 To 12
-                If Detalle = Listas.DevMedioPagoSTR(m) & " " & Moneda Then Medio = m
+                If Detalle = DevMedioPagoSTR(m) & " " & Moneda Then Medio = m
             Next
             Dim Sentencia As String = ""
             Select Case Origen

@@ -1,10 +1,6 @@
 ' ReportPreparing: the progress window that the long reports show while they gather their data.
 Partial Public Class ReportPreparing
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     ''' <summary>
     ''' Sets the bar for a phase of ntotal steps and shows the phase's caption.
     ''' </summary>

@@ -386,18 +386,16 @@ Partial Public Class Vendedores
         ' Every column of the query at an even width, the totals under the title.
         Dim n As Integer = Db2.ColumnCount
         Dim cols(n - 1), anchos(n - 1), pasos(n - 1), alinea(n - 1) As Integer
-        Dim pie(n - 1) As String
         For c As Integer = 0 To n - 1
             cols(c) = c
             anchos(c) = 900 \ n
             pasos(c) = If(c = 0, 0, anchos(c - 1))
             alinea(c) = If(Db2.Columns(c).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight, 1, 0)
-            pie(c) = ""
         Next
         Dim totales As String = lb1.Text & " " & Ltot1.Text & "   " & lb2.Text & " " & Ltot2.Text & "   " & lb3.Text & " " & Ltot3.Text
         Dim prnX As New OpcionPrint
         prnX.MadeReportPrinted(Npreview, Db2, Db2.Rows.Count - 1, LblOpcione.Text, LblNombreVende.Text & " - " & LblorigenAnsw.Text & " - " & LblFilstroAnsw.Text & "|" & totales,
-                               7, 8, False, cols, anchos, pasos, alinea, pie, anchos, 0, True)
+                               7, 8, False, cols, anchos, pasos, alinea, Nothing, anchos, 0, True)
     End Sub
 
 

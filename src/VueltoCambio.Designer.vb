@@ -1,3 +1,5 @@
+' VueltoCambio: the change-refund window. The outflow screen (Egresosmultip) marks its Panel4 with
+' "FallaSaldo" when the change could not be paid out of the mobile payment balance.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class VueltoCambio
     Inherits System.Windows.Forms.Form

@@ -18,7 +18,8 @@ Partial Public Class listasimple
 
     ''' <summary>
     ''' 9 lists the stations and 12 the users, both for Reportes (yumanyitemp); 21 lists the sellers
-    ''' for Cuenta (LblCriterioFinal). Returns False when the list is empty or can't be read.
+    ''' for Cuenta (LblCriterioFinal) and 22 for Reportes (their code in yumanyitemp). Returns False
+    ''' when the list is empty or can't be read.
     ''' </summary>
     Friend Function PrepararListados(ByVal nlist As Integer) As Boolean
         nLista = nlist
@@ -31,7 +32,7 @@ Partial Public Class listasimple
             Case 12
                 nsql = "select user, user from usuarios order by user asc"
                 Me.Text = "Seleccionar Usuario"
-            Case 21, ListVendedores
+            Case 21, 22, ListVendedores
                 nsql = "select vidvende, vnombre from vendedores order by vnombre asc"
                 Me.Text = "Seleccionar Vendedor"
             Case Else
@@ -59,6 +60,8 @@ Partial Public Class listasimple
         Select Case nLista
             Case 9, 12
                 Reportes.yumanyitemp = it.Value
+            Case 22
+                Reportes.yumanyitemp = it.Key
             Case 21
                 Cuenta.LblCriterioFinal.Tag = Val(it.Key)
                 Cuenta.LblCriterioFinal.Text = it.Value

@@ -21,30 +21,13 @@ Partial Public Class proveedor
     End Sub
 
     Friend Function FindProvee(ByVal bfind As String, ByVal modo As Short) As Boolean
-        Dim tabla As New DataTable
-        Try
-            Using cn As MySqlConnection = NuevaConexionDB()
-                cn.Open()
-                Dim filtro As String = If(modo = 0, "sproid=@b", "replace(replace(srif,'-',''),'.','')=@b")
-                Using cmd As New MySqlCommand("select sproid,srif,snombre,sdireccion,stelefono from proveedores where " & filtro, cn)
-                    cmd.Parameters.AddWithValue("@b", If(modo = 0, CObj(Val(bfind)), CObj(Replace(Replace(bfind, "-", ""), ".", ""))))
-                    Using da As New MySqlDataAdapter(cmd)
-                        da.Fill(tabla)
-                    End Using
-                End Using
-            End Using
-        Catch ex As Exception
-            Errores_locales("SQL", ex.Message, "Buscando proveedor")
-        End Try
-        If tabla.Rows.Count = 0 Then
-            lblIdProveedor.Text = ""
-            Return False
-        End If
-        lblIdProveedor.Text = tabla.Rows(0)("sproid").ToString
-        txtrif.Text = tabla.Rows(0)("srif").ToString
-        txtproveedor.Text = tabla.Rows(0)("snombre").ToString
-        txtdir.Text = tabla.Rows(0)("sdireccion").ToString
-        txttel.Text = tabla.Rows(0)("stelefono").ToString
+        Dim d() As String = Split(ObtenerDatosdeProveedores(bfind, If(modo = 0, 1S, 0S)), "|")
+        lblIdProveedor.Text = d(0)
+        If d(0) = "" Then Return False
+        txtrif.Text = d(2)
+        txtproveedor.Text = d(1)
+        txtdir.Text = d(3)
+        txttel.Text = d(4)
         Return True
     End Function
 

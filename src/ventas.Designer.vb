@@ -60,12 +60,10 @@ Partial Class ventas
         Me.lblb2 = New System.Windows.Forms.Label()
         Me.lblb3 = New System.Windows.Forms.Label()
         Me.lblb4 = New System.Windows.Forms.Label()
-        Me.lblb5 = New System.Windows.Forms.Label()
         Me.lblex = New System.Windows.Forms.Label()
         Me.lbli1 = New System.Windows.Forms.Label()
         Me.lbli2 = New System.Windows.Forms.Label()
         Me.lbli3 = New System.Windows.Forms.Label()
-        Me.lbli4 = New System.Windows.Forms.Label()
         Me.lblB1T = New System.Windows.Forms.Label()
         Me.lblb2T = New System.Windows.Forms.Label()
         Me.lblb3T = New System.Windows.Forms.Label()
@@ -222,7 +220,7 @@ Partial Class ventas
         Me.Label14.Text = "Pedido"
         Me.lblpedido.Location = New System.Drawing.Point(710, 518)
         Me.lblpedido.Name = "lblpedido"
-        For Each Oculto As System.Windows.Forms.Label In New System.Windows.Forms.Label() {Me.lblb1, Me.lblb2, Me.lblb3, Me.lblb4, Me.lblb5, Me.lblex, Me.lbli1, Me.lbli2, Me.lbli3, Me.lbli4, Me.lblB1T, Me.lblb2T, Me.lblb3T, Me.lblb4T, Me.lblexT, Me.lbli1T, Me.lbli2T, Me.lbli3T, Me.lbltotAterceros, Me.lbldesproTot, Me.lblQtyPiezas, Me.lbltotcosto, Me.lblnlote, Me.lblfechalote, Me.lbliva, Me.lblislr, Me.lblivaret, Me.lblidcl}
+        For Each Oculto As System.Windows.Forms.Label In New System.Windows.Forms.Label() {Me.lblb1, Me.lblb2, Me.lblb3, Me.lblb4, Me.lblex, Me.lbli1, Me.lbli2, Me.lbli3, Me.lblB1T, Me.lblb2T, Me.lblb3T, Me.lblb4T, Me.lblexT, Me.lbli1T, Me.lbli2T, Me.lbli3T, Me.lbltotAterceros, Me.lbldesproTot, Me.lblQtyPiezas, Me.lbltotcosto, Me.lblnlote, Me.lblfechalote, Me.lbliva, Me.lblislr, Me.lblivaret, Me.lblidcl}
             Oculto.Text = "0"
             Oculto.Visible = False
             Me.Controls.Add(Oculto)
@@ -319,12 +317,10 @@ Partial Class ventas
     Friend WithEvents lblb2 As System.Windows.Forms.Label
     Friend WithEvents lblb3 As System.Windows.Forms.Label
     Friend WithEvents lblb4 As System.Windows.Forms.Label
-    Friend WithEvents lblb5 As System.Windows.Forms.Label
     Friend WithEvents lblex As System.Windows.Forms.Label
     Friend WithEvents lbli1 As System.Windows.Forms.Label
     Friend WithEvents lbli2 As System.Windows.Forms.Label
     Friend WithEvents lbli3 As System.Windows.Forms.Label
-    Friend WithEvents lbli4 As System.Windows.Forms.Label
     Friend WithEvents lblB1T As System.Windows.Forms.Label
     Friend WithEvents lblb2T As System.Windows.Forms.Label
     Friend WithEvents lblb3T As System.Windows.Forms.Label

@@ -1,10 +1,6 @@
 ' web1: the window that shows the HTML pages the reports and notices write (wbro1).
 Partial Public Class web1
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     ''' <summary>
     ''' True hides the tool bar, False shows it.
     ''' </summary>

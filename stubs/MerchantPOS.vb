@@ -3,7 +3,7 @@
 Namespace MerchantPOS.POS
     Public Class Cliente
         Public Function TestConexion() As Resultado
-            Return New Resultado With {.Exito = True, .Mensaje = "PinPad conectado"}
+            Return New Resultado With {.Exito = True}
         End Function
 
         Public Function ObtenerSerial() As Resultado

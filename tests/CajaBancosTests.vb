@@ -8,67 +8,36 @@ Imports System.Reflection
 ''' </summary>
 Public Class CajaBancosTests
 
+    ' What the amount dialogs get and the client that the list picks.
+    Private Monto As String = "", Concepto As String = "", Elegir As String = ""
+
     ''' <summary>
-    ''' Answers the modal windows that a click opens, the topmost first: the session and list
-    ''' dialogs as the operator would, the amount dialogs with Monto and Concepto (closed
-    ''' unanswered the second time, once they refused it), message boxes with Yes, keeping their
-    ''' titles.
+    ''' Answers the session and list dialogs as the operator would and the amount dialogs with
+    ''' Monto and Concepto; closes the supplier window.
     ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Private ReadOnly vistos As New HashSet(Of Form)
-        Public ReadOnly Titulos As New List(Of String)
-        Public Monto As String = ""
-        Public Concepto As String = ""
-        Public Elegir As String = ""
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Responder
-            reloj.Start()
-        End Sub
-
-        Private Sub Responder(sender As Object, e As EventArgs)
-            vistos.RemoveWhere(Function(x) Not x.Visible)
-            Dim modales = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-            Dim mensaje = modales.FirstOrDefault(Function(x) Not (TypeOf x Is SessionsFrm Or TypeOf x Is TdeudaAjuste Or TypeOf x Is EgresoGastoExt Or TypeOf x Is ListaClientes Or TypeOf x Is proveedor))
-            If mensaje IsNot Nothing Then
-                Titulos.Add(mensaje.Text)
-                mensaje.DialogResult = DialogResult.Yes
-                Exit Sub
-            End If
-            Dim f As Form = modales.LastOrDefault()
-            If f Is Nothing Then Exit Sub
-            If Not vistos.Add(f) Then f.Close() : Exit Sub
-            Select Case True
-                Case TypeOf f Is SessionsFrm
-                    Dim s = DirectCast(f, SessionsFrm)
-                    If s.cmboperador.Text = "" Then s.cmboperador.Text = "ana" : s.cmbestacion.Text = "CAJA 1"
-                    s.txtclave.Text = "clave" : Pulsar(s.btnaplicar)
-                Case TypeOf f Is TdeudaAjuste
-                    Dim t = DirectCast(f, TdeudaAjuste)
-                    t.txtmonto.Text = Monto : Pulsar(t.btnaceptar)
-                Case TypeOf f Is EgresoGastoExt
-                    Dim g = DirectCast(f, EgresoGastoExt)
-                    g.txtconcepto.Text = Concepto : g.txtmonto.Text = Monto : Pulsar(g.btnaceptar)
-                Case TypeOf f Is ListaClientes
-                    Dim l = DirectCast(f, ListaClientes)
-                    l.db1.CurrentCell = l.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Nombre").Value.ToString = Elegir).Cells(0)
-                    Pulsar(l.btnadd)
-                Case Else
-                    f.Close()
-            End Select
-        End Sub
-
-        ''' <summary>Clicks after this tick ends, so a message the click shows is answered too.</summary>
-        Private Shared Sub Pulsar(b As Button)
-            b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
+    Private Function Responder(f As Form) As Boolean
+        Select Case True
+            Case TypeOf f Is SessionsFrm
+                Dim s = DirectCast(f, SessionsFrm)
+                If s.cmboperador.Text = "" Then s.cmboperador.Text = "ana" : s.cmbestacion.Text = "CAJA 1"
+                s.txtclave.Text = "clave" : s.btnaplicar.PerformClick()
+            Case TypeOf f Is TdeudaAjuste
+                Dim t = DirectCast(f, TdeudaAjuste)
+                t.txtmonto.Text = Monto : t.btnaceptar.PerformClick()
+            Case TypeOf f Is EgresoGastoExt
+                Dim g = DirectCast(f, EgresoGastoExt)
+                g.txtconcepto.Text = Concepto : g.txtmonto.Text = Monto : g.btnaceptar.PerformClick()
+            Case TypeOf f Is ListaClientes
+                Dim l = DirectCast(f, ListaClientes)
+                l.db1.CurrentCell = l.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Nombre").Value.ToString = Elegir).Cells(0)
+                l.btnadd.PerformClick()
+            Case TypeOf f Is proveedor
+                f.Close()
+            Case Else
+                Return False
+        End Select
+        Return True
+    End Function
 
     Private Shared carpeta As String
 
@@ -127,7 +96,7 @@ Public Class CajaBancosTests
     <Fact>
     Public Sub EstacionSeCreaConElCodigoSugeridoYSeElimina()
         Datos()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Mostrar(New CajaMain)
             Assert.Equal(1, f.Db1.Rows.Count)
             f.tlnew.PerformClick()
@@ -149,7 +118,7 @@ Public Class CajaBancosTests
     <Fact>
     Public Sub EstacionRechazaCodigoONombreRepetidoYCodigoCero()
         Datos()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Mostrar(New CajaMain)
             For Each intento In {({"1", "CAJA 9"}), ({"5", "CAJA 1"}), ({"0", "CAJA 9"})}
                 f.tlnew.PerformClick()
@@ -183,7 +152,7 @@ Public Class CajaBancosTests
     <Fact>
     Public Sub SesionSeAbreYSeFinalizaDesdeLaEstacion()
         Datos()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Estacion()
             Assert.Equal("No Determinada", f.lblSessonActive.Text)
             f.TlNew.PerformClick()
@@ -221,7 +190,7 @@ Public Class CajaBancosTests
     Public Sub CuadreComparaLoContadoConLoCobradoEnLaSesion()
         Datos()
         Cobros()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Estacion()
             Pestana(f.BtnAddMedio)
             f.TlEditCuadre.PerformClick()
@@ -246,7 +215,7 @@ Public Class CajaBancosTests
     Public Sub CuadreRechazaMedioRepetidoOMontoCeroYSumaLosBilletes()
         Datos()
         Cobros()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Estacion()
             Pestana(f.BtnAddMedio)
             f.TlEditCuadre.PerformClick()
@@ -270,17 +239,17 @@ Public Class CajaBancosTests
     Public Sub FondoYGastoExtraordinarioQuedanEnLasTransaccionesDeLaSesion()
         Datos()
         Cobros()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Estacion()
-            d.Monto = "200"
+            Monto = "200"
             f.Mnu1.PerformClick()
             Assert.Equal(200.0, CDbl(TestDb.Scalar("SELECT sfondo1 FROM sesions")))
             Assert.Equal(M(200), f.txtfondocaja1.Text)
             ' Taking off more than the fund holds is refused.
-            d.Monto = "500"
+            Monto = "500"
             f.Mnu1i.PerformClick()
             Assert.Equal(200.0, CDbl(TestDb.Scalar("SELECT sfondo1 FROM sesions")))
-            d.Concepto = "Agua potable" : d.Monto = "35,5"
+            Concepto = "Agua potable" : Monto = "35,5"
             f.DeclararUnGastoDeToolStripMenuItem.PerformClick()
             Assert.Equal(2, f.DbTrasancciones.Rows.Count)
             Assert.Equal(M(200), f.DbTrasancciones.Item(2, 0).Value)
@@ -320,13 +289,13 @@ Public Class CajaBancosTests
     Public Sub CuentasPorCobrarListanLoPendienteYFiltranPorCliente()
         Datos()
         Deudas()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Cuentas(0)
             Assert.Equal(2, f.Db1.Rows.Count)
             Assert.Equal(M(1500), f.lbltsubtotal.Text)
             Assert.Equal(M(1250), f.lbltotalfull.Text)
             Assert.Equal("Documentos Vencidos 1", f.LblNroDocsVenc.Text)
-            d.Elegir = "LUIS GOMEZ"
+            Elegir = "LUIS GOMEZ"
             f.tlcliente.PerformClick()
             Assert.Equal("LUIS GOMEZ", f.LblCriterioFinal.Text)
             f.BtnSearch.PerformClick()
@@ -341,7 +310,7 @@ Public Class CajaBancosTests
     Public Sub CuentasPorPagarListanProveedoresYSaldosAFavorYPidenCriterio()
         Datos()
         Deudas()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Cuentas(2)
             Assert.Equal({"DROGUERIA NORTE", "INSUMOS SUR"}, f.Db1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(1).Value.ToString).OrderBy(Function(x) x).ToArray())
             Assert.Equal(M(2300), f.lbltotalfull.Text)
@@ -385,7 +354,7 @@ Public Class CajaBancosTests
     <Fact>
     Public Sub CuentaBancariaRegistraMovimientosYConciliaElMes()
         Datos()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = NuevaCuenta("0102123456", "BANCO UNO", "", "5000,5")
             Dim id As Integer = CInt(TestDb.Scalar("SELECT bid FROM banco WHERE bcuenta='0102123456'"))
             Assert.Equal(1, f.db1.Rows.Count)
@@ -407,7 +376,7 @@ Public Class CajaBancosTests
     <Fact>
     Public Sub BancoRechazaDatosIncompletosYMovimientosFueraDelMesYAnulaAlEliminar()
         Datos()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = NuevaCuenta("01", "BANCO UNO", "", "0")
             Assert.Equal(0L, TestDb.Scalar("SELECT COUNT(*) FROM banco"))
             f.cmdcancel.PerformClick()

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 Namespace Clinicas.Tests
 
@@ -11,50 +10,14 @@ Namespace Clinicas.Tests
     ''' </summary>
     Public Class ComprasTests
 
-        ''' <summary>
-        ''' Answers the modal windows that a call opens: a message box with a Yes button gets
-        ''' Respuesta, the box asking the units of a package gets UnidadesEmpaque, the others are
-        ''' closed. Keeps their titles and the number of pages each print preview laid out.
-        ''' </summary>
-        Private Class Dialogos
-            Implements IDisposable
-            Private ReadOnly reloj As New Timer With {.Interval = 100}
-            Public ReadOnly Titulos As New List(Of String)
-            Public ReadOnly Paginas As New List(Of Integer)
-            Public Respuesta As String = "Yes"
-            Public UnidadesEmpaque As String = "12"
-
-            Public Sub New()
-                AddHandler reloj.Tick, AddressOf Responder
-                reloj.Start()
-            End Sub
-
-            Private Sub Responder(sender As Object, e As EventArgs)
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not f.Modal OrElse Not f.Visible Then Continue For
-                    Dim vista = TryCast(f, PrintPreviewDialog)
-                    If vista IsNot Nothing Then
-                        ' The pages are laid out on the preview's first paint.
-                        Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-                        If hojas Is Nothing Then Continue For
-                        Paginas.Add(hojas.Length)
-                    End If
-                    Titulos.Add(f.Text)
-                    Dim caja = TryCast(f, empaque)
-                    If caja IsNot Nothing Then
-                        caja.txtexistencia.Text = UnidadesEmpaque
-                        caja.btnaceptar.PerformClick()
-                        Continue For
-                    End If
-                    Dim boton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = Respuesta)
-                    If boton IsNot Nothing Then boton.PerformClick() Else f.Close()
-                Next
-            End Sub
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                reloj.Dispose()
-            End Sub
-        End Class
+        ''' <summary>Answers the box asking the units of a package with 12.</summary>
+        Private Shared Function Unidades(f As Form) As Boolean
+            Dim caja = TryCast(f, empaque)
+            If caja Is Nothing Then Return False
+            caja.txtexistencia.Text = "12"
+            caja.btnaceptar.PerformClick()
+            Return True
+        End Function
 
         Private Shared carpeta As String
 
@@ -112,7 +75,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub UnaCompraAplicadaSubeLasExistenciasYActualizaCostosYPrecios()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "F100", "00-100")
@@ -143,7 +106,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub UnaCompraGuardadaSeAbreSeEditaYAlBorrarlaAplicadaDevuelveLasExistencias()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "F200", "00-200")
@@ -184,7 +147,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub UnaNotaDeCreditoDevuelveMercanciaYQuedaEnNegativoEnElLibro()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "NC1", "00-300", ModMain.TipoDocCompraGastosSTR(1), "F100")
@@ -204,7 +167,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub LaCompraPorCajasConLoteEntraEnUnidadesYLaAplicadaAlFinalDelDiaEsperaAlCierre()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "F400", "00-400")
@@ -241,7 +204,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub LasLineasYElHistoricoDeComprasSeImprimen()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "F600", "00-600")
@@ -261,7 +224,7 @@ Namespace Clinicas.Tests
 
         <Fact>
         Public Sub LosErroresDelDocumentoYDeLasLineasNoGuardanNada()
-            Using d As New Dialogos
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
                 Try
                     Documento(f, "", "00-500")

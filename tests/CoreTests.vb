@@ -7,30 +7,6 @@ Imports System.IO
 ''' </summary>
 Public Class CoreTests
 
-    ''' <summary>Closes the modal windows (message boxes) a click opens, keeping their titles.</summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Titulos.Add(f.Text)
-                f.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
-
     Private Shared Function Carpeta() As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "core_" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(d & "Center")

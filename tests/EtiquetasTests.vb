@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Drawing.Printing
-Imports System.Reflection
 
 ''' <summary>
 ''' The label designer (Etiquet): picking products and services from the database, the working
@@ -8,43 +6,6 @@ Imports System.Reflection
 ''' that a preview lays out.
 ''' </summary>
 Public Class EtiquetasTests
-
-    ''' <summary>
-    ''' Answers Yes to the modal windows that a click opens (message boxes, print previews),
-    ''' keeping their titles and the number of pages each preview laid out.
-    ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-        Public ReadOnly Paginas As New List(Of Integer)
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Dim vista = TryCast(f, PrintPreviewDialog)
-                If vista IsNot Nothing Then
-                    ' The pages are laid out on the preview's first paint.
-                    Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-                    If hojas Is Nothing Then Continue For
-                    Paginas.Add(hojas.Length)
-                    f.Close()
-                    Continue For
-                End If
-                Titulos.Add(f.Text)
-                f.DialogResult = DialogResult.Yes
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
 
     Private Shared carpeta As String
 
@@ -91,7 +52,7 @@ Public Class EtiquetasTests
     Public Sub AgregaProductosDelInventarioAlListado()
         Productos()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.txtcode.Text = "GASA01"
             Assert.True(f.BuscaEnProductos("GASA01"))
             Assert.Equal("GASA ESTERIL", f.txtdescribe.Text)
@@ -118,7 +79,7 @@ Public Class EtiquetasTests
         f.txtdescribe.Text = "RESTO"
         Assert.False(f.BuscaEnProductos("NOEXISTE"))
         Assert.Equal("", f.txtdescribe.Text)
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.Button1.PerformClick()
             f.txtcode.Text = "X1" : f.txtdescribe.Text = "LIBRE" : f.txtprecio.Text = "abc"
             f.Button1.PerformClick()
@@ -148,7 +109,7 @@ Public Class EtiquetasTests
     Public Sub ActualizaLosPreciosDelListadoContraElInventario()
         Productos()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             Agregar(f, "GASA01", 1)
             f.Db1.Rows.Add("PERDIDO", "SIN FICHA", "9.00", 1, "", Today, ModMain.DevTaxNameSTR(0))
             TestDb.Exec("UPDATE productos SET pventa1 = 1.75 WHERE pcode = 'GASA01'")
@@ -207,7 +168,7 @@ Public Class EtiquetasTests
     <Fact>
     Public Sub GuardaYRecuperaElDisenoDeLaEtiqueta()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.cmbpre.Text = "Personalizada"
             f.ComboBox1.Text = "Qr"
             f.chkfecha.CheckState = CheckState.Unchecked
@@ -231,7 +192,7 @@ Public Class EtiquetasTests
     <Fact>
     Public Sub NoGuardaUnDisenoSinPlantillaNiTamano()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.cmbcombo.Text = ""
             f.cmdsalvar.PerformClick()
             f.cmbcombo.Text = "Termica Personalizada"
@@ -247,7 +208,7 @@ Public Class EtiquetasTests
     Public Sub LaVistaPreviaReparteLasEtiquetasEnHojas()
         Productos()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             Plantilla(f, "Carta I 30 Etiq. Hoja (5 x 2.5 cm)")
             Agregar(f, "GASA01", 28)
             Agregar(f, "7750001000013", 5)
@@ -267,7 +228,7 @@ Public Class EtiquetasTests
     Public Sub SinPlantillaNoHayVistaPrevia()
         Productos()
         Dim f = Abrir()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             Agregar(f, "GASA01", 1)
             f.lblplantilla.Text = ""
             f.VistaPreviaToolStripMenuItem.PerformClick()

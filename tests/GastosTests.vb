@@ -7,33 +7,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class GastosTests
 
-    ''' <summary>
-    ''' Closes the modal windows (message boxes, the supplier payments window) that a click
-    ''' opens, keeping their titles.
-    ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Titulos.Add(f.Text)
-                f.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
-
     ''' <summary>Two suppliers and two expense accounts; no expenses.</summary>
     Private Shared Sub Datos()
         TestDb.Open()

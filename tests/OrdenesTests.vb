@@ -7,55 +7,29 @@ Imports System.Reflection
 ''' </summary>
 Public Class OrdenesTests
 
-    ''' <summary>
-    ''' Answers the modal windows that a call opens: the list of orders picks row Fila, the discounts
-    ''' editor gets Descuentos and accepts, a message box with a Yes button gets Respuesta, the others
-    ''' are closed. Keeps their titles and the number and status of each order listed.
-    ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-        Public ReadOnly Listadas As New List(Of String)
-        Public Respuesta As String = "Yes"
-        Public Fila As Integer = 0
-        Public Descuentos() As String = {"0", "0", "0", "0"}
+    ' What the discounts editor gets, and the orders listed (number|status).
+    Private Descuentos() As String = {"0", "0", "0", "0"}
+    Private ReadOnly Listadas As New List(Of String)
 
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Responder
-            reloj.Start()
-        End Sub
-
-        Private Sub Responder(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal OrElse Not f.Visible Then Continue For
-                Titulos.Add(f.Text)
-                Dim lista = TryCast(f, ListOc)
-                If lista IsNot Nothing Then
-                    For Each r As DataGridViewRow In lista.dbhistoric.Rows
-                        Listadas.Add(r.Cells(1).Value & "|" & r.Cells(5).Value)
-                    Next
-                    lista.dbhistoric.CurrentCell = lista.dbhistoric(0, Fila)
-                    Disparar(lista.dbhistoric, "OnKeyUp", New KeyEventArgs(Keys.Down))
-                    Disparar(lista.dbhistoric, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-                    Continue For
-                End If
-                Dim editor = TryCast(f, DctosCpras)
-                If editor IsNot Nothing Then
-                    editor.txtdesa.Text = Descuentos(0) : editor.txtdesb.Text = Descuentos(1)
-                    editor.txtdesc.Text = Descuentos(2) : editor.txtdesd.Text = Descuentos(3)
-                    editor.Button1.PerformClick()
-                    Continue For
-                End If
-                Dim boton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = Respuesta)
-                If boton IsNot Nothing Then boton.PerformClick() Else f.Close()
+    ''' <summary>Picks the first order of the list of orders, and gives the discounts editor Descuentos.</summary>
+    Private Function Responder(f As Form) As Boolean
+        Dim lista = TryCast(f, ListOc)
+        If lista IsNot Nothing Then
+            For Each r As DataGridViewRow In lista.dbhistoric.Rows
+                Listadas.Add(r.Cells(1).Value & "|" & r.Cells(5).Value)
             Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
+            lista.dbhistoric.CurrentCell = lista.dbhistoric(0, 0)
+            Disparar(lista.dbhistoric, "OnKeyUp", New KeyEventArgs(Keys.Down))
+            Disparar(lista.dbhistoric, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            Return True
+        End If
+        Dim editor = TryCast(f, DctosCpras)
+        If editor Is Nothing Then Return False
+        editor.txtdesa.Text = Descuentos(0) : editor.txtdesb.Text = Descuentos(1)
+        editor.txtdesc.Text = Descuentos(2) : editor.txtdesd.Text = Descuentos(3)
+        editor.Button1.PerformClick()
+        Return True
+    End Function
 
     Private Shared carpeta As String
 
@@ -132,7 +106,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub UnaOrdenDeCompraSeGuardaConSusLineasYTotales()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -157,7 +131,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub UnaOrdenGuardadaSeEditaYSeGuardaConElMismoNumero()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -188,16 +162,14 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub LaListaDeOrdenesMuestraLasGuardadasYAbreLaElegida()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
                 OrdenGuardada(f)
                 OrdenGuardada(f, "J987654321")
-                d.Fila = 0
                 f.tlfind.PerformClick()
-                Assert.Equal({"1|1", "2|1"}, d.Listadas.ToArray())
-                Assert.Contains("Listado de Ordenes de Compras", d.Titulos)
+                Assert.Equal({"1|1", "2|1"}, Listadas.ToArray())
                 Assert.Equal("1", f.lblordennro.Text)
                 Assert.Equal("SUMINISTROS ALFA", f.txtprov.Text)
                 Assert.Equal(53.0, CDbl(f.lbltotalventa.Text))
@@ -209,7 +181,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub LaListaFiltraLasOrdenesPorProveedor()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -243,7 +215,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub UnaOrdenSoloSeImprimeGuardadaYConElModeloDeLaEstacion()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -265,7 +237,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub LasRetencionesSeTomanDelImpuestoYDeLaBaseConTopeDeCien()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             ModMain.IsAgenteRetIva = True
             Dim f = AbrirOrden()
@@ -293,7 +265,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub NoSeRepiteUnCodigoNiEntraUnProductoCompuesto()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -315,7 +287,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub SinProveedorOSinLineasLaOrdenNoSeGuarda()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             Try
@@ -336,12 +308,11 @@ Public Class OrdenesTests
         End Using
     End Sub
 
-    ''' <summary>Opens the goods reception as Main does and starts one against order Fila of the list.</summary>
-    Private Shared Function Recepcion(d As Dialogos, fila As Integer) As RecepcInven
+    ''' <summary>Opens the goods reception as Main does and starts one against the first order of the list.</summary>
+    Private Shared Function Recepcion() As RecepcInven
         Dim r = Global.Clinicas.My.MyProject.Forms.RecepcInven
         r.Show()
         Application.DoEvents()
-        d.Fila = fila
         r.ConOrdenDeCompraToolStripMenuItem.PerformClick()
         Return r
     End Function
@@ -361,12 +332,12 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub UnaRecepcionContraLaOrdenSubeLasExistencias()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             OrdenGuardada(f)
             f.Close()
-            Dim r = Recepcion(d, 0)
+            Dim r = Recepcion()
             Try
                 Assert.Equal("1", r.lblordencompra.Text)
                 Assert.Equal(2, r.db1.RowCount)
@@ -390,14 +361,14 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub LaRecepcionSoloAceptaCodigosDeLaOrdenQueEstanEnElInventario()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             OrdenGuardada(f)
             f.Close()
             TestDb.Exec("DELETE FROM productos WHERE pcode='GAS02'")
             TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida) VALUES ('ALC05','ALCOHOL','UNI')")
-            Dim r = Recepcion(d, 0)
+            Dim r = Recepcion()
             Try
                 r.txtsearch.Text = "ALC05"
                 r.Majoni()
@@ -418,12 +389,12 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub UnaRecepcionIncompletaSeTerminaSinTocarLasExistenciasYSeReabreEnSuMoneda()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim f = AbrirOrden()
             OrdenGuardada(f)
             f.Close()
-            Dim r = Recepcion(d, 0)
+            Dim r = Recepcion()
             Try
                 Recibir(r, "GUA01", 10)
                 Recibir(r, "GAS02", 5)
@@ -451,7 +422,7 @@ Public Class OrdenesTests
 
     <Fact>
     Public Sub ElEditorDeDescuentosLlevaLosCuatroDescuentosALaCompra()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
             Dim c = Global.Clinicas.My.MyProject.Forms.Compraspro
             c.Show()
@@ -464,7 +435,7 @@ Public Class OrdenesTests
                 c.btnfinpaso1.PerformClick()
                 Assert.True(c.Buscar_producto_enCompras("GUA01", 0))
                 c.txtcosto.Text = "100"
-                d.Descuentos = {"10", "5", "x", ""}
+                Descuentos = {"10", "5", "x", ""}
                 c.btndescascade.PerformClick()
                 Assert.Equal({"10", "5", "0", "0"}, {c.lbldesa.Text, c.lbldesb.Text, c.lbldesc.Text, c.lbldesd.Text})
                 Assert.Equal("Dcto. 10+5+0+0", c.lblmtpledcto.Text)

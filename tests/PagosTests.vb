@@ -13,45 +13,6 @@ Namespace Global.Clinicas.Tests
     Public Class PagosTests
 
         ''' <summary>
-        ''' Acts on the modal windows a call opens: Accion gets each one (it returns True when it
-        ''' dealt with it); message boxes are closed and their titles kept.
-        ''' </summary>
-        Private Class Modales
-            Implements IDisposable
-            Private ReadOnly reloj As New Timer With {.Interval = 100}
-            Private ReadOnly Accion As Func(Of Form, Boolean)
-            Public ReadOnly Titulos As New List(Of String)
-            Private ReadOnly Ocupadas As New HashSet(Of Form)
-
-            Public Sub New(ByVal NAccion As Func(Of Form, Boolean))
-                Accion = NAccion
-                AddHandler reloj.Tick, AddressOf Atender
-                reloj.Start()
-            End Sub
-
-            ' The action runs from the message loop, not inside the timer's tick, so a window it
-            ' opens in turn is served too.
-            Private Sub Atender(sender As Object, e As EventArgs)
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
-                    If Not f.Modal Then Continue For
-                    If Not Ocupadas.Add(f) Then Exit For
-                    f.BeginInvoke(New Action(Sub()
-                                                 If Accion Is Nothing OrElse Not Accion(f) Then
-                                                     Titulos.Add(f.Text)
-                                                     f.Close()
-                                                 End If
-                                                 Ocupadas.Remove(f)
-                                             End Sub))
-                    Exit For
-                Next
-            End Sub
-
-            Public Sub Dispose() Implements IDisposable.Dispose
-                reloj.Dispose()
-            End Sub
-        End Class
-
-        ''' <summary>
         ''' Fresh payment data: cash in Bs and in USD (rate 40), a debit card that only takes money
         ''' in, a sale of 100 in ventas and a customer with 50 in favour.
         ''' </summary>
@@ -123,7 +84,7 @@ Namespace Global.Clinicas.Tests
         <Fact>
         Public Sub SoloElEfectivoPasaDeLoQueFaltaYElVueltoNoPasaDeLoQueSeDebe()
             Preparar()
-            Using m As New Modales(Nothing)
+            Using m As New Dialogos
                 Pagar(502, 100, 2, "150")
                 Pagar(502, 100, 0, "120")
                 Pagar(502, 20, 0, "30", 2)
@@ -145,7 +106,7 @@ Namespace Global.Clinicas.Tests
         <Fact>
         Public Sub ElSaldoAFavorSeDescuentaAlPagarYVuelveAlBorrarElPago()
             Preparar()
-            Using m As New Modales(Nothing)
+            Using m As New Dialogos
                 Pagar(503, 100, 0, "30", 1, 50)
                 Assert.Equal(20.0, CDbl(TestDb.Scalar("SELECT ciafavor FROM clientes WHERE crif='V12345678'")))
                 Pagar(503, 70, 0, "25", 1, 20)
@@ -160,20 +121,19 @@ Namespace Global.Clinicas.Tests
         <Fact>
         Public Sub UnIngresoDeCajaChicaSeRegistraConSusPagosYLosCierra()
             Preparar()
-            Dim pasos As Integer = 0
-            Using m As New Modales(Function(f)
-                                       If TypeOf f Is MediosPagosAdd Then
-                                           Dim d = CType(f, MediosPagosAdd)
-                                           d.CmbMedio.SelectedIndex = 0 : d.TxtMonto.Text = "35" : d.BtnAgregar.PerformClick()
-                                           Return True
-                                       ElseIf TypeOf f Is PagoCtrlNew Then
-                                           Dim c = CType(f, PagoCtrlNew)
-                                           pasos += 1
-                                           If pasos = 1 Then c.Button7.PerformClick() Else c.Button1.PerformClick()
-                                           Return True
-                                       End If
-                                       Return False
-                                   End Function)
+            Using m As New Dialogos(Accion:=Function(f)
+                                                If TypeOf f Is MediosPagosAdd Then
+                                                    Dim d = CType(f, MediosPagosAdd)
+                                                    d.CmbMedio.SelectedIndex = 0 : d.TxtMonto.Text = "35" : d.BtnAgregar.PerformClick()
+                                                    Return True
+                                                ElseIf TypeOf f Is PagoCtrlNew Then
+                                                    Dim c = CType(f, PagoCtrlNew)
+                                                    c.Button7.PerformClick()
+                                                    c.Button1.PerformClick()
+                                                    Return True
+                                                End If
+                                                Return False
+                                            End Function)
                 ModMain.PrepararDocsIngresosNew(5, 1, 35, "Aumento de fondo", "Fondo", "0", Today.ToShortDateString(), 0, 0, 0, 0, 0, False, 0, "", 0, "CAJERO", "CAJA1", 40, False)
             End Using
             Global.Clinicas.My.MyProject.Forms.MediosPagosAdd.Dispose()
@@ -198,14 +158,14 @@ Namespace Global.Clinicas.Tests
         <Fact>
         Public Sub LaPantallaPagosSumaEfectivoYTarjetaYMuestraLoQueFalta()
             Preparar()
-            Using m As New Modales(Function(f)
-                                       Dim d = TryCast(f, PagoMedioDialogo)
-                                       If d Is Nothing Then Return False
-                                       d.TxtMonto.Text = If(TypeOf d Is checkpaid, "60", "40")
-                                       d.TxtReferencia.Text = "R77"
-                                       d.BtnAceptar.PerformClick()
-                                       Return True
-                                   End Function)
+            Using m As New Dialogos(Accion:=Function(f)
+                                                Dim d = TryCast(f, PagoMedioDialogo)
+                                                If d Is Nothing Then Return False
+                                                d.TxtMonto.Text = If(TypeOf d Is checkpaid, "60", "40")
+                                                d.TxtReferencia.Text = "R77"
+                                                d.BtnAceptar.PerformClick()
+                                                Return True
+                                            End Function)
                 Dim p = Global.Clinicas.My.MyProject.Forms.Pagos
                 p.Show()
                 Application.DoEvents()
@@ -250,7 +210,7 @@ Namespace Global.Clinicas.Tests
             Assert.True(f.grpacciones.Enabled)
             f.cmbop.SelectedItem = "Precierre de Lote"
             f.DevolverParametrodeFunciones()
-            Using m As New Modales(Nothing)
+            Using m As New Dialogos
                 f.tlexecute.PerformClick()
             End Using
             Assert.Equal("Satisfactoria", f.Label4.Text)
@@ -265,10 +225,10 @@ Namespace Global.Clinicas.Tests
             Dim s = Pasarela()
             Dim plataforma As New MchSePotocols
             Dim respuesta As String
-            Using m As New Modales(Function(f)
-                                       If TypeOf f Is Tpay_GetDatosCard Then CType(f, Tpay_GetDatosCard).BtnProcesar.PerformClick() : Return True
-                                       Return False
-                                   End Function)
+            Using m As New Dialogos(Accion:=Function(f)
+                                                If TypeOf f Is Tpay_GetDatosCard Then CType(f, Tpay_GetDatosCard).BtnProcesar.PerformClick() : Return True
+                                                Return False
+                                            End Function)
                 respuesta = plataforma.Compra_TarjetasN(1, 25, "V12345678", 0, "P1", "CAJERO", 0)
                 Dim campos() As String = Split(respuesta, "|")
                 Assert.Equal("201", campos(0))

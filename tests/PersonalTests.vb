@@ -9,43 +9,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class PersonalTests
 
-    ''' <summary>
-    ''' Answers the modal windows a click opens with Yes (message boxes; the print dialog is so
-    ''' closed without printing), keeping their titles; print previews are closed, keeping their
-    ''' pages.
-    ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-        Public ReadOnly Paginas As New List(Of Integer)
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Dim vista = TryCast(f, PrintPreviewDialog)
-                If vista IsNot Nothing Then
-                    Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-                    If hojas Is Nothing Then Continue For
-                    Paginas.Add(hojas.Length)
-                    f.Close()
-                    Continue For
-                End If
-                Titulos.Add(f.Text)
-                f.DialogResult = DialogResult.Yes
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
-
     Private Shared carpeta As String
 
     ''' <summary>Empty staff tables, today as the cash date and a fresh folder for the files.</summary>
@@ -80,7 +43,7 @@ Public Class PersonalTests
 
     ''' <summary>Clicks a button or a toolbar button, answering what it opens.</summary>
     Private Shared Function Clic(boton As Object) As List(Of String)
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             boton.PerformClick()
             Application.DoEvents()
             Return d.Titulos
@@ -178,7 +141,7 @@ Public Class PersonalTests
         Dim f = Abrir(Of Vendedores)()
         Dim avisos As List(Of String)
         f.Cmbmoving.Text = "MES ACTUAL"
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.BtnConsulta.PerformClick()
             avisos = d.Titulos
         End Using
@@ -296,7 +259,7 @@ Public Class PersonalTests
         Assert.Equal(M(680), f.lbltotalcargosr.Text)
         Assert.Equal(M(27), f.lbltotaldeducr.Text)
         Assert.Equal(M(653), f.lblapagar.Text)
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             f.Btnpagar1.PerformClick()
             Assert.Contains("Procesar Pago", d.Titulos)
         End Using
@@ -337,7 +300,7 @@ Public Class PersonalTests
         Clic(f.tlsalvar)
         f.tlPrepararpagos.PerformClick()
         f.PreprarDatosRecibo()
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes)
             GetType(empleados).GetMethod("Print_Recibo", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {False})
             Assert.Equal({1}, d.Paginas)
         End Using

@@ -7,37 +7,6 @@ Imports System.IO
 ''' </summary>
 Public Class ReportesTests
 
-    ''' <summary>Closes the modal windows a step opens, keeping their titles and preview pages.</summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-        Public Paginas As Integer
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Dim vista = TryCast(f, PrintPreviewDialog)
-                If vista IsNot Nothing Then
-                    Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-                    If hojas Is Nothing Then Continue For
-                    Paginas = hojas.Length
-                End If
-                Titulos.Add(f.Text)
-                f.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
-
     Private Shared ReadOnly Hoy As Date = Today
     Private Shared carpeta As String
 
@@ -126,7 +95,7 @@ Public Class ReportesTests
         f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
         Using d As New Dialogos
             f.ImprimirAlla(0, False)
-            Assert.Equal(1, d.Paginas)
+            Assert.Equal({1}, d.Paginas)
         End Using
     End Sub
 

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Drawing.Printing
 
 ''' <summary>
 ''' Transfers (Traslados): the list a transfer is made of, the stock it moves between the places
@@ -10,46 +9,30 @@ Imports System.Drawing.Printing
 Public Class TrasladosTests
 
     ''' <summary>
-    ''' Answers the modal windows a click opens: Yes, or No to the titles in Negar; Acciones acts
-    ''' on a dialog by its title instead; print previews are closed, keeping their pages.
+    ''' Acts on a dialog by its title as the user does: picks the first branch, takes 3 of the
+    ''' second lot, picks the MATERIAL MEDICO department, and refuses a manual transfer.
     ''' </summary>
-    Private Class Dialogos
-        Implements IDisposable
-        Private ReadOnly reloj As New Timer With {.Interval = 100}
-        Public ReadOnly Titulos As New List(Of String)
-        Public ReadOnly Paginas As New List(Of Integer)
-        Public ReadOnly Negar As New List(Of String)
-        Public ReadOnly Acciones As New Dictionary(Of String, Action(Of Form))
-
-        Public Sub New()
-            AddHandler reloj.Tick, AddressOf Cerrar
-            reloj.Start()
-        End Sub
-
-        Private Sub Cerrar(sender As Object, e As EventArgs)
-            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                If Not f.Modal Then Continue For
-                Dim vista = TryCast(f, PrintPreviewDialog)
-                If vista IsNot Nothing Then
-                    Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-                    If hojas Is Nothing Then Continue For
-                    Paginas.Add(hojas.Length)
-                    f.Close()
-                    Continue For
-                End If
-                Titulos.Add(f.Text)
-                If Acciones.ContainsKey(f.Text) Then
-                    Acciones(f.Text)(f)
-                Else
-                    f.DialogResult = If(Negar.Contains(f.Text), DialogResult.No, DialogResult.Yes)
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            reloj.Dispose()
-        End Sub
-    End Class
+    Private Shared Function Responder(f As Form) As Boolean
+        Select Case f.Text
+            Case "Sucursales"
+                Dim g = DirectCast(f, SucursalesMain).db1
+                g.CurrentCell = g.Rows(0).Cells(0)
+                Disparar(g, "OnDoubleClick")
+            Case "Lotes"
+                Dim l = DirectCast(f, LotesAdd)
+                DirectCast(l.db1.DataSource, DataTable).Rows(1)("Cantidad") = 3
+                l.btnaceptar.PerformClick()
+            Case "Departamentos y Marcas"
+                Dim p = DirectCast(f, Departamentos)
+                p.db1.CurrentCell = p.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Nombre").Value) = "MATERIAL MEDICO").Cells(0)
+                p.btnelegir.PerformClick()
+            Case "Traslado Manual"
+                f.DialogResult = DialogResult.No
+            Case Else
+                Return False
+        End Select
+        Return True
+    End Function
 
     Private Const Sucursal As String = "d3clinic_test_suc"
     Private Shared carpeta As String
@@ -79,15 +62,10 @@ Public Class TrasladosTests
     End Sub
 
     ''' <summary>Opens the screen as Main does and starts a transfer (1: to a branch) with its header.</summary>
-    Private Shared Function Nuevo(ByVal ambito As Integer, d As Dialogos) As Traslados
+    Private Shared Function Nuevo(ByVal ambito As Integer) As Traslados
         Dim f = Global.Clinicas.My.MyProject.Forms.Traslados
         f.Show()
         Application.DoEvents()
-        d.Acciones("Sucursales") = Sub(s)
-                                       Dim g = DirectCast(s, SucursalesMain).db1
-                                       g.CurrentCell = g.Rows(0).Cells(0)
-                                       Disparar(g, "OnDoubleClick")
-                                   End Sub
         If ambito = 1 Then f.TrasladoASucursalesToolStripMenuItem.PerformClick() Else f.TrasladoLocalToolStripMenuItem.PerformClick()
         f.txtemisor.Text = "Ana Perez"
         f.cmbmotivotr.Text = "Reponer deposito"
@@ -119,8 +97,8 @@ Public Class TrasladosTests
     <Fact>
     Public Sub TrasladoLocalMueveLaExistenciaYQuedaEnElHistorico()
         Datos()
-        Using d As New Dialogos
-            Dim f = Nuevo(0, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
             Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
             Agregar(f, "GASA01", "Existencia Local", "Deposito 1", "4")
             Assert.Equal(2, f.DbTrasl.Rows.Count)
@@ -147,8 +125,8 @@ Public Class TrasladosTests
     <Fact>
     Public Sub TrasladoASucursalEntraEnElServidorDeLaSucursal()
         Datos()
-        Using d As New Dialogos
-            Dim f = Nuevo(1, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(1)
             Assert.Equal("NORTE", f.LxtNombresucursal.Text)
             Agregar(f, "JER5", "Existencia Local", "Deposito 2", "3")
             Agregar(f, "GASA01", "Existencia Local", "Existencia Local", "2")
@@ -178,8 +156,8 @@ Public Class TrasladosTests
     <Fact>
     Public Sub LaListaNoAdmiteMasDeLoQueHayNiRepetidosNiElMismoLugar()
         Datos()
-        Using d As New Dialogos
-            Dim f = Nuevo(0, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
             Agregar(f, "GASA01", "Existencia Local", "Deposito 1", "11")
             Assert.Equal(0, f.DbTrasl.Rows.Count)
             Agregar(f, "JER5", "Existencia Local", "Existencia Local", "1")
@@ -197,8 +175,8 @@ Public Class TrasladosTests
     <Fact>
     Public Sub SinLaExistenciaAlAplicarNoSeMueveNadaNiSeTomaNumero()
         Datos()
-        Using d As New Dialogos
-            Dim f = Nuevo(0, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
             Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
             Agregar(f, "GASA01", "Existencia Local", "Deposito 1", "4")
             TestDb.Exec("UPDATE productos SET pexiste=2 WHERE pcode='GASA01'")
@@ -216,9 +194,8 @@ Public Class TrasladosTests
     Public Sub SucursalQueNoRespondeYSinTrasladoManualNoMueveNada()
         Datos()
         TestDb.Exec("UPDATE sucursal SET suc_equipo='no_existe_suc'")
-        Using d As New Dialogos
-            d.Negar.Add("Traslado Manual")
-            Dim f = Nuevo(1, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(1)
             Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
             f.cmdpr.PerformClick()
             Assert.Contains("Sucursal  - Sin Conexión", d.Titulos)
@@ -232,8 +209,8 @@ Public Class TrasladosTests
     <Fact>
     Public Sub UnTrasladoGuardadoSeAbreConTodasSusFilas()
         Datos()
-        Using d As New Dialogos
-            Dim f = Nuevo(0, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
             Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
             Agregar(f, "GASA01", "Existencia Local", "Deposito 1", "4")
             f.cmdsaves.PerformClick()
@@ -251,13 +228,8 @@ Public Class TrasladosTests
         Datos()
         TestDb.Exec("UPDATE productos SET ploteis=1 WHERE pcode='JER5'")
         TestDb.Exec("INSERT INTO lotes (lpcode,lpcombo,lpvence,lexiste) VALUES ('JER5','L1','2027-01-31',12),('JER5','L2','2027-06-30',8)")
-        Using d As New Dialogos
-            d.Acciones("Lotes") = Sub(s)
-                                      Dim l = DirectCast(s, LotesAdd)
-                                      DirectCast(l.db1.DataSource, DataTable).Rows(1)("Cantidad") = 3
-                                      l.btnaceptar.PerformClick()
-                                  End Sub
-            Dim f = Nuevo(0, d)
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
             Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
             Assert.Equal("L2", f.DbTrasl.Item(12, 0).Value)
             f.cmdpr.PerformClick()
@@ -284,12 +256,7 @@ Public Class TrasladosTests
         TestDb.Exec("DELETE FROM mlinea")
         TestDb.Exec("INSERT INTO mlinea (lcodigo,llinea,ltipolinea) VALUES (1,'MATERIAL MEDICO',0),(2,'LIMPIEZA',0)")
         TestDb.Exec("UPDATE productos SET pdescuenta=0, pdepaid=IF(pcode='ALC1',2,1)")
-        Using d As New Dialogos
-            d.Acciones("Departamentos y Marcas") = Sub(s)
-                                                       Dim p = DirectCast(s, Departamentos)
-                                                       p.db1.CurrentCell = p.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Nombre").Value) = "MATERIAL MEDICO").Cells(0)
-                                                       p.btnelegir.PerformClick()
-                                                   End Sub
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Global.Clinicas.My.MyProject.Forms.accmore
             f.Show()
             Application.DoEvents()
@@ -314,7 +281,7 @@ Public Class TrasladosTests
         Datos()
         TestDb.Exec("DELETE FROM servicios")
         TestDb.Exec("INSERT INTO servicios (scode,sdescribe,sventa1,scomision) VALUES ('S1','CONSULTA GENERAL',20,0),('S2','CONSULTA PEDIATRICA',25,0),('S3','RAYOS X',40,0)")
-        Using d As New Dialogos
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Global.Clinicas.My.MyProject.Forms.accservi
             Filtrar(f, f.QueContengaLaPalabraToolStripMenuItem, f.txtfilt1, "consulta")
             Assert.Equal(2, f.dbchargue.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
