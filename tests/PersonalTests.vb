@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' Staff, sellers, setup and clinic records: sellers and their commissions (Vendedores),
 ''' employees, salaries and payroll (empleados), the parameters the program runs on (Setup),
 ''' service orders (OrderServices), the counts of the data collectors (scanpalm) and the doctors'
-''' specialties (Especility, MedicosAdd).
+''' specialties (Especility, MedicosAdd) and the patients (Pacientes).
 ''' </summary>
 Public Class PersonalTests
 
@@ -471,6 +471,29 @@ Public Class PersonalTests
         f.TxtCartaAval.Text = "CA-2" : f.TxtIntervencion.Text = "CONTROL"
         Clic(f.TlIncluir)
         Assert.Equal("CONTROL", TestDb.Scalar("SELECT ainterviene FROM acartas WHERE aval='CA-2' AND aidpaciente=7"))
+    End Sub
+    <Fact>
+    Public Sub UnPacienteSeGuardaSeEditaDesdeLaListaYElPagoLoEncuentraPorSuCedula()
+        Datos()
+        TestDb.Exec("DELETE FROM pacientes")
+        Dim f = Abrir(Of Pacientes)()
+        ' Without a RIF nothing is saved.
+        f.txtnombre.Text = "Elena Paz"
+        Assert.Equal({"Pacientes"}, Clic(f.btnguardar))
+        Assert.Equal(0L, Contar("pacientes"))
+        f.txtrif.Text = "V-12.345.678" : f.txthistoria.Text = "h-1" : Clic(f.btnguardar)
+        f.txtrif.Text = "V-9" : f.txtnombre.Text = "Luis Mora" : Clic(f.btnguardar)
+        f.db1.CurrentCell = f.db1.Rows(0).Cells(0)
+        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.db1, {New DataGridViewCellEventArgs(0, 0)})
+        Assert.Equal("H-1", f.txthistoria.Text)
+        f.txtnombre.Text = "Elena Paz de Mora" : Clic(f.btnguardar)
+        f.Close()
+        Assert.Equal(2L, Contar("pacientes"))
+        Dim p As New PagoNew
+        Assert.True(p.LocalPaciente("V-12.345.678", True))
+        Assert.Equal("ELENA PAZ DE MORA", p.TxtPnombre.Text)
+        Assert.Equal("H-1", p.lblhistoria.Text)
+        p.Dispose()
     End Sub
 #End Region
 End Class
