@@ -2,7 +2,7 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Shows one stored sales document (header labels, lines in db1, payments in Db2) as ModMain
-''' loads it (MostrarMyDocumento); AutosumaEmisiones totals the lines and ExportarFacturita writes
+''' loads it (MostrarMyDocumento); AutosumaEmisiones totals it with its taxes, ExportarFacturita writes
 ''' the document to a file. Reimprimir prints it again under its own number through the route that
 ''' issues it (StarInvoiceService, StarOrdenEntregaService for a delivery note). On an invoice, the
 ''' credit note button first turns the grid into the quantities still to return of each line;
@@ -19,11 +19,36 @@ Partial Public Class Emisiones
     End Function
 
     Friend Sub AutosumaEmisiones()
-        Dim total As Double = 0
-        For Each fila As DataGridViewRow In db1.Rows
-            If db1.ColumnCount > 4 Then total += Val(Reemplazardecimales(CStr(If(fila.Cells(4).Value, "0"))))
+        TotalDevolucion()
+    End Sub
+
+    ''' <summary>The shown document's payments (ispagos) in Db2; money given out shows negative.</summary>
+    Friend Sub CargarPagos()
+        If Db2.ColumnCount = 0 Then
+            For Each Titulo As String In {"Fecha", "Medio", "Moneda", "Monto", "Tasa", "Monto " & Mone.ToString, "Referencia"}
+                Db2.Columns.Add(Titulo, Titulo)
+            Next
+        End If
+        Db2.Rows.Clear()
+        Dim Tabla As New DataTable
+        Try
+            Using con As MySqlConnection = NuevaConexionDB()
+                con.Open()
+                Dim micommand As New MySqlCommand("select * from ispagos where sidped=@p and stipodoc=@t order by sidpayme", con)
+                micommand.Parameters.AddWithValue("@p", Val(lblpedido.Text))
+                micommand.Parameters.AddWithValue("@t", DevTipoDocumentoSoloPagosByte(ltipo.Text))
+                Using Adaptador As New MySqlDataAdapter(micommand)
+                    Adaptador.Fill(Tabla)
+                End Using
+            End Using
+        Catch ex As Exception
+            Errores_locales(Err.Number, ex.Message, "Leyendo pagos de " & ltipo.Text & " " & ldoc.Text)
+        End Try
+        For Each Pago As DataRow In Tabla.Rows
+            Dim Signo As Integer = If(Num(Pago("sdebehaber")) <> 0, -1, 1)
+            Db2.Rows.Add(FechaFormatedCustomFromYMD(Pago("sdatepay").ToString), Pago("sdeta").ToString, DevMonedaSTR(CInt(Num(Pago("smoneda")))), My_Formati(Signo * Num(Pago("smontob")), decTot, 1),
+                         My_Formati(Num(Pago("stcambio")), decTot, 1), My_Formati(Signo * Num(Pago("smontoa")), decTot, 1), Pago("sref").ToString)
         Next
-        lbltotal.Text = My_Formati(total, decTot, 1)
     End Sub
 
     Friend Function ExportarFacturita(ByVal Nfile As String, ByVal Ntipo As String) As Boolean

@@ -89,7 +89,7 @@ Partial Public Class MediosPagosAdd
         LblMoneda.Text = DevMonedaSTR(Moneda)
         LblTasa.Text = If(Moneda = 0, "", "Tasa " & My_Formati(Tasa(Moneda), decTot, 1))
         Dim Sugerido As Double = MontoFalta
-        Sugerido = PriceInDifMoneyDownS(Sugerido, Tasa(Moneda))
+        If Tasa(Moneda) > 0 Then Sugerido /= Tasa(Moneda)
         If Medios(CmbMedio.SelectedIndex).Length > 4 Then Sugerido = Math.Min(Sugerido, Val(Medios(CmbMedio.SelectedIndex)(4)))
         TxtMonto.Text = My_Formati(Sugerido, decTot)
     End Sub
@@ -109,7 +109,8 @@ Partial Public Class MediosPagosAdd
         Dim Medio() As String = Medios(CmbMedio.SelectedIndex)
         Dim Moneda As Integer = CInt(Medio(2)), Categoria As Byte = CByte(Medio(3))
         Dim Monto As Double = CDbl(TxtMonto.Text)
-        Dim Local As Double = PriceInDifMoneyUPS(Monto, Tasa(Moneda))
+        ' A payment in another currency counts at its rate, whatever the price setting.
+        Dim Local As Double = If(Tasa(Moneda) > 0, Monto * Tasa(Moneda), Monto)
         Dim Excede As Boolean = Math.Round(Local - MontoFalta, decTot) > 0
         If Excede And Not PermiteSobreGiro Then
             If Salida Then

@@ -403,6 +403,7 @@ Partial Module ModMain
                 ' looked up by fpedid, the resolved type and the date already shown in lfecha,
                 ' which AbrirVentaNews passes back through FechaFormatedYMD.
                 Dim AbriDXX0 = AbrirVentaNews(eldocumento, tipoF, Emisiones.lfecha.Text, Emisiones.lblvtasaCambioX.Text)
+                Emisiones.CargarPagos()
                 If AbriDXX0 = True Then
                     Emisiones.AutosumaEmisiones()
                 End If

@@ -272,13 +272,13 @@ Partial Public Class PagoNew
         End If
     End Sub
     Public Sub ClonarCliente()
-        ' The copy happens only when the RIF differs. With the same RIF, the name, id, address and
-        ' phone in ventas are left as they are.
+        ' The id always follows the payment screen's client. The rest is copied only when the RIF
+        ' differs; with the same RIF, the name, address and phone in ventas are left as they are.
+        ventas.lblidcl.Text = Val(lblidcl.Text)
         If ventas.TxtRif.Text = TxtRif.Text Then
         Else
             ventas.TxtRif.Text = TxtRif.Text
             ventas.LblNcliente.Text = LblNcliente.Text
-            ventas.lblidcl.Text = Val(lblidcl.Text)
             ventas.TxtDirv.Text = TxtDirv.Text
             ventas.TxtTelV.Text = TxtTelV.Text
         End If

@@ -427,8 +427,7 @@ Partial Public Class ventas
             Errores_locales(Err.Number, ex.Message, "Descargando existencias del pedido " & Pedido)
         End Try
         If MontoCredito > 0 Then
-            Dim TipoDeuda As Byte = If(lblmoneda.Text = Mone.ToString, 1, 2)
-            Inst_CrearEditarDeudaClientexDocs(0, TipoDeuda, Val(lblidcl.Text), Pedido, DevTipoDocumentoSoloPagosByte(TipoDocumento), NFacturaGeneral, Fecha, FechaVence,
+            Inst_CrearEditarDeudaClientexDocs(0, 0, Val(lblidcl.Text), Pedido, DevTipoDocumentoSoloPagosByte(TipoDocumento), NFacturaGeneral, Fecha, FechaVence,
                                               DevMonedaID(lblmoneda.Text), MontoCredito, 0, Tasa, 0, IdVende, "", 0, OperadorDiariodeTurno, 0, TipoDocumento)
         End If
         Local_Clears(True)

@@ -53,6 +53,8 @@ Namespace Global.Clinicas.Tests
         <Fact>
         Public Sub UnaVentaSePagaEnDosMonedasYMediosYQuedaExacta()
             Preparar()
+            ' A payment's currency counts at its rate whatever the price setting.
+            ModMain.PvpEnOtraMOneda = False
             Pagar(501, 100, 1, "2")
             Pagar(501, 20, 2, "20")
             Assert.Equal(80.0, CDbl(TestDb.Scalar("SELECT smontoa FROM ispagos WHERE sidped=501 AND smoneda=1")))
