@@ -96,7 +96,7 @@ Partial Public Class Etiquet
             'Precios de venta.
             If ven1 > 0 Then
                 If yesIva = False Then
-                    Spr1 = Spr1 * Format(vi, "00.00")
+                    ven1 = ven1 + ven1 * vi / 100
                 End If
                 Spr1 = txtprex.Text & " " & lblhidemoneda.Text & " " & My_Formati(ven1, decTot, 1)
                 If e = True Then
@@ -106,7 +106,7 @@ Partial Public Class Etiquet
             End If
             If ven2 > 0 Then
                 If yesIva = False Then
-                    Spr2 = Spr2 * Format(vi, "00.00")
+                    ven2 = ven2 + ven2 * vi / 100
                 End If
                 Spr2 = txtprex.Text & " " & lblhidemoneda.Text & " " & My_Formati(ven2, decTot, 1)
                 If e = True Then
@@ -117,7 +117,7 @@ Partial Public Class Etiquet
             'Precios de oferta.
             If ofer1 > 0 Then
                 If yesIva = False Then
-                    Spr3 = Spr3 * Format(vi, "00.00")
+                    ofer1 = ofer1 + ofer1 * vi / 100
                 End If
 
                 Spr3 = txtprex.Text & " " & lblhidemoneda.Text & " " & My_Formati(ofer1, decTot, 1)
@@ -128,7 +128,7 @@ Partial Public Class Etiquet
             'Precios Pack.
             If pack1 > 0 Then
                 If yesIva = False Then
-                    Spr4 = Spr4 * Format(vi, "00.00")
+                    pack1 = pack1 + pack1 * vi / 100
                 End If
 
                 Spr4 = txtprex.Text & " " & lblhidemoneda.Text & " " & My_Formati(pack1, decTot, 1)
@@ -143,7 +143,7 @@ Partial Public Class Etiquet
 
             If epx1 > 0 Then
                 If yesIva = False Then
-                    Spr5 = Spr5 * Format(vi, "00.00")
+                    epx1 = epx1 + epx1 * vi / 100
                 End If
                 Spr5 = txtprex.Text & " " & lblhidemoneda.Text & " " & My_Formati(epx1, decTot, 1)
 

@@ -242,7 +242,7 @@ Partial Public Class Etiquet
                 Dim VlFecha As String = ""
                 ' Column 5 holds the date, and its first 10 characters are used. An empty cell
                 ' falls back to the cash-register date.
-                If Not Db1.Item(5, linea).Value = "" Then
+                If CStr(Db1.Item(5, linea).Value) <> "" Then
                     VlFecha = Microsoft.VisualBasic.Left(Db1.Item(5, linea).Value, 10)
                 Else 'fecha caja
                     VlFecha = Main.LblFecaja.Text

@@ -499,6 +499,8 @@ Friend Function VerificarPermisosdeRutasyRed() As Boolean
     End If
     ' A company whose folder is missing gets its folder tree.
     If Not My.Computer.FileSystem.DirectoryExists(RutaMain.ToString & EmpFolder) Then MakeFoldersVersion(RutaMain.ToString & EmpFolder)
+    ' So does the company's folder beside the program, where the label layouts are kept.
+    If Not My.Computer.FileSystem.DirectoryExists(RutaLocal.ToString & EmpFolder & "Servicios") Then MakeFoldersVersion(RutaLocal.ToString & EmpFolder)
     Return True
 End Function
 Friend Sub VerificarModulos()   '::: Activo Y Desactivo los modos de trabajo 

@@ -193,7 +193,7 @@ Partial Public Class RventasNew
                 Dim PCosto As Double
                 ' For these two type strings no stock is read, so stock is 0 and the cost comes
                 ' from DevPcostoServicio.
-                If lxxproducto.NtipoProducto = DevTipoProdVendidoSTR(4) Or lxxproducto.NtipoProducto = DevTipoProdSTR(5) Then
+                If lxxproducto.NtipoProducto = DevTipoProdVendidoSTR(4) Or lxxproducto.NtipoProducto = DevTipoProdVendidoSTR(5) Then
                     Existencia = 0
                     PCosto = DevPcostoServicio(Codigoproducto)
                 Else

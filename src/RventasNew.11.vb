@@ -213,7 +213,7 @@ Partial Public Class RventasNew
 
                     ' These two types carry no stock, so existence is 0 and the cost comes from
                     ' the service cost lookup.
-                    If i3.NtipoProducto = DevTipoProdVendidoSTR(4) Or i3.NtipoProducto = DevTipoProdSTR(5) Then
+                    If i3.NtipoProducto = DevTipoProdVendidoSTR(4) Or i3.NtipoProducto = DevTipoProdVendidoSTR(5) Then
                         ExistenciaActual = 0
                         pcostoActual = DevPcostoServicio(ProdId)
                     Else

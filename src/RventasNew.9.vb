@@ -224,7 +224,7 @@ Partial Public Class RventasNew
                 Dim xprecioCostoreal As Double
                 ' These two types get 0 stock and their cost from DevPcostoServicio. All others
                 ' read stock and product cost.
-                If objProduct.NtipoProducto = DevTipoProdVendidoSTR(4) Or objProduct.NtipoProducto = DevTipoProdSTR(5) Then
+                If objProduct.NtipoProducto = DevTipoProdVendidoSTR(4) Or objProduct.NtipoProducto = DevTipoProdVendidoSTR(5) Then
                     xexistenciasInventario = 0
 
                     xprecioCostoreal = DevPcostoServicio(xcodprodigo)

@@ -10,7 +10,7 @@ Public Class EtiquetasTests
     Private Shared carpeta As String
 
     ''' <summary>Opens the designer as Main does, on a fresh data folder.</summary>
-    Private Shared Function Abrir(Optional ByVal nuevaCarpeta As Boolean = True) As Etiquet
+    Private Shared Function Abrir(Optional ByVal nuevaCarpeta As Boolean = True, Optional ByVal datos As String = "") As Etiquet
         TestDb.Open()
         If nuevaCarpeta Then
             carpeta = Path.Combine(Path.GetTempPath(), "etiq" & Guid.NewGuid().ToString("N")) & "/"
@@ -19,7 +19,7 @@ Public Class EtiquetasTests
         ' As the start-up's regional check leaves it: amounts follow this machine's separator.
         ModMain.eDec = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "."
         ModMain.RutaLocal.Length = 0 : ModMain.RutaLocal.Append(carpeta)
-        ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(carpeta)
+        ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(carpeta & datos)
         Global.Clinicas.My.MyProject.Forms.Main.LblFecaja.Text = Today.ToShortDateString()
         Dim f As New Etiquet
         f.Show()
@@ -190,6 +190,23 @@ Public Class EtiquetasTests
     End Sub
 
     <Fact>
+    Public Sub ElInicioPreparaLaCarpetaDondeSeGuardaElDiseno()
+        ' As the settings file leaves them: the data folder apart from the program's own.
+        carpeta = Path.Combine(Path.GetTempPath(), "etiq" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(carpeta & "Center")
+        Directory.CreateDirectory(carpeta & "Datos")
+        ModMain.RutaLocal.Length = 0 : ModMain.RutaLocal.Append(carpeta)
+        ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(carpeta & "Datos/")
+        Assert.True(ModMain.VerificarPermisosdeRutasyRed())
+        Dim f = Abrir(False, "Datos/")
+        Using d As New Dialogos(DialogResult.Yes)
+            Plantilla(f, "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)")
+            Assert.Equal({"Almacenar configuración"}, d.Titulos)
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub NoGuardaUnDisenoSinPlantillaNiTamano()
         Dim f = Abrir()
         Using d As New Dialogos(DialogResult.Yes)
@@ -220,6 +237,29 @@ Public Class EtiquetasTests
             f.VistaPreviaToolStripMenuItem.PerformClick()
             Assert.Equal({2, 2, 2, 2, 33}, d.Paginas)
             Assert.DoesNotContain("Error", d.Titulos)
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CartaVIYTicketMultiPrecioImprimenLoRecienAgregado()
+        Productos()
+        Dim f = Abrir()
+        Dim conIva As Boolean = ModMain.yesIva
+        Using d As New Dialogos(DialogResult.Yes)
+            Agregar(f, "GASA01", 1)
+            Agregar(f, "7750001000013", 2)
+            Plantilla(f, "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)")
+            f.VistaPreviaToolStripMenuItem.PerformClick()
+            Plantilla(f, "Ticket por Rollo (57 mm) Multi Precio")
+            ' Prices kept without tax (Setup's "Precios de Venta con Iva incluido" off) get it added.
+            For Each sinIva In {False, True}
+                ModMain.yesIva = sinIva
+                f.VistaPreviaToolStripMenuItem.PerformClick()
+            Next
+            ModMain.yesIva = conIva
+            Assert.Equal({2, 3, 3}, d.Paginas)
+            Assert.Equal({"Almacenar configuración", "Almacenar configuración"}, d.Titulos)
         End Using
         f.Close()
     End Sub

@@ -99,6 +99,23 @@ Public Class ReportesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProductosVendidosResumidos_MuestranLaExistenciaActual()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM docventas")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida,pexiste,pcosto,pventa1) VALUES ('A1','GASA','UNIDAD',8,5,50),('B2','JERINGA','UNIDAD',3,8,50)")
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_costo,dv_cce,dv_dateseals,dv_freenow) VALUES " &
+                    "(1,'A1',2,'GASA',50,5,0,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'B2',1,'JERINGA',50,8,0,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        For Each menu In {f.TodoToolStripMenuItem, f.DepartamentosToolStripMenuItem, f.MarcasToolStripMenuItem}
+            menu.PerformClick()
+            Assert.Equal(8.0, CDbl(g.Item(6, Fila(g, 0, "A1")).Value))
+            Assert.Equal(24.0, CDbl(g.Item(7, Fila(g, 0, "B2")).Value))
+        Next
+    End Sub
+
     ''' <summary>Opens one report of the historic list as the user does: the period, the category, the report.</summary>
     Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
         Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
