@@ -194,6 +194,24 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_MasVendidosDelMesConElCostoDeLoCreadoEnInventario()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        Dim inv As New invent
+        inv.Show()
+        inv.txtcodigo.Text = "A1" : inv.txtdescribe.Text = "GASA" : inv.txtcosto.Text = "8" : inv.txtprecio.Text = "15"
+        Using d As New Dialogos(DialogResult.OK)
+            inv.btnguardar.PerformClick()
+        End Using
+        inv.Close()
+        ' What a sale of 3 leaves on the product (ventas.ListoII).
+        TestDb.Exec("UPDATE productos SET pexiste=pexiste-3, psalidasx=3, ptotalsalidas=45, phoy=3, ptotalhoy=45")
+        AbrirReporte("Mes", 1, 23, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(ModMain.My_Formati(24, 2, 1), CStr(g.Item(10, Fila(g, 0, "A1")).Value))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_ReporteDeOtroDiaQueNoExisteAvisa()
         Preparar()
         Using d As New Dialogos
