@@ -99,6 +99,23 @@ Public Class ReportesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProductosVendidosResumidos_MuestranLaExistenciaActual()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM docventas")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida,pexiste,pcosto,pventa1) VALUES ('A1','GASA','UNIDAD',8,5,50),('B2','JERINGA','UNIDAD',3,8,50)")
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_costo,dv_cce,dv_dateseals,dv_freenow) VALUES " &
+                    "(1,'A1',2,'GASA',50,5,0,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'B2',1,'JERINGA',50,8,0,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        For Each menu In {f.TodoToolStripMenuItem, f.DepartamentosToolStripMenuItem, f.MarcasToolStripMenuItem}
+            menu.PerformClick()
+            Assert.Equal(8.0, CDbl(g.Item(6, Fila(g, 0, "A1")).Value))
+            Assert.Equal(24.0, CDbl(g.Item(7, Fila(g, 0, "B2")).Value))
+        Next
+    End Sub
+
     ''' <summary>Opens one report of the historic list as the user does: the period, the category, the report.</summary>
     Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
         Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
@@ -174,6 +191,24 @@ Public Class ReportesTests
         Assert.Equal(3, g.RowCount)
         Assert.Equal(ModMain.My_Formati(5, 2, 1), CStr(g.Item(5, Fila(g, 0, "A1")).Value))
         Assert.Equal("L", CStr(g.Item(2, 2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_MasVendidosDelMesConElCostoDeLoCreadoEnInventario()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        Dim inv As New invent
+        inv.Show()
+        inv.txtcodigo.Text = "A1" : inv.txtdescribe.Text = "GASA" : inv.txtcosto.Text = "8" : inv.txtprecio.Text = "15"
+        Using d As New Dialogos(DialogResult.OK)
+            inv.btnguardar.PerformClick()
+        End Using
+        inv.Close()
+        ' What a sale of 3 leaves on the product (ventas.ListoII).
+        TestDb.Exec("UPDATE productos SET pexiste=pexiste-3, psalidasx=3, ptotalsalidas=45, phoy=3, ptotalhoy=45")
+        AbrirReporte("Mes", 1, 23, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(ModMain.My_Formati(24, 2, 1), CStr(g.Item(10, Fila(g, 0, "A1")).Value))
     End Sub
 
     <Fact>
