@@ -150,6 +150,7 @@ Partial Public Class Compraspro
             End If
 
             Dim xtota, xtotao, pagado1 As Double
+            Dim nmoned As Byte = 0
             xtota = CDbl(lbltotalfinal.Text)
             xtotao = CDbl(lbltotalfinal.Text)
             pagado1 = CDbl(lblpagadodeuda.Text)
@@ -160,6 +161,7 @@ Partial Public Class Compraspro
             End If
             'llevar a moneda OTR si esta configurado para "otra moneda"
             If CDbl(txttasacambio.Text) > 0 And DevolverDeudadefineINT(cmbdeudadefine.Text) = 2 Then 'otr
+                nmoned = DevMonedaID(cmbtipomenda.Text)
                 xtotao = My_Formati(xtotao / CDbl(txttasacambio.Text), decTot, 0)
                 pagado1 = My_Formati(pagado1 / CDbl(txttasacambio.Text), decTot, 0)
             End If
@@ -185,6 +187,18 @@ Partial Public Class Compraspro
                 AgregarPagoyRegistrar()
             End If
             GuardaOrdenCompraAqui()
+            'Registrar la deuda por pagar (tipo credito siempre es 1 para compras inventario)
+            If DevolverDeudadefineINT(cmbdeudadefine.Text) > 0 Then
+                If Inst_CrearEditarDeudaSupplierxDocs(DevIDCreditoSupplierAndMoneda(Val(txtidprov.Text), Val(lblcompran.Text))(0), 1, Val(txtidprov.Text), 0, ConvertTipoDocForDeuda(TipoDocCompraGastosINT(cmbtipodoc.Text)), txtnumfac.Text, txtdateemite.Text, txtdatevence.Text, nmoned, xtotao, pagado1, CDbl(txttasacambio.Text), 0, Val(lblcompran.Text), "", GetIdNombreCaja(EstacionDiarioTurno), UsuarioEnMemoriaTemporal, 0, "Compra Doc Nro." + txtnumfac.Text + " x " + LblTotItems.Text + " Items") Then
+                    If LoDevConditionINT(cmbcondicion.Text) = 1 Then
+                        MsgBox("¡Nueva Deuda por Pagar Creada satisfactoriamente!", vbInformation, "Cuentas por pagar en proceso")
+                    End If
+                End If
+                If Not FormIsOpenYet("PagoProveedores") Then
+                    PagoProveedores.PrepararEntorno(1, Val(txtidprov.Text), Val(lblcompran.Text), 1, LoDevConditionINT(cmbcondicion.Text), Main.LblFecaja.Text)
+                    PagoProveedores.ShowDialog()
+                End If
+            End If
             'limpiamos la pantalla
             LIMPIAR_tODOS(True, True)
             TabControl1.SelectTab(0)

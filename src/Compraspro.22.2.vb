@@ -31,6 +31,12 @@ Partial Public Class Compraspro
     End Sub
 
     Private Sub PictureBox7_MouseHover(sender As Object, e As EventArgs) Handles PictureBox7.MouseHover
+        Dim Comentario As String = "Son los Impuestos extraordinarios que afecta DIRECTAMENTE el costo full de los productos" & vbCrLf &
+                    "como resultado de otros impuestos no comunes incluidos en el documento de compra y a su " & vbCrLf &
+                    "vez genera un valor porcentual que afecta el costo full del producto."
+        tpl1.SetToolTip(PictureBox7, Comentario)
+        tpl1.ToolTipTitle = "Otros Impuestos - Recargos"
+        tpl1.ToolTipIcon = ToolTipIcon.Info
     End Sub
 
     Private Sub cmbtipomenda_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles cmbtipomenda.KeyPress

@@ -78,9 +78,9 @@ Partial Public Class proveedor
             Case 4
                 Gastos.BuscarProveedor(lblIdProveedor.Text, 1)
             Case 6
-                OrdenC.LocalProveedores(txtrif.Text)
+                OrdenC.LocalProveedores(Replace(txtrif.Text, "-", ""))
             Case 9
-                OrderServices.LocalProveedores(txtrif.Text)
+                OrderServices.LocalProveedores(Replace(txtrif.Text, "-", ""))
             Case 8
                 Cuenta.LblCriterioFinal.Tag = Val(lblIdProveedor.Text)
                 Cuenta.LblCriterioFinal.Text = txtproveedor.Text

@@ -24,7 +24,7 @@ Namespace Clinicas.Tests
         ''' <summary>Opens the purchases screen as Main does, on a supplier and two products.</summary>
         Private Shared Function Abrir() As Compraspro
             TestDb.Open()
-            TestDb.Exec("DELETE FROM productos; DELETE FROM lotes; DELETE FROM lista_compras; DELETE FROM lbcompras; DELETE FROM proveedores; UPDATE correlos SET corre6=0")
+            TestDb.Exec("DELETE FROM productos; DELETE FROM lotes; DELETE FROM lista_compras; DELETE FROM lbcompras; DELETE FROM deudasupplierlist; DELETE FROM proveedores; UPDATE correlos SET corre6=0")
             TestDb.Exec("INSERT INTO proveedores (sproid,srif,snombre,sdireccion,stelefono,scorreo) VALUES (1,'J-30111222-3','DROGUERIA CENTRAL','CARACAS','0212-5550000','ventas@central.example')")
             TestDb.Exec("INSERT INTO productos (pcode,preferencia,pdescribe,pcosto,pcostoreal,pventa1,pporc1,piva,pexiste,pden,pmedida,pempaque) VALUES " &
                         "('JER5','R-01','JERINGA 5ML',6,6,9,50,1,10,0,'UNIDAD',1),('GASA','R-02','GASA ESTERIL',2,2,4,100,0,5,0,'UNIDAD',12)")
@@ -48,9 +48,11 @@ Namespace Clinicas.Tests
         End Function
 
         ''' <summary>Starts a new purchase and fills its document as step 1 of the screen.</summary>
-        Private Shared Sub Documento(f As Compraspro, factura As String, control As String, Optional tipo As String = "Factura", Optional afectado As String = "")
+        Private Shared Sub Documento(f As Compraspro, factura As String, control As String, Optional tipo As String = "Factura", Optional afectado As String = "", Optional condicion As Integer = 0)
             f.tlnueva.PerformClick()
             Assert.True(f.BuscarProveedor("1", 1))
+            f.cmbcondicion.Text = f.LoDevConditionSTR(condicion)
+            f.cmbdeudadefine.Text = f.DevolverDeudadefineSTR(CShort(condicion))
             f.cmbtipodoc.Text = tipo
             f.txtna.Text = afectado
             f.txtnumfac.Text = factura
@@ -98,6 +100,36 @@ Namespace Clinicas.Tests
                     Assert.Equal(1L, CLng(TestDb.Scalar("SELECT buy_conforma FROM lista_compras WHERE buy_codigo=" & compra)))
                     Assert.Equal(174.4, CDbl(TestDb.Scalar("SELECT buy_total FROM lista_compras WHERE buy_codigo=" & compra)), 2)
                     Assert.Equal(22.4, CDbl(TestDb.Scalar("SELECT lbiva1 FROM lbcompras WHERE lbref=" & compra)), 2)
+                    Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM deudasupplierlist")))
+                Finally
+                    f.Close()
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub UnaCompraACreditoQuedaPorPagarAlProveedorYSePagaDesdePagoAProveedores()
+            Dim saldo As Double = 0
+            Dim pagar = Function(v As Form)
+                            Dim p = TryCast(v, PagoProveedores)
+                            If p Is Nothing Then Return Unidades(v)
+                            saldo = CDbl(p.db1.CurrentRow.Cells("Saldo").Value)
+                            p.btnpagar.PerformClick()
+                            Return True
+                        End Function
+            Using d As New Dialogos(DialogResult.Yes, pagar)
+                Dim f = Abrir()
+                Try
+                    Documento(f, "F700", "00-700", condicion:=1)
+                    Agregar(f, "JER5", 7, 20)
+                    Agregar(f, "GASA", 3, 4)
+                    Dim compra As String = f.lblcompran.Text
+                    f.AplicarDeInmediatoAlInventarioToolStripMenuItem.PerformClick()
+                    Assert.Contains("Cuentas por pagar en proceso", d.Titulos)
+                    Assert.Equal(174.4, saldo, 2)
+                    Assert.Equal(1L, CLng(TestDb.Scalar("SELECT lidcliente FROM deudasupplierlist WHERE lidreferencia=" & compra)))
+                    Assert.Equal("F700", TestDb.Scalar("SELECT ldocnumber FROM deudasupplierlist WHERE lidreferencia=" & compra))
+                    Assert.Equal(174.4, CDbl(TestDb.Scalar("SELECT ltotalpagado FROM deudasupplierlist WHERE lidreferencia=" & compra)), 2)
                 Finally
                     f.Close()
                 End Try

@@ -285,6 +285,53 @@ Public Class OrdenesTests
         End Using
     End Sub
 
+    ''' <summary>Picks SUMINISTROS ALFA (the second row, by name) in the supplier list, as a click on it does, and chooses it.</summary>
+    Private Shared Function Elegir(f As Form) As Boolean
+        Dim lista = TryCast(f, proveedor)
+        If lista Is Nothing Then Return False
+        lista.FindProvee(lista.db1.Rows(1).Cells("Id").Value.ToString, 0)
+        lista.btnelegir.PerformClick()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub ElProveedorElegidoEnLaListaLlenaLaOrdenDeCompraYLaDeServicio()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Elegir)
+            Datos()
+            Dim f = AbrirOrden()
+            Dim s = Global.Clinicas.My.MyProject.Forms.OrderServices
+            Try
+                f.tlnew.PerformClick()
+                f.Button10.PerformClick()
+                Assert.Equal("SUMINISTROS ALFA", f.txtprov.Text)
+                Assert.Equal("1", f.txtidprov.Text)
+                s.Show()
+                s.tlnew.PerformClick()
+                s.cmbsujeto.Text = "Proveedor"
+                s.Button10.PerformClick()
+                Assert.Equal("SUMINISTROS ALFA", s.txtprov.Text)
+                Assert.Equal("J-12345678-9", s.txtrifprov.Text)
+            Finally
+                s.Close()
+                f.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ElRatonSobreElCodigoYLaCantidadMuestraSuAyuda()
+        Datos()
+        Dim f = AbrirOrden()
+        Try
+            Disparar(f.txtsearch, "OnMouseHover")
+            Disparar(f.txtcant, "OnMouseHover")
+            Assert.Equal("Escriba el Código y presione Enter para Buscar", f.tpl1.GetToolTip(f.txtsearch))
+            Assert.Equal("Indique la cantidad y presione Enter para agregar", f.tpl1.GetToolTip(f.txtcant))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SinProveedorOSinLineasLaOrdenNoSeGuarda()
         Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
