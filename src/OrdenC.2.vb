@@ -3,7 +3,7 @@ Partial Public Class OrdenC
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         ' The supplier dialog opens modally and only if that form is not already open.
-        If FormIsOpenYet("porveedor") = False Then
+        If FormIsOpenYet("proveedor") = False Then
             proveedor.lblaccion.Text = 6
             proveedor.ShowDialog()
         Else

@@ -6,6 +6,7 @@ Partial Class OrdenC
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.tpl1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.tpl1.ShowAlways = True
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.ArchivoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalirToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()

@@ -15,7 +15,7 @@ Partial Public Class OrderServices
             Exit Sub
         End If
 
-        If FormIsOpenYet("porveedor") = 0 Then
+        If FormIsOpenYet("proveedor") = 0 Then
             proveedor.lblaccion.Text = 9
             proveedor.ShowDialog()
             Exit Sub

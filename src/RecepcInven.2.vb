@@ -6,7 +6,7 @@ Partial Public Class RecepcInven
     Inherits System.Windows.Forms.Form
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        If FormIsOpenYet("porveedor") = False Then
+        If FormIsOpenYet("proveedor") = False Then
             proveedor.lblaccion.Text = 10
             proveedor.ShowDialog()
         Else
