@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Supplier record and list. FindProvee fills the record by id (modo 0) or RIF (modo 1); the
 ''' callers read it back from txtrif, txtproveedor, txtdir, txttel and lblIdProveedor.
-''' lblaccion names the caller: 1 purchases, 4 expenses, 5 the advanced product editor, 6 purchase orders, 9 service orders take the pick themselves.
+''' lblaccion names the caller: 1 purchases, 4 expenses, 5 the advanced product editor, 6 purchase orders, 9 service orders, 10 goods reception take the pick themselves.
 ''' </summary>
 Partial Public Class proveedor
     Private Sub proveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -81,6 +81,8 @@ Partial Public Class proveedor
                 OrdenC.LocalProveedores(Replace(txtrif.Text, "-", ""))
             Case 9
                 OrderServices.LocalProveedores(Replace(txtrif.Text, "-", ""))
+            Case 10
+                RecepcInven.LocalProveedores(Replace(txtrif.Text, "-", ""))
             Case 8
                 Cuenta.LblCriterioFinal.Tag = Val(lblIdProveedor.Text)
                 Cuenta.LblCriterioFinal.Text = txtproveedor.Text

@@ -295,11 +295,12 @@ Public Class OrdenesTests
     End Function
 
     <Fact>
-    Public Sub ElProveedorElegidoEnLaListaLlenaLaOrdenDeCompraYLaDeServicio()
+    Public Sub ElProveedorElegidoEnLaListaLlenaLasOrdenesYLaRecepcion()
         Using d As New Dialogos(DialogResult.Yes, AddressOf Elegir)
             Datos()
             Dim f = AbrirOrden()
             Dim s = Global.Clinicas.My.MyProject.Forms.OrderServices
+            Dim r = Global.Clinicas.My.MyProject.Forms.RecepcInven
             Try
                 f.tlnew.PerformClick()
                 f.Button10.PerformClick()
@@ -311,7 +312,12 @@ Public Class OrdenesTests
                 s.Button10.PerformClick()
                 Assert.Equal("SUMINISTROS ALFA", s.txtprov.Text)
                 Assert.Equal("J-12345678-9", s.txtrifprov.Text)
+                r.Show()
+                r.SinOrdenDeCompraToolStripMenuItem.PerformClick()
+                r.Button10.PerformClick()
+                Assert.Equal("SUMINISTROS ALFA", r.txtprov.Text)
             Finally
+                r.Close()
                 s.Close()
                 f.Close()
             End Try
