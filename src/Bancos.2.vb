@@ -137,7 +137,6 @@ Partial Public Class Bancos
         If lblAction.Text = "1" Then
             ConfMediosPagos.lblidbanco.Text = Val(Me.db1.Item(5, Slrow).Value)
             Me.Close()
-            MyBase.Dispose()
         Else
             If FindBank(db1.Item(5, Slrow).Value) Then
                 TabControl1.SelectTab(1)

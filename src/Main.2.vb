@@ -148,7 +148,7 @@ Partial Public Class Main
             End If
         End If
     End Sub
-    Private Sub mnuprovee_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuprovee.Click
+    Private Sub mnuprovee_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Seguro(7, "Ingreso a ficha de proveedores")
         If HrespA = False Then Exit Sub
         proveedor.MdiParent = Me
@@ -310,7 +310,7 @@ Partial Public Class Main
         ListadoServicios.TextBox1.Focus()
         ListadoServicios.Show()
     End Sub
-    Private Sub LibroResumenDeIvaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LibroResumenDeIvaToolStripMenuItem.Click
+    Private Sub LibroResumenDeIvaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Seguro(38, "")
     End Sub
     Private Sub ListarSucursalesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListarSucursalesToolStripMenuItem.Click

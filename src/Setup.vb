@@ -4,9 +4,10 @@ Imports MySql.Data.MySqlClient
 ''' General configuration. The global tabs show and save the company's row of fijos (hdecov 10),
 ''' which CargarSetupValues loads for the whole program; the local tabs this station's row of
 ''' conflocal, which CONF_LOCAL_OPEN loads; the Correlativos tab the document numbers of correlos
-''' (one letter a document, see AumentarNumbers). The values come locked: "Modificar Valores"
-''' unlocks them, "Guardar los Cambios y Salir" writes them and loads them again. The counters
-''' are only shown: the tab sends their changes to the partner support panel.
+''' (one letter a document, see AumentarNumbers); the mail server the file that Correo keeps. The
+''' values come locked: "Modificar Valores" unlocks them, "Guardar los Cambios y Salir" writes them
+''' and loads them again. The counters are only shown: the tab sends their changes to the partner
+''' support panel.
 ''' </summary>
 Partial Class Setup
 
@@ -16,7 +17,7 @@ Partial Class Setup
             New Object() {txtnameenpresa, "hempresaf"}, New Object() {txtrifempresa, "hregistro"}, New Object() {txtdireccione, "hdireccion"},
             New Object() {txttelefonoe, "htelefono"}, New Object() {txtotrose, "hotros"}, New Object() {TxtCodeUniqEmpresa, "hback4"},
             New Object() {TxtmensajeFacturayNotas, "hmensaje1"}, New Object() {txtmensajepresup, "hmensaje2"}, New Object() {txtMensajeGuiaDespacho, "hamensaje3"},
-            New Object() {TxtMensajeInAlldocsFiscales, "hmenfiscal1"}, New Object() {TxtMensajeINAlldocs, "hmenfiscal2"}, New Object() {txtrecip, "hmil"},
+            New Object() {TxtMensajeInAlldocsFiscales, "hmenfiscal1"}, New Object() {TxtMensajeINAlldocs, "hmenfiscal2"},
             New Object() {TxtGarantia, "hmonsim"}, New Object() {cmbmoneda, "hfmone1"},
             New Object() {txtiva1, "hiva1"}, New Object() {txtiva2, "hiva2"}, New Object() {txtiva3, "hiva3"}, New Object() {TxtUnidadTributaria, "hiva4"},
             New Object() {txtmireten, "hivareten"}, New Object() {txtmax1, "hvmone2"}, New Object() {txtmax2, "hvmone3"},
@@ -43,7 +44,7 @@ Partial Class Setup
             New Object() {cmfacturaaqui, "cimpfact"}, New Object() {txtimpresorafact, "ctipofact"}, New Object() {nucopiafact, "cncopias1"},
             New Object() {cmborden, "cimporde"}, New Object() {txtimpresoraorden, "ctipoorde"}, New Object() {nuordene, "cncopias2"},
             New Object() {cmbguiatraslado, "cimpguia"}, New Object() {txtimpresoratraslado, "ctipoguia"}, New Object() {cmbpedido, "cimppedi"},
-            New Object() {txtimpresorapedi, "ctipopedi"}, New Object() {impresorapres2, "cimppres"}, New Object() {cmbrecip, "cimpreci"},
+            New Object() {txtimpresorapedi, "ctipopedi"}, New Object() {CmbpresuModelo, "cimppres"}, New Object() {cmbrecip, "cimpreci"},
             New Object() {cmbtiporecibos, "ctiporecibo"}, New Object() {CmbOrdenCompra, "ctipoordencompra"}, New Object() {Txtpuertoprinter, "cpfpuerto"},
             New Object() {TxtfiscalIP, "cipfollow"}, New Object() {txtpuertogaveta, "cgavpuerto"}, New Object() {cmbgavetamodelo, "cgavtipo"},
             New Object() {txtpuertodisplay, "cdispuerto"}, New Object() {cmbdisplay, "cdistipo"}, New Object() {CmbLectorHuellas, "chuellastipo"},
@@ -60,7 +61,7 @@ Partial Class Setup
 
     ' Settings typed as numbers, and combo boxes that keep the position of the choice.
     Private Function Numericos() As Control()
-        Return {txtiva1, txtiva2, txtiva3, TxtUnidadTributaria, txtmireten, txtmax1, txtmax2, TxtCodeUniqEmpresa}
+        Return {txtiva1, txtiva2, txtiva3, TxtUnidadTributaria, txtmireten, txtmax1, txtmax2, TxtCodeUniqEmpresa, txtmailport}
     End Function
     Private Function PorPosicion() As Control()
         Return {cmbuseriva, CmbCreditLimit, cmbcontrasenaitems, CmbSucursales, cmbfiliales}
@@ -81,14 +82,18 @@ Partial Class Setup
         For Each combo As ComboBox In {cmfacturaaqui, cmfacturaaquiAlterna}
             combo.Items.AddRange({"Forma Libre Carta", "Forma Libre Vertical Doble", "Forma Libre Horizontal Doble", "Forma Libre Moderna", "Documento Virtual en PDF"})
         Next
-        ' The fiscal printers that Fiscales drives (FiscalesClass), by the names it dispatches on.
+        cmfacturaaqui.Items.Add("Factura Digital")
+        ' The fiscal printers that Fiscales both queries (Get_FuncionesPF) and invoices on
+        ' (Set_FacturarPF), by the names it dispatches on.
         For Each modelo As String In {"BIXOLON SRP-280", "BIXOLON SRP-350", "BIXOLON SRP-812", "ACLAS PP9", "ACLAS PP9 PLUS", "OKI", "Dascom Tally 1125",
-                                      "Dascom Tally 1140", "Dascom Tally 1125_OLD", "Dascom DT230", "Custom Kube", "HKA 112", "HKA 80", "HKA 20", "Pantum 3100DL",
+                                      "Dascom Tally 1140", "Dascom DT230", "Custom Kube", "HKA 112", "HKA 80", "HKA 20", "Pantum 3100DL",
                                       "STAR HSP7000", "PNP PFII 220", "pnpd DT01", "PNP PFII 300", "Rigazsa", "Bematech MP-2100", "Bematech MP-4000",
-                                      "Solux SX-MP-4200", "Vmax 280", "Vmax 223/224", "Vmax 580", "Vmax ISC-880", "Vmax Toshiba 6145", "Vmax 801", "Vmax 300",
+                                      "Solux SX-MP-4200", "Vmax 580", "Vmax ISC-880", "Vmax Toshiba 6145", "Vmax 801",
                                       "Sewoo SLK-TS400FP", "Sewoo SLK-T212FP", "Devtech DTP-80I", "LANNEREL R1"}
             cmfacturaaqui.Items.Add("Impresora Fiscal " & modelo)
         Next
+        ' The quote layouts that Facturacion.PresupuestoMake prints.
+        CmbpresuModelo.Items.AddRange({"Estandar", "Completo", "Ticket", "Ticket Mini"})
         lblmonedaa.Text = Monex1.ToString
         lblmonedab.Text = Monex2.ToString
         Label69.Text = NumVersion
@@ -102,6 +107,10 @@ Partial Class Setup
         For Each par As Object() In Globales().Concat(Locales())
             CType(par(0), Control).Enabled = Not truep
             If TypeOf par(0) Is TextBox AndAlso par(0) IsNot txtnameenpresa AndAlso par(0) IsNot txtrifempresa Then CType(par(0), TextBox).ReadOnly = truep
+        Next
+        ' The groups that hold them, and the payment means editor.
+        For Each grupo As Control In {g11, G1, G3, G4, Ghuella, GroupBox1, BtnMakeMedios}
+            grupo.Enabled = Not truep
         Next
         cmbcountry.Enabled = Not truep
         tlsave.Enabled = Not truep
@@ -145,6 +154,12 @@ Partial Class Setup
             MsgBox("¡No se pudo leer la configuración!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Configuración")
         End Try
         LeerCorrelativos()
+        ' The mail server, as Correo keeps it: from|server|port|user|password|to|ssl.
+        Dim correo() As String = Split(Replace(New Correo().Open_Correo() & "", "¦", "|"), "|")
+        If correo.Length >= 7 Then
+            txtfrom.Text = correo(0) : txtstmp.Text = correo(1) : txtmailport.Text = correo(2) : txthostuser.Text = correo(3)
+            txthostpassword.Text = correo(4) : txtrecip.Text = correo(5) : chkssl.Checked = Val(correo(6)) <> 0
+        End If
     End Sub
 
     Private Sub LeerCorrelativos()
@@ -212,6 +227,10 @@ Partial Class Setup
         txtnameenpresa.Focus()
     End Sub
 
+    Private Sub BtnMakeMedios_Click(sender As Object, e As EventArgs) Handles BtnMakeMedios.Click
+        ConfMediosPagos.ShowDialog()
+    End Sub
+
     Private Sub tlexit_Click(sender As Object, e As EventArgs) Handles tlexit.Click
         Close()
     End Sub
@@ -257,6 +276,8 @@ Partial Class Setup
             MsgBox("¡No se pudo guardar la configuración!" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Configuración")
             Exit Sub
         End Try
+        Call New Correo().Save_Correo(String.Join("|", {Trim(txtfrom.Text), Trim(txtstmp.Text), Trim(txtmailport.Text), Trim(txthostuser.Text), txthostpassword.Text,
+                                                   Trim(txtrecip.Text), If(chkssl.Checked, "1", "0")}))
         CargarSetupValues()
         CONF_LOCAL_OPEN()
         MsgBox("¡Configuración almacenada satisfactoriamente!", MsgBoxStyle.Information, "Configuración")

@@ -25,6 +25,8 @@ Partial Class invent
     Friend WithEvents txtcosto As System.Windows.Forms.TextBox
     Friend WithEvents l4 As System.Windows.Forms.Label
     Friend WithEvents txtprecio As System.Windows.Forms.TextBox
+    Friend WithEvents l8 As System.Windows.Forms.Label
+    Friend WithEvents cmbiva As System.Windows.Forms.ComboBox
     Friend WithEvents btnguardar As System.Windows.Forms.Button
     Friend WithEvents lblcrearaqui As System.Windows.Forms.Label
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
@@ -49,6 +51,8 @@ Partial Class invent
         Me.txtcosto = New System.Windows.Forms.TextBox()
         Me.l4 = New System.Windows.Forms.Label()
         Me.txtprecio = New System.Windows.Forms.TextBox()
+        Me.l8 = New System.Windows.Forms.Label()
+        Me.cmbiva = New System.Windows.Forms.ComboBox()
         Me.btnguardar = New System.Windows.Forms.Button()
         Me.lblcrearaqui = New System.Windows.Forms.Label()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
@@ -111,17 +115,25 @@ Partial Class invent
         Me.txtprecio.Name = "txtprecio"
         Me.txtprecio.Location = New System.Drawing.Point(400, 218)
         Me.txtprecio.Size = New System.Drawing.Size(380, 23)
+        Me.l8.Name = "l8"
+        Me.l8.Location = New System.Drawing.Point(10, 248)
+        Me.l8.Size = New System.Drawing.Size(380, 23)
+        Me.l8.Text = "Impuesto"
+        Me.cmbiva.Name = "cmbiva"
+        Me.cmbiva.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbiva.Location = New System.Drawing.Point(400, 248)
+        Me.cmbiva.Size = New System.Drawing.Size(380, 23)
         Me.btnguardar.Name = "btnguardar"
-        Me.btnguardar.Location = New System.Drawing.Point(10, 248)
+        Me.btnguardar.Location = New System.Drawing.Point(10, 278)
         Me.btnguardar.Size = New System.Drawing.Size(380, 23)
         Me.btnguardar.Text = "Crear producto"
         Me.lblcrearaqui.Name = "lblcrearaqui"
-        Me.lblcrearaqui.Location = New System.Drawing.Point(400, 248)
+        Me.lblcrearaqui.Location = New System.Drawing.Point(400, 278)
         Me.lblcrearaqui.Size = New System.Drawing.Size(380, 23)
         Me.lblcrearaqui.Text = ""
         Me.TabPage1.Name = "TabPage1"
         Me.TabPage1.Text = "Productos"
-        Me.TabControl1.Location = New System.Drawing.Point(10, 283)
+        Me.TabControl1.Location = New System.Drawing.Point(10, 313)
         Me.TabControl1.Size = New System.Drawing.Size(770, 300)
         Me.db1.Name = "db1"
         Me.db1.AllowUserToAddRows = False
@@ -144,12 +156,14 @@ Partial Class invent
         Me.Controls.Add(Me.txtcosto)
         Me.Controls.Add(Me.l4)
         Me.Controls.Add(Me.txtprecio)
+        Me.Controls.Add(Me.l8)
+        Me.Controls.Add(Me.cmbiva)
         Me.Controls.Add(Me.btnguardar)
         Me.Controls.Add(Me.lblcrearaqui)
         Me.TabControl1.TabPages.Add(Me.TabPage1)
         Me.Controls.Add(Me.TabControl1)
         Me.TabPage1.Controls.Add(Me.db1)
-        Me.ClientSize = New System.Drawing.Size(790, 598)
+        Me.ClientSize = New System.Drawing.Size(790, 628)
         Me.Name = "invent"
         Me.Text = "Inventario"
         Me.ResumeLayout(False)

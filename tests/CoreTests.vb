@@ -74,6 +74,19 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub TheParentMenusOfSuppliersAndTaxBooksOpenNothingThemselves()
+        Dim m = Global.Clinicas.My.MyProject.Forms.Main
+        ModMain.WhitoutSafe = True : ModMain.Quien_es = "25admin"
+        Using d As New Dialogos
+            m.mnuprovee.PerformClick()
+            m.LibroResumenDeIvaToolStripMenuItem.PerformClick()
+            Application.DoEvents()
+            Assert.Empty(d.Titulos)
+        End Using
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is proveedor)
+    End Sub
+
+    <Fact>
     Public Sub DatabaseChecksLoadTheSetupAndTheStationSettings()
         TestDb.Open()
         TestDb.Exec("DELETE FROM conflocal WHERE cequipo<>''")

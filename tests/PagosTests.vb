@@ -240,5 +240,67 @@ Namespace Global.Clinicas.Tests
             Global.Clinicas.My.MyProject.Forms.Tpay_GetDatosCard.Dispose()
             s.Detener()
         End Sub
+
+        ''' <summary>Fills the fields of the payment means editor and saves.</summary>
+        Private Shared Function Medio(c As ConfMediosPagos, Nombre As String, Moneda As Integer, Categoria As Integer, Uso As Integer) As List(Of String)
+            c.txtnombre.Text = Nombre : c.cmbmoneda.SelectedIndex = Moneda : c.cmbcategoria.SelectedIndex = Categoria : c.cmbuso.SelectedIndex = Uso
+            Using d As New Dialogos
+                c.btnguardar.PerformClick()
+                Return d.Titulos
+            End Using
+        End Function
+
+        ' What went wrong while the grid of Bancos took the double click that picks an account.
+        Private Shared FalloAlElegir As Exception
+
+        ''' <summary>Picks the first account in Bancos as the user does, with a double click on the list.</summary>
+        Private Shared Function ElegirCuenta(f As Form) As Boolean
+            Dim b = TryCast(f, Bancos)
+            If b Is Nothing Then Return False
+            Try
+                GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b.db1, {New MouseEventArgs(MouseButtons.Left, 2, 5, 30, 0)})
+            Catch ex As Exception
+                FalloAlElegir = ex.InnerException
+            End Try
+            Return True
+        End Function
+
+        <Fact>
+        Public Sub DosMediosCreadosEnLaConfiguracionSeOfrecenAlCobrar()
+            Preparar()
+            TestDb.Exec("DELETE FROM fmediospagos; DELETE FROM banco; INSERT INTO banco (bid,bcuenta,bbanco) VALUES (7,'0102','BANCO UNO')")
+            Dim c = Global.Clinicas.My.MyProject.Forms.ConfMediosPagos
+            c.Show()
+            Application.DoEvents()
+            Assert.Equal(1D, c.nucodigo.Value)
+            Medio(c, "Efectivo Bs", 0, 1, 0)
+            Assert.Equal(2D, c.nucodigo.Value)
+            Using d As New Dialogos(Accion:=AddressOf ElegirCuenta)
+                c.btnbanco.PerformClick()
+            End Using
+            Assert.Equal("7", c.lblidbanco.Text)
+            Assert.Null(FalloAlElegir)
+            Medio(c, "Zelle", 1, 4, 1)
+            c.Close()
+            Assert.Equal("2|Zelle|1|4|1|7", TestDb.Scalar("SELECT concat_ws('|',mpidcode,mpnombre,mpmoneda,mpcategoria,mpemiteorecibe,mpidbanco) FROM fmediospagos WHERE mpidcode=2"))
+            Dim p As New MediosPagosAdd
+            p.PrepararlosPagos(1, "FCT", 0, 601, 100, 0, "", "V12345678", 1, False, False, 0, 0, 0, 0, "Venta", 0, False, "CAJERO", "CAJA1", False, False, False)
+            Assert.Equal({"Efectivo Bs (Bs)", "Zelle (USD)"}, p.CmbMedio.Items.Cast(Of String)())
+            p.Dispose()
+        End Sub
+
+        <Fact>
+        Public Sub UnMedioSinCategoriaNoSeGuardaYSuCodigoSeEditaSinRepetirse()
+            Preparar()
+            Dim c As New ConfMediosPagos
+            c.Show()
+            Assert.Equal(4D, c.nucodigo.Value)
+            Assert.Equal({"Medios de Pago"}, Medio(c, "Cheque", 0, -1, 0))
+            c.nucodigo.Value = 3
+            Medio(c, "Debito Banco", 0, 2, 1)
+            Assert.Equal(3L, CLng(TestDb.Scalar("SELECT count(*) FROM fmediospagos")))
+            Assert.Equal("Debito Banco", TestDb.Scalar("SELECT mpnombre FROM fmediospagos WHERE mpidcode=3"))
+            c.Close()
+        End Sub
     End Class
 End Namespace

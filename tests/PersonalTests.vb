@@ -363,6 +363,90 @@ Public Class PersonalTests
         Assert.Equal(16.0, CDbl(TestDb.Scalar("SELECT hiva1 FROM fijos WHERE hdecov=10")))
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub ModificarValoresAbreLosGruposDelEquipoYGuardaSusImpresoras()
+        Datos()
+        TestDb.Exec("DELETE FROM conflocal WHERE cequipo='EQUIPO1'")
+        Dim f = Abrir(Of Setup)()
+        Assert.False(f.g11.Enabled)
+        f.tlmodif.PerformClick()
+        For Each grupo As Control In {f.g11, f.G4, f.G3, f.GroupBox1, f.BtnMakeMedios}
+            Assert.True(grupo.Enabled, grupo.Name)
+        Next
+        f.cmfacturaaqui.Text = "Forma Libre Carta" : f.txtimpresorafact.Text = "PDF"
+        f.Txtpuertoprinter.Text = "COM3" : f.CmbpresuModelo.Text = "Completo"
+        Try
+            Clic(f.tlsave)
+            Assert.Equal("Forma Libre Carta|PDF|COM3|Completo", String.Join("|", ModMain.ImpFact, ModMain.tipoFact, ModMain.PFpuerto, ModMain.ImpPres))
+            f = Abrir(Of Setup)()
+            Assert.Equal("Completo", f.CmbpresuModelo.Text)
+            f.Close()
+        Finally
+            TestDb.Exec("DELETE FROM conflocal WHERE cequipo='EQUIPO1'")
+            ModMain.CONF_LOCAL_OPEN()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LasListasDeModelosOfrecenSoloLosQueSeImprimen()
+        Datos()
+        Dim f = Abrir(Of Setup)()
+        Dim modelos = f.cmfacturaaqui.Items.Cast(Of String)()
+        Assert.Contains("Factura Digital", modelos)
+        For Each modelo In {"Vmax 280", "Vmax 223/224", "Vmax 300", "Dascom Tally 1125_OLD"}
+            Assert.DoesNotContain("Impresora Fiscal " & modelo, modelos)
+        Next
+        Assert.Equal({"Estandar", "Completo", "Ticket", "Ticket Mini"}, f.CmbpresuModelo.Items.Cast(Of String)())
+        f.Close()
+    End Sub
+
+    ''' <summary>A mail server on this machine that takes one message; the task gives what it was sent.</summary>
+    Private Shared Function ServidorDeCorreo(ByRef puerto As Integer) As Threading.Tasks.Task(Of String)
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        puerto = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        Return Threading.Tasks.Task.Run(Function()
+                            Using c = l.AcceptTcpClient(), r As New StreamReader(c.GetStream()), w As New StreamWriter(c.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                Dim recibido As New Text.StringBuilder
+                                w.WriteLine("220 listo")
+                                Dim linea As String = r.ReadLine()
+                                While linea IsNot Nothing AndAlso Not linea.StartsWith("QUIT")
+                                    recibido.AppendLine(linea)
+                                    If linea = "DATA" Then
+                                        w.WriteLine("354 siga")
+                                        Do : linea = r.ReadLine() : recibido.AppendLine(linea) : Loop Until linea = "."
+                                    End If
+                                    w.WriteLine("250 ok")
+                                    linea = r.ReadLine()
+                                End While
+                                w.WriteLine("221 adios")
+                                l.Stop()
+                                Return recibido.ToString
+                            End Using
+                        End Function)
+    End Function
+
+    <Fact>
+    Public Sub ElServidorDeCorreoDeLaConfiguracionRecibeLosCorreos()
+        Datos()
+        Dim puerto As Integer
+        Dim servidor = ServidorDeCorreo(puerto)
+        Dim f = Abrir(Of Setup)()
+        f.tlmodif.PerformClick()
+        f.txtstmp.Text = "localhost" : f.txtmailport.Text = CStr(puerto) : f.txthostuser.Text = "caja" : f.txthostpassword.Text = "secreto"
+        f.txtrecip.Text = "jefe@clinica.test"
+        Clic(f.tlsave)
+        f = Abrir(Of Setup)()
+        Assert.Equal("jefe@clinica.test", f.txtrecip.Text)
+        Assert.Equal(CStr(puerto), f.txtmailport.Text)
+        f.Close()
+        ' With no address given, the mail goes to the one of the settings.
+        Assert.True(New Correo().Enviar_correo("", "Cierre del dia", "Ventas 116", Nothing))
+        Dim recibido As String = servidor.Result
+        Assert.Contains("RCPT TO:<jefe@clinica.test>", recibido)
+        Assert.Contains("Subject: Cierre del dia", recibido)
+    End Sub
 #End Region
 
 #Region "Ordenes de servicio"
