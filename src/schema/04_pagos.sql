@@ -17,14 +17,15 @@ ALTER TABLE ispagos
 
 -- The company's payment means: name, currency (0 local, 1 Monex1, 2 Monex2), category (as
 -- Prod_listados.DevCategoriaMedioPagoSTR), 0 takes in and gives out money, 1 only takes in, 2
--- only gives out.
+-- only gives out; automatic payment, and the bank account it moves (banco.bid, 0 none).
 CREATE TABLE IF NOT EXISTS fmediospagos (mpidcode INT NOT NULL PRIMARY KEY);
 ALTER TABLE fmediospagos
   ADD COLUMN IF NOT EXISTS mpnombre VARCHAR(20) DEFAULT '',
   ADD COLUMN IF NOT EXISTS mpmoneda TINYINT DEFAULT 0,
   ADD COLUMN IF NOT EXISTS mpcategoria TINYINT DEFAULT 1,
   ADD COLUMN IF NOT EXISTS mpemiteorecibe TINYINT DEFAULT 0,
-  ADD COLUMN IF NOT EXISTS mautopago BOOL DEFAULT 0;
+  ADD COLUMN IF NOT EXISTS mautopago BOOL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS mpidbanco INT DEFAULT 0;
 ALTER TABLE clientes
   ADD COLUMN IF NOT EXISTS ccompras DOUBLE DEFAULT 0,
   ADD COLUMN IF NOT EXISTS cultimacompra DOUBLE DEFAULT 0;
