@@ -31,7 +31,8 @@ Partial Public Class usuariosf
                 cmd.Parameters.AddWithValue("@u", Trim(txtusuario.Text).ToLower)
                 cmd.Parameters.AddWithValue("@p", txtclave.Text)
                 cmd.Parameters.AddWithValue("@n", Val(cmbnivel.Text))
-                cmd.Parameters.AddWithValue("@k", Trim(txtpermisos.Text))
+                ' The permissions check reads key positions 0 to 42: each one not typed is "0", not allowed.
+                cmd.Parameters.AddWithValue("@k", Trim(txtpermisos.Text).PadRight(43, "0"c))
                 Return cmd.ExecuteNonQuery()
             End Using
         End Using

@@ -125,9 +125,38 @@ Public Class CoreTests
         Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM usuarios WHERE user='pedro'")))
         Assert.Equal(64, CStr(TestDb.Scalar("SELECT password FROM usuarios WHERE user='maria'")).Length)
         Assert.True(ModMain.IngresoSafeKeyPass("maria", "clave1"))
-        Assert.Equal("231010", ModMain.Quien_es)
+        Assert.Equal("231010" & StrDup(39, "0"), ModMain.Quien_es)
         Assert.False(ModMain.IngresoSafeKeyPass("maria", "otra"))
         Assert.False(ModMain.IngresoSafeKeyPass("maria", ""))
+    End Sub
+
+    <Fact>
+    Public Sub AUserSavedWithAShortKeyIsRefusedWhatItsKeyLacks()
+        TestDb.Open()
+        TestDb.Exec("DELETE FROM usuarios WHERE user<>'admin'")
+        Dim f As New usuariosf
+        Using d As New Dialogos
+            f.Show()
+            f.txtusuario.Text = "recepcion1" : f.txtclave.Text = "recep123" : f.cmbnivel.Text = "22" : f.txtpermisos.Text = ""
+            f.btnguardar.PerformClick()
+            f.txtusuario.Text = "recepcion2" : f.txtclave.Text = "recep123" : f.txtpermisos.Text = StrDup(26, "1")
+            f.btnguardar.PerformClick()
+            f.Close()
+        End Using
+        ' Reporte de Documentos (17) reads a level-22 key at position 25.
+        ModMain.WhitoutSafe = False
+        For Each u In {"recepcion1", "recepcion2"}
+            Using d As New Dialogos(, Function(w)
+                                         If TypeOf w IsNot Password Then Return False
+                                         Dim p = DirectCast(w, Password)
+                                         p.txtusuario.Text = u : p.txtclave.Text = "recep123" : p.btnaceptar.PerformClick()
+                                         Return True
+                                     End Function)
+                ModMain.Seguro(17, "Reporte de Documentos")
+                Assert.Equal(u = "recepcion2", ModMain.HrespA)
+                Assert.Equal(u = "recepcion1", d.Titulos.Contains("Usuario no Autorizado"))
+            End Using
+        Next
     End Sub
 
     <Fact>
