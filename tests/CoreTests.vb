@@ -157,6 +157,7 @@ Public Class CoreTests
                 Assert.Equal(u = "recepcion1", d.Titulos.Contains("Usuario no Autorizado"))
             End Using
         Next
+        Global.Clinicas.My.MyProject.Forms.Password.Dispose()
         ModMain.WhitoutSafe = True : ModMain.Quien_es = "25admin"
     End Sub
 
