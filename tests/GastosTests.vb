@@ -313,7 +313,7 @@ Public Class GastosTests
         e.BtnOK.PerformClick()
         Assert.Equal(380.0, CDbl(TestDb.Scalar("SELECT nfondomov1 FROM fondocaja WHERE nusuario='CAJA1'")))
         Assert.Equal(220.0, CDbl(TestDb.Scalar("SELECT vcash1 FROM fondocajachica")))
-        Assert.Equal(2L, CLng(TestDb.Scalar("SELECT count(*) FROM ispagos WHERE sdebehaber=1")))
+        Assert.Equal(2L, CLng(TestDb.Scalar("SELECT count(*) FROM ispagos WHERE sdebehaber=1 AND stipodoc=5")))
     End Sub
 
     <Fact>
