@@ -62,7 +62,7 @@ Partial Module ModMain
             Catch ex As Exception
                 Errores_locales("SQL", ex.Message, "Egreso desde " & Origen)
             End Try
-            Inst_Pago(NroPago, If(Referencia = "NCD", CodigoTipoDocs.NCD, CodigoTipoDocs.PAG), Medio, 0, Left(Concepto, 20), IdMoneda, MontoLocal, Monto, 0, Referencia, Origen,
+            Inst_Pago(NroPago, If(Referencia = "NCD", CodigoTipoDocs.NCD, CodigoTipoDocs.PAG), Medio, 0, Left(Detalle, 20), IdMoneda, MontoLocal, Monto, 0, Referencia, Origen,
                       Operador = "-", 0, IdPersona, False, UsuarioEnMemoriaTemporal, EstacionDiarioTurno)
         Next
     End Sub
