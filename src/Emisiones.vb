@@ -215,7 +215,7 @@ Partial Public Class Emisiones
             If Textos(i) IsNot Nothing Then Detalles(i) = Textos(i).Text
         Next
         Pagos(11) = Num(lblchequeNC.Text) : Detalles(11) = lbldet_chequesNC.Text
-        Dim Pedido As Integer = Val(lblpedido.Text)
+        Dim Pedido As Integer = ventas.NuevoPedido()
         Dim Fecha As String = Main.LblFecaja.Text
         Dim Tasa As Double = Num(lbltasacambio1.Text)
         If Not StarInvoiceService(1, False, ImpFact.ToString, "0", tipoFact.ToString, lblpgoNC.Text, SerieNroUniqueA, db1, t.SubTotal, t.Total, t.TotalTerceros,
@@ -247,7 +247,7 @@ Partial Public Class Emisiones
                     micommand.Parameters.AddWithValue("@q", Linea(0))
                     micommand.Parameters.AddWithValue("@c", Linea(1))
                     micommand.Parameters.AddWithValue("@x", Linea(2))
-                    micommand.Parameters.AddWithValue("@p", Pedido)
+                    micommand.Parameters.AddWithValue("@p", Val(lblpedido.Text))
                     micommand.Parameters.AddWithValue("@f", DevTipoDocumentoSoloPagosByte("FCT"))
                     micommand.Parameters.AddWithValue("@d", FechaFormatedYMD(lfecha.Text))
                     micommand.ExecuteNonQuery()
