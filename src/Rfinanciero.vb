@@ -13,7 +13,7 @@ Partial Public Class Rfinanciero
                       "sdatepay as Fecha, stipodoc as TipoDoc, smontob as Total, sstatuspayme as Estado, sdebehaber as DebeHaber, scontar as Contar, stime_reg as Hora, " &
                       "sidbank as Banco, sidbankget as BancoRecibe, sdeta as DetalleA, sdetb as DetalleB, sphone as Telefono, suser as Usuario, sref as Referencia " &
                       "from ispagos where sdatepay between @p0 and @p1 order by sdatepay, sidped", f1, f2)
-        LlenarListado(DbTotalMedios, "select count(*) as Movimientos, stipopago as Medio, sum(smontoa) as TotalMedio, sum(smontob) as TotalLocal " &
+        LlenarListado(DbTotalMedios, "select count(*) as Movimientos, stipopago as Medio, sum(if(sdebehaber,-smontoa,smontoa)) as TotalMedio, sum(if(sdebehaber,-smontob,smontob)) as TotalLocal " &
                       "from ispagos where sdatepay between @p0 and @p1 group by stipopago order by stipopago", f1, f2)
     End Sub
 End Class

@@ -116,6 +116,22 @@ Public Class ReportesTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub ReporteFinanciero_LoQueSaleRestaDelTotalDeSuMedio()
+        Preparar()
+        TestDb.Exec("DELETE FROM ispagos")
+        Dim d As String = Hoy.ToString("yyyy-MM-dd")
+        ' Two sales taken in cash and a refund given out in cash (sdebehaber).
+        TestDb.Exec("INSERT INTO ispagos (sidped,stipopago,smontoa,smontob,sdatepay,sdebehaber) VALUES " &
+                    "(1,1,45.8,45.8,'" & d & "',0),(2,1,39.7,39.7,'" & d & "',0),(3,1,11.6,11.6,'" & d & "',1)")
+        Dim f = Global.Clinicas.My.MyProject.Forms.Rfinanciero
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte Financiero", 0, 0, 0, False, False)
+        Assert.Equal(3, f.Dbcaja.RowCount)
+        Assert.Equal(73.9, CDbl(f.DbTotalMedios.Item(2, 0).Value), 2)
+        Assert.Equal(73.9, CDbl(f.DbTotalMedios.Item(3, 0).Value), 2)
+        f.Dispose()
+    End Sub
+
     ''' <summary>Opens one report of the historic list as the user does: the period, the category, the report.</summary>
     Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
         Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
