@@ -98,7 +98,7 @@ Partial Public Class RventasNew
                     Nc1 += tind
                     Cntt += 1
                     ColorearUnaLinea(Db1, I, Color.LightPink)
-                    Dst1 += BIex1
+                    Dst1 -= Math.Abs(BIex1)
                     Dim ind2 As Double = Math.Abs(CDbl(Db1.Item(35, I).Value))
                     ' A credit note with an IGTF base lowers both the document count and the base,
                     ' so both are net figures.

@@ -30,11 +30,11 @@ Public Class ReportesTests
     Private Shared Sub Ventas()
         TestDb.Exec("DELETE FROM ventas")
         Dim d As String = Hoy.ToString("yyyy-MM-dd"), a As String = Hoy.AddDays(-1).ToString("yyyy-MM-dd")
-        TestDb.Exec("INSERT INTO ventas (fpedid,fnumero,fdate,fhora,ftipo,fcondicion,ftotal,fbase1,fiva1,fclienten,fclienterif,fuser,fequipo,fidvende,fameri) VALUES " &
-                    "(1,'0001','" & d & "','08:00','FCT','CONTADO',116,100,16,'ANA','V1','ADMIN','CAJA1',7,10)," &
-                    "(2,'0002','" & d & "','09:00','FCT','CREDITO',232,200,32,'LUIS','V2','ADMIN','CAJA1',8,10)," &
-                    "(3,'0003','" & d & "','10:00','NCD','CONTADO',-58,-50,-8,'ANA','V1','ADMIN','CAJA1',7,10)," &
-                    "(4,'0004','" & a & "','10:00','FCT','CONTADO',1160,1000,160,'EVA','V3','ADMIN','CAJA1',7,10)")
+        TestDb.Exec("INSERT INTO ventas (fpedid,fnumero,fdate,fhora,ftipo,fcondicion,ftotal,fbase1,fiva1,fcostot,fclienten,fclienterif,fuser,fequipo,fidvende,fameri) VALUES " &
+                    "(1,'0001','" & d & "','08:00','FCT','CONTADO',116,100,16,60,'ANA','V1','ADMIN','CAJA1',7,10)," &
+                    "(2,'0002','" & d & "','09:00','FCT','CREDITO',232,200,32,120,'LUIS','V2','ADMIN','CAJA1',8,10)," &
+                    "(3,'0003','" & d & "','10:00','NCD','CONTADO',-58,-50,-8,30,'ANA','V1','ADMIN','CAJA1',7,10)," &
+                    "(4,'0004','" & a & "','10:00','FCT','CONTADO',1160,1000,160,600,'EVA','V3','ADMIN','CAJA1',7,10)")
     End Sub
 
     Private Shared Function Fila(ByVal grid As DataGridView, ByVal col As Integer, ByVal valor As String) As Integer
@@ -53,6 +53,9 @@ Public Class ReportesTests
         Assert.Equal("3", f.lte1.Text)
         ' The credit note subtracts: 100 + 200 - 50.
         Assert.Equal(ModMain.My_Formati(250, 2, 1), f.lte3.Text)
+        ' Its cost subtracts too, whatever its sign (notes are written positive): 60 + 120 - 30.
+        Assert.Equal(ModMain.My_Formati(150, 2, 1), f.LblCampo13.Text)
+        Assert.Equal(ModMain.My_Formati(100, 2, 1), f.LblCampo20.Text)
     End Sub
 
     <Fact>
