@@ -16,7 +16,11 @@ Public Class EtiquetasTests
             carpeta = Path.Combine(Path.GetTempPath(), "etiq" & Guid.NewGuid().ToString("N")) & "/"
             Directory.CreateDirectory(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Servicios")
         End If
-        ' As the start-up's regional check leaves it: amounts follow this machine's separator.
+        ' As the start leaves them on a fresh database: prices kept in the base currency, and
+        ' amounts that follow this machine's separator (the start-up's regional check).
+        ModMain.decTot = 2 : ModMain.PvpEnOtraMOneda = False
+        ModMain.Mone.Length = 0 : ModMain.Mone.Append("Bs")
+        ModMain.Monex1.Length = 0 : ModMain.Monex1.Append("USD")
         ModMain.eDec = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "."
         ModMain.RutaLocal.Length = 0 : ModMain.RutaLocal.Append(carpeta)
         ModMain.RutaMain.Length = 0 : ModMain.RutaMain.Append(carpeta & datos)
