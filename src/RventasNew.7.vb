@@ -18,7 +18,24 @@ Partial Public Class RventasNew
 
     Private Function Print_GetRepMediosPagosTotSTR(Nmoneda As String) As String
         Try
-            Return ""
+            ' One "title|amount" record per means received by the documents in Db1, read as
+            ' Otr_ReporteMediosPagos reads them. Change and refunds (sdebehaber, a "-" amount) stay
+            ' out: the section shows what came in.
+            Dim Medios As New Dictionary(Of String, Double)
+            For f As Integer = 0 To Db1.Rows.Count - 1
+                For Each Pago In Split(IncluirPagosFromIspagos(Val(Db1(2, f).Value), Val(DevTipoDocumentoSoloPagosByte(Db1(1, f).Value))), ":x:")
+                    Dim cadc = Split(Pago & "|", "|")
+                    If cadc(0) <> "" AndAlso IsNumeric(cadc(2)) AndAlso CDbl(cadc(2)) > 0 Then
+                        If Not Medios.ContainsKey(cadc(0)) Then Medios(cadc(0)) = 0
+                        Medios(cadc(0)) += CDbl(cadc(2))
+                    End If
+                Next
+            Next
+            Dim Suma As String = ""
+            For Each Medio In Medios
+                Suma = Suma & Medio.Key & "|" & My_Formati(Medio.Value, decTot, 1) & "/D@/"
+            Next
+            Return Suma
 
         Catch ex As Exception
             Return ""

@@ -94,12 +94,22 @@ Public Class ReportesTests
     <Fact>
     Public Sub ReporteDeDocumentos_SeImprimeEnVistaPrevia()
         Preparar() : Ventas()
+        ' The Resumen's means received: invoice 1 in two means; its change, the note's refund and
+        ' yesterday's invoice stay out.
+        Dim d1 As String = "'" & Hoy.ToString("yyyy-MM-dd") & "'"
+        TestDb.Exec("DELETE FROM ispagos")
+        TestDb.Exec("INSERT INTO ispagos (sidped,stipodoc,sdeta,smoneda,smontoa,smontob,sdatepay,sdebehaber) VALUES " &
+                    "(1,0,'EFECTIVO BS',0,100,100," & d1 & ",0),(1,0,'TARJETA DEBITO',0,20,20," & d1 & ",0),(1,0,'EFECTIVO BS',0,4,4," & d1 & ",1)," &
+                    "(3,1,'EFECTIVO BS',0,58,58," & d1 & ",1),(4,0,'EFECTIVO BS',0,1160,1160," & d1 & ",0)")
         Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
         f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
         Using d As New Dialogos
             f.ImprimirAlla(0, False)
-            Assert.Equal({1}, d.Paginas)
+            f.ImprimirAqui(2, False)
+            Assert.Equal({1, 1}, d.Paginas)
         End Using
+        Dim medios = GetType(RventasNew).GetMethod("Print_GetRepMediosPagosTotSTR", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {"Bs"})
+        Assert.Equal("EFECTIVO BS|" & ModMain.My_Formati(100, 2, 1) & "/D@/TARJETA DEBITO|" & ModMain.My_Formati(20, 2, 1) & "/D@/", medios)
     End Sub
 
     <Fact>
