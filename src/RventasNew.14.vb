@@ -592,8 +592,8 @@ Partial Public Class RventasNew
             Rfinanciero.Close()
             Rfinanciero.Dispose()
         End If
-        ' Dates are passed as the pickers' display text, not as Date values.
-        Rfinanciero.SetDatosIniciales("", "", Date1.Text, Date2.Text, "Reporte Financiero agrupado por documentos", 0, 0, 0, True, False)
+        ' Dates are passed as short-date text, taken from the pickers' values.
+        Rfinanciero.SetDatosIniciales("", "", Date1.Value.ToShortDateString, Date2.Value.ToShortDateString, "Reporte Financiero agrupado por documentos", 0, 0, 0, True, False)
         Rfinanciero.ShowDialog()
     End Sub
 

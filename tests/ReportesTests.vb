@@ -135,6 +135,27 @@ Public Class ReportesTests
         f.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ReporteDeDocumentos_FinancieroPorDocumentosCubreSusFechas()
+        Preparar()
+        TestDb.Exec("DELETE FROM ispagos")
+        TestDb.Exec("INSERT INTO ispagos (sidped,stipopago,smontoa,smontob,sdatepay,sdebehaber) VALUES " &
+                    "(1,1,45.8,45.8,'" & Hoy.AddDays(-1).ToString("yyyy-MM-dd") & "',0),(2,1,39.7,39.7,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.Date1.Value = Hoy.AddDays(-1) : f.Date2.Value = Hoy
+        Dim fechas As String = "", filas As Integer = -1
+        Using d As New Dialogos(, Function(x)
+                                      Dim r = TryCast(x, Rfinanciero)
+                                      If r IsNot Nothing Then fechas = r.lblfechas.Text : filas = r.Dbcaja.RowCount
+                                      Return False
+                                  End Function)
+            f.ToolStripButton2.PerformClick()
+        End Using
+        Global.Clinicas.My.MyProject.Forms.Rfinanciero.Dispose()
+        Assert.Equal(Hoy.AddDays(-1).ToShortDateString() & " - " & Hoy.ToShortDateString(), fechas)
+        Assert.Equal(2, filas)
+    End Sub
+
     ''' <summary>Opens one report of the historic list as the user does: the period, the category, the report.</summary>
     Private Shared Function AbrirReporte(ByVal rango As String, ByVal categoria As Integer, ByVal codigo As Integer, ByVal fecha As Date) As Reportes
         Dim r = Global.Clinicas.My.MyProject.Forms.Reportes
