@@ -109,7 +109,7 @@ Partial Public Class Emisiones
         If Doc Is Nothing Then Return False
         Dim d = Function(Campo As String) Num(Doc(Campo))
         Dim Bases() As Double = {d("fbase1"), d("fbase2"), d("fbase3"), d("fbase4"), d("fexento")}
-        Dim Impuestos() As Double = {d("fvaliv1"), d("fvaliv2"), d("fvaliv3")}
+        Dim Impuestos() As Double = {d("fiva1"), d("fiva2"), d("fiva3")}
         Dim BasesT() As Double = {d("fbase1t"), d("fbase2t"), d("fbase3t"), d("fbase4t"), d("fexentot")}
         Dim SubTotal As Double = 0
         For Each Fila As DataGridViewRow In db1.Rows
@@ -229,7 +229,7 @@ Partial Public Class Emisiones
         Dim Numero As String = NCreditoGeneral
         Inst_int_Ventas(Pedido, Numero, NControlft, ldoc.Text, Fecha, "NCD", PrepararFormatoTimeFree(Main.lblhora.Text), Val(lblidcliente.Text), lblcliente.Text, lblrif.Text,
                         lbldir.Text, lbltel.Text, "", t.Costo, t.Total, Num(lblPorcenDescGlogalFCT.Text), Num(lblprr.Text), t.Bases(0), t.Bases(1), t.Bases(2), t.Bases(3), t.Bases(4),
-                        Iva1, Iva2, Iva3, t.Impuesto(0), t.Impuesto(1), t.Impuesto(2), t.BasesT(0), t.BasesT(1), t.BasesT(2), t.BasesT(3), t.BasesT(4), t.TotalTerceros,
+                        t.Impuesto(0), t.Impuesto(1), t.Impuesto(2), Iva1, Iva2, Iva3, t.BasesT(0), t.BasesT(1), t.BasesT(2), t.BasesT(3), t.BasesT(4), t.TotalTerceros,
                         t.Descuento, t.Recargo, 0, Tasa, "CONTADO", lfecha.Text, "", Val(lblidvende.Text), lblvendedor.Text, "", "NCD", SerialMaquinaN.ToString, t.Total, 0, 0,
                         "", 0, lblmoneda.Text, Fecha, 0, 0, 0, YoSoy, OperadorDiariodeTurno, Val(lblidterceros.Text))
         Dim Devueltos As New List(Of Object())

@@ -402,8 +402,8 @@ Partial Public Class ventas
         Dim Total As Double = Num(Lbltotalventa.Text)
         If Not Inst_int_Ventas(Pedido, NFacturaGeneral, NControlft, "", Fecha, TipoDocumento, PrepararFormatoTimeFree(Main.lblhora.Text), Val(lblidcl.Text),
                                LblNcliente.Text, TxtRif.Text, TxtDirv.Text, TxtTelV.Text, "", Num(lbltotcosto.Text), Total, Num(lbldpor.Text), Num(lblprr.Text),
-                               Num(lblb1.Text), Num(lblb2.Text), Num(lblb3.Text), Num(lblb4.Text), Num(lblex.Text), Iva1, Iva2, Iva3,
-                               Num(lbli1.Text), Num(lbli2.Text), Num(lbli3.Text), Num(lblB1T.Text), Num(lblb2T.Text), Num(lblb3T.Text), Num(lblb4T.Text), Num(lblexT.Text),
+                               Num(lblb1.Text), Num(lblb2.Text), Num(lblb3.Text), Num(lblb4.Text), Num(lblex.Text), Num(lbli1.Text), Num(lbli2.Text), Num(lbli3.Text),
+                               Iva1, Iva2, Iva3, Num(lblB1T.Text), Num(lblb2T.Text), Num(lblb3T.Text), Num(lblb4T.Text), Num(lblexT.Text),
                                Num(lblTotalTerceros.Text), Num(lbldesc.Text), Num(lblrecarga.Text), MontoCredito, Tasa, Condicion, FechaVence, "", IdVende, NomVende, "",
                                TipoDocumento, SerialMaquinaN.ToString, Total - MontoCredito, 0, 0, "", 0, lblmoneda.Text, FechaVence, Num(lbligtf.Text), 0, 0,
                                YoSoy, OperadorDiariodeTurno, 0) Then
