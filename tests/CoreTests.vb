@@ -313,6 +313,19 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub TheSalesBookNetsTheCreditNotesAndLeavesOutTheDeliveryNotes()
+        TestDb.Open()
+        TestDb.Exec("DELETE FROM ventas WHERE fdate BETWEEN '2031-07-01' AND '2031-07-31'")
+        TestDb.Exec("INSERT INTO ventas(fpedid,ftipo,fdate,ftotal,fexento,fbase1) VALUES(9201,'FCT','2031-07-05',45.8,11,30),(9202,'NCD','2031-07-05',11.6,0,10),(9203,'NTE','2031-07-05',23.2,0,20)")
+        Using l As New Libros
+            l.date1.Value = New Date(2031, 7, 5) : l.cmbmoving.Text = "Mes"
+            l.Show() : l.btnmostrar.PerformClick()
+            Assert.Equal("2", l.lblp1.Text)
+            Assert.Equal({34.2, 11, 20, 3.2}.Select(Function(v) ModMain.My_Formati(v, ModMain.decTot, 1)), {l.lblp2.Text, l.lblp3.Text, l.lblp4.Text, l.lblp5.Text})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExchangeRatesAreStoredAndReloaded()
         TestDb.Open()
         Assert.True(ModMain.DefinirTasaCambioAllMonedas(36.5, 37, 39.1, 40, 0, 0, 0, 0, 0, 0, 0))
