@@ -1,17 +1,19 @@
 Imports MySql.Data.MySqlClient
 
 Partial Public Class Libros
+    ' A sales column as the books sum it: negative on a credit note.
+    Private Const ConSigno As String = "CASE WHEN ftipo='NCD' THEN -ABS({0}) ELSE {0} END"
+
     ''' <summary>
     ''' The books' summary for date1 to date2: lblp1 to lblp9, lblp13, lblp14 and lblp20 from the
     ''' fiscal sales (credit notes subtract), elblp1 to elblp9 from the purchase book.
     ''' </summary>
     Friend Sub EjecutarOrdenes()
-        Dim s As String = "CASE WHEN ftipo='NCD' THEN -ABS({0}) ELSE {0} END"
         Dim ventas() As String = {"ftotal", "fexento", "fbase1", "fiva1", "fbase2", "fiva2", "fbase3", "fiva3", "fretiva"}
-        Dim sql As String = "select " & String.Join(",", ventas.Select(Function(c) "SUM(" & String.Format(s, c) & ")")) &
-            ",SUM(CASE WHEN LEFT(fclienterif,1) IN ('J','G') THEN " & String.Format(s, "ftotal") & " ELSE 0 END)" &
-            ",SUM(CASE WHEN LEFT(fclienterif,1) IN ('J','G') THEN 0 ELSE " & String.Format(s, "ftotal") & " END)" &
-            ",SUM(" & String.Format(s, "fespec") & ") from ventas where fdate between @d1 and @d2 and ftipo in ('FCT','NDB','NCD')"
+        Dim sql As String = "select " & String.Join(",", ventas.Select(Function(c) "SUM(" & String.Format(ConSigno, c) & ")")) &
+            ",SUM(CASE WHEN LEFT(fclienterif,1) IN ('J','G') THEN " & String.Format(ConSigno, "ftotal") & " ELSE 0 END)" &
+            ",SUM(CASE WHEN LEFT(fclienterif,1) IN ('J','G') THEN 0 ELSE " & String.Format(ConSigno, "ftotal") & " END)" &
+            ",SUM(" & String.Format(ConSigno, "fespec") & ") from ventas where fdate between @d1 and @d2 and ftipo in ('FCT','NDB','NCD')"
         Dim v() As Double = Sumas(sql)
         Dim etiq() As Label = {lblp1, lblp2, lblp3, lblp4, lblp5, lblp6, lblp7, lblp8, lblp9, lblp13, lblp14, lblp20}
         For i = 0 To etiq.Length - 1

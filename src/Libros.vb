@@ -33,9 +33,8 @@ Partial Public Class Libros
                                   "lbbase1+lbbase2+lbbase3+lbbase4 as Base, lbiva1+lbiva2+lbiva3+lbiva4 as Impuesto from lbcompras where lbfecha between @p0 and @p1 order by lbfecha", date1.Value.Date, date2.Value.Date)
         Else
             ' The fiscal documents alone, a credit note's amounts negative, as EjecutarOrdenes sums them.
-            Dim s As String = "CASE WHEN ftipo='NCD' THEN -ABS({0}) ELSE {0} END"
-            filas = LlenarListado(db1, "select fdate as Fecha, ftipo as Tipo, fnumero as Numero, fclienterif as RIF, fclienten as Cliente, " & String.Format(s, "ftotal") & " as Total, " & String.Format(s, "fexento") & " as Exento, " &
-                                  String.Format(s, "fbase1+fbase2+fbase3+fbase4") & " as Base, " & String.Format(s, "ftotal-fexento-fbase1-fbase2-fbase3-fbase4") & " as Impuesto from ventas where fdate between @p0 and @p1 and ftipo in ('FCT','NDB','NCD') order by fdate", date1.Value.Date, date2.Value.Date)
+            filas = LlenarListado(db1, "select fdate as Fecha, ftipo as Tipo, fnumero as Numero, fclienterif as RIF, fclienten as Cliente, " & String.Format(ConSigno, "ftotal") & " as Total, " & String.Format(ConSigno, "fexento") & " as Exento, " &
+                                  String.Format(ConSigno, "fbase1+fbase2+fbase3+fbase4") & " as Base, " & String.Format(ConSigno, "ftotal-fexento-fbase1-fbase2-fbase3-fbase4") & " as Impuesto from ventas where fdate between @p0 and @p1 and ftipo in ('FCT','NDB','NCD') order by fdate", date1.Value.Date, date2.Value.Date)
         End If
         Dim t As DataTable = CType(db1.DataSource, DataTable)
         lbldondeE.Text = cmbmodo.Text & " " & Nmoving & " " & date1.Value.ToString("dd/MM/yyyy") & " - " & date2.Value.ToString("dd/MM/yyyy")
