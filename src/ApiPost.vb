@@ -4,7 +4,7 @@ Public Class ApiPost
     Friend Function PostRestApi(Nmethod As String, Lurl As String, Lheaders As List(Of ParametroRestApi), Lparametros As List(Of ParametroRestApi), Objeto As Object) As String
         Try
 
-            Dim _RestClient = New RestClient()
+            Using _RestClient = New RestClient()
             _RestClient.Options.BaseUrl = New Uri(Lurl)
             Dim request = New RestRequest()
             ' The match is case-sensitive, so any value other than exactly "put" or "get" sends a
@@ -30,7 +30,7 @@ Public Class ApiPost
 
             Try
                 Dim response As Object = _RestClient.Execute(request)
-                Dim jsoncontent As Object = response.Content.ToString
+                Dim jsoncontent As Object = If(response.Content, response.ErrorMessage)
                 ' Status code, a pipe, then the response text. Split on the first pipe, because
                 ' the text may contain more.
                 Dim cadena As String = response.StatusCode & "|" & jsoncontent
@@ -39,6 +39,7 @@ Public Class ApiPost
             Catch ex As Exception
                 Return ""
             End Try
+            End Using
 
         Catch e As Exception
 
