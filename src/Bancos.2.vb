@@ -187,15 +187,16 @@ Partial Public Class Bancos
                 tledit.Enabled = True
                 tldelete.Enabled = True
                 tbl1.Enabled = True
-                CN_Close(CoN)
                 cok = True
 
             End If
+            CN_Close(CoN)
             ' This always runs. When no row was found, Localclear has already set lblidcuenta to
             ' 0, so LeerMovimientos returns at once.
             LeerMovimientos(3)
             FindBank = cok
         Catch ex As Exception
+            CN_Close(CoN)
             FindBank = False
         End Try
     End Function
@@ -447,7 +448,7 @@ Partial Public Class Bancos
             ndatea = CDate(Lblmoving.Tag)
         End If
         If lug = 0 Then
-            ndate = DateAdd(DateInterval.Month, -24, ndatea).ToString
+            ndate = DateAdd(DateInterval.Month, -24, ndate).ToString
             If ndatea.Month = ndate.Month And ndate.Year = ndatea.Year Then Exit Function
             ndatea = CDate(DateAdd(DateInterval.Month, -1, ndatea).ToString)
             ' The label is also the period key passed to AbrirMovBanks, so its form must stay the
