@@ -56,9 +56,9 @@ Partial Public Class Bancos
                 If IsNumeric(db2.Item(4, I1).Value) Then d2 = CDbl(db2.Item(4, I1).Value)
                 d3 = d1 + d2
                 ' Each row stores a single amount and its sign. Loaded rows always have one side
-                ' at zero, so the sum keeps the nonzero one, e.g. 0 + 75 writes 75. The last field
-                ' is the first five characters of the current cmbfrom text and goes on every row.
-                PrintLine(1, "{" & db2.Item(0, I1).Value & "|" & db2.Item(1, I1).Value & "|" & db2.Item(2, I1).Value & "|" & d3 & "|" & db2.Item(6, I1).Value & "|" & 0 & "|" & Microsoft.VisualBasic.Left(cmbfrom.Text, 5))
+                ' at zero, so the sum keeps the nonzero one, e.g. 0 + 75 writes 75. The last two
+                ' fields are the row's own KeyCtrl and DatosExtra values.
+                PrintLine(1, "{" & db2.Item(0, I1).Value & "|" & db2.Item(1, I1).Value & "|" & db2.Item(2, I1).Value & "|" & d3 & "|" & db2.Item(6, I1).Value & "|" & 0 & "|" & db2.Item(7, I1).Value & "|" & db2.Item(8, I1).Value)
             Next
             FileClose(1)
             Return True
@@ -230,8 +230,8 @@ Partial Public Class Bancos
                 ElseIf Microsoft.VisualBasic.Left(DataBank, 1) = "{" Then
                     Dim str_1 As String()
                     ' Appending ten pipes lets a short line still yield indexes up to 7 without
-                    ' failing. The writer puts a constant 0 at index 5, the cmbfrom prefix at
-                    ' index 6 and nothing at index 7; these become KeyCtrl and DatosExtra.
+                    ' failing. The writer puts a constant 0 at index 5, the row's key at
+                    ' index 6 and its extra data at index 7; these become KeyCtrl and DatosExtra.
                     str_1 = Split(Microsoft.VisualBasic.Mid(DataBank & StrDup(10, "|"), 2), "|")
                     Dim mIngreso As Double = 0
                     Dim mEgreso As Double = 0
