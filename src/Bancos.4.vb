@@ -58,7 +58,7 @@ Partial Public Class Bancos
 
         ' Only this exact label text, set by the expense button, makes the line a charge. Anything
         ' else, including "No Definido", is stored as income.
-        If lbltipoOpera.Text = "Egreso (-)" Then : escargo = True
+        If lbltipoOpera.Text = "Egreso (-)" Then : escargo = True : mas = "-"
         End If
         ' New entries pass aeditar on, so a historical line is stored without touching the current
         ' balance.
@@ -134,7 +134,7 @@ Partial Public Class Bancos
             ElseIf emoneda = Monex2.ToString Then
                 tmonede(8) = emonto
             End If
-        ElseIf ilo = 2 Then
+        ElseIf ilo = 3 Then
             If emoneda = Mone.ToString Then
                 tmonede(9) = emonto
             ElseIf emoneda = Monex1.ToString Then
@@ -142,7 +142,7 @@ Partial Public Class Bancos
             ElseIf emoneda = Monex2.ToString Then
                 tmonede(11) = emonto
             End If
-        ElseIf ilo = 2 Then
+        ElseIf ilo = 4 Then
             tmonede(12) = emonto
         Else
             If emoneda = Mone.ToString Then
