@@ -9,6 +9,8 @@ Imports iTextSharp.text.pdf
 Partial Public Class CajaInfp
     Inherits System.Windows.Forms.Form
 
+    Private sFilasCopy As String = ""
+
     Private Sub Txtcant_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtcant.KeyPress
         ' "." and "," pass through Cambiadecimales before the character filter below.
         If e.KeyChar = "."c Or e.KeyChar = ","c Then
@@ -169,13 +171,14 @@ Partial Public Class CajaInfp
             ' splits.
             nstrcopy = nstrcopy & (Dbcash.Item(0, i).Value & "|" & Dbcash.Item(1, i).Value & "|" & Dbcash.Item(2, i).Value & "@")
         Next
+        sFilasCopy = nstrcopy
     End Sub
 
     Sub UpfilasCopy()
         ' The grid is cleared before parsing, so any parse failure leaves it empty.
         Dbcash.Rows.Clear()
 
-        Dim sCopy As String = ""
+        Dim sCopy As String = sFilasCopy
 
         Try
 
