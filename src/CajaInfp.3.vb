@@ -73,6 +73,7 @@ Partial Public Class CajaInfp
                 End Using
             End Using
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Estaciones")
         End Try
 
         ' A station is preselected only when exactly one exists. Otherwise the user must choose
@@ -110,6 +111,7 @@ Partial Public Class CajaInfp
                 CmbOperador.Text = CmbOperador.Items.Item(0)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Operadores")
         End Try
 
     End Sub
