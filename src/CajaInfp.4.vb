@@ -34,8 +34,8 @@ Partial Public Class CajaInfp
                 ' on "|".
                 If Microsoft.VisualBasic.Left(ll, 1) = "Ã" Then
                     Dim Auxrss() As String = Split(Mid(ll, 2), "|")
-                    ' Lines with four fields or fewer are skipped.
-                    If UBound(Auxrss) > 3 Then
+                    ' Lines with five fields or fewer are skipped.
+                    If UBound(Auxrss) > 4 Then
                         ' Column 4 starts as the error image. Only a status field of exactly "OK"
                         ' turns it into the accept image.
                         Dim nrow As Integer = DbHistoricCuadre.Rows.Add(Auxrss(0), Auxrss(1), Auxrss(2), Auxrss(3), My.Resources._error, Auxrss(4), Auxrss(5))
@@ -375,7 +375,7 @@ Partial Public Class CajaInfp
         If Ydondestoy = 1 And DbTrasancciones.Rows.Count = 0 Then
             Exit Sub
         End If
-        If Ydondestoy = 2 And DbCuadre.Rows.Count = 0 Then
+        If Ydondestoy = 2 And Dbcash.Rows.Count = 0 Then
             Exit Sub
         End If
 
@@ -416,19 +416,19 @@ Partial Public Class CajaInfp
                         If DbTrasancciones.Rows.Count = 0 Then
                             Exit Sub
                         End If
-                        isExcel = ExportarReporteS(DbTrasancciones, "Transacciones de Estación " & CmbOperador.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
+                        isExcel = ExportarReporteS(DbTrasancciones, "Transacciones de Estación " & CmbEstation.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
                     Case 2
                         If Dbcash.Rows.Count = 0 Then
                             Exit Sub
                         End If
-                        isExcel = ExportarReporteS(Dbcash, "Calculo de Billetes " & CmbOperador.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
+                        isExcel = ExportarReporteS(Dbcash, "Calculo de Billetes " & CmbEstation.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
                     Case 3
-                        isExcel = ExportarReporteS(DbHistoric, "Histórico de Turnos " & CmbOperador.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
+                        isExcel = ExportarReporteS(DbHistoric, "Histórico de Turnos " & CmbEstation.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
 
                     Case 5
-                        isExcel = ExportarReporteS(DbHistoricCuadre, "Cuadre Histórico de Caja " & CmbOperador.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
+                        isExcel = ExportarReporteS(DbHistoricCuadre, "Cuadre Histórico de Caja " & CmbEstation.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
                     Case Else
-                        isExcel = ExportarReporteS(DbCuadre, "Cuadre de Caja " & CmbOperador.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
+                        isExcel = ExportarReporteS(DbCuadre, "Cuadre de Caja " & CmbEstation.Text & " " & CmbOperador.Text, Sf.FileName, "", vbTab, False)
                 End Select
 
                 If isExcel = True Then
@@ -502,7 +502,7 @@ Partial Public Class CajaInfp
         Dim allCells() As String
         Dim rallcells() As Integer
         Dim OP As New OpcionPrint
-        Dim textA As String = "Estación: " & CmbOperador.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
+        Dim textA As String = "Estación: " & CmbEstation.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
         If i = 0 Then
             ' Each array in a branch has one entry per printed column. cols lists grid column
             ' indexes, and cols2 the matching widths.
@@ -561,7 +561,7 @@ Partial Public Class CajaInfp
         Dim fmt2() As Integer
         Dim nTitl As Integer = 8
         Dim nsubt As Integer = 7
-        Dim textA As String = "Estación: " & CmbOperador.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
+        Dim textA As String = "Estación: " & CmbEstation.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
         Dim OP As New OpcionPrint
         If i = 0 Then
             nTitl = 7
@@ -634,7 +634,7 @@ Partial Public Class CajaInfp
         Dim cols() As Integer = {0, 1, 3, 5}
         Dim fmt() As Integer = {0, 1, 3, 5}
         Dim title As String = ""
-        Dim textA As String = "Estación: " & CmbOperador.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
+        Dim textA As String = "Estación: " & CmbEstation.Text & "|Operador: " & CmbOperador.Text & "|Inicio: " & lblinicia.Text & "|Finalización: " & lbltermina.Text & "|"
         Dim M_Fisc As New Fiscales
         Select Case tipeprint
             Case 1
