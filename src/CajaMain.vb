@@ -67,7 +67,7 @@ Public Class CajaMain
                 End Using
             End Using
         Catch ex As Exception
-
+            MsgBox("No se pudo obtener la lista de Estaciones", vbExclamation, "Error al listar Estaciones")
         End Try
     End Sub
 
@@ -243,7 +243,7 @@ Public Class CajaMain
                 MsgBox("El número de ID usado para esta Estación ya Existe, no puede usarlo", vbExclamation, "Código de ID existente")
                 Exit Sub
             End If
-            If CheckExistEstacion(TxtNombreCaja.Text) Then
+            If CheckExistEstacion(Strings.Left(Replace(LimpiarINjection(ReemP(TxtNombreCaja.Text)), "'", ""), 30), True) Then
                 MsgBox("El Nombre " & TxtNombreCaja.Text & " usado para esta Estación ya Existe, no puede usarlo", vbExclamation, "Nombre de Estación existente")
                 Exit Sub
             End If
@@ -271,14 +271,14 @@ Public Class CajaMain
         End If
     End Sub
 
-    Private Function CheckExistEstacion(ByVal nid As String) As Boolean
+    Private Function CheckExistEstacion(ByVal nid As String, Optional ByVal EsNombre As Boolean = False) As Boolean
         CheckExistEstacion = False
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then Exit Function
         MyData = New DataTable : MyCommand.Connection = CoN
 
         Dim ext As String = "nidcaja=@nid"
-        ' A name that IsNumeric accepts is looked up against nidcaja instead of nequipo.
-        If Not IsNumeric(nid) Then ext = "nequipo=@nid"
+        ' A name is looked up against nequipo even when IsNumeric accepts it.
+        If EsNombre OrElse Not IsNumeric(nid) Then ext = "nequipo=@nid"
 
         Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
@@ -349,9 +349,10 @@ Public Class CajaMain
 
     ''' <summary>
     ''' KeyUp as well as Click runs the selection, so moving through rows with the arrow keys also
-    ''' loads each station.
+    ''' loads each station; in pick-only mode only Enter picks the row.
     ''' </summary>
     Private Sub db1_KeyUp(sender As Object, e As KeyEventArgs) Handles Db1.KeyUp
+        If SoloSelect AndAlso e.KeyCode <> Keys.Enter Then Exit Sub
         Selecc()
     End Sub
 
