@@ -117,6 +117,8 @@ Public Class CartasListados
                 CN_Close(CoN)
                 dd = True
                 RellenarPacientes()
+            Else
+                CN_Close(CoN)
             End If
 
             ' After the loop, i equals the row count. With 3 rows the loop ends at i = 3, and with
@@ -138,7 +140,7 @@ Public Class CartasListados
     Public Sub RellenarPacientes()
         Try
             Dim i As Integer
-            Dim nBuc As Integer = Db1.RowCount
+            Dim nBuc As Integer = Db1.RowCount - 1
             For i = 0 To nBuc
                 Dim Datasted As String = ObtenerDatosPacientes(Db1.Item(7, i).Value, False)
                 If Datasted <> "" Then
@@ -292,7 +294,7 @@ Public Class CartasListados
         Try
             If loq.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' The tab separator is used whichever extension is chosen in the dialog.
-                If ExportarReporteS(Db1, lblopcione.Text & " " & lblopcione.Text, loq.FileName, "", Chr(9), False) Then
+                If ExportarReporteS(Db1, lblopcione.Text, loq.FileName, "", Chr(9), False) Then
                     MsgBox("¡Lista de Cartas aval Exportada satisfactoriamente!", MsgBoxStyle.Information, "Exportar")
                 Else
                     MsgBox("¡No se pudo exportar la lista de Cartas Aval!", MsgBoxStyle.Exclamation, "Exportar")
