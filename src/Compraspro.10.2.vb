@@ -112,8 +112,8 @@ Partial Public Class Compraspro
 
     ''' <summary>
     ''' Returns True only when a purchase matches all three: invoice number, control number and
-    ''' supplier. A failed connection or query returns Nothing, which a Boolean reads as False, so a
-    ''' failure looks the same as "not recorded".
+    ''' supplier. A failed connection returns Nothing, which a Boolean reads as False, so that failure
+    ''' looks the same as "not recorded". A failed query passes its exception on to the caller.
     ''' </summary>
     Private Function VerificarSiExisteoNoCompra(inlidprov As Integer, inlndoc As String, inlnctrl As String) As Boolean
         If ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = False Then Return Nothing
@@ -143,7 +143,7 @@ Partial Public Class Compraspro
             ' values.
             MyCommand.Parameters.Clear()
             CN_Close(CoN)
-            Return Nothing
+            Throw
         End Try
     End Function
 
