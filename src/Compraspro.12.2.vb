@@ -26,7 +26,7 @@ Partial Public Class Compraspro
 
         Try
             ' The file is read as UTF-8, one grid row per line, in file order.
-            Dim reader_file As New StreamReader(file, System.Text.Encoding.UTF8)
+            Using reader_file As New StreamReader(file, System.Text.Encoding.UTF8)
             Dim Linea As String = ""
 
             Do
@@ -152,6 +152,7 @@ Partial Public Class Compraspro
             reader_file.Close()
             reader_file.Dispose()
             Return True
+            End Using
         Catch ex As Exception
             ' Any read or parse error ends the load with False, and rows added before it stay in
             ' db3.
