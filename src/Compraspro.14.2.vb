@@ -90,6 +90,9 @@ Partial Public Class Compraspro
             Next
 
             If ii <> 0 Then
+                pb1.Value = 0
+                MsgBox("¡No se pudieron procesar " & ii & " producto(s) en el inventario!", MsgBoxStyle.Exclamation, "Compras")
+                Return False
             End If
 
 
@@ -430,8 +433,8 @@ Partial Public Class Compraspro
         ' Indirect costs are a percentage of the base: 1000 at 3 gives 30.
         lblTcostosindirectos.Text = My_Formati(CDbl(txtprobase.Text) * CDbl(txtindirec.Text) / 100, decTot, 1)
         lblpr2.Text = My_Formati(CDbl(txtindirec.Text), decTot, 1)
-        ' With the numbers above, the total is 50 + 30 + 85 = 165.
-        lbltotalr.Text = My_Formati(CDbl(lbltTcostoimport.Text) + CDbl(lblTcostosindirectos.Text) + CDbl(lblTcostosdirectos.Text), decTot, 1)
+        ' With the numbers above, the total is 30 + 85 = 115.
+        lbltotalr.Text = My_Formati(CDbl(lblTcostosindirectos.Text) + CDbl(lblTcostosdirectos.Text), decTot, 1)
 
     End Sub
 End Class
