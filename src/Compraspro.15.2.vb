@@ -87,7 +87,7 @@ Partial Public Class Compraspro
             Label102.Text = "EXENTO DE " & IVApais.ToString
         End If
 
-        If Label102.Text <> "EXENTO DE " & IVApais.ToString Then
+        If cmbivaImporta1.Text = DevTaxNameSTR(1) OrElse cmbivaImporta1.Text = DevTaxNameSTR(2) OrElse cmbivaImporta1.Text = DevTaxNameSTR(3) Then
             Label102.Text = IVApais.ToString & " a " & My_Formati(porIvaImp, decTot, 0)
         End If
 
