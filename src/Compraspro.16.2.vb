@@ -12,6 +12,11 @@ Partial Public Class Compraspro
         ' for lbltfletes can't fail.
         If Not IsNumeric(txtotr.Text) Then txtotr.Text = 0
         If Not IsNumeric(txtflt.Text) Then txtflt.Text = 0
+        If Not IsNumeric(txttasacambio.Text) Then txttasacambio.Text = 0
+        If Not IsNumeric(txtdesc1.Text) Then txtdesc1.Text = 0
+        If Not IsNumeric(txtdesc2.Text) Then txtdesc2.Text = 0
+        If Not IsNumeric(txtdesc3.Text) Then txtdesc3.Text = 0
+        If Not IsNumeric(txtrec.Text) Then txtrec.Text = 0
 
 
 
@@ -304,7 +309,7 @@ Partial Public Class Compraspro
         lblfinaligtf.Text = 0
         If IsNumeric(txtigtf.Text) Then
             ncantele = txtigtf.Text
-            If ncantele > 0 And db3.Rows.Count > 0 Then lblfinaligtf.Text = My_Formati(ncantele, decTot, 1)
+            If ncantele > 0 And db3.Rows.Count > 0 Then lblfinaligtf.Text = My_Formati(ncantele, decTot, 1) Else ncantele = 0
         End If
 
         tballb4 = tot0 + tot1 + tot2 + tot3 + tot4 + tot5
