@@ -202,7 +202,7 @@ Partial Public Class Compraspro
         TableLayoutPanel6.RowStyles(5).Height = 24
         TableLayoutPanel6.RowStyles(6).Height = 24
         TableLayoutPanel6.RowStyles(7).Height = 190
-        TableLayoutPanel6.Height = TableLayoutPanel6.Height - 582
+        ajustarpanel1()
     End Sub
     Private Sub txtnaci_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtnaci.KeyPress
         If e.KeyChar = "." Or e.KeyChar = "," Then e.KeyChar = Chr(Cambiadecimales(e.KeyChar))
