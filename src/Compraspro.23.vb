@@ -241,11 +241,11 @@ Partial Public Class Compraspro
         linklabelcostos.ForeColor = MyColorD3xD
     End Sub
 
-    Private Sub linklabelimporta_MouseHover(sender As Object, e As EventArgs) Handles linklabelbase.MouseHover
+    Private Sub linklabelimporta_MouseHover(sender As Object, e As EventArgs) Handles linklabelimporta.MouseHover
         linklabelimporta.ForeColor = Color.Red
     End Sub
 
-    Private Sub linklabelimporta_MouseLeave(sender As Object, e As EventArgs) Handles linklabelbase.MouseLeave
+    Private Sub linklabelimporta_MouseLeave(sender As Object, e As EventArgs) Handles linklabelimporta.MouseLeave
         linklabelimporta.ForeColor = MyColorD3xD
     End Sub
 
