@@ -241,6 +241,7 @@ Partial Public Class Compraspro
             inAnonimusMode = False
             Return ctd
         Catch ex As Exception
+            inAnonimusMode = False
             CN_Close(CoN)
             Return 0
         End Try
