@@ -83,7 +83,7 @@ Partial Public Class Compraspro
             txtdescuentog3.Text = 0
             txtdescuentogex.Text = 0
             cmbdeudadefine.Text = DevolverDeudadefineSTR(0)
-            cmbtipodoc.Text = TipoDocCompraGastosINT(0)
+            cmbtipodoc.Text = TipoDocCompraGastosSTR(0)
             cmbcondicion.Text = LoDevConditionSTR(0)
             cmbambito.Text = LoDevAmbitoSTR(0)
             txttasacambio.Text = 0
@@ -253,7 +253,7 @@ Partial Public Class Compraspro
                     txtdateemite.Focus()
                 ElseIf fechaenma > fechahoy Then
                     MsgBox("¡La fecha de aplicación es mayor a la actual!", MsgBoxStyle.Exclamation, "Compras")
-                    txtdateemite.Focus()
+                    txtdateaplica.Focus()
                 Else
                     ' Only months are compared, and only when the application year is not after
                     ' the emission year. Emission in May with application in April of the same
