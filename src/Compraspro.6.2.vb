@@ -42,6 +42,9 @@ Partial Public Class Compraspro
         Dbcompra.Columns.Add(16, "T. Pagado " + Mone.ToString)
         Dbcompra.Columns.Add(17, "Tasa Cambio " + Mone.ToString)
         Dbcompra.Columns.Add(18, "T. Otra Moneda")
+        Dbcompra.Columns.Add(19, "Cargos Indirectos")
+        Dbcompra.Columns.Add(20, "Otros")
+        Dbcompra.Columns.Add(21, "Fecha Pago")
 
         Dbcompra.Columns(11).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Dbcompra.Columns(16).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -93,6 +96,7 @@ Partial Public Class Compraspro
 
         ' MyCriterio1 is compared with integers, so it must hold numeric text. "0", "1" and "2"
         ' filter on Buy_conforma, and any other number lists every state.
+        tl1.Text = ""
         Select Case MyCriterio1
             Case 0
                 Filtro1 = "and Buy_conforma=0"
@@ -134,7 +138,6 @@ Partial Public Class Compraspro
 
         '--------------------------------------------------------------
 
-        tl1.Text = ""
         pb1.Value = 0
 
         ' If the connection fails, the function exits before the query and the grid keeps the
@@ -171,16 +174,16 @@ Partial Public Class Compraspro
                     Dim fechap As String
                     Dim vlrbs As Double
 
-                    fechap = FechaFormatedCustomFromYMD(MyData.Rows(0).Item("Buy_fechaa").ToString)
-                    vlrbs = CDbl(MyData.Rows(0).Item("Buy_basea1").ToString)
+                    fechap = FechaFormatedCustomFromYMD(MyData.Rows(ii).Item("Buy_fechaa").ToString)
+                    vlrbs = CDbl(MyData.Rows(ii).Item("Buy_basea1").ToString)
 
                     ' Otrosbs is only worked out when the base is positive. The sum of three
                     ' freight fields and Buy_baseimport is passed with the base to DevPorcentDos.
                     If vlrbs > 0 Then
-                        Dim flete1 As Double = CDbl(MyData.Rows(0).Item("Buy_flete1").ToString)
-                        Dim flete2 As Double = CDbl(MyData.Rows(0).Item("Buy_flete2").ToString)
-                        Dim flete3 As Double = CDbl(MyData.Rows(0).Item("Buy_flete3").ToString)
-                        Dim flete4 As Double = CDbl(MyData.Rows(0).Item("Buy_baseimport").ToString)
+                        Dim flete1 As Double = CDbl(MyData.Rows(ii).Item("Buy_flete1").ToString)
+                        Dim flete2 As Double = CDbl(MyData.Rows(ii).Item("Buy_flete2").ToString)
+                        Dim flete3 As Double = CDbl(MyData.Rows(ii).Item("Buy_flete3").ToString)
+                        Dim flete4 As Double = CDbl(MyData.Rows(ii).Item("Buy_baseimport").ToString)
 
                         Dim totalotros As Double = flete1 + flete2 + flete3 + flete4
 
@@ -194,7 +197,7 @@ Partial Public Class Compraspro
                     If TasaCambio > 0 Then TasaDolarEquiv = ImpDolarEquiv / TasaCambio
                     If TasaCambio > 0 Then TasaDolarEquiv = ImpDolarEquiv / TasaCambio
 
-                    Dbcompra.Rows.Add(FechaFormatedCustomFromYMD(MyData.Rows(ii).Item("buy_fecha").ToString), MyData.Rows(ii).Item("buy_provnombre").ToString, MyData.Rows(ii).Item("buy_provrif").ToString, MyData.Rows(ii).Item("buy_numerof").ToString, MyData.Rows(ii).Item("buy_ncontrol").ToString, MyData.Rows(ii).Item("buy_codigo").ToString, MyData.Rows(ii).Item("buy_idprov").ToString, FechaFormatedCustomFromYMD(MyData.Rows(ii).Item("buy_fechavence").ToString), TipoCambio, DevSatusCompraSTR(Val(MyData.Rows(ii).Item("Buy_status").ToString)), DevSatusAplicationSTR(Val(MyData.Rows(ii).Item("Buy_conforma").ToString)), My_Formati(ImpDolarEquiv, decTot, 1), MyData.Rows(ii).Item("Buy_usuario").ToString, MyData.Rows(ii).Item("Buy_equipo").ToString, TipoDocCompraGastosSTR(Val(MyData.Rows(ii).Item("Buy_doc").ToString)), LoDevAmbitoSTR(Val(MyData.Rows(ii).Item("Buy_ambito").ToString)), My_Formati(CDbl(MyData.Rows(ii).Item("Buy_pagado").ToString), decTot, 1), My_Formati(TasaCambio, decTot, 1), My_Formati(TasaDolarEquiv, decTot, 1))
+                    Dbcompra.Rows.Add(FechaFormatedCustomFromYMD(MyData.Rows(ii).Item("buy_fecha").ToString), MyData.Rows(ii).Item("buy_provnombre").ToString, MyData.Rows(ii).Item("buy_provrif").ToString, MyData.Rows(ii).Item("buy_numerof").ToString, MyData.Rows(ii).Item("buy_ncontrol").ToString, MyData.Rows(ii).Item("buy_codigo").ToString, MyData.Rows(ii).Item("buy_idprov").ToString, FechaFormatedCustomFromYMD(MyData.Rows(ii).Item("buy_fechavence").ToString), TipoCambio, DevSatusCompraSTR(Val(MyData.Rows(ii).Item("Buy_status").ToString)), DevSatusAplicationSTR(Val(MyData.Rows(ii).Item("Buy_conforma").ToString)), My_Formati(ImpDolarEquiv, decTot, 1), MyData.Rows(ii).Item("Buy_usuario").ToString, MyData.Rows(ii).Item("Buy_equipo").ToString, TipoDocCompraGastosSTR(Val(MyData.Rows(ii).Item("Buy_doc").ToString)), LoDevAmbitoSTR(Val(MyData.Rows(ii).Item("Buy_ambito").ToString)), My_Formati(CDbl(MyData.Rows(ii).Item("Buy_pagado").ToString), decTot, 1), My_Formati(TasaCambio, decTot, 1), My_Formati(TasaDolarEquiv, decTot, 1), My_Formati(CDbl(MyData.Rows(ii).Item("Buy_indirects").ToString), decTot, 1), My_Formati(Otrosbs, decTot, 1), fechap)
                     pb1.Value = ii
 
                     ' Only the first three cells are coloured. Applied (1) is white, apply later
@@ -298,7 +301,7 @@ Partial Public Class Compraspro
 
                 cmbtipodoc.Text = TipoDocCompraGastosSTR(Val(MyData.Rows(0).Item("Buy_doc").ToString))
 
-                If txtna.Text = "" And TipoDocCompraGastosINT(cmbtipodoc.Text) = 1 Then cmbtipodoc.Text = TipoDocCompraGastosINT(0)
+                If txtna.Text = "" And TipoDocCompraGastosINT(cmbtipodoc.Text) = 1 Then cmbtipodoc.Text = TipoDocCompraGastosSTR(0)
 
                 cmbdeudadefine.Text = DevolverDeudadefineSTR(Val(MyData.Rows(0).Item("buy_define").ToString))
 
@@ -354,27 +357,27 @@ Partial Public Class Compraspro
                 txtdateaplica.Text = FechaFormatedCustomFromYMD(MyData.Rows(0).Item("Buy_fechaa").ToString)
                 txtdatevence.Text = FechaFormatedCustomFromYMD(MyData.Rows(0).Item("buy_fechavence").ToString)
 
-                txtdescuentog1.Text = CDbl(MyData.Rows(0).Item("Buy_desc5").ToString)
+                If IsNumeric(MyData.Rows(0).Item("Buy_desc5").ToString) Then txtdescuentog1.Text = CDbl(MyData.Rows(0).Item("Buy_desc5").ToString)
                 If Not IsNumeric(txtdescuentog1.Text) Then
                     txtdescuentog1.Text = 0
                 End If
 
-                txtdescuentog2.Text = CDbl(MyData.Rows(0).Item("Buy_desc6").ToString)
+                If IsNumeric(MyData.Rows(0).Item("Buy_desc6").ToString) Then txtdescuentog2.Text = CDbl(MyData.Rows(0).Item("Buy_desc6").ToString)
                 If Not IsNumeric(txtdescuentog2.Text) Then
                     txtdescuentog2.Text = 0
                 End If
 
-                txtdescuentog3.Text = CDbl(MyData.Rows(0).Item("Buy_desc7").ToString)
+                If IsNumeric(MyData.Rows(0).Item("Buy_desc7").ToString) Then txtdescuentog3.Text = CDbl(MyData.Rows(0).Item("Buy_desc7").ToString)
                 If Not IsNumeric(txtdescuentog3.Text) Then
                     txtdescuentog3.Text = 0
                 End If
 
-                txtdescuentog4.Text = CDbl(MyData.Rows(0).Item("Buy_desc8").ToString)
+                If IsNumeric(MyData.Rows(0).Item("Buy_desc8").ToString) Then txtdescuentog4.Text = CDbl(MyData.Rows(0).Item("Buy_desc8").ToString)
                 If Not IsNumeric(txtdescuentog4.Text) Then
                     txtdescuentog4.Text = 0
                 End If
 
-                txtdescuentogex.Text = CDbl(MyData.Rows(0).Item("Buy_desc9").ToString)
+                If IsNumeric(MyData.Rows(0).Item("Buy_desc9").ToString) Then txtdescuentogex.Text = CDbl(MyData.Rows(0).Item("Buy_desc9").ToString)
                 If Not IsNumeric(txtdescuentogex.Text) Then
                     txtdescuentogex.Text = 0
                 End If
