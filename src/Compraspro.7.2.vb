@@ -135,9 +135,9 @@ Partial Public Class Compraspro
                 Exit Sub
             End If
         End If
-        If cmbivacompra.Text = DevTaxNameSTR(1) Or cmbivacompra.Text = DevTaxNameSTR(2) Or cmbivacompra.Text = DevTaxNameSTR(3) Or cmbivacompra.Text = DevTaxNameSTR(0) Then
+        If cmbivacompra.Text = DevTaxNameSTR(1) Or cmbivacompra.Text = DevTaxNameSTR(2) Or cmbivacompra.Text = DevTaxNameSTR(3) Or cmbivacompra.Text = DevTaxNameSTR(4) Or cmbivacompra.Text = DevTaxNameSTR(0) Then
         Else
-            MsgBox("¡Debe seleccionar un impuesto valido para (Precios de Costo)!", MsgBoxStyle.Exclamation, "Compras")
+            MsgBox("¡Debe seleccionar un impuesto valido para (Precios de Costo)!", MsgBoxStyle.Exclamation, "Compras") : Exit Sub
         End If
         ' These run before lbltotexis is read into exis and before the row below is built from the
         ' cost and price labels.
