@@ -143,6 +143,8 @@ Partial Public Class Compraspro
             ' Exit Function in a Boolean function returns False, so any load error reads as "not
             ' found".
             CN_Close(CoN)
+            LimpiarProducts()
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al cargar el producto")
             Exit Function
         End Try
     End Function
