@@ -140,11 +140,12 @@ Partial Public Class Compraspro
 
     Private Sub txtprecio4_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtprecio4.GotFocus
         If Not txtprecio4.ReadOnly Then
-            ' Unlike the other fields, an empty box exits here before the color change, so it is
-            ' not highlighted until it has text. LostFocus still resets the color either way.
-            If txtprecio4.Text = "" Then Exit Sub
-            txtprecio4.SelectionStart = 0
-            txtprecio4.SelectionLength = Len(txtprecio4.Text)
+            ' Like the other fields, an empty box has nothing to select but is still
+            ' highlighted. LostFocus still resets the color either way.
+            If txtprecio4.Text <> "" Then
+                txtprecio4.SelectionStart = 0
+                txtprecio4.SelectionLength = Len(txtprecio4.Text)
+            End If
             txtprecio4.BackColor = Color.LightGreen
         End If
     End Sub
