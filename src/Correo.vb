@@ -41,7 +41,7 @@ Public Class Correo
 
         Try
 
-            Dim msg As New MailMessage(de, para, asunto, ccuerpo)
+            Using msg As New MailMessage(de, para, asunto, ccuerpo)
             msg.Bcc.Clear()
             msg.IsBodyHtml = True
 
@@ -55,10 +55,12 @@ Public Class Correo
                 msg.Attachments.Add(dataadjunto)
             End If
 
-            Dim smtp As New SmtpClient(saliente, puerto)
+            Using smtp As New SmtpClient(saliente, puerto)
             smtp.EnableSsl = CBool(usarssl)
             smtp.Credentials = New System.Net.NetworkCredential(usuario_mail, clave_mail)
             smtp.Send(msg)
+            End Using
+            End Using
 
             Return True
         Catch ex As Exception
