@@ -272,7 +272,7 @@ Partial Public Class Cuenta
 
         Dim AQLocalEx As String = ""
         If nidProveeOrCustomer > 0 Then
-            AQLocalEx = AQLocalEx & " AND lidcliente=" & nidProveeOrCustomer
+            AQLocalEx = AQLocalEx & " AND cid=" & nidProveeOrCustomer
         End If
 
         Try
@@ -322,6 +322,7 @@ Partial Public Class Cuenta
             ' On failure the connection is still closed, and the grid keeps whatever rows were
             ' added before the error.
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
