@@ -220,6 +220,7 @@ Partial Public Class Cuenta
             SumarClientesCtasporCobrar()
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message)
 
         End Try
 
@@ -234,7 +235,7 @@ Partial Public Class Cuenta
         If (ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = False) Then
             Return ""
         End If
-        If bfind = 0 Then Return ""
+        If bfind = 0 Then CN_Close(CoN) : Return ""
         MyData = New DataTable
         MyCommand.Connection = CoN
         MyCommand.CommandText = "select cid FROM clientes where cigrupo=" & bfind & ";"
@@ -375,7 +376,7 @@ Partial Public Class Cuenta
         lbltotalfull.Text = My_Formati(midouda + miabonado + msaldo, decTot, 1)
         Try
             Dim Mtotal119 As Double = midouda
-            Dim Mpagado219 As Double = miabonado
+            Dim Mpagado219 As Double = miabonado + msaldo
             Dim NMone As String = Mone.ToString
             Dim dvalue As Double = DevMonedaValorcambioDeCobroDBL(Monex1.ToString)
             If Lblmoneda.Text = Monex1.ToString Then
@@ -389,7 +390,7 @@ Partial Public Class Cuenta
             End If
             lbldocstotalClon.Text = NMone & " " & My_Formati(Mtotal119, decTot, 1)
             lblpagadoinfClon.Text = NMone & " " & My_Formati(Mpagado219, decTot, 1)
-            lblsaldoinfClon.Text = NMone & " " & My_Formati(Mtotal119 - Mpagado219, decTot, 1)
+            lblsaldoinfClon.Text = NMone & " " & My_Formati(Mtotal119 + Mpagado219, decTot, 1)
         Catch ex As Exception
 
         End Try
@@ -441,7 +442,7 @@ Partial Public Class Cuenta
 
             ' The first row only opens a header. Each month change writes the previous month's
             ' total before the new header. For rows Jan, Jan, Feb this gives: header Jan, row,
-            ' row, total Jan, header Feb, row.
+            ' row, total Jan, header Feb, row, total Feb.
             If categ = "" Then
                 categ = stmes
                 b1 = True
@@ -480,7 +481,7 @@ Partial Public Class Cuenta
             End If
 
             DbTemp.Rows.Add(Db1.Item(0, i).Value, Db1.Item(1, i).Value, Db1.Item(3, i).Value, Db1.Item(4, i).Value, RellenarVendedorSTR(Val(Db1.Item(10, i).Value)), vieneclase, Db1.Item(8, i).Value)
-            If i = Db1.Rows.Count - 1 And sigmes Then
+            If i = Db1.Rows.Count - 1 Then
 
                 DbTemp.Rows.Add("=", "", "", "", "", "Total Mes " & Lblmoneda.Text, My_Formati(midatasub, decTot, 1))
                 midatasub = 0
