@@ -161,7 +161,7 @@ Partial Public Class Cuenta
 
         ' addstring holds the supplier condition only when the criterion was "Por proveedor"; with
         ' any other criterion it is still empty here.
-        If nidProveeOrCustomer > 0 Then
+        If nidProveeOrCustomer > 0 AndAlso addstring <> "" Then
             If strFrom = "" Then
                 strFrom = " where " & addstring
             Else
@@ -309,6 +309,7 @@ Partial Public Class Cuenta
 
         Catch ex As Exception
             CN_Close(CoN)
+            MessageBox.Show(ex.Message)
 
 
         End Try
@@ -496,10 +497,10 @@ Partial Public Class Cuenta
                 aligndatagrid = {0, 1, 2, 3, 4, 6, 7, 11, 8, 9, 10}
                 widthsColDG = {70, 150, 100, 80, 80, 70, 70, 100, 100, 100, 100}
                 columnXDG = {0, 70, 150, 100, 80, 80, 70, 70, 100, 100, 100}
-                itextNumber = {0, 0, 0, 0, 0, 0, 0, 0, 1, 1, 1}
+                itextNumber = {0, 0, 0, 0, 0, 1, 1, 0, 1, 0, 0}
 
                 strFooter = {"", "", "Totales", "", "",
-                                                 "", "", "", lbltsubtotal.Text, lbltpagado.Text, lbltotalfull.Text}
+                                                 lbltsubtotal.Text, lbltpagado.Text, "", lbltotalfull.Text, "", ""}
                 widthsColDGView = {70, 150, 100, 80, 80, 70, 70, 100, 100, 100, 100}
                 objeto1.MadeReportPrinted(iNorma, Db1, CInt(Db1.RowCount - 1),
                                           Me.LblOpcione.Text,
@@ -564,6 +565,10 @@ Partial Public Class Cuenta
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            dog.Dispose()
+            DialogPrint.Dispose()
+            pd.Dispose()
         End Try
     End Sub
 
