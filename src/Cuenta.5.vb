@@ -69,17 +69,20 @@ Partial Public Class Cuenta
 
             ' The branches replace Font4, so it goes back to 8 pt regular at the start of every
             ' row.
+            Font4.Dispose()
             Font4 = New Font("Arial", 8, FontStyle.Regular)
 
 
             Dim F2 As String = DbTemp(0, ItemsImpresos).Value
             Select Case F2
                 Case "*"
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 12, FontStyle.Bold)
                     rec = New Rectangle(PosX, PosY, ev.MarginBounds.Width + 160, 20)
                     ev.Graphics.DrawString(DbTemp(1, ItemsImpresos).Value, Font4, Brushes.Black, rec, sr)
                     PosY += Font4.GetHeight(ev.Graphics)
                 Case "="
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 9, FontStyle.Bold)
                     ' Skipping the widths of columns 0 to 4 puts the label under column 5: 20 + 80
                     ' + 250 + 60 + 100 = 510. The amount is drawn right-aligned with st and ends
@@ -103,6 +106,7 @@ Partial Public Class Cuenta
 
                     PosX += 60
                     PosX += 100
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 12, FontStyle.Bold)
                     ev.Graphics.DrawString(DbTemp(5, ItemsImpresos).Value, Font4, Brushes.Black, PosX, PosY)
                     PosX += 280
@@ -117,6 +121,7 @@ Partial Public Class Cuenta
                     ' or note.
                     PosY += Font4.GetHeight(ev.Graphics) + 1
                     PosX += 100
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 9, FontStyle.Bold)
                     ev.Graphics.DrawString(DbTemp(1, ItemsImpresos).Value, Font4, Brushes.Black, PosX, PosY)
                     PosY += Font4.GetHeight(ev.Graphics) + 1
@@ -126,6 +131,7 @@ Partial Public Class Cuenta
                     ' 150, then steps of 150). This grid is separate from the detail columns.
                     PosX += 100
                     PosX += 150
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 8, FontStyle.Bold)
 
                     ev.Graphics.DrawString(DbTemp(1, ItemsImpresos).Value, Font4, Brushes.Black, PosX, PosY, st)
@@ -142,6 +148,7 @@ Partial Public Class Cuenta
                 Case "!3"
                     PosX += 100
                     PosX += 150
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 8, FontStyle.Regular)
 
                     ev.Graphics.DrawString(DbTemp(1, ItemsImpresos).Value, Font4, Brushes.Black, PosX, PosY, st)
@@ -156,6 +163,7 @@ Partial Public Class Cuenta
                 Case "!4"
                     PosY += Font4.GetHeight(ev.Graphics) + 1
                     PosX += 100
+                    Font4.Dispose()
                     Font4 = New Font("Arial", 8, FontStyle.Regular)
                     ev.Graphics.DrawLine(Pens.Gray, PosX, PosY, ev.MarginBounds.Width + 100, PosY)
                     PosY += Font4.GetHeight(ev.Graphics) + 1
@@ -197,7 +205,7 @@ Partial Public Class Cuenta
         ' Reaching the last row resets ItemsImpresos and Page1, so a following preview or print
         ' starts again at row 0 and page 1. Without this reset a second run would begin past the
         ' end of the grid.
-        If ItemsImpresos >= Maximototal Then
+        If ItemsImpresos > Maximototal Then
 
             ItemsImpresos = 0
             PosX = 0
@@ -623,10 +631,10 @@ Partial Public Class Cuenta
             If pSelec.ShowDialog = Windows.Forms.DialogResult.OK Then
 
                 ' The company name and RifEmpresa go first, on separate lines.
-                ExportarReporteS(Db1, NombreEmpresa.ToString & vbCrLf & RifEmpresa.ToString, pSelec.FileName, "", vbTab, False)
+                If Not ExportarReporteS(Db1, NombreEmpresa.ToString & vbCrLf & RifEmpresa.ToString, pSelec.FileName, "", vbTab, False) Then MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, "Exportar Reporte")
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Exportar Reporte")
         End Try
     End Sub
 
