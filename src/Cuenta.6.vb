@@ -16,6 +16,7 @@ Partial Public Class Cuenta
         ' An empty grid means there is nothing to print, so the refresh check is skipped too.
         If Db1.Rows.Count = 0 Then Exit Sub
         VerificarConten()
+        If ContenidofueCambiado Then Exit Sub
         ' The report is chosen by the exact form caption, so a caption that matches none of these
         ' three prints nothing.
         If Text = "Cuentas por cobrar a clientes" Then
@@ -37,9 +38,6 @@ Partial Public Class Cuenta
         End If
     End Sub
     Private Sub BtnSearch_Click(sender As Object, e As EventArgs) Handles BtnSearch.Click
-        ' Cleared before validation, so a search rejected below also clears the changed-filters
-        ' flag.
-        ContenidofueCambiado = False
         ' Only "No filtrar" may leave the final criterion empty.
         If (lblcriterio.Text <> "No filtrar" And LblCriterioFinal.Text = "") Then
             MsgBox("¡Debe definir un Criterio Válido!", MsgBoxStyle.Exclamation + vbOKOnly, "Criterio no definido")
@@ -83,12 +81,15 @@ Partial Public Class Cuenta
             End If
             CuentasxPagar_Proveedores(Date1.Value, Date2.Value, Lblmoneda.Text)
         End If
+        ' Cleared only once the criteria passed validation, so a rejected search keeps the
+        ' changed-filters flag.
+        ContenidofueCambiado = False
     End Sub
     Sub VerificarConten()
         If ContenidofueCambiado Then
             MsgBox("¡Han sido cambiados los parametros de consulta!", MsgBoxStyle.Information + vbOKOnly, "Actualizando contenido")
-            ' PerformClick runs BtnSearch_Click before returning. That handler clears the flag, so
-            ' printing does not prompt again until the filters change.
+            ' PerformClick runs BtnSearch_Click before returning. That handler clears the flag when
+            ' the search is accepted, so printing does not prompt again until the filters change.
             BtnSearch.PerformClick()
         End If
     End Sub
