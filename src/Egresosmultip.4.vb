@@ -235,8 +235,8 @@ Partial Public Class Egresosmultip
                     If nusuario = "" Then nusuario = "Caja Unica"
                     cmborigenaldo.Items.Add(nusuario)
                 Next
-                CN_Close(CoN)
             End If
+            CN_Close(CoN)
         Catch ex As Exception
             CN_Close(CoN)
         End Try
