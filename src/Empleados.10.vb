@@ -384,21 +384,21 @@ Partial Public Class empleados
     Private Sub che6_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkcomisiones.CheckedChanged
         ' CheckState converts to Boolean: Unchecked gives False and the other states give True.
         txtcomisionesAll.Enabled = chkcomisiones.CheckState
-        If Not chkcomisiones.CheckState Then txtcomisionesAll.Text = 0
+        If chkcomisiones.CheckState = CheckState.Unchecked Then txtcomisionesAll.Text = 0
     End Sub
     Private Sub che8_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkbonificaciona.CheckedChanged
         txtbonificacionA.Enabled = chkbonificaciona.CheckState
-        If Not chkbonificaciona.CheckState Then txtbonificacionA.Text = 0
+        If chkbonificaciona.CheckState = CheckState.Unchecked Then txtbonificacionA.Text = 0
     End Sub
 
     Private Sub che9_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkbonificacionb.CheckedChanged
         txtbonificacionB.Enabled = chkbonificacionb.CheckState
-        If Not chkbonificacionb.CheckState Then txtbonificacionB.Text = 0
+        If chkbonificacionb.CheckState = CheckState.Unchecked Then txtbonificacionB.Text = 0
     End Sub
 
     Private Sub chk6_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkdescdeuda.CheckedChanged
         txtdescuentadeuda.Enabled = chkdescdeuda.CheckState
-        If Not chkdescdeuda.CheckState Then txtdescuentadeuda.Text = 0
+        If chkdescdeuda.CheckState = CheckState.Unchecked Then txtdescuentadeuda.Text = 0
     End Sub
 
     Private Sub Txtdesp1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtdescuentadeuda.KeyPress
