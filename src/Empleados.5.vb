@@ -58,8 +58,8 @@ Partial Public Class empleados
             txtsueldo.Text = My_Formati(Reemplazardecimales((MyData.Rows(0)("emsueldobase").ToString)), decTot, 0)
             txtdeuda.Text = My_Formati(Reemplazardecimales((MyData.Rows(0)("emdeudaactual").ToString)), decTot, 0)
             txtultimopagoS.Text = My_Formati(Reemplazardecimales((MyData.Rows(0)("emafavor").ToString)), decTot, 0)
-            ' CDbl throws on non-numeric text; the Catch then returns False with the form only
-            ' partly filled and the status label still reading "Empleado Encontrado".
+            ' CDbl throws on non-numeric text; the Catch then returns False with the form cleared
+            ' and the status label reporting the error.
             txtdiasfaltados.Text = (CDbl(Reemplazardecimales((MyData.Rows(0)("emotros").ToString))))
             txtHorasDescon.Text = (CDbl(Reemplazardecimales((MyData.Rows(0)("emcostodiario").ToString))))
             ' These columns hold CheckState codes: 0 unchecked, 1 checked, 2 indeterminate.
@@ -94,6 +94,8 @@ Partial Public Class empleados
             Return True
         Catch ex As Exception
             CN_Close(CoN)
+            Lclear()
+            lblestado.Text = "Error al cargar empleado: " & ex.Message
             Return (False)
         End Try
     End Function
