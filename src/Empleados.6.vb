@@ -248,7 +248,7 @@ Partial Public Class empleados
     End Sub
 
     Private Sub nd1_ValueChanged(sender As Object, e As EventArgs) Handles ndiasxsemana.ValueChanged
-        If txtsueldobase.Focused() = True Then
+        If ndiasxsemana.Focused() = True Or txtsueldobase.Focused() = True Then
             Calsuma()
         End If
     End Sub
