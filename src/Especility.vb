@@ -83,6 +83,7 @@ Public Class Especility
             End If
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error al cargar Especialidades")
         End Try
     End Sub
 
@@ -137,7 +138,7 @@ Public Class Especility
         Me.txtsearch.Enabled = False : txtsearch.Text = ""
         Me.tledit.Enabled = False : tlkill.Enabled = False
         Lockpanel(False)
-        Me.txtcode.Text = "" : txtdescribe.Text = ""
+        Me.txtcode.Text = "" : txtdescribe.Text = "" : TxtOtros.Text = ""
         Me.db1.Enabled = False : dbproducts.Enabled = False
         ' Row 0 grows to 130 so the "Mas Información" field at y=79 becomes visible. The heights
         ' 42 and 44 elsewhere hide it again.
@@ -323,6 +324,7 @@ Public Class Especility
     Public Sub MostrarTe()
         Me.txtcode.Text = db1.Item(0, slrow).Value
         Me.txtdescribe.Text = db1.Item(1, slrow).Value
+        Me.TxtOtros.Text = db1.Item(2, slrow).Value
         Me.Label3.Text = Me.txtdescribe.Text
         ' When the form is opened as a picker (lblAction above 0), edit and delete stay disabled.
         If Val(Me.lblAction.Text) > 0 Then
@@ -451,6 +453,7 @@ Public Class Especility
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Exportar")
         End Try
     End Sub
 
