@@ -84,8 +84,8 @@ Partial Public Class Espreports
         End If
 
         xHtml.Append("</p>")
-        ' Any exception from a section ends this block quietly. Sections after the failing one are
-        ' left out, but the rest of the message is still built and sent or previewed.
+        ' Any exception from a section is shown to the user, and the message is then neither sent
+        ' nor previewed.
         Try
             ' A section is added only when DevuelveParametroEmailstoSend returns 1 for its
             ' position (1 to 7) in ParamEmailSends. The sections appear in position order.
@@ -113,6 +113,8 @@ Partial Public Class Espreports
                 xHtml.Append(RepWeb_security)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
         End Try
 
         xHtml.Append("<span>" & "Versión del Programa Sistemas DordaBex - Clinicas " & "</span>" & "<span><strong>1.1.18</strong>" & "<br /></span>")
