@@ -118,7 +118,7 @@ Partial Public Class Espreports
                 blist.Append("<tr><td align='right'>" & RventasNew.LblTit21.Text & " " & RventasNew.Lblmoneda.Text & "</td><td align='right'>" & RventasNew.LblCampo21.Text & "</td></tr>")
                 blist.Append("<tr><td align='right'>" & RventasNew.LblTit22.Text & " " & RventasNew.Lblmoneda.Text & "</td><td align='right'>" & RventasNew.LblCampo22.Text & "</td></tr>")
                 blist.Append("<tr><td align='right'>" & RventasNew.LblTit23.Text & " " & RventasNew.Lblmoneda.Text & "</td><td align='right'>" & RventasNew.LblCampo23.Text & "</td></tr>")
-                blist.Append("<tr><td align='right'>" & RventasNew.LblTit23.Text & " " & RventasNew.Lblmoneda.Text & "</td><td align='right'>" & RventasNew.LblCampo24.Text & "</td></tr>")
+                blist.Append("<tr><td align='right'>" & RventasNew.LblTit24.Text & " " & RventasNew.Lblmoneda.Text & "</td><td align='right'>" & RventasNew.LblCampo24.Text & "</td></tr>")
 
                 blist.Append("</table>")
                 blist.Append("" & vbCrLf)
@@ -181,7 +181,7 @@ Partial Public Class Espreports
         blist.Append("<tr><th bgcolor='#D0D5FD'  scope='col'>#</th><th bgcolor='#D0D5FD' align='right' scope='col'>Descripci&oacute;n</th><th bgcolor='D0D5FD' align='right' scope='col'>Monto Valor A</th><th bgcolor='D0D5FD' align='right' scope='col'>Monto Valor B</th></tr>")
         i = 0
         For i = 0 To BalanceEmpresa.db1.RowCount - 1
-            blist.Append("<td>" & i + 1 & "</td> <td align='right'>" & BalanceEmpresa.db1.Item(0, i).Value & "</td><td align='right'>" & BalanceEmpresa.db1.Item(1, i).Value & "</td><td align='right'>" & BalanceEmpresa.db1.Item(2, i).Value & "</td></tr>")
+            blist.Append("<tr><td>" & i + 1 & "</td> <td align='right'>" & BalanceEmpresa.db1.Item(0, i).Value & "</td><td align='right'>" & BalanceEmpresa.db1.Item(1, i).Value & "</td><td align='right'>" & BalanceEmpresa.db1.Item(2, i).Value & "</td></tr>")
         Next
         ' The grand totals are the label texts already computed by BalanceEmpresa, not sums of the
         ' rows above.
