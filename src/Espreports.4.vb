@@ -95,8 +95,7 @@ Partial Public Class Espreports
                 Str.Append("<tr>" &
                            "<td class='ftit5'>" & wi + 1 & "</td>" &
                            "<td class='ftit5'>" & HtmlCell(.dbh.Item(0, wi).Value) & "</td>" &
-                           "<td class='ftit5'>" & HtmlCell(.dbh.Item(1, wi).Value) & "</td>" &
-                           "<td class='ftit5'>" & HtmlCell(.dbh.Item(2, wi).Value) & "</td>" &
+                           "<td class='ftit5'>" & HtmlCell(.dbh.Item(1, wi).Value) & " - " & HtmlCell(.dbh.Item(2, wi).Value) & "</td>" &
                            "<td align='right' class='ftit5'>" & HtmlCell(.dbh.Item(5, wi).Value) & "</td>" &
                            "<td align='right' class='ftit5'>" & HtmlCell(.dbh.Item(6, wi).Value) & "</td>" &
                            "<td " & Color & "class='ftit5'>" & HtmlCell(.dbh.Item(3, wi).Value) & "</td>" &
