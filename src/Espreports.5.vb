@@ -71,15 +71,15 @@ Partial Public Class Espreports
                 Myrhtm.PrintHTM(tituloD, "tr", 0, False, "")
                 ' Each fund row appears only when that fund is positive. Row numbers are fixed at
                 ' 1-3 per currency, so an absent fund leaves a gap.
-                If CDbl(header(22)) > 0 Then
+                If IsNumeric(header(22)) AndAlso CDbl(header(22)) > 0 Then
                     tituloD = "<td class='ftit5'>1</td> <td class='ftit5'>Efectivo en " & Mone.ToString & "</td><td class='ftit5'>" & header(22) & "</td>"
                     Myrhtm.PrintHTM(tituloD, "tr", 0, False, "")
                 End If
-                If CDbl(header(23)) > 0 Then
+                If IsNumeric(header(23)) AndAlso CDbl(header(23)) > 0 Then
                     tituloD = "<td class='ftit5'>2</td> <td class='ftit5'>Efectivo en " & Monex1.ToString & "</td><td class='ftit5'>" & header(23) & "</td>"
                     Myrhtm.PrintHTM(tituloD, "tr", 0, False, "")
                 End If
-                If CDbl(header(24)) > 0 Then
+                If IsNumeric(header(24)) AndAlso CDbl(header(24)) > 0 Then
                     tituloD = "<td class='ftit5'>3</td> <td class='ftit5'>Efectivo en " & Monex2.ToString & "</td><td class='ftit5'>" & header(24) & "</td>"
                     Myrhtm.PrintHTM(tituloD, "tr", 0, False, "")
                 End If
@@ -261,123 +261,123 @@ Partial Public Class Espreports
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(3)) Then ivx = CDbl(header(3))
+            If IsNumeric(header(3)) Then ivx = CDbl(header(3)) Else ivx = 0
             If ivx > 0 Then
                 ibs1 = ivx : TotTrx1 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(4)) Then ivx = CDbl(header(4))
+            If IsNumeric(header(4)) Then ivx = CDbl(header(4)) Else ivx = 0
             If ivx > 0 Then
                 ibs2 = ivx : TotTrx2 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'Transferencia# 2 
-            If IsNumeric(header(5)) Then ivx = CDbl(header(5))
+            If IsNumeric(header(5)) Then ivx = CDbl(header(5)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(6)) Then ivx = CDbl(header(6))
+            If IsNumeric(header(6)) Then ivx = CDbl(header(6)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx1 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(7)) Then ivx = CDbl(header(7))
+            If IsNumeric(header(7)) Then ivx = CDbl(header(7)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx2 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'cheques #3 
-            If IsNumeric(header(8)) Then ivx = CDbl(header(8))
+            If IsNumeric(header(8)) Then ivx = CDbl(header(8)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(9)) Then ivx = CDbl(header(9))
+            If IsNumeric(header(9)) Then ivx = CDbl(header(9)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx1 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(10)) Then ivx = CDbl(header(10))
+            If IsNumeric(header(10)) Then ivx = CDbl(header(10)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx2 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'pagos móviles #4
-            If IsNumeric(header(11)) Then ivx = CDbl(header(11))
+            If IsNumeric(header(11)) Then ivx = CDbl(header(11)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(12)) Then ivx = CDbl(header(12))
+            If IsNumeric(header(12)) Then ivx = CDbl(header(12)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx1 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(13)) Then ivx = CDbl(header(13))
+            If IsNumeric(header(13)) Then ivx = CDbl(header(13)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx2 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'Pago mobil CC
-            If IsNumeric(header(19)) Then ivx = CDbl(header(19))
+            If IsNumeric(header(19)) Then ivx = CDbl(header(19)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(20)) Then ivx = CDbl(header(20))
+            If IsNumeric(header(20)) Then ivx = CDbl(header(20)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx1 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(21)) Then ivx = CDbl(header(21))
+            If IsNumeric(header(21)) Then ivx = CDbl(header(21)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx2 += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'Chicos 
-            If IsNumeric(header(14)) Then ivx = CDbl(header(14))
+            If IsNumeric(header(14)) Then ivx = CDbl(header(14)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(0) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
-            If IsNumeric(header(15)) Then ivx = CDbl(header(15))
+            If IsNumeric(header(15)) Then ivx = CDbl(header(15)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(5) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'Puntos
-            If IsNumeric(header(16)) Then ivx = CDbl(header(16))
+            If IsNumeric(header(16)) Then ivx = CDbl(header(16)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(6) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
 
                 imt += 1
             End If
-            If IsNumeric(header(17)) Then ivx = CDbl(header(17))
+            If IsNumeric(header(17)) Then ivx = CDbl(header(17)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(7) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
                 imt += 1
             End If
             'Tickets extra 
-            If IsNumeric(header(18)) Then ivx = CDbl(header(18))
+            If IsNumeric(header(18)) Then ivx = CDbl(header(18)) Else ivx = 0
             If ivx > 0 Then
                 TotTrx += ivx
                 Myrhtm.PrintHTM("<tr><td>" & imt + 1 & "</td><td align='left'>Extra</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(ivx, decTot, 1) & "</td></tr>", "", 0, False, "")
@@ -401,10 +401,10 @@ Partial Public Class Espreports
             End If
 
             If ibs1 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos por Ventas y Otros conceptos en EFECTIVO " & Monex1.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(ibs1 - tfondos1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos por Ventas y Otros conceptos en EFECTIVO " & Monex1.ToString & " por " & Monex1.ToString & " <strong>" & My_Formati(ibs1 - tfondos1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
             If ibs2 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos por Ventas y Otros conceptos en EFECTIVO " & Monex2.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(ibs2 - tfondos2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos por Ventas y Otros conceptos en EFECTIVO " & Monex2.ToString & " por " & Monex2.ToString & " <strong>" & My_Formati(ibs2 - tfondos2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
             Myrhtm.PrintHTM("", "span", 1, False, "<br />")
             If tfondos > 0 Then
@@ -425,10 +425,10 @@ Partial Public Class Espreports
             End If
 
             If ibs1 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos + Fondos en EFECTIVO " & Monex1.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(ibs1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos + Fondos en EFECTIVO " & Monex1.ToString & " por " & Monex1.ToString & " <strong>" & My_Formati(ibs1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
             If ibs2 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos + Fondos en EFECTIVO " & Monex2.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(ibs2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos + Fondos en EFECTIVO " & Monex2.ToString & " por " & Monex2.ToString & " <strong>" & My_Formati(ibs2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
 
             ' TotTrx, TotTrx1 and TotTrx2 add every payment method in their currency (cash,
@@ -438,10 +438,10 @@ Partial Public Class Espreports
                 Myrhtm.PrintHTM("Total Ingresos Sumados en " & Mone.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(TotTrx, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
             If TotTrx1 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos Sumados en " & Monex1.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(TotTrx1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos Sumados en " & Monex1.ToString & " por " & Monex1.ToString & " <strong>" & My_Formati(TotTrx1, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
             If TotTrx2 > 0 Then
-                Myrhtm.PrintHTM("Total Ingresos Sumados en " & Monex2.ToString & " por " & Mone.ToString & " <strong>" & My_Formati(TotTrx2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
+                Myrhtm.PrintHTM("Total Ingresos Sumados en " & Monex2.ToString & " por " & Monex2.ToString & " <strong>" & My_Formati(TotTrx2, decTot, 1) & "</strong>", "span", 3, False, "<br />")
             End If
 
         Else
@@ -690,80 +690,80 @@ Partial Public Class Espreports
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(2)) Then Vm1 = CDbl(zzsplit8(2))
+                        If IsNumeric(zzsplit8(2)) Then Vm1 = CDbl(zzsplit8(2)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(3)) Then Vm1 = CDbl(zzsplit8(3))
+                        If IsNumeric(zzsplit8(3)) Then Vm1 = CDbl(zzsplit8(3)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(1) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(4)) Then Vm1 = CDbl(zzsplit8(4))
+                        If IsNumeric(zzsplit8(4)) Then Vm1 = CDbl(zzsplit8(4)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(5)) Then Vm1 = CDbl(zzsplit8(5))
+                        If IsNumeric(zzsplit8(5)) Then Vm1 = CDbl(zzsplit8(5)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(6)) Then Vm1 = CDbl(zzsplit8(6))
+                        If IsNumeric(zzsplit8(6)) Then Vm1 = CDbl(zzsplit8(6)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(2) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(7)) Then Vm1 = CDbl(zzsplit8(7))
+                        If IsNumeric(zzsplit8(7)) Then Vm1 = CDbl(zzsplit8(7)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(8)) Then Vm1 = CDbl(zzsplit8(8))
+                        If IsNumeric(zzsplit8(8)) Then Vm1 = CDbl(zzsplit8(8)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(9)) Then Vm1 = CDbl(zzsplit8(9))
+                        If IsNumeric(zzsplit8(9)) Then Vm1 = CDbl(zzsplit8(9)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(3) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(10)) Then Vm1 = CDbl(zzsplit8(10))
+                        If IsNumeric(zzsplit8(10)) Then Vm1 = CDbl(zzsplit8(10)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(11)) Then Vm1 = CDbl(zzsplit8(11))
+                        If IsNumeric(zzsplit8(11)) Then Vm1 = CDbl(zzsplit8(11)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(12)) Then Vm1 = CDbl(zzsplit8(12))
+                        If IsNumeric(zzsplit8(12)) Then Vm1 = CDbl(zzsplit8(12)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(4) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(13)) Then Vm1 = CDbl(zzsplit8(13))
+                        If IsNumeric(zzsplit8(13)) Then Vm1 = CDbl(zzsplit8(13)) Else Vm1 = 0
                         If Vm1 > 0 Then
                             Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(0) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
                         'puntos 
-                        If IsNumeric(zzsplit8(14)) Then Vm1 = CDbl(zzsplit8(14))
+                        If IsNumeric(zzsplit8(14)) Then Vm1 = CDbl(zzsplit8(14)) Else Vm1 = 0
                         If Vm1 > 0 Then
-                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(5) & "</td><td align='left'>" & Monex1.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
+                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(5) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(15)) Then Vm1 = CDbl(zzsplit8(15))
+                        If IsNumeric(zzsplit8(15)) Then Vm1 = CDbl(zzsplit8(15)) Else Vm1 = 0
                         If Vm1 > 0 Then
-                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(6) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
+                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(6) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
-                        If IsNumeric(zzsplit8(16)) Then Vm1 = CDbl(zzsplit8(16))
+                        If IsNumeric(zzsplit8(16)) Then Vm1 = CDbl(zzsplit8(16)) Else Vm1 = 0
                         If Vm1 > 0 Then
-                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(7) & "</td><td align='left'>" & Monex2.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
+                            Myrhtm.PrintHTM("<tr><td>" & indx + 1 & "</td><td align='left'>" & amores.DevCategoriaMedioPagoSTR(7) & "</td><td align='left'>" & Mone.ToString & "</td><td align='right'>" & My_Formati(Vm1, decTot, 1) & "</td></tr>", "", 0, False, "")
                             indx += 1
                         End If
                         ' indx counts only the positive amounts printed, not the fields read.
