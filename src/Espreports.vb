@@ -116,6 +116,7 @@ Partial Public Class Espreports
                 reprint.PrintHTM(rowhead, "tr", 0, False, "")
                 Dim color As String = ""
                 For i = 0 To Lreports.dbh.Rows.Count - 1
+                    color = ""
                     ' The status in column 6 must match "Vencido" or "Por Vencer" exactly to get a
                     ' background colour.
                     If Lreports.dbh(6, i).Value = "Vencido" Then
