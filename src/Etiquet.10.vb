@@ -47,8 +47,11 @@ Partial Public Class Etiquet
         ' Y is not reset between labels, so each label starts where the previous one ended on this
         ' page.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If chktitulo.CheckState = CheckState.Checked Then
                 Dim sizeoferta As Integer = Val(nuoferta.Value)
+                StdF.Dispose()
                 StdF = New Font("Arial", sizeoferta, FontStyle.Bold)
 
                 Dim printRect As New Rectangle(X, Y, Vwidth, sizeoferta)
@@ -84,9 +87,8 @@ Partial Public Class Etiquet
                     Else
                         If yesIva Then
                             ' With yesIva the stored price already includes tax. For rate 12,
-                            ' Format gives "12.00" (or "12,00"), so the divisor is Val("1.12…") =
-                            ' 1.12 and 112 becomes net 100.
-                            miva1 = My_Formati(Db1.Item(2, linea).Value / Val("1." & Replace(Format(miva, "00.00"), ",", "")), decTot, 0)
+                            ' the divisor is 1 + 12 / 100 = 1.12 and 112 becomes net 100.
+                            miva1 = My_Formati(Db1.Item(2, linea).Value / (1 + miva / 100), decTot, 0)
                             ' Tax amount is net times rate over 100: 100 * 12 / 100 = 12.
                             mivamonto = My_Formati(CDbl(miva1 * CDbl(Format(miva, "00.00")) / 100), decTot, 0)
                             mprecioTotal = My_Formati(CDbl(Db1.Item(2, linea).Value), decTot, 0)
@@ -155,6 +157,7 @@ Partial Public Class Etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
                 Dim sizelineas As Integer = Val(NuDatosEmpresa.Value)
+                StdF.Dispose()
                 StdF = New Font("Arial", sizelineas, FontStyle.Regular)
                 Dim printRect As New Rectangle(X, Y, Vwidth - 10, depX)
                 ev.Graphics.DrawString(NombreEmpresa.ToString() & " " & RifEmpresa.ToString(), StdF, Brushes.Black, printRect, ospf3)
@@ -224,6 +227,7 @@ Partial Public Class Etiquet
 
                     ' mval(I) is nonzero here because a slot only has text when its checkbox also
                     ' set a size.
+                    StdF.Dispose()
                     StdF = New Font("Arial", mval(I), fstyle)
                     Dim printRect As New Rectangle(X, Y, Vwidth - 10, StdF.GetHeight(ev.Graphics))
 
@@ -255,6 +259,7 @@ Partial Public Class Etiquet
             'fecha con datos empresa
             If chkfecha.CheckState = CheckState.Checked Then
                 Dim sizefecha As Integer = Val(NuFecha.Value)
+                StdF.Dispose()
                 StdF = New Font("Arial", sizefecha, FontStyle.Regular)
                 Dim mfechac As String = ""
                 ' Uses the first 10 characters of column 6's neighbour, column 5. If that is
@@ -274,7 +279,7 @@ Partial Public Class Etiquet
                 Y = Y + StdF.GetHeight(ev.Graphics)
             End If
             'final de etiqueta
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else
@@ -299,6 +304,7 @@ Partial Public Class Etiquet
             ' Only the per-page counter resets, so the total keeps counting across pages.
             ev.HasMorePages = True
         End If
+        StdF.Dispose()
     End Sub
 
 End Class
