@@ -26,6 +26,8 @@ Partial Public Class Etiquet
         ' Stops at the page limit (maxItems) or once every copy of every row is printed
         ' (maximoTotal). y is never reset inside, so each label draws below the last.
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name; names 1 to 3 pick their rate and any other name gives
             ' 0.
@@ -113,6 +115,7 @@ Partial Public Class Etiquet
             End If
 
             If chkdatos.CheckState = CheckState.Checked Then
+                fontfor.Dispose()
                 fontfor = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -196,6 +199,7 @@ Partial Public Class Etiquet
                     mediod = linea1
                     lineaPrecio = 1
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", NuLinea1.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -237,6 +241,7 @@ Partial Public Class Etiquet
                     mediod = linea1
                     lineaPrecio = 2
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", nu2.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -277,6 +282,7 @@ Partial Public Class Etiquet
                     lineaPrecio = 3
 
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", nu3.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -294,6 +300,7 @@ Partial Public Class Etiquet
             End If
 
             If chkfecha.CheckState = CheckState.Checked Then
+                fontfor.Dispose()
                 fontfor = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim whichdate As String = ""
                 ' Column 5 supplies the date, first 10 characters; an empty cell falls back to
@@ -313,7 +320,7 @@ Partial Public Class Etiquet
 
 
             'Final del ciclo
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else
@@ -323,6 +330,7 @@ Partial Public Class Etiquet
             ItemsActuales += 1
 
         Loop
+        fontfor.Dispose()
         ' All labels are done, so both counters clear and the job ends.
         If ItemsImpresos >= maximoTotal Then
             ItemsImpresos = 0
