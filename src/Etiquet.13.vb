@@ -54,6 +54,8 @@ Partial Public Class Etiquet
         Dim xEstilo As FontStyle
         Dim old_value As Short
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name, which is matched against the configured tax names. A
             ' name that matches none of them is treated as a 0% rate.
@@ -118,7 +120,7 @@ Partial Public Class Etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
                 ' Val and CInt round the size to whole points.
-                xFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
+                xFont.Dispose() : xFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 ' Each text line is centred in the column less its margin. The next line starts
                 ' one font height lower.
                 Dim rect4 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics))) : ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, xFont, Brushes.Black, rect4, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
@@ -174,7 +176,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 1
                 End If
-                xFont = New Font("Arial", CSng(NuLinea1.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(NuLinea1.Value), xEstilo)
 
                 Dim rect4 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics)))
 
@@ -206,7 +208,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 2
                 End If
-                xFont = New Font("Arial", CSng(nu2.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(nu2.Value), xEstilo)
 
                 Dim rect778 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics)))
                 ev.Graphics.DrawString(stb.ToString, xFont, Brushes.Black, rect778, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
@@ -232,7 +234,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 3
                 End If
-                xFont = New Font("Arial", CSng(nu3.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(nu3.Value), xEstilo)
 
                 Dim rect778 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics))) : ev.Graphics.DrawString(stb.ToString, xFont, Brushes.Black, rect778, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
 
@@ -245,7 +247,7 @@ Partial Public Class Etiquet
             End If
 
             If chkfecha.CheckState = CheckState.Checked Then
-                xFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
+                xFont.Dispose() : xFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim xoutfecha As String = ""
                 ' Column 5 supplies the date. Only its first 10 characters are used, and an empty
                 ' value falls back to the main screen's date.
@@ -265,7 +267,7 @@ Partial Public Class Etiquet
             ' Column 3 holds how many copies of the row to print. PorActual counts the copies
             ' already done, and the form moves to the next row only after the last one. For
             ' example, a quantity of 3 prints at PorActual 0, 1 and 2, then linea advances.
-            If PorActual = (CDbl(Val(Db1(3, linea).Value)) - 1) Then
+            If PorActual >= (CDbl(Val(Db1(3, linea).Value)) - 1) Then
                 linea += 1 : PorActual = 0
             Else
                 PorActual += 1
@@ -288,6 +290,7 @@ Partial Public Class Etiquet
         Else
             ItemsActuales = 0 : IXX2 = 4 : IXX = 15 : ev.HasMorePages = True
         End If
+        xFont.Dispose()
     End Sub
 
     Private Sub etiquet_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
