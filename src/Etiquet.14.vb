@@ -296,7 +296,7 @@ Partial Public Class Etiquet
                 MessageBox.Show(ex.Message)
             End Try
         ElseIf enombre = "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)" Then
-            maxItems = 2
+            maxItems = 1
             maximoTotal = Val(lbltotalA.Text)
             ItemsImpresos = 0
             ItemsActuales = 0
@@ -472,6 +472,9 @@ Partial Public Class Etiquet
                 MessageBox.Show(ex.Message)
             End Try
         End If
+        MyPrintPreviewDialog1.Dispose()
+        PrintDialog1.Dispose()
+        PrintDocument1.Dispose()
     End Sub
 
     ''' <summary>
