@@ -14,7 +14,7 @@ Partial Public Class Etiquet
             MyAdapter.Fill(MyData)
 
             ' The grid is cleared before the loop, so an exception part-way leaves only the rows
-            ' added so far and skips sumar1.
+            ' added so far, which are then totalled by sumar1.
             Db1.Rows.Clear()
             Dim j As Integer = 0
             For j = 0 To MyData.Rows.Count - 1
@@ -67,6 +67,8 @@ Partial Public Class Etiquet
             sumar1()
         Catch ex As Exception
             CN_Close(CoN)
+            sumar1()
+            MsgBox("Error al cargar los productos: " & ex.Message, MsgBoxStyle.Exclamation, "Listado de Etiquetas")
         End Try
     End Sub
     Function GetLaFechaAqui(ByVal ndeta As String) As String
@@ -136,8 +138,9 @@ Partial Public Class Etiquet
         ' it works as the background colour.
         watermark_bm.MakeTransparent(watermark_bm.GetPixel(0, 0))
 
-        Dim my_graphics As Graphics = Graphics.FromImage(result_bm)
-        my_graphics.DrawImage(watermark_bm, x, y)
+        Using my_graphics As Graphics = Graphics.FromImage(result_bm)
+            my_graphics.DrawImage(watermark_bm, x, y)
+        End Using
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
