@@ -40,6 +40,8 @@ Partial Public Class Etiquet
 
         ' Stops when the page holds maxItems labels or the whole job has reached maximoTotal.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name. It is matched against tax names 1 to 3 to get the rate,
             ' and any other name gives a rate of 0.
@@ -113,6 +115,7 @@ Partial Public Class Etiquet
             End If
 
             If chkdatos.CheckState = CheckState.Checked Then
+                newFont.Dispose()
                 newFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim areadatosginicial As New Rectangle(vx, vy + tamanomargen, Vwidth - 10, newFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(String.Concat(NombreEmpresa.ToString, " ", RifEmpresa.ToString), newFont, Brushes.Black, areadatosginicial, formatoTextoCentrado)
@@ -121,41 +124,50 @@ Partial Public Class Etiquet
                 tamanomargen = tamanomargen + newFont.GetHeight(ev.Graphics)
             End If
 
-            ' The inset comes from the width left by the previous label, because sizecodeW is a
-            ' field. Starting from 0, the inset runs 0, 20, 16, 17 and then stays at 17, with a
-            ' width of 166. The barcode height is always 40.
-            tanto = sizecodeW / 10
+            ' The inset is a tenth of the label width, so every label gets an inset of 20 and a
+            ' width of 160. The barcode height is always 40.
+            tanto = Vwidth / 10
             sizecodeW = Vwidth - (tanto * 2)
             sizecodeH = Vheigh / 2
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                    End Using
                     tamanomargen = tamanomargen + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 is only used for numeric codes of at least 13 characters. Shorter or
                     ' non-numeric codes print as Code128 in the same box.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
 
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                        End Using
 
                         tamanomargen = tamanomargen + sizecodeH
                     Else
 
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                        End Using
 
                         tamanomargen = tamanomargen + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' The QR code is drawn square, using the barcode height for both sides.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), vx + tanto, vy + tamanomargen, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, vx + tanto, vy + tamanomargen, sizecodeH, sizecodeH)
+                    End Using
                     tamanomargen = tamanomargen + sizecodeH
 
                 Else
                     ' Any other selection, including Code128 itself, is printed as Code128.
                     ComboBox1.Text = "Code128"
                     Dim cod As New CodigosBarraAll
-                    ev.Graphics.DrawImage(cod.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                    Using bcImg As Image = cod.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, vx + tanto, vy + tamanomargen, sizecodeW, sizecodeH)
+                    End Using
                     tamanomargen = tamanomargen + sizecodeH
                 End If
             End If
@@ -192,6 +204,7 @@ Partial Public Class Etiquet
                     ' follow directly under that line, in its font.
                     pp = 1
                 End If
+                newFont.Dispose()
                 newFont = New Font("Arial", NuLinea1.Value, fustyle)
                 Dim areadatosl1 As New Rectangle(vx, vy + tamanomargen, Vwidth - 10, newFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(texto.ToString, newFont, Brushes.Black, areadatosl1, formatoTextoCentrado)
@@ -236,6 +249,7 @@ Partial Public Class Etiquet
                     pp = 2
                 End If
 
+                newFont.Dispose()
                 newFont = New Font("Arial", nu2.Value, fustyle)
                 Dim areadatosl2 As New Rectangle(vx, vy + tamanomargen, Vwidth - 10, newFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(texto.ToString, newFont, Brushes.Black, areadatosl2, formatoTextoCentrado)
@@ -280,6 +294,7 @@ Partial Public Class Etiquet
                     pp = 3
                 End If
 
+                newFont.Dispose()
                 newFont = New Font("Arial", nu3.Value, fustyle)
                 Dim areadatosl3 As New Rectangle(vx, vy + tamanomargen, Vwidth - 10, newFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(texto.ToString, newFont, Brushes.Black, areadatosl3, formatoTextoCentrado)
@@ -300,6 +315,7 @@ Partial Public Class Etiquet
 
             'fecha
             If chkfecha.CheckState = CheckState.Checked Then
+                newFont.Dispose()
                 newFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim fechalocal As String = ""
                 ' The date comes from the first 10 characters of column 5. When that is empty, the
@@ -327,7 +343,7 @@ Partial Public Class Etiquet
 
             ' Column 3 is the number of copies for the row. PorActual counts them from 0, so a
             ' quantity of 3 prints copies 0, 1 and 2 and then moves to the next row.
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else
@@ -350,6 +366,7 @@ Partial Public Class Etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        newFont.Dispose()
 
         ' Once the job is done, the counters are zeroed so the same document can be printed again
         ' from the start.
