@@ -58,10 +58,10 @@ Partial Public Class Etiquet
                     preciolista = txtprex.Text & " " & lblhidemoneda.Text & ModMain.My_Formati(ivas, decTot, 1) & " " & IMPIVAetiquet
                 Else
                     If yesIva Then
-                        ' Builds the divisor from the rate text. For a rate of 16, "16,00"
-                        ' becomes "1.1600" and "16.00" becomes "1.16.00", which Val reads as
-                        ' 1.16. Either way a gross price of 116 gives a net of 100.
-                        ivas = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(iva, "00.00"), ",", "")), decTot, 0)
+                        ' Builds the divisor from the rate. For a rate of 16 the divisor is
+                        ' 1.16, and for 12.5 it is 1.125. A gross price of 116 at 16 gives a
+                        ' net of 100.
+                        ivas = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + iva / 100.0), decTot, 0)
                         ' The tax amount is the net price times the rate. For example, 100 at
                         ' 16 gives 16.
                         ivasiniva = ModMain.My_Formati(ivas * Format(iva, "00.00") / 100.0, decTot, 0)
@@ -102,6 +102,7 @@ Partial Public Class Etiquet
             ' leftMargin works as the vertical offset inside the label. Each drawn element
             ' moves it down by its own height.
             If chkdatos.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim descripDATOEMPRESA As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(ModMain.NombreEmpresa.ToString & " " & ModMain.RifEmpresa.ToString, fuente, Brushes.Black, descripDATOEMPRESA, formatcenter)
@@ -183,6 +184,7 @@ Partial Public Class Etiquet
                     ' drawn under that line only, in the same font.
                     totaprecio = 1
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(NuLinea1.Value, Single), estilo)
                 Dim descripPRODUCTO As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descripPRODUCTO, formatcenter)
@@ -228,6 +230,7 @@ Partial Public Class Etiquet
                     mondifint = imprimiomondif
                     totaprecio = 2
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(nu2.Value, Single), estilo)
                 Dim desc22222222222222222222222222222222222222222222 As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, desc22222222222222222222222222222222222222222222, formatcenter)
@@ -270,6 +273,7 @@ Partial Public Class Etiquet
                     mondifint = imprimiomondif
                     totaprecio = 3
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(nu3.Value, Single), estilo)
                 Dim descinutil As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descinutil, formatcenter)
@@ -287,6 +291,7 @@ Partial Public Class Etiquet
                 End If
             End If
             If chkfecha.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim elfecha As String = ""
                 ' Column 5 supplies the date, cut to its first 10 characters. An empty value
@@ -360,6 +365,7 @@ Partial Public Class Etiquet
 
 
         End If
+        fuente.Dispose()
     End Sub
 
 End Class
