@@ -37,6 +37,8 @@ Partial Public Class Etiquet
         ' maxItems caps the labels on one page and maximoTotal caps the whole job. ItemsImpresos
         ' counts across pages, while ItemsActuales counts only the current page.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ev.Graphics.DrawRectangle(Pens.Gray, x, y - 5, Vwidth, Vheigh)
 
@@ -83,11 +85,10 @@ Partial Public Class Etiquet
 
                     If yesIva Then
                         ' Here the stored price already includes tax, so net = price / (1 + rate).
-                        ' The rate is padded to "00.00" so that 8 becomes 1.08 and not 1.8.
-                        ' Removing the comma handles cultures with a comma decimal, and otherwise
-                        ' Val stops at the second dot. Example at 16%: 116 / 1.16 = 100 net, 16
+                        ' The rate is rounded to two decimals, as for the tax below, so that 8
+                        ' gives 1.08 and 12.5 gives 1.125. Example at 16%: 116 / 1.16 = 100 net, 16
                         ' tax, 116 subtotal.
-                        zaiva = My_Formati(Db1.Item(2, linea).Value / Val("1." & Replace(Format(yza, "00.00"), ",", "")), decTot, 0)
+                        zaiva = My_Formati(Db1.Item(2, linea).Value / (1 + CDbl(Format(yza, "00.00")) / 100), decTot, 0)
                         zasum = My_Formati(zaiva * CDbl(Format(yza, "00.00")) / 100, decTot, 0)
                         sub_total = My_Formati(Db1.Item(2, linea).Value, decTot, 0)
                     Else
@@ -132,6 +133,7 @@ Partial Public Class Etiquet
             If chkdatos.CheckState = CheckState.Checked Then
                 ' iniciodatos is the vertical offset inside the current label. Every drawn element
                 ' adds its height, and the offset returns to 0 once the label is finished.
+                font1.Dispose()
                 font1 = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rect As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
 
@@ -145,7 +147,9 @@ Partial Public Class Etiquet
             ' reserved on the left, so the code and the date start to the right of it.
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
 
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), x + 10, y + (iniciodatos + 5), 50, 50)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(logo, x + 10, y + (iniciodatos + 5), 50, 50)
+                End Using
 
                 logotipoancho = 70
             End If
@@ -196,6 +200,7 @@ Partial Public Class Etiquet
             Dim templine As StringBuilder = New StringBuilder
 
             If chkfecha.CheckState = CheckState.Checked Then
+                font1.Dispose()
                 font1 = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim stringconfecha As String = ""
                 ' The row's date is cut to its first 10 characters. An empty date falls back to
@@ -241,6 +246,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", NuLinea1.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -291,6 +297,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", nu2.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -339,6 +346,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", nu3.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -365,7 +373,7 @@ Partial Public Class Etiquet
 
             ' Column 3 holds the number of copies for the row, and PorActual counts the copies
             ' already printed. With 3 copies, PorActual goes 0, 1, 2 and then the next row starts.
-            If PorActual = CDbl(Val(Db1.Item(3, linea).Value)) - 1 Then
+            If PorActual >= CDbl(Val(Db1.Item(3, linea).Value)) - 1 Then
                 linea = linea + 1 'aumentamos la linea
                 PorActual = 0
             Else
@@ -384,6 +392,7 @@ Partial Public Class Etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        font1.Dispose()
 
         ' Clearing the counters when the job ends lets a new print run start again from zero.
         ' Setting HasMorePages to True makes the printing framework call this handler again for
