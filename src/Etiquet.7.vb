@@ -55,10 +55,9 @@ Partial Public Class Etiquet
                 Else
                     If yesIva Then
                         ' With yesIva the stored price already includes tax, so the net price is
-                        ' the stored price divided by 1 plus the rate. For a rate of 16 the string
-                        ' is "1.16". Removing the comma lets a comma-decimal "16,00" give the same
-                        ' "1.1600".
-                        contot = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(tiva, "00.00"), ",", "")), decTot, 0))
+                        ' the stored price divided by 1 plus the rate. For a rate of 16 the divisor
+                        ' is 1 + 16 / 100 = 1.16, whatever the decimal separator.
+                        contot = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + CDbl(Format(tiva, "00.00")) / 100), decTot, 0))
                         calciva = CDbl(My_Formati(contot * CDbl(Format(tiva, "00.00")) / 100, decTot, 0))
                         preciosa = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value), decTot, 0))
                     Else
@@ -95,7 +94,9 @@ Partial Public Class Etiquet
 
             Dim inilogo As Integer = 0
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), pageMargin + 10, yp + (y + 5), 100, 100)
+                Using logoImg As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(logoImg, pageMargin + 10, yp + (y + 5), 100, 100)
+                End Using
                 inilogo = 130
             End If
 
@@ -105,6 +106,7 @@ Partial Public Class Etiquet
 
 
             If chkdatos.CheckState = CheckState.Checked Then
+                elFont.Dispose()
                 elFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rc As New Rectangle(pageMargin + inilogo, yp + (y + 5), (Vwidth - 10), dim1)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, elFont, Brushes.Black, rc, sfd)
@@ -149,6 +151,7 @@ Partial Public Class Etiquet
             Dim elemento1 As New StringBuilder
 
             If chkfecha.CheckState = CheckState.Checked Then
+                elFont.Dispose()
                 elFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim fecstr As String = ""
                 ' The first 10 characters of column 5 are used as the date. If it is empty, the
@@ -218,6 +221,7 @@ Partial Public Class Etiquet
                         precio9 = precot
                         shadd1 = 1
                     End If
+                    elFont.Dispose()
                     elFont = New Font("Arial", myvals(shadd), estilo)
                     Dim rc As New Rectangle(pageMargin, yp + y, Vwidth - 10, CInt(elFont.GetHeight(ev.Graphics)))
                     ev.Graphics.DrawString(elemento1.ToString, elFont, Brushes.Black, rc, sfe)
@@ -266,6 +270,7 @@ Partial Public Class Etiquet
             ItemsActuales += 1
 
         End While
+        elFont.Dispose()
 
         ' Once the job is finished, the counters return to zero so the next print starts from the
         ' first label. linea and PorActual are not reset here. Between pages they carry over so
