@@ -53,9 +53,9 @@ Partial Public Class Etiquet
                 Else
                     If (ModMain.yesIva = True) Then
                         ' When prices already include tax, the rate becomes a divisor by putting
-                        ' "1." before its digits. 16 formats as "16.00" or "16,00", the comma is
+                        ' "1." before its digits. 16 formats as "16.00" or "16,00", the separator is
                         ' dropped, and Val reads 1.16, so a stored 116 becomes 100.
-                        precio = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(iva, "00.00"), ",", "")), ModMain.decTot, 0)
+                        precio = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Replace(Format(iva, "00.00"), ",", ""), ".", "")), ModMain.decTot, 0)
                         ' The tax amount is the net price times the rate over 100, so 100 at 16%
                         ' gives 16. In this block preciosiniva holds that amount and preciociniva
                         ' the total.
@@ -97,7 +97,9 @@ Partial Public Class Etiquet
 
             img = 0
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), Left + 10, Top + (PosY + 5), 100, 100)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(logo, Left + 10, Top + (PosY + 5), 100, 100)
+                End Using
                 ' A logo moves the company text and barcode 130 units to the right.
                 img = 130
             End If
@@ -105,6 +107,7 @@ Partial Public Class Etiquet
             ' company box stays two 8 pt lines tall whatever size is chosen.
             TheSize = CInt(Font0.GetHeight(ev.Graphics) * 2) ' calculo automatico
             If chkdatos.CheckState = CheckState.Checked Then
+                Font0.Dispose()
                 Font0 = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rec0 As New Rectangle(Left + img, Top + (PosY + 5), Vwidth - 10, TheSize)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, Font0, Brushes.Black, rec0, sf3)
@@ -142,6 +145,7 @@ Partial Public Class Etiquet
             stx = New System.Text.StringBuilder()
             '...fecha 
             If chkfecha.CheckState = CheckState.Checked Then
+                Font0.Dispose()
                 Font0 = New Font("Arial", 14, FontStyle.Bold)
                 Dim fech As String = ""
                 If CStr(Db1.Item(5, linea).Value) <> "" Then
@@ -185,6 +189,7 @@ Partial Public Class Etiquet
                         pIva = ivas : pTotal = tm1 : pOtra = tm2
                         j2 = 1
                     End If
+                    Font0.Dispose()
                     Font0 = New Font("Arial", tfont(j), Fstyle)
                     Dim rec0 As New Rectangle(Left, Top + PosY, Vwidth - 10, CInt(Font0.GetHeight(ev.Graphics)))
                     ev.Graphics.DrawString(stx.ToString, Font0, Brushes.Black, rec0, sf2)
@@ -234,6 +239,7 @@ Partial Public Class Etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         Loop
+        Font0.Dispose()
         ' These counters are form fields, so they are cleared at the end of the run to let the
         ' next print start at zero.
         If ItemsImpresos >= maximoTotal Then
