@@ -28,12 +28,17 @@ Partial Public Class Etiquet
         ' Each pass draws one label copy. maxItems caps the labels on this page and maximoTotal
         ' caps the whole job, so the loop ends on whichever is reached first.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If My.Computer.FileSystem.FileExists(lblimagenruta.Text) = True Then
-                ev.Graphics.DrawImage(Bitmap.FromFile(lblimagenruta.Text), VlEix, VlEiY, Vwidth, Vheigh)
+                Using imgEtiq As System.Drawing.Image = Bitmap.FromFile(lblimagenruta.Text)
+                    ev.Graphics.DrawImage(imgEtiq, VlEix, VlEiY, Vwidth, Vheigh)
+                End Using
             End If
 
             If chktitulo.CheckState = CheckState.Checked Then
                 Dim VlsizeOfert As Integer = Val(nuoferta.Value)
+                fontVl.Dispose()
                 fontVl = New Font("Arial", VlsizeOfert, FontStyle.Bold)
                 Dim Rct As New Rectangle(VlEix, tope + 10, Vwidth, (VlsizeOfert * 2))
                 ev.Graphics.DrawString(txtmensoferta.Text, fontVl, Brushes.Black, Rct, VlAlignW)
@@ -62,12 +67,9 @@ Partial Public Class Etiquet
                     PresentarPrecio = lblhidemoneda.Text & " " & My_Formati(precio, decTot, 1)
                 Else
                     If yesIva Then
-                        ' A grid price that already includes tax is divided by "1." plus the rate
-                        ' padded to two digits. For 16 the divisor is 1.16, so 116 becomes 100.
-                        ' For 5 the padding gives 1.05 instead of 1.5. Val reads only up to the
-                        ' second period, and removing the comma keeps the result right where the
-                        ' decimal separator is a comma.
-                        precio = My_Formati((Db1.Item(2, linea).Value / Val("1." & Replace(Format(ivaapli, "00.00"), ",", ""))), decTot, 0)
+                        ' A grid price that already includes tax is divided by 1 plus the rate
+                        ' over 100. For 16 the divisor is 1.16, so 116 becomes 100.
+                        precio = My_Formati((Db1.Item(2, linea).Value / (1 + ivaapli / 100)), decTot, 0)
                         ' The tax is the net price times the rate over 100, for example 100 * 16 /
                         ' 100 = 16.
                         totaliva = My_Formati(precio * Format(ivaapli, "00.00") / 100, decTot, 0)
@@ -137,6 +139,7 @@ Partial Public Class Etiquet
                         VlAlignYource.Alignment = StringAlignment.Near
                         VlAlignYource.LineAlignment = StringAlignment.Near
                         VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Bold)
                     ElseIf VLv(VlI) = "Descripción" Then
                         sb.Length = 0
@@ -144,6 +147,7 @@ Partial Public Class Etiquet
                         VlAlignYource.Alignment = StringAlignment.Near
                         VlAlignYource.LineAlignment = StringAlignment.Near
                         VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Regular)
                     ElseIf VLv(VlI) = "Referencia" Then
                         sb.Length = 0
@@ -151,6 +155,7 @@ Partial Public Class Etiquet
                         VlAlignYource.Alignment = StringAlignment.Near
                         VlAlignYource.LineAlignment = StringAlignment.Near
                         VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Regular)
                     ElseIf VLv(VlI) = "Precio" Then
                         sb.Length = 0
@@ -158,6 +163,7 @@ Partial Public Class Etiquet
                         VlAlignYource.Alignment = StringAlignment.Near
                         VlAlignYource.LineAlignment = StringAlignment.Near
                         VlAlignYource.FormatFlags = StringFormatFlags.NoClip
+                        fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Bold)
                         PrintIvaVlAd1 = PresentarIva
                         PrintIvaVlAd2 = PresentarMoneda
@@ -195,7 +201,9 @@ Partial Public Class Etiquet
             ' 705 units below VlEiY. This block does not follow the text flow in tope.
             Dim TamLogo As Integer = 700
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") = True Then
-                ev.Graphics.DrawImage(Bitmap.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), VlEix, VlEiY + (TamLogo + 5), 100, 100)
+                Using imgLogo As System.Drawing.Image = Bitmap.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(imgLogo, VlEix, VlEiY + (TamLogo + 5), 100, 100)
+                End Using
                 ' A logo shifts the company data and barcode 130 units to the right, past the
                 ' 100-wide image.
                 TamañoLogo = 130
@@ -206,6 +214,7 @@ Partial Public Class Etiquet
             Dim alturadef As Integer = (fontVl.GetHeight(ev.Graphics) * 2)
             If chkdatos.CheckState = CheckState.Checked Then
                 Dim VltamFont As Integer = Val(NuDatosEmpresa.Value)
+                fontVl.Dispose()
                 fontVl = New Font("Arial", VltamFont, FontStyle.Regular)
                 Dim RctNOm As New Rectangle(VlEix + TamañoLogo, VlEiY + (TamLogo + 5), Vwidth - 10, alturadef)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontVl, Brushes.Black, RctNOm, VlAlignYource)
@@ -238,6 +247,7 @@ Partial Public Class Etiquet
             End If
             If chkfecha.CheckState = CheckState.Checked Then
                 Dim VltamFont As Integer = Val(NuFecha.Value)
+                fontVl.Dispose()
                 fontVl = New Font("Arial", (VltamFont), FontStyle.Regular)
                 Dim VlFecha As String = ""
                 ' Column 5 holds the date, and its first 10 characters are used. An empty cell
@@ -258,7 +268,7 @@ Partial Public Class Etiquet
             End If
             ' Column 3 holds the number of copies for the row. With 3 copies, PorActual runs 0, 1,
             ' 2 and then the next row starts.
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else
@@ -267,6 +277,7 @@ Partial Public Class Etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        fontVl.Dispose()
         ' linea and PorActual are not reset here, so the next page carries on with the same row
         ' and copy. The counters go back to zero only when the job ends, so a later print starts
         ' from zero.
