@@ -102,7 +102,9 @@ Partial Public Class etiquet
             Dim medidaimagy As Integer = 0
 
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg"), X1 + 10, Y1 + (hd + 5), 100, 100)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg")
+                    ev.Graphics.DrawImage(logo, X1 + 10, Y1 + (hd + 5), 100, 100)
+                End Using
                 ' The logo width plus margin shifts the company name, barcode and date to the
                 ' right.
                 medidaimagy = 130
@@ -114,6 +116,7 @@ Partial Public Class etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
                 'NOMBRE Y RIF DE LA EMPRESA
+                Fuente.Dispose()
                 Fuente = New Font("Arial", 10, FontStyle.Regular)
                 Dim NameEmpresa As New Rectangle(X1 + medidaimagy, Y1 + (hd + 5), Vwidth - 10, canty)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, Fuente, Brushes.Black, NameEmpresa, strFleft)
@@ -157,6 +160,7 @@ Partial Public Class etiquet
             Dim StrFecha As New StringBuilder
 
             If chkfecha.CheckState = CheckState.Checked Then
+                Fuente.Dispose()
                 Fuente = New Font("Arial", 14, FontStyle.Bold)
                 Dim fecha As String = ""
                 If CStr(db1.Item(5, linea).Value) <> "" Then
@@ -170,7 +174,7 @@ Partial Public Class etiquet
                 StrFecha.Append(GetLaFechaAqui(fecha))
                 ' The date goes to the right of the 140-pixel barcode with a 20-pixel gap.
                 Dim PosFecha As Integer = X1 + medidaimagy + sizecodeW + 20
-                Dim FechaPos As New Rectangle(PosFecha, Y1 + hd + 20, Vwidth - PosFecha, Fuente.GetHeight(ev.Graphics))
+                Dim FechaPos As New Rectangle(PosFecha, Y1 + hd + 20, Vwidth - (PosFecha - X1), Fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(StrFecha.ToString, Fuente, Brushes.Black, FechaPos, strFleft)
 
                 hd = hd + (Fuente.GetHeight(ev.Graphics))
@@ -237,6 +241,7 @@ Partial Public Class etiquet
                         opc = 1
                     End If
 
+                    Fuente.Dispose()
                     Fuente = New Font("Arial", lines(l), laxfuente)
                     Dim NameEmpresa As New Rectangle(X1, Y1 + hd, Vwidth - 10, Fuente.GetHeight(ev.Graphics))
                     ev.Graphics.DrawString(StrFecha.ToString, Fuente, Brushes.Black, NameEmpresa, strFcenter)
@@ -268,6 +273,9 @@ Partial Public Class etiquet
 
             ' hd is the vertical offset within one label and restarts for the next one.
             hd = 0
+            ' The font also returns to 8 for the next label.
+            Fuente.Dispose()
+            Fuente = New System.Drawing.Font("Arial", 8, FontStyle.Regular)
 
 
             ' Column 3 is the quantity of copies. PorActual counts the copies already drawn for
@@ -293,6 +301,7 @@ Partial Public Class etiquet
             ItemsImpresos = ItemsImpresos + 1
             ItemsActuales = ItemsActuales + 1
         End While
+        Fuente.Dispose()
 
         ' Once the total is reached the counters reset so a later print starts clean. Otherwise
         ' only the page counter resets and another page is requested.
