@@ -61,11 +61,10 @@ Partial Public Class etiquet
                 Else
                     If yesIva Then
                         ' With yesIva the stored price already includes tax, so it is divided by 1
-                        ' plus the rate. The rate is formatted as "00.00" and any comma is
-                        ' stripped before "1." is prepended. For example, 12 gives "12.00" or
-                        ' "12,00", the divisor becomes 1.12, and a stored 112 yields a net 100 and
+                        ' plus the rate taken as a fraction. For example, 12 gives a divisor of
+                        ' 1.12, and a stored 112 yields a net 100 and
                         ' a tax of 12.
-                        precItem = My_Formati(CDbl(db1.Item(2, linea).Value) / Val("1." & Replace(Format(MiIVAPorc, "00.00"), ",", "")), decTot, 0)
+                        precItem = My_Formati(CDbl(db1.Item(2, linea).Value) / (1 + MiIVAPorc / 100), decTot, 0)
                         mioIVA = My_Formati(precItem * Format(MiIVAPorc, "00.00") / 100, decTot, 0)
                         PriceFin = My_Formati(db1.Item(2, linea).Value, decTot, 0)
                     Else
@@ -199,6 +198,7 @@ Partial Public Class etiquet
 
                     ' Font throws on a size of zero or less, so every checked line needs a
                     ' positive size.
+                    mifont.Dispose()
                     mifont = New Drawing.Font("Arial", Ltama(i), letradef)
                     Dim limpiar2 = New Rectangle(MiX, MiY, Vwidth - 10, CInt(mifont.GetHeight(ev.Graphics)))
                     ev.Graphics.DrawString(MyItems.ToString, mifont, System.Drawing.Brushes.Black, limpiar2, MiIzquierda)
@@ -241,7 +241,7 @@ Partial Public Class etiquet
             End If
             ' Column 3 holds the number of copies for the row. With a count of 3, PorActual goes
             ' 0, 1, 2 and the row advances after the third label. Val turns a blank count into 0.
-            If PorActual = Val(db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else
