@@ -102,6 +102,7 @@ Partial Public Class Facturacion
         ev.Graphics.DrawString(FechaVence1.ToString, New Font("Arial", CSng(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 380, Cory)
 
 
+        Cory = Cory + 20
         ev.Graphics.DrawString("Cantidad de Items: ", New Font("Arial", CSng(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 300, Cory)
         ev.Graphics.DrawString(CStr(prdes1), New Font("Arial", CSng(Val(Plt_Opciones(47))), FontStyle.Regular), Brushes.Black, Plt_Opciones(22) + 450, Cory)
 
@@ -151,7 +152,7 @@ Partial Public Class Facturacion
         ' ItemsActuales counts printed lines on this page and MaxItems is the page capacity.
         ' ItemsImpresos is the grid row index across all pages, and rows 0 through MaximoTotal
         ' inclusive are printed.
-        Do While ItemsActuales <> MaxItems
+        Do While ItemsActuales < MaxItems
             If ItemsImpresos > MaximoTotal Then
                 Exit Do
             Else
@@ -207,8 +208,8 @@ Partial Public Class Facturacion
         ' Last page. The cursor moves down by the unused line slots so the footer lands where a
         ' full page would put it. For example, with MaxItems 30 and 12 lines used, it moves 18 *
         ' 15 = 270 units.
-        If ItemsImpresos >= MaximoTotal Then
-            Cory = Cory + ((MaxItems - ItemsActuales) * 15)
+        If ItemsImpresos > MaximoTotal Then
+            Cory = Cory + (Max(0, MaxItems - ItemsActuales) * 15)
             SalY = Cory - 1
 
             If Plt_Opciones(4) = 1 Then
@@ -242,7 +243,9 @@ Partial Public Class Facturacion
                     ' Centres the 100-wide barcode near the right side. For example, with a margin
                     ' width of 650, cx = 650 + 60 - 50 = 660.
                     cx = ev.MarginBounds.Width + 60 - (cw / 2)
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(PedNum1), False), CorX + cx, Cory, cw, ch)
+                    Using codigoBarras As Image = ax.ReturnCodeBarCode128(CStr(PedNum1), False)
+                        ev.Graphics.DrawImage(codigoBarras, CorX + cx, Cory, cw, ch)
+                    End Using
                     ' If barcode generation or drawing fails, only the barcode is skipped and the
                     ' page still completes. Cory then does not advance by the barcode height.
                     Cory = Cory + ch
@@ -275,6 +278,11 @@ Partial Public Class Facturacion
             ev.HasMorePages = True
 
         End If
+
+        DrawFormat.Dispose()
+        EscrDir.Dispose()
+        Monroe.Dispose()
+        CaractFila.Dispose()
 
     End Sub
 
