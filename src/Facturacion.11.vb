@@ -283,9 +283,9 @@ Partial Public Class Facturacion
             Plt_Opciones(79) = 1
             Plt_Opciones(80) = 1
             Plt_Opciones(81) = 1
-            ' Must come after options 56 and 25 are set: 82 and 83 get 0, 84 and 85 get 600.
-            Plt_Opciones(82) = Plt_Opciones(56) 'y posicion
-            Plt_Opciones(83) = Plt_Opciones(56)
+            ' Must come after options 54 and 25 are set: 82 and 83 get 350, 84 and 85 get 600.
+            Plt_Opciones(82) = Plt_Opciones(54) 'y posicion
+            Plt_Opciones(83) = Plt_Opciones(54)
             Plt_Opciones(84) = Plt_Opciones(25)
             Plt_Opciones(85) = Plt_Opciones(25)
             Plt_Opciones(86) = 1 'Y para la linea separadora final.
