@@ -135,6 +135,8 @@ Partial Public Class Facturacion
                         Vpre.Document = prtControl
                         Vpre.Document.DefaultPageSettings.Landscape = False
                         Vpre.ShowDialog()
+                        Vpre.Dispose()
+                        prtControl.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -177,6 +179,8 @@ Partial Public Class Facturacion
                         Vpre.Document = prtControl
                         Vpre.Document.DefaultPageSettings.Landscape = False
                         Vpre.ShowDialog()
+                        Vpre.Dispose()
+                        prtControl.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -218,6 +222,8 @@ Partial Public Class Facturacion
                         Vpre.Document = prtControl
                         Vpre.Document.DefaultPageSettings.Landscape = False
                         Vpre.ShowDialog()
+                        Vpre.Dispose()
+                        prtControl.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -260,6 +266,8 @@ Partial Public Class Facturacion
                         Vpre.Document = prtControl
                         Vpre.Document.DefaultPageSettings.Landscape = False
                         Vpre.ShowDialog()
+                        Vpre.Dispose()
+                        prtControl.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -300,6 +308,8 @@ Partial Public Class Facturacion
                         Vpre.Document = prtControl
                         Vpre.Document.DefaultPageSettings.Landscape = False
                         Vpre.ShowDialog()
+                        Vpre.Dispose()
+                        prtControl.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
