@@ -170,7 +170,7 @@ Partial Public Class Facturacion
         ' The page fills until ItemsActuales reaches MaxItems. Overflow description, lot and
         ' serial lines each add to ItemsActuales, so a page holds fewer rows when items have extra
         ' lines. The loop also leaves once ItemsImpresos passes MaximoTotal.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
 
             If ItemsImpresos > MaximoTotal Then
                 Exit Do
@@ -274,6 +274,7 @@ Partial Public Class Facturacion
 
                     If Plt_Opciones(31) = 1 Then ev.Graphics.DrawString(My_Formati(LTmonedaCH(LocalVmoneda1, DatoLocalNew2, MonedaSe.ToString), decTot, 1), tfont, Brushes.Black, Plt_Opciones(38), Cory, centrar)
                 End If
+                If MyCodeCountry = 862 Then tfont = New System.Drawing.Font("Arial", CSng(Plt_Opciones(48)), FontStyle.Regular)
             End If
 
             If Plt_Opciones(32) = 1 Then
@@ -315,7 +316,7 @@ Partial Public Class Facturacion
                     ' Serials print in 90-character chunks, with the second line starting at
                     ' character 91. Text past 180 characters does not print. Each "#" is replaced
                     ' by two spaces.
-                    If Carataula.Length > 91 Then
+                    If Carataula.Length > 90 Then
                         Cory += AltoLineaItem
                         ev.Graphics.DrawString(Mid(Carataula, 91, 90), tfont, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales += 1
@@ -340,8 +341,8 @@ Partial Public Class Facturacion
         ' This branch runs only on the last page. Blank item lines are skipped so the totals start
         ' at the same height every time. For example, with MaxItems 20, 12 lines used and
         ' AltoLineaItem 15, Cory moves down 120.
-        If ItemsImpresos >= MaximoTotal Then
-            Cory += (MaxItems - ItemsActuales) * AltoLineaItem
+        If ItemsImpresos > MaximoTotal Then
+            Cory += Max(0, MaxItems - ItemsActuales) * AltoLineaItem
 
             CorY2 = Cory - 1
             '**************
