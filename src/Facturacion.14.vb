@@ -44,6 +44,7 @@ Partial Public Class Facturacion
         If Plt_Opciones(3) = 1 Then
             ev.Graphics.DrawString(Left(NombreEmpresa.ToString, MyFontTam), dtPrint, Brushes.Blue, 0, Cory)  'DATO DE LA EMPRESA
             Cory += Mytxt_IncY
+            dtPrint.Dispose()
             dtPrint = New Font("Arial", 7, FontStyle.Regular)
             ev.Graphics.DrawString(Left(IDpais.ToString & ": " & RifEmpresa.ToString, MyFontTam), dtPrint, Brushes.Black, 0, Cory)
             Cory += Mytxt_IncY
@@ -55,12 +56,14 @@ Partial Public Class Facturacion
             Cory += Mytxt_IncY
         End If
 
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 10, FontStyle.Bold)
         If Plt_Opciones(8) = 1 Then
             ev.Graphics.DrawString("Orden de Entrega # " & NNotadeEntrega, dtPrint, Brushes.Black, 0, Cory) 'Nro de operacion
             Cory += Mytxt_IncY
         End If
 
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 8, FontStyle.Regular)
         ev.Graphics.DrawString("Fecha Emisión: " & FechaEmite1.ToString, dtPrint, Brushes.Black, 0, Cory)
         Cory += Mytxt_IncY
@@ -77,9 +80,11 @@ Partial Public Class Facturacion
         Cory += Mytxt_IncY
 
         'TOMA DE NUEVO LOS DATOS DE LA FUENTE PARA DETALLAR EL CLIENTE
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 8, FontStyle.Bold)
         ev.Graphics.DrawString(Left(clinti1.ToString, MyFontTam), dtPrint, Brushes.Black, 0, Cory)
         Cory += Mytxt_IncY
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 8, FontStyle.Regular)
         ev.Graphics.DrawString(IDpais.ToString & ": " & cii1.ToString, dtPrint, Brushes.Black, 0, Cory)
         Cory += Mytxt_IncY
@@ -108,10 +113,12 @@ Partial Public Class Facturacion
             Cory += Mytxt_IncY
         End If
 
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 7, FontStyle.Bold)
         ev.Graphics.DrawString("Hora: " & Lahora1.ToString, dtPrint, Brushes.Black, 0, Cory)
         Cory += Mytxt_IncY
 
+        dtPrint.Dispose()
         dtPrint = New Font(MiFuente, 7, FontStyle.Bold)
         If Plt_Opciones(61) = 1 Then
             ' Type 0 labels the number as an order, and any other type labels it as internal.
@@ -124,15 +131,17 @@ Partial Public Class Facturacion
         End If
 
         If diri1.ToString <> vbNullString Then
+            dtPrint.Dispose()
             dtPrint = New Font(MiFuente, 7, FontStyle.Bold)
             ev.Graphics.DrawString(Left("Dirección:", MyFontTam), dtPrint, Brushes.Black, 0, Cory)
             Cory += Mytxt_IncY
+            dtPrint.Dispose()
             dtPrint = New Font(MiFuente, 8, FontStyle.Regular)
             ev.Graphics.DrawString(Left(diri1.ToString, MyFontTam), dtPrint, Brushes.Black, 0, Cory)
             Cory += Mytxt_IncY
             ' A long address wraps once. The second line starts at character MyFontTam + 1 and
             ' holds up to 40 more characters, and anything beyond that is dropped.
-            If Len(diri1.ToString) > MyFontTam + 1 Then
+            If Len(diri1.ToString) > MyFontTam Then
                 ev.Graphics.DrawString(Mid(diri1.ToString, MyFontTam + 1, 40), dtPrint, Brushes.Black, 0, Cory)
                 Cory += Mytxt_IncY
             End If
@@ -262,7 +271,7 @@ Partial Public Class Facturacion
                     Cory += Mytxt_IncY
                     mensaje5 = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
                     ev.Graphics.DrawString(Left(mensaje5, MyFontTam), dtPrint, Brushes.Black, 0, Cory)
-                    If mensaje5.Length > MyFontTam + 1 Then
+                    If mensaje5.Length > MyFontTam Then
                         Cory += Mytxt_IncY
                         ev.Graphics.DrawString(Mid(mensaje5, MyFontTam + 1, MyFontTam), dtPrint, Brushes.Black, 0, Cory)
                     End If
@@ -276,6 +285,7 @@ Partial Public Class Facturacion
         ' After the loop ItemsImpresos is past MaximoTotal, so this totals section runs every
         ' time.
         If ItemsImpresos >= MaximoTotal Then
+            dtPrint.Dispose()
             dtPrint = New Font(MiFuente, 7, FontStyle.Bold)
             If Plt_Opciones(4) = 1 Then
                 ' ItemsImpresos now equals MaximoTotal + 1, which is the row count when printing
@@ -283,6 +293,7 @@ Partial Public Class Facturacion
                 ev.Graphics.DrawString("Total Items " & ItemsImpresos, dtPrint, Brushes.Black, CorX, Cory)
                 Cory += Mytxt_IncY
             End If
+            dtPrint.Dispose()
             dtPrint = New Font(MiFuente, 8, FontStyle.Regular)
 
             ev.Graphics.DrawString(StrDup(MyFontTam, "-"), dtPrint, Brushes.Black, 0, Cory)
@@ -293,10 +304,12 @@ Partial Public Class Facturacion
             ' as well, not only this one.
             If MyCodeCountry = 862 Then Plt_Opciones(55) = 0
             If Plt_Opciones(55) = 1 Then
+                dtPrint.Dispose()
                 dtPrint = New Font(MiFuente, 8, FontStyle.Bold)
                 ' This uses the same 21-character amount field as the item lines, so the total
                 ' lines up under the line amounts.
                 ev.Graphics.DrawString(Left("TOTAL    " & Space(MyFontTam), MyFontTam - 21) & " " & Right(Space(19) & My_Formati(LTmonedaCH(LocalVmoneda1, MontoApagar1, MonedaSe.ToString), decTot, 1), 20), dtPrint, Brushes.Black, 0, Cory)
+                dtPrint.Dispose()
                 dtPrint = New Font(MiFuente, 8, FontStyle.Regular)
                 ' Option 60 sets the gap in lines. A value of 0 makes the amount in words
                 ' overprint the total line.
@@ -335,7 +348,7 @@ Partial Public Class Facturacion
             ' The trailing feed is option 21 times 20 units.
             Cory += Val(Plt_Opciones(21)) * 20
             'LINEA EN BLANCO
-            ev.Graphics.DrawString("-", New Font(MiFuente, 8, FontStyle.Regular), Brushes.Black, 0, Cory)
+            ev.Graphics.DrawString("-", dtPrint, Brushes.Black, 0, Cory)
 
             ' These fields outlive the page. Without this reset, the next print would start past
             ' the last row and below the previous content.
@@ -345,6 +358,7 @@ Partial Public Class Facturacion
             Cory = 0
             ev.HasMorePages = False
         End If
+        dtPrint.Dispose()
     End Sub
 
 End Class
