@@ -82,13 +82,13 @@ Partial Public Class Facturacion
             Next
 
             totalLinMsg = totalLinMsg + 1
-            afont = New Font("Arial", 9, FontStyle.Regular)
+            afont = CambiarFuenteTicketCF(afont, New Font("Arial", 9, FontStyle.Regular))
             Dim rect4 As New Rectangle(CorX, Cory, fonSizeM, (totalLinMsg * afont.GetHeight(ev.Graphics)))
             ev.Graphics.DrawString(mensajeNuevo1.ToString(), afont, Brushes.Black, rect4, dFormat2)
             Cory = Cory + (totalLinMsg * afont.GetHeight(ev.Graphics))
         End If
 
-        afont = New Font(milefont, 9, FontStyle.Bold)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 9, FontStyle.Bold))
         If Plt_Opciones(8) = 1 Then
             ' Cut to fonSize characters so the text cannot run past the left edge when
             ' right-aligned.
@@ -97,7 +97,7 @@ Partial Public Class Facturacion
         Cory = Cory + afont.GetHeight(ev.Graphics) + 2
 
 
-        afont = New Font(milefont, 8, FontStyle.Regular)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
         ev.Graphics.DrawString(Microsoft.VisualBasic.Left("Fecha: " & FechaEmite1.ToString(), fonSize), afont, Brushes.Black, fonSizeM, Cory, dFormat)
 
         Cory = Cory + afont.GetHeight(ev.Graphics) + 2
@@ -113,11 +113,11 @@ Partial Public Class Facturacion
         ' VB compares a string to Nothing as an empty string, so this only tests for a non-empty
         ' name.
         If "" & clinti1.ToString() <> Nothing Then
-            afont = New Font(milefont, 7, FontStyle.Bold)
+            afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Bold))
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(ClienteSTR.ToString(), fonSize), afont, Brushes.Black, 0, Cory)
             Cory = Cory + afont.GetHeight(ev.Graphics) + 2
 
-            afont = New Font(milefont, 8, FontStyle.Regular)
+            afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(clinti1.ToString().ToUpper(), fonSize), afont, Brushes.Black, 0, Cory)
 
             Cory = Cory + afont.GetHeight(ev.Graphics) + 2
@@ -127,7 +127,7 @@ Partial Public Class Facturacion
 
 
             If "" & diri1.ToString() <> Nothing Then
-                afont = New Font(milefont, 7, FontStyle.Regular)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Regular))
 
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Left("DIRECCION: " & diri1.ToString(), fonSize), afont, Brushes.Black, 0, Cory)
                 Cory = Cory + afont.GetHeight(ev.Graphics) + 2
@@ -142,20 +142,20 @@ Partial Public Class Facturacion
             End If
 
             If "" & tili1.ToString() <> Nothing Then
-                afont = New Font(milefont, 8, FontStyle.Regular)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Left("TELEFONO: " & tili1.ToString(), fonSize), afont, Brushes.Black, 0, Cory)
                 Cory = Cory + afont.GetHeight(ev.Graphics) + 2
             End If
 
         End If
 
-        afont = New Font(milefont, 7, FontStyle.Bold)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Bold))
 
         ev.Graphics.DrawString("Hora: " & Lahora1.ToString(), afont, Brushes.Black, 0, Cory)
         Cory = Cory + afont.GetHeight(ev.Graphics) + 2
 
 
-        afont = New Font(milefont, 7, FontStyle.Bold)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Bold))
         If Plt_Opciones(61) = 1 Then
 
             If EtipoDoc = 0 Then
@@ -167,7 +167,7 @@ Partial Public Class Facturacion
         End If
 
 
-        afont = New Font(milefont, 8, FontStyle.Regular)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
         If "" & vendedor1.ToString() <> Nothing And Plt_Opciones(5) = 1 Then
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left("Vendedor: " & vendedor1.ToString(), fonSize), afont, Brushes.Black, 0, Cory)
             Cory = Cory + afont.GetHeight(ev.Graphics) + 2
@@ -182,7 +182,7 @@ Partial Public Class Facturacion
 
         ev.Graphics.DrawLine(Pens.Black, CorX, Cory, fonSizeM, Cory)
         Cory = Cory + 2
-        afont = New Font(milefont, 7, FontStyle.Bold)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Bold))
         str = "Descripción"
 
 
@@ -194,7 +194,7 @@ Partial Public Class Facturacion
         End If
 
         Cory = Cory + afont.GetHeight(ev.Graphics) + 2
-        afont = New Font(milefont, 8, FontStyle.Regular)
+        afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
         ev.Graphics.DrawLine(Pens.Black, CorX, Cory, fonSizeM, Cory)
 
         Cory = Cory + afont.GetHeight(ev.Graphics)
@@ -255,7 +255,7 @@ Partial Public Class Facturacion
                 ev.Graphics.DrawString(TotalItemPrt, afont, Brushes.Black, fonSizeM, Cory, dFormat)
             End If
 
-            If Str2.Length > RPTHeigth + 1 Then
+            If Str2.Length > RPTHeigth Then
 
                 Cory = Cory + afont.GetHeight(ev.Graphics)
                 ' Continuation of a long description, up to fonSize more characters after the
@@ -288,7 +288,7 @@ Partial Public Class Facturacion
                     ' gets one more line of up to fonSize characters.
                     Dim notitaProd As String = "S/N: " & (Replace(CStr(Objtt(10, ItemsImpresos).Value), "#", "  ", 1, -1))
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Left(notitaProd, fonSize), afont, Brushes.Black, 0, Cory)
-                    If notitaProd.Length > fonSize + 1 Then
+                    If notitaProd.Length > fonSize Then
 
                         Cory = Cory + afont.GetHeight(ev.Graphics)
                         ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(notitaProd, fonSize + 1, fonSize), afont, Brushes.Black, 0, Cory)
@@ -305,13 +305,13 @@ Partial Public Class Facturacion
 
         ' Footer block: total, amount in words, messages and barcode. It is drawn only on the page
         ' where the item list ends.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             If Plt_Opciones(4) = 1 Then
-                afont = New Font(milefont, 6, FontStyle.Bold)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 6, FontStyle.Bold))
                 ev.Graphics.DrawString("Total Items " & ItemsImpresos, afont, Brushes.Black, 0, Cory)
                 Cory = Cory + afont.GetHeight(ev.Graphics)
-                afont = New Font(milefont, 8, FontStyle.Regular)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
             End If
 
             'INICIO-
@@ -324,7 +324,7 @@ Partial Public Class Facturacion
             If Plt_Opciones(55) = 1 Then
                 ev.Graphics.DrawLine(Pens.Black, CorX, Cory, fonSizeM, Cory)
                 Cory = Cory + afont.GetHeight(ev.Graphics)
-                afont = New Font(milefont, 10, FontStyle.Bold)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 10, FontStyle.Bold))
 
                 ev.Graphics.DrawString("TOTAL " & MonedaSe.ToString(), afont, Brushes.Black, 0, Cory)
                 ev.Graphics.DrawString(My_Formati(LTmonedaCH(LocalVmoneda1, MontoApagar1, MonedaSe.ToString()), decTot, 1), afont, Brushes.Black, fonSizeM, Cory, dFormat)
@@ -333,10 +333,10 @@ Partial Public Class Facturacion
                 ev.Graphics.DrawLine(Pens.Black, CorX, Cory, fonSizeM, Cory)
                 Cory = Cory + afont.GetHeight(ev.Graphics)
 
-                afont = New Font(milefont, 8, FontStyle.Regular)
+                afont = CambiarFuenteTicketCF(afont, New Font(milefont, 8, FontStyle.Regular))
 
                 If Plt_Opciones(2) = 1 Then
-                    afont = New Font(milefont, 7, FontStyle.Regular)
+                    afont = CambiarFuenteTicketCF(afont, New Font(milefont, 7, FontStyle.Regular))
                     ' The amount in words gets a box two lines high. With NoClip, longer text is
                     ' not cut, but Cory only advances two lines.
                     Dim rect3 As New Rectangle(CorX, Cory, fonSizeM, afont.GetHeight(ev.Graphics) * 2)
@@ -347,7 +347,7 @@ Partial Public Class Facturacion
 
             If FisMsgDynamic.ToString() <> Nothing Then
                 Cory = Cory + afont.GetHeight(ev.Graphics)
-                afont = New Font("Arial", 8, FontStyle.Bold)
+                afont = CambiarFuenteTicketCF(afont, New Font("Arial", 8, FontStyle.Bold))
                 ev.Graphics.DrawString(FisMsgDynamic.ToString(), afont, Brushes.Black, 0, Cory)
             End If
             'FIN-
@@ -368,7 +368,7 @@ Partial Public Class Facturacion
                 Next
 
                 Linea = Linea + 1
-                afont = New Font("Arial", 9, FontStyle.Regular)
+                afont = CambiarFuenteTicketCF(afont, New Font("Arial", 9, FontStyle.Regular))
                 Dim rect2 As New Rectangle(CorX, Cory, fonSizeM, (Linea * afont.GetHeight(ev.Graphics)))
                 ev.Graphics.DrawString(MensajeEnFacturayNotas.ToString(), afont, Brushes.Black, rect2, dFormat2)
                 Cory = Cory + (Linea * afont.GetHeight(ev.Graphics))
@@ -407,14 +407,23 @@ Partial Public Class Facturacion
 
 
         Else
-            afont = New Font("Arial", 9, FontStyle.Regular)
+            afont = CambiarFuenteTicketCF(afont, New Font("Arial", 9, FontStyle.Regular))
             CorX = 0
             ' A continuation page starts at the same top offset as the first page. HasMorePages
             ' makes the print system call this handler again.
             Cory = Plt_Opciones(17) * 20
             ev.HasMorePages = True
         End If
+        afont.Dispose()
+        dFormat.Dispose()
+        dFormat2.Dispose()
+        dFormat3.Dispose()
 
 
     End Sub
+
+    Private Shared Function CambiarFuenteTicketCF(ByVal anterior As Font, ByVal nueva As Font) As Font
+        If anterior IsNot Nothing Then anterior.Dispose()
+        Return nueva
+    End Function
 End Class
