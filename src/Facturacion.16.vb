@@ -138,7 +138,9 @@ Partial Public Class Facturacion
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_CF
                         PrintPreDelani.Document = DocumentoaImprimir
                         PrintPreDelani.Document.DefaultPageSettings.Landscape = False
-                        PrintPreDelani.ShowDialog()
+                        Using PrintPreDelani
+                            PrintPreDelani.ShowDialog()
+                        End Using
 
                     Catch EX As Exception
                         ' Preview errors are only shown; the function then returns False at its
@@ -198,7 +200,9 @@ Partial Public Class Facturacion
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_CF
                         PrintPreDelani.Document = DocumentoaImprimir
                         PrintPreDelani.Document.DefaultPageSettings.Landscape = False
-                        PrintPreDelani.ShowDialog()
+                        Using PrintPreDelani
+                            PrintPreDelani.ShowDialog()
+                        End Using
 
                     Catch EX As Exception
                         MessageBox.Show(EX.Message)
@@ -254,7 +258,9 @@ Partial Public Class Facturacion
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_SF
                         PrintPreDelani.Document = DocumentoaImprimir
                         PrintPreDelani.Document.DefaultPageSettings.Landscape = False
-                        PrintPreDelani.ShowDialog()
+                        Using PrintPreDelani
+                            PrintPreDelani.ShowDialog()
+                        End Using
 
                     Catch EX As Exception
                         MessageBox.Show(EX.Message)
@@ -311,7 +317,9 @@ Partial Public Class Facturacion
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_SF
                         PrintPreDelani.Document = DocumentoaImprimir
                         PrintPreDelani.Document.DefaultPageSettings.Landscape = False
-                        PrintPreDelani.ShowDialog()
+                        Using PrintPreDelani
+                            PrintPreDelani.ShowDialog()
+                        End Using
 
                     Catch EX As Exception
                         MessageBox.Show(EX.Message)
@@ -367,7 +375,9 @@ Partial Public Class Facturacion
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespacho1
                         PrintPreDelani.Document = DocumentoaImprimir
                         PrintPreDelani.Document.DefaultPageSettings.Landscape = False
-                        PrintPreDelani.ShowDialog()
+                        Using PrintPreDelani
+                            PrintPreDelani.ShowDialog()
+                        End Using
 
                     Catch EX As Exception
                         MessageBox.Show(EX.Message)
