@@ -102,7 +102,7 @@ Partial Public Class Facturacion
         Dim mas As String
         Dim cantDat As String
         ' This fills up to MaxItems lines per sheet. A wrapped description uses two of them.
-        Do While ItemsActuales <> MaxItems
+        Do While ItemsActuales < MaxItems
             If ItemsImpresos > MaximoTotal Then Exit Do
             ' CDbl needs a numeric quantity. A quantity of zero or less leaves the quantity cell
             ' blank, but the code and description still print.
@@ -129,19 +129,19 @@ Partial Public Class Facturacion
             If Len(Objtt.Item(2, ItemsImpresos).Value) > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory += 15
-                ev.Graphics.DrawString(Mid(cantDat, Plt_Opciones(42) + 1, Plt_Opciones(42)), EncabezadoDetalles1, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(cantDat.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), EncabezadoDetalles1, Brushes.Black, Plt_Opciones(35), Cory)
             End If
             If Plt_Opciones(29) = 1 Then ev.Graphics.DrawString(CStr(Objtt.Item(7, ItemsImpresos).Value), EncabezadoDetalles1, Brushes.Black, Plt_Opciones(36), Cory)
             ItemsActuales += 1
             ItemsImpresos += 1
             Cory += 15
         Loop
-        ' The footer is drawn only once the rows reach MaximoTotal. Otherwise this sheet ends with
+        ' The footer is drawn only once the rows pass MaximoTotal. Otherwise this sheet ends with
         ' a continuation note.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             ' Unused line slots are skipped so the footer sits at the same height as on a full
             ' sheet. For example, 20 slots with 12 used moves down 8 × 15 = 120.
-            Cory += (MaxItems - ItemsActuales) * 15
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * 15
             Cory1 = Cory - 1
             If Plt_Opciones(4) = 1 Then ev.Graphics.DrawString("Total Items " & ItemsImpresos, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             ' This writes into the shared options array, so the change also applies to later
