@@ -92,7 +92,7 @@ Partial Public Class Facturacion
             Cory = Cory + CoeficienteLinea
             ' Mid is 1-based, so the second line continues where Left stopped. Example at 40:
             ' characters 1-40, then 41-80; anything beyond 80 is not printed.
-            If Microsoft.VisualBasic.Len(diri1.ToString()) > NumMaxCorr + 1 Then
+            If Microsoft.VisualBasic.Len(diri1.ToString()) > NumMaxCorr Then
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(diri1.ToString(), NumMaxCorr + 1, 40), Fuentex, Brushes.Black, 0, Cory)
                 Cory = Cory + CoeficienteLinea
             End If
@@ -126,7 +126,7 @@ Partial Public Class Facturacion
             ' characters 1-26, then 27-66 on a second line.
             Dim CorteX As Short = NumMaxCorr - 14
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(texto1, CorteX), Fuentex, Brushes.Black, 0, Cory)
-            If texto1.Length > CorteX + 1 Then
+            If texto1.Length > CorteX Then
                 Cory = Cory + CoeficienteLinea
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(texto1, CorteX + 1, NumMaxCorr), Fuentex, Brushes.Black, 0, Cory) ''REALIZAR SEGUNDA VEZ
             End If
@@ -356,7 +356,7 @@ Partial Public Class Facturacion
             ' Padded with spaces so the first line is always exactly CorteX characters.
             Dim TestCortex As String = Microsoft.VisualBasic.Left(texto1 & Microsoft.VisualBasic.Space(CorteX), CorteX)
             ev.Graphics.DrawString(TestCortex, Fuentex, Brushes.Black, 0, Cory)
-            If texto1.Length > CorteX + 1 Then
+            If texto1.Length > CorteX Then
                 Cory += Fuentex.GetHeight(ev.Graphics)
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(texto1, CorteX + 1, NumMaxCorr), Fuentex, Brushes.Black, 0, Cory) ''REALIZAR SEGUNDA VEZ
             End If
@@ -381,7 +381,7 @@ Partial Public Class Facturacion
 
         ' Totals, notes and barcode go only on the last page; otherwise the Else branch asks for
         ' another page.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             If Plt_Opciones(4) = 1 Then
                 Fuentex = New Font(Arialx, 6, FontStyle.Bold)
                 ev.Graphics.DrawString("Total Items " & ItemsImpresos, Fuentex, Brushes.Black, 0, Cory)
