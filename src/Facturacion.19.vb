@@ -124,15 +124,18 @@ Partial Public Class Facturacion
                 Else
                     Try
                         ' Preview starts from fresh PageSettings, so the assigned printer is not
-                        ' applied here. No guide number is taken or set, so the handler sees
-                        ' whatever NGuiaDespacho already holds.
+                        ' applied here. No guide number is taken. A number passed in through nrft
+                        ' is shown as given. With "0" the handler sees whatever NGuiaDespacho
+                        ' already holds.
                         Dim z As New System.Drawing.Printing.PageSettings
                         Dim ppv As New Windows.Forms.PrintPreviewDialog
                         aa.DefaultPageSettings = z
                         AddHandler aa.PrintPage, AddressOf GuiatrasladoTicket_CF
                         ppv.Document = aa
                         ppv.Document.DefaultPageSettings.Landscape = False
+                        If nrft <> "0" Then NGuiaDespacho = nrft
                         ppv.ShowDialog()
+                        ppv.Dispose()
                     Catch ex As Exception
                         ' A preview failure only shows the message. The function still returns
                         ' False.
@@ -182,7 +185,9 @@ Partial Public Class Facturacion
                         AddHandler aa.PrintPage, AddressOf GuiatrasladoTicket_CF
                         ppv.Document = aa
                         ppv.Document.DefaultPageSettings.Landscape = False
+                        If nrft <> "0" Then NGuiaDespacho = nrft
                         ppv.ShowDialog()
+                        ppv.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -233,7 +238,9 @@ Partial Public Class Facturacion
                         AddHandler aa.PrintPage, AddressOf GuiatrasladoTicket_SF
                         ppv.Document = aa
                         ppv.Document.DefaultPageSettings.Landscape = False
+                        If nrft <> "0" Then NGuiaDespacho = nrft
                         ppv.ShowDialog()
+                        ppv.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -281,7 +288,9 @@ Partial Public Class Facturacion
                         AddHandler aa.PrintPage, AddressOf GuiatrasladoTicket_SF
                         ppv.Document = aa
                         ppv.Document.DefaultPageSettings.Landscape = False
+                        If nrft <> "0" Then NGuiaDespacho = nrft
                         ppv.ShowDialog()
+                        ppv.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -332,7 +341,9 @@ Partial Public Class Facturacion
                         AddHandler aa.PrintPage, AddressOf Guiatraslado1
                         ppv.Document = aa
                         ppv.Document.DefaultPageSettings.Landscape = False
+                        If nrft <> "0" Then NGuiaDespacho = nrft
                         ppv.ShowDialog()
+                        ppv.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
