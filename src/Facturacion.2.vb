@@ -250,7 +250,7 @@ Partial Public Class Facturacion
         Cond_pago1 = Cond_pago
         PedNum1 = PedNum
 
-        MaximoTotal = Objtt.Rows.Count - 1
+        If Modeagrup = False Then MaximoTotal = Objtt.Rows.Count - 1
         ' The page starts in portrait; only the horizontal layout switches it to landscape.
         Dim Pd As New PrintDocument
         Pd.DefaultPageSettings.Landscape = False
@@ -426,7 +426,7 @@ Partial Public Class Facturacion
 
                     Dim difpdf As New dPdf
 
-                    If difpdf.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\" & "NCD" & NCreditoGeneral & ".pdf", NCreditoGeneral, NControlft, 1, Objtt, montoSub, MontoApagar1, MontoTotalThirds, prdes1, Tot_Desc, prRec1, Tot_Recargo1, Cond_pago1, clinti1.ToString, cii1.ToString, diri1.ToString, tili1.ToString, FechaEmite1.ToString, FechaVence1.ToString, vendedor1.ToString, Transportes1.ToString, CajasBulticos1.ToString, MontosPagados, MontosPagadosDet, Mipago1, mensajeNuevo1.ToString, PedNum1, BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaVence1.ToString, NmontoIGTF) = True Then
+                    If difpdf.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\" & "NCD" & NCreditoGeneral & ".pdf", NCreditoGeneral, NControlft, 1, Objtt, montoSub, MontoApagar1, MontoTotalThirds, prdes1, Tot_Desc, prRec1, Tot_Recargo1, Cond_pago1, clinti1.ToString, cii1.ToString, diri1.ToString, tili1.ToString, FechaEmite1.ToString, FechaVence1.ToString, vendedor1.ToString, Transportes1.ToString, CajasBulticos1.ToString, MontosPagados, MontosPagadosDet, Mipago1, mensajeNuevo1.ToString, PedNum1, BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaAfecta1.ToString, NmontoIGTF) = True Then
                         ' The message shows only the first 40 characters of the folder path.
                         MsgBox("Documento PDF Satisfactorio en Ruta (" & Left(RutaMain.ToString & EmpFolder & "Clientes\", 40) & "...)", MsgBoxStyle.Information, "Documento satisfactorio")
                         Return True
