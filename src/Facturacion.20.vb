@@ -42,6 +42,7 @@ Partial Public Class Facturacion
         If Plt_Opciones(3) = 1 Then
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(NombreEmpresa.ToString, li), prfuente, Brushes.Blue, 0, Cory)
             Cory += vari1
+            prfuente.Dispose()
             prfuente = New Font("Arial", 7, FontStyle.Regular)
 
             ev.Graphics.DrawString(Microsoft.VisualBasic.Left(IDpais.ToString & ": " & RifEmpresa.ToString, li), prfuente, Brushes.Black, 0, Cory)
@@ -58,11 +59,13 @@ Partial Public Class Facturacion
 
         End If
 
+        prfuente.Dispose()
         prfuente = New Font(subsfuente, 10, FontStyle.Bold)
         If Plt_Opciones(8) = 1 Then
             ev.Graphics.DrawString("Guía de Traslado # " & NGuiaDespacho, prfuente, Brushes.Black, 0, Cory)
             Cory += vari1
         End If
+        prfuente.Dispose()
         prfuente = New Font(subsfuente, 8, FontStyle.Regular)
         ev.Graphics.DrawString("Fecha Emisión: " & FechaEmite1.ToString, prfuente, Brushes.Black, 0, Cory)
         Cory += vari1
@@ -77,9 +80,11 @@ Partial Public Class Facturacion
         ev.Graphics.DrawString(ClienteSTR.ToString, prfuente, Brushes.Black, 0, Cory)
         Cory += vari1
 
+        prfuente.Dispose()
         prfuente = New Font(subsfuente, 8, FontStyle.Bold)
         ev.Graphics.DrawString(Microsoft.VisualBasic.Left(clinti1.ToString, li), prfuente, Brushes.Black, 0, Cory)
         Cory += vari1
+        prfuente.Dispose()
         prfuente = New Font(subsfuente, 8, FontStyle.Regular)
 
         ev.Graphics.DrawString(IDpais.ToString & ": " & cii1.ToString, prfuente, Brushes.Black, 0, Cory)
@@ -102,7 +107,7 @@ Partial Public Class Facturacion
 
             ' The second address line takes up to 40 characters from position li + 1; e.g. li = 30
             ' and 75 characters print 1-30, then 31-70.
-            If Microsoft.VisualBasic.Len(diri1.ToString) > li + 1 Then
+            If Microsoft.VisualBasic.Len(diri1.ToString) > li Then
 
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(diri1.ToString, li + 1, 40), prfuente, Brushes.Black, 0, Cory)
                 Cory += vari1
@@ -162,6 +167,7 @@ Partial Public Class Facturacion
         ' runs.
         If ItemsImpresos >= MaximoTotal Then
 
+            prfuente.Dispose()
             prfuente = New Font(subsfuente, 8, FontStyle.Regular)
             If Plt_Opciones(4) = 1 Then
                 ' ItemsImpresos is now MaximoTotal + 1, the row count when starting from 0; e.g.
@@ -172,10 +178,12 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(StrDup(li, "-"), prfuente, Brushes.Black, 0, Cory)
             Cory += vari1
             If Plt_Opciones(4) = 1 Then
+                prfuente.Dispose()
                 prfuente = New Font(subsfuente, 6, FontStyle.Bold)
                 ev.Graphics.DrawString("Total Items " & ItemsImpresos, prfuente, Brushes.Black, 0, Cory)
                 Cory += vari1
 
+                prfuente.Dispose()
                 prfuente = New Font(subsfuente, 8, FontStyle.Regular)
             End If
 
@@ -207,7 +215,7 @@ Partial Public Class Facturacion
             ' Bottom feed in 20-pixel steps taken from Plt_Opciones(21).
             Cory += Val(Plt_Opciones(21)) * 20
 
-            ev.Graphics.DrawString("-", New Font(subsfuente, 8, FontStyle.Regular), Brushes.Black, 0, Cory)
+            ev.Graphics.DrawString("-", prfuente, Brushes.Black, 0, Cory)
 
             ' Clears the page state so the next print job starts at the first row and the top of
             ' the page.
@@ -218,6 +226,7 @@ Partial Public Class Facturacion
             ev.HasMorePages = False
 
         End If
+        prfuente.Dispose()
 
     End Sub
 
