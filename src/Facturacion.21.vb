@@ -99,7 +99,7 @@ Partial Public Class Facturacion
                 ' 11 is the length of "DIRECCION: ". Any address longer than MaxChar - 11
                 ' overflows the first line and gets a second one.
                 If Len(diri1.ToString) > MaxChar - 11 Then
-                    ev.Graphics.DrawString(Mid(diri1.ToString, 29, MaxChar), printFont, System.Drawing.Brushes.Black, CorX, Cory)
+                    ev.Graphics.DrawString(Mid(diri1.ToString, MaxChar - 10, MaxChar), printFont, System.Drawing.Brushes.Black, CorX, Cory)
                     Cory += printFont.GetHeight(ev.Graphics)
                 End If
 
@@ -169,7 +169,7 @@ Partial Public Class Facturacion
                 ev.Graphics.DrawString(itemp, printFont, System.Drawing.Brushes.Black, widthLimit, Cory, rightformat)
             End If
             ' The part of the description past LL goes on a second line.
-            If item1.Length > LL + 1 Then
+            If item1.Length > LL Then
                 Cory += printFont.GetHeight(ev.Graphics)
                 ev.Graphics.DrawString(Mid(item1, LL + 1, MaxChar), printFont, System.Drawing.Brushes.Black, CorX, Cory)
             End If
@@ -181,6 +181,7 @@ Partial Public Class Facturacion
 
             If IsNumeric(Objtt(16, ItemsImpresos).Value) Then
                 If Plt_Opciones(50) = 1 And CDbl(Objtt(16, ItemsImpresos).Value) > 0 Then
+                    Cory += printFont.GetHeight(ev.Graphics)
                     ev.Graphics.DrawString(Left("** Descuento ** " & Format(CDbl(Objtt(16, ItemsImpresos).Value), "00.00"), MaxChar), printFont, System.Drawing.Brushes.Black, CorX, Cory)
                 End If
             End If
@@ -225,6 +226,7 @@ Partial Public Class Facturacion
                 Cory += printFont.GetHeight(ev.Graphics)
                 printFont = New Font("Arial", 8, FontStyle.Bold)
                 ev.Graphics.DrawString(FisMsgDynamic.ToString, printFont, System.Drawing.Brushes.Black, CorX, Cory)
+                Cory += printFont.GetHeight(ev.Graphics)
             End If
 
             If MensajeEnFacturayNotas.ToString <> "" Then
@@ -387,6 +389,7 @@ Partial Public Class Facturacion
                             ' StandardPrintController prints without the page-progress dialog.
                             pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
+                            OrdendeCompra = True
                         End If
                     Catch ex As Exception
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -403,6 +406,7 @@ Partial Public Class Facturacion
                         ' settings that first Landscape = False was applied to.
                         ppvis.Document.DefaultPageSettings.Landscape = False
                         ppvis.ShowDialog()
+                        OrdendeCompra = True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -424,6 +428,7 @@ Partial Public Class Facturacion
                             pd.DefaultPageSettings.Landscape = False
                             pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
+                            OrdendeCompra = True
                         End If
                     Catch ex As Exception
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -437,6 +442,7 @@ Partial Public Class Facturacion
                         ppvis.Document = pd
                         ppvis.Document.DefaultPageSettings.Landscape = False
                         ppvis.ShowDialog()
+                        OrdendeCompra = True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -455,6 +461,7 @@ Partial Public Class Facturacion
                             pd.DefaultPageSettings.Landscape = False
                             pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
+                            OrdendeCompra = True
                         End If
                     Catch ex As Exception
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -468,6 +475,7 @@ Partial Public Class Facturacion
                         ppvis.Document = pd
                         ppvis.Document.DefaultPageSettings.Landscape = False
                         ppvis.ShowDialog()
+                        OrdendeCompra = True
 
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
