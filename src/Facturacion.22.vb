@@ -172,7 +172,7 @@ Partial Public Class Facturacion
 
             CorX = ev.MarginBounds.Left - 70
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, CorX + anchoLines, Cory)
             End If
 
             Cory += Fuente.GetHeight(ev.Graphics)
@@ -215,7 +215,7 @@ Partial Public Class Facturacion
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
                 ev.Graphics.DrawString("Total Exento " + MonedaSe.ToString, Fuente, Brushes.Black, Plt_Opciones(82), Cory)
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Bold)
-                ev.Graphics.DrawString(My_Formati(Be, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(82), Cory, format)
+                ev.Graphics.DrawString(My_Formati(Be, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(84), Cory, format)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
@@ -253,6 +253,7 @@ Partial Public Class Facturacion
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
                 ev.Graphics.DrawString("TOTAL " & DevTaxNameSTR(4) & " " & My_Formati(B4, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(84), Cory)
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Bold)
+                Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
             Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
@@ -264,7 +265,7 @@ Partial Public Class Facturacion
 
             Fuente = New Font("Arial", Plt_Opciones(53) + 2, FontStyle.Bold)
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Left - 70 + anchoLines, Cory)
             End If
             ' Leaves half a line between the rule and the order total.
             Cory += Fuente.GetHeight(ev.Graphics) / 2
@@ -275,7 +276,7 @@ Partial Public Class Facturacion
             ' Adds Plt_Opciones(60) line heights of the enlarged total font below the order total.
             Cory += Fuente.GetHeight(ev.Graphics) * Plt_Opciones(60)
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Left - 70 + anchoLines, Cory)
             End If
 
             Cory += Fuente.GetHeight(ev.Graphics)
@@ -307,7 +308,7 @@ Partial Public Class Facturacion
             End If
 
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, CorX + anchoLines, Cory)
             End If
 
             If Plt_Opciones(16) = 1 Then
