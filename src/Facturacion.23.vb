@@ -79,7 +79,7 @@ Partial Public Class Facturacion
                 ' "DIRECCION: " takes 11 of the TickLeng characters. An address longer than
                 ' TickLeng - 11 is therefore cut on the first line and continued on a second.
                 If Microsoft.VisualBasic.Len(diri1.ToString) > TickLeng - 11 Then
-                    ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(diri1.ToString, 29, TickLeng), GrPrinter, _
+                    ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(diri1.ToString, TickLeng - 10, TickLeng), GrPrinter, _
                      Brushes.Black, CorX, Cory)
                     Cory = Cory + GrPrinter.GetHeight(ev.Graphics)
                 End If
@@ -170,7 +170,7 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(CosttlS, GrPrinter, System.Drawing.Brushes.Black, TickLeng1, Cory, MiFormato)
             ' A longer description goes on a third line, starting at the character right after the
             ' part already shown.
-            If DescrpcionL.Length > extra + 1 Then
+            If DescrpcionL.Length > extra Then
                 Cory = Cory + GrPrinter.GetHeight(ev.Graphics)
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(DescrpcionL, extra + 1, TickLeng), GrPrinter, _
                  Brushes.Black, CorX, Cory)
@@ -187,7 +187,7 @@ Partial Public Class Facturacion
         Loop
         ' Totals go on the page where the last item landed and are not checked against the bottom
         ' margin. Otherwise HasMorePages asks for another call with ItemsImpresos kept.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             'se imprimen los totales 
             Dim rectBlanco2 As Rectangle
             rectBlanco2 = New Rectangle(0, Cory, TickLeng1, 5)
