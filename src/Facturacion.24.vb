@@ -105,7 +105,9 @@ Partial Public Class Facturacion
                     ' default controller shows.
                     oDoc.PrintController = New Printing.StandardPrintController
                     oDoc.Print()
+                    RecepciiondeMercancia = True
                 End If
+                pdIustom.Dispose() : pvDV.Dispose()
 
             Catch ex As Exception
                 Dim te As String
@@ -126,6 +128,8 @@ Partial Public Class Facturacion
                 ' Portrait is applied here, after ps has replaced the default page settings.
                 pvDV.Document.DefaultPageSettings.Landscape = False
                 pvDV.ShowDialog()
+                pvDV.Dispose()
+                RecepciiondeMercancia = True
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
@@ -153,15 +157,15 @@ Partial Public Class Facturacion
 
         Fuente = New Font("Arial", 8, FontStyle.Bold)
         Cory += Fuente.GetHeight(ev.Graphics) + 15
-        Fuente = New Font("Arial", 12, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 12, FontStyle.Bold)
         ev.Graphics.DrawString("Recepción de Mercancias # " & PedNum1, Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
 
         Cory += Fuente.GetHeight(ev.Graphics) + 2
-        Fuente = New Font("Arial", 9, FontStyle.Regular)
+        Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Regular)
         ev.Graphics.DrawString("Fecha: " + FechaEmite1.ToString, Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
 
         Cory += Fuente.GetHeight(ev.Graphics) + 1
-        Fuente = New Font("Arial", 7, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Bold)
         ev.Graphics.DrawString("Página: " & Page1, Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
         '#####################################################
         '#####################################################
@@ -169,39 +173,39 @@ Partial Public Class Facturacion
 
         Cory += Fuente.GetHeight(ev.Graphics) + 2
         Cory += 2
-        Fuente = New Font("Arial", 7, FontStyle.Regular)
+        Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Regular)
         ev.Graphics.DrawString("Proveedor", Fuente, Brushes.Black, CorX, Cory)
 
 
         Cory = Cory + Fuente.GetHeight(ev.Graphics)
-        Fuente = New Font("Arial", 10, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(IDpais.ToString + ": " + cii1.ToString + " - " + clinti1.ToString, Fuente, Brushes.Black, CorX, Cory)
 
         Cory += Fuente.GetHeight(ev.Graphics) + 2
-        Fuente = New Font("Arial", 7, FontStyle.Regular)
+        Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Regular)
         ev.Graphics.DrawString("Dirección", Fuente, Brushes.Black, CorX, Cory)
 
         Cory = Cory + Fuente.GetHeight(ev.Graphics)
-        Fuente = New Font("Arial", 8, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Bold)
         ' The address box reaches to Width + 160 and is two lines high, so a longer address is
         ' clipped at two lines.
         Dim rectf As New Rectangle(CorX, Cory, ev.MarginBounds.Width + 160 - CorX, (Val(Fuente.GetHeight(ev.Graphics)) * 2))
         ev.Graphics.DrawString(diri1.ToString.ToUpper, Fuente, Brushes.Black, rectf, stLeft)
 
-        Cory = Cory + Fuente.GetHeight(ev.Graphics) + 2
-        Fuente = New Font("Arial", 7, FontStyle.Regular)
+        Cory = Cory + rectf.Height + 2
+        Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Regular)
         ev.Graphics.DrawString("Teléfonos y Correos", Fuente, Brushes.Black, CorX, Cory)
 
         Cory = Cory + Fuente.GetHeight(ev.Graphics)
-        Fuente = New Font("Arial", 9, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
         ev.Graphics.DrawString(tili1.ToString + "  /////  " + vendedor1.ToString, Fuente, Brushes.Black, CorX, Cory)
 
         Cory += Fuente.GetHeight(ev.Graphics) + 3
-        Fuente = New Font("Arial", 8, FontStyle.Regular)
+        Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString("Acuerdos y/o Metodos de Pago", Fuente, Brushes.Black, CorX, Cory)
 
         Cory = Cory + Fuente.GetHeight(ev.Graphics)
-        Fuente = New Font("Arial", 10, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(Transportes1.ToString + "  ///  " + CajasBulticos1.ToString + "  ///  " + NdetallesExtras.ToString, Fuente, Brushes.Black, CorX, Cory)
 
 
@@ -212,7 +216,7 @@ Partial Public Class Facturacion
         ' before the 7-point header font is chosen.
         ev.Graphics.DrawRectangle(Pens.Black, CorX, Cory, ev.MarginBounds.Width + 140, Fuente.GetHeight(ev.Graphics) + 2)
         Cory = Cory + 2
-        Fuente = New Font("Arial", 7, FontStyle.Bold)
+        Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Bold)
         ' Item columns use fixed X positions, not the margin. Cantidad ends at 90, Código starts
         ' at 110, Descripción at 210, the tax rate ends at 560, Prts starts at 570, Costo ends at
         ' 700, Sub Total ends at 800 and Tipo starts at 810. The row loop repeats the same steps.
@@ -239,7 +243,7 @@ Partial Public Class Facturacion
         ' Rows are drawn until Y reaches 85 units above the bottom margin or every row is drawn. A
         ' row is drawn before the test, so the last row on a page may start just above that line.
         Do
-            Fuente = New Font("Arial", 7, FontStyle.Regular)
+            Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Regular)
             CorX = 90
             ' Grid columns 0, 1, 2, 10, 4, 5, 6 and 7 feed Cantidad, Código, Descripción, tax
             ' rate, Prts, Costo, Sub Total and Tipo, in that order.
@@ -280,15 +284,15 @@ Partial Public Class Facturacion
         Loop Until Cory >= ev.MarginBounds.Bottom - 85 OrElse ItemsImpresos > MaximoTotal
 
         ' After the loop the row counter is either past MaximoTotal or the page is full. Totals
-        ' are drawn on this page when the counter has reached MaximoTotal; otherwise the page ends
+        ' are drawn on this page when the counter has passed MaximoTotal; otherwise the page ends
         ' with a continuation note.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             Dim y_actual4 As Integer
             CorX = ev.MarginBounds.Left - 70
             ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Width + 140, Cory)
             Cory += Fuente.GetHeight(ev.Graphics) / 2
 
-            Fuente = New Font("Arial", 8, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Bold)
             y_actual4 = Cory
 
             ' Here ItemsImpresos equals the number of rows printed over all pages.
@@ -313,10 +317,10 @@ Partial Public Class Facturacion
             ' side by side.
             Cory = y_actual4
 
-            Fuente = New Font("Arial", 8, FontStyle.Regular)
+            Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
             ev.Graphics.DrawString("SUB TOTAL " & MonedaSe.ToString(), Fuente, Brushes.Black, CorX, Cory)
 
-            Fuente = New Font("Arial", 9, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
             ev.Graphics.DrawString(My_Formati(montoSub, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
             Cory += Fuente.GetHeight(ev.Graphics) + 2
 
@@ -324,57 +328,57 @@ Partial Public Class Facturacion
             ' Each base line appears only when its amount is above zero, and a zero base leaves no
             ' gap.
             If Be > 0 Then
-                Fuente = New Font("Arial", 8, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
                 ev.Graphics.DrawString("TOTAL EXENTO " & MonedaSe.ToString(), Fuente, Brushes.Black, CorX, Cory)
-                Fuente = New Font("Arial", 9, FontStyle.Bold)
+                Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
                 ev.Graphics.DrawString(My_Formati(Be, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
             If B1 > 0 Then
-                Fuente = New Font("Arial", 8, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
                 ev.Graphics.DrawString(IVApais.ToString + " " & Iva1 & " % Sobre B.I. " & My_Formati(B1, decTot, 1), Fuente, Brushes.Black, CorX, Cory)
-                Fuente = New Font("Arial", 9, FontStyle.Bold)
+                Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
                 ev.Graphics.DrawString(My_Formati(I1, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
             If B2 > 0 Then
-                Fuente = New Font("Arial", 8, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
                 ev.Graphics.DrawString(IVApais.ToString + " " & Iva2 & " % Sobre B.I. " & My_Formati(B2, decTot, 1), Fuente, Brushes.Black, CorX, Cory)
-                Fuente = New Font("Arial", 9, FontStyle.Bold)
+                Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
                 ev.Graphics.DrawString(My_Formati(I2, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
             If B3 > 0 Then
-                Fuente = New Font("Arial", 8, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
                 ev.Graphics.DrawString(IVApais.ToString + " " & Iva3 & " % Sobre B.I. " & My_Formati(B3, decTot, 1), Fuente, Brushes.Black, CorX, Cory)
-                Fuente = New Font("Arial", 9, FontStyle.Bold)
+                Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
                 ev.Graphics.DrawString(My_Formati(I3, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
             ' For B4 only the base is shown, with no tax amount in the right column.
             If B4 > 0 Then
-                Fuente = New Font("Arial", 8, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
                 ev.Graphics.DrawString("B.I. " & DevTaxNameSTR(4) & " " & My_Formati(B4, decTot, 1), Fuente, Brushes.Black, CorX, Cory)
-                Fuente = New Font("Arial", 9, FontStyle.Bold)
+                Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
-            Fuente = New Font("Arial", 8, FontStyle.Regular)
+            Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Regular)
             ' The withheld figure is the sum of the VAT and ISLR withholdings listed on the left.
             ev.Graphics.DrawString("RETENIDO " + MonedaSe.ToString, Fuente, Brushes.Black, CorX, Cory)
-            Fuente = New Font("Arial", 9, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
             ev.Graphics.DrawString(My_Formati(RetIva + RetIslr, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
             Cory += Fuente.GetHeight(ev.Graphics) + 2
 
-            Fuente = New Font("Arial", 12, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 12, FontStyle.Bold)
             ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Width + 140, Cory)
             Cory += Fuente.GetHeight(ev.Graphics) / 2
 
             ev.Graphics.DrawString("TOTAL ORDEN " + MonedaSe.ToString, Fuente, Brushes.Black, CorX, Cory)
 
-            Fuente = New Font("Arial", 13, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 13, FontStyle.Bold)
             ev.Graphics.DrawString(My_Formati(MontoApagar1, decTot, 1), Fuente, Brushes.Black, ev.MarginBounds.Width + 140, Cory, stCenter)
             Cory += Fuente.GetHeight(ev.Graphics) + 2
             ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Width + 140, Cory)
@@ -399,7 +403,7 @@ Partial Public Class Facturacion
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
-            Fuente = New Font("Arial", 9, FontStyle.Bold)
+            Fuente.Dispose() : Fuente = New Font("Arial", 9, FontStyle.Bold)
             ' The words are built from LTmonedaCH applied to the exchange rate passed in and
             ' MontoApagar1, not from the total printed above.
             ev.Graphics.DrawString("Son " + MonedaSe.ToString + " " & Num2Text(My_Formati(LTmonedaCH(LocalVmoneda1, MontoApagar1, MonedaSe.ToString()), decTot, 0)), _
@@ -413,23 +417,25 @@ Partial Public Class Facturacion
                 Cory += Fuente.GetHeight(ev.Graphics) + 1
 
                 rectf = New Rectangle(CorX, Cory, ev.MarginBounds.Width + 140, 50)
-                Fuente = New Font("Arial", 7, FontStyle.Regular)
+                Fuente.Dispose() : Fuente = New Font("Arial", 7, FontStyle.Regular)
                 ev.Graphics.DrawString(CuponDesco.ToString, Fuente, Brushes.Black, rectf, stLeft)
                 Cory += 20
             End If
 
             ' The row counter and coordinates are reset so a later rendering of the same document,
             ' such as printing from the preview, starts again from the first row.
-            ItemsImpresos = 0 : ItemsActuales = 0 : CorX = 0 : Cory = 20
+            ItemsImpresos = 0 : ItemsActuales = 0 : CorX = 0 : Cory = 20 : Page1 = 1
             ev.HasMorePages = False
         Else
-            ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, CorX, Cory)
+            Fuente.Dispose() : Fuente = New Font("Arial", 8, FontStyle.Bold)
+            ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", Fuente, Brushes.Black, CorX, Cory)
             ' ItemsImpresos is kept, so the next PrintPage call resumes at the first unprinted
             ' row. Cory returns to the top and Page1 feeds the next header.
             ItemsActuales = 0 : Cory = 20
             Page1 += 1
             ev.HasMorePages = True
         End If
+        Fuente.Dispose()
 
     End Sub
 
