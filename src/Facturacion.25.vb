@@ -117,6 +117,8 @@ Partial Public Class Facturacion
                         ppv.Document.DefaultPageSettings.Landscape = False
 
                         ppv.ShowDialog()
+                        ppv.Dispose()
+                        pd.Dispose()
 
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -168,6 +170,8 @@ Partial Public Class Facturacion
                         ppv.Document.DefaultPageSettings.Landscape = False
 
                         ppv.ShowDialog()
+                        ppv.Dispose()
+                        pd.Dispose()
 
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -223,6 +227,8 @@ Partial Public Class Facturacion
 
 
                         ppv.ShowDialog()
+                        ppv.Dispose()
+                        pd.Dispose()
 
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -231,6 +237,7 @@ Partial Public Class Facturacion
                 End If
         End Select
 
+        Return True
     End Function
 
     Private Sub OrdendeServicio_print(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
@@ -426,7 +433,7 @@ Partial Public Class Facturacion
 
         ' This branch ends the document. It draws the totals, the disclaimer and the optional
         ' barcode, then sets HasMorePages to False.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             Cory += printFontX.GetHeight(ev.Graphics) + 2
             CorX = ev.MarginBounds.Left - 70
@@ -480,6 +487,7 @@ Partial Public Class Facturacion
             ItemsImpresos = 0
             CorX = 0
             Cory = 20
+            Page1 = 1
             ev.HasMorePages = False
 
         Else
