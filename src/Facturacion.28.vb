@@ -334,16 +334,19 @@ Partial Public Class Facturacion
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Left(linea, An_Rec1), Font, Brushes.Black, 0, Me.Cory)
                     Me.Cory += FontHeight
                     If linea.Length > An_Rec1 Then
+                        Dim Inicio As Int32 = An_Rec1 + 1
+                        Cuenta = 0
                         For i = An_Rec1 + 1 To linea.Length
-                            If Cuenta = An_Rec1 Or i = linea.Length Then
+                            If Cuenta = An_Rec1 - 1 Or i = linea.Length Then
                                 Imprime = 1
                                 Cuenta = 0
                             Else
                                 Cuenta += 1
                             End If
                             If Imprime = 1 Then
-                                ev.Graphics.DrawString(Mid(linea, An_Rec1 + 1, An_Rec1), Font, Brushes.Black, 0, Me.Cory)
+                                ev.Graphics.DrawString(Mid(linea, Inicio, An_Rec1), Font, Brushes.Black, 0, Me.Cory)
                                 Me.Cory += FontHeight
+                                Inicio += An_Rec1
                                 Imprime = 0
                             End If
                         Next i
