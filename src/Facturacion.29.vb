@@ -53,6 +53,7 @@ Partial Public Class Facturacion
             Dim DatoAimprimir As String = TextToPrint.ToString() & "|"
             TotalDatosAimprimir = Split(DatoAimprimir, "|")
 
+            TextoAprintD.Dispose()
             TextoAprintD = New Font(FontiTem, 8, FontStyle.Regular)
             '---------------------------------------------------------------------------
             For ir As Integer = 0 To UBound(TotalDatosAimprimir) - 1
@@ -63,6 +64,8 @@ Partial Public Class Facturacion
                 Cory += AltoNormal
             Next
         Catch ex As Exception
+        Finally
+            TextoAprintD.Dispose()
         End Try
 
         ' The receipt is always a single page. Rows that run past the bottom of the page are not
@@ -218,6 +221,8 @@ Partial Public Class Facturacion
                         pkprintDialog1.Document = pkDocument
                         pkprintDialog1.Document.DefaultPageSettings.Landscape = False
                         pkprintDialog1.ShowDialog()
+                        pkprintDialog1.Dispose()
+                        pkDocument.Dispose()
 
                     Catch ex As System.Exception
                         ' A failure during preview only shows the message. It does not return
@@ -268,6 +273,8 @@ Partial Public Class Facturacion
                         pkprintDialog1.Document = pkDocument
                         pkprintDialog1.Document.DefaultPageSettings.Landscape = False
                         pkprintDialog1.ShowDialog()
+                        pkprintDialog1.Dispose()
+                        pkDocument.Dispose()
 
                     Catch ex As System.Exception
                         MessageBox.Show(ex.Message)
@@ -318,6 +325,8 @@ Partial Public Class Facturacion
                         pkprintDialog1.Document = pkDocument
                         pkprintDialog1.Document.DefaultPageSettings.Landscape = False
                         pkprintDialog1.ShowDialog()
+                        pkprintDialog1.Dispose()
+                        pkDocument.Dispose()
 
                     Catch ex As System.Exception
                         MessageBox.Show(ex.Message)
@@ -366,11 +375,14 @@ Partial Public Class Facturacion
                         pkprintDialog1.Document = pkDocument
                         pkprintDialog1.Document.DefaultPageSettings.Landscape = False
                         pkprintDialog1.ShowDialog()
+                        pkprintDialog1.Dispose()
+                        pkDocument.Dispose()
 
                     Catch ex As System.Exception
                         MessageBox.Show(ex.Message)
                     End Try
                 End If
         End Select
+        Return True
     End Function
 End Class
