@@ -248,12 +248,15 @@ Partial Public Class Facturacion
                     ' are produced in this branch.
                     If DpD.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\NDB" & NDebitogeneral & ".pdf", NDebitogeneral, NControlft, 2, Objtt, montoSub, MontoApagar1, MontoTotalThirds, prdes1, Tot_Desc, prRec1, Tot_Recargo1,
                     CBool(Cond_pago1.ToString), clinti1.ToString, cii1.ToString, diri1.ToString, tili1.ToString, FechaEmite1.ToString, FechaVence1.ToString, vendedor1.ToString, Transportes1.ToString, CajasBulticos1.ToString, MontosPagados, MontosPagadosDet, Mipago1, mensajeNuevo1.ToString, PedNum1,
-                    BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaVence1.ToString, NmontoIGTF) = True Then
+                    BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaAfecta1.ToString, NmontoIGTF) = True Then
                         ' Only the first 40 characters of the folder path are shown. 64 is the
                         ' information icon.
                         MsgBox("Documento PDF Satisfactorio en Ruta (" & Microsoft.VisualBasic.Left(RutaMain.ToString & EmpFolder & "Clientes\", 40) & "...)", 0 + 64, "Documento satisfactorio")
                         Return True
                     Else
+                        If nrft = "0" Then
+                            DisminuirNumbers("c"c)
+                        End If
                         Return False
                     End If
                 Catch ex As Exception
