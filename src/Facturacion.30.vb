@@ -87,7 +87,7 @@ Partial Public Class Facturacion
 
         ' ItemsActuales counts rows used on this page, including wrapped description and lot
         ' lines, while ItemsImpresos indexes the next grid item and carries over between pages.
-        While ItemsActuales <> MaxItems
+        While ItemsActuales < MaxItems
             If ItemsImpresos > MaximoTotal Then
                 Exit While
             End If
@@ -197,7 +197,7 @@ Partial Public Class Facturacion
 
         ' On the last page, each unused row adds 15 units so the totals block lands at the same
         ' height however many items were printed. Example: MaxItems 20 and 12 rows used add 120.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             Cory += (MaxItems - ItemsActuales) * 15
             Cory += 20
             If Plt_Opciones(4) = 1 Then
@@ -339,7 +339,7 @@ Partial Public Class Facturacion
             ev.HasMorePages = False
         Else
             If Plt_Opciones(4) = 1 Then
-                ev.Graphics.DrawString("Items Impresos " + CType(ItemsActuales, String) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " + CType(ItemsImpresos, String) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ' Only the page row count restarts. ItemsImpresos is kept so the next page continues
             ' from the next item.
