@@ -172,7 +172,7 @@ Partial Public Class Facturacion
         ' ItemsImpresos is the row index into Objtt across all pages. ItemsActuales counts lines
         ' used on this page, and MaxItems is the page's line capacity. Wrapped descriptions and
         ' lot lines also add to ItemsActuales, so one row can use up to three lines.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
             If (ItemsImpresos > MaximoTotal) Then
                 Exit Do
             End If
@@ -314,10 +314,10 @@ Partial Public Class Facturacion
             ContADW += lineaden
         Loop
 
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             ' Moves down by the unused line capacity so the item box always reaches its full
             ' height. Example: MaxItems 30 with 12 lines used adds 18 * lineaden.
-            Dim VV As Integer = MaxItems - ItemsActuales
+            Dim VV As Integer = Math.Max(0, MaxItems - ItemsActuales)
 
             Cory += VV * lineaden
             ContADW += VV * lineaden
