@@ -207,7 +207,7 @@ Partial Public Class Facturacion
         ev.Graphics.DrawLine(Pens.Black, 0, Cory, MaximoAncho, Cory)
         ' ItemsImpresos and the field Cory survive between PrintPage calls. With HasMorePages
         ' True, the next call redraws the header and resumes the item loop at ItemsImpresos.
-        If ItemsImpresos < MaximoTotal Then
+        If ItemsImpresos <= MaximoTotal Then
             'si hay mas paginas para imprimir
             Fuente = New Font("Arial", 9, FontStyle.Regular)
 
