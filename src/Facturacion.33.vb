@@ -133,6 +133,7 @@ Partial Public Class Facturacion
                         ' that the dialog closed without an exception, not that anything was
                         ' printed.
                         vistaPrevia.ShowDialog()
+                        vistaPrevia.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                         Resultado = False
@@ -161,6 +162,7 @@ Partial Public Class Facturacion
                         vistaPrevia.Document = docu
                         vistaPrevia.Document.DefaultPageSettings.Landscape = False
                         vistaPrevia.ShowDialog()
+                        vistaPrevia.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                         Resultado = False
@@ -189,6 +191,7 @@ Partial Public Class Facturacion
                         vistaPrevia.Document = docu
                         vistaPrevia.Document.DefaultPageSettings.Landscape = False
                         vistaPrevia.ShowDialog()
+                        vistaPrevia.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                         Resultado = False
@@ -217,6 +220,7 @@ Partial Public Class Facturacion
                         vistaPrevia.Document = docu
                         vistaPrevia.Document.DefaultPageSettings.Landscape = False
                         vistaPrevia.ShowDialog()
+                        vistaPrevia.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                         Resultado = False
@@ -244,6 +248,7 @@ Partial Public Class Facturacion
                         vistaPrevia.Document = docu
                         vistaPrevia.Document.DefaultPageSettings.Landscape = False
                         vistaPrevia.ShowDialog()
+                        vistaPrevia.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                         Resultado = False
@@ -252,6 +257,7 @@ Partial Public Class Facturacion
                 PedidosTodos = Resultado
 
         End Select
+        docu.Dispose()
     End Function
 
 #End Region
