@@ -151,7 +151,7 @@ Partial Public Class Facturacion
             End If
             ' Mid is 1-based, so starting at MS - 13 resumes right after the part already shown.
             ' With MS = 40 the second line is Mid(Linea1, 27, 40).
-            If Linea1.Length > MS - 13 Then
+            If Linea1.Length > MS - 14 Then
                 Cory += PrintFont1.GetHeight(ev.Graphics)
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Linea1, MS - 13, MS), PrintFont1, System.Drawing.Brushes.Black, 0, Cory)
             End If
@@ -163,7 +163,7 @@ Partial Public Class Facturacion
 
             If IsNumeric(Objtt(16, ItemsImpresos).Value) Then
                 If Plt_Opciones(50) = 1 And CDbl(Objtt(16, ItemsImpresos).Value) > 0 Then
-
+                    Cory += PrintFont1.GetHeight(ev.Graphics)
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Left("** Descuento ** " + Format(CDbl(Objtt(16, ItemsImpresos).Value), "00.00"), MS), PrintFont1, System.Drawing.Brushes.Black, 0, Cory)
                 End If
             End If
@@ -181,10 +181,10 @@ Partial Public Class Facturacion
         Dim RectF4 As System.Drawing.Rectangle = New System.Drawing.Rectangle(0, Cory, MSx, PrintFont1.GetHeight(ev.Graphics) * 2)
         ev.Graphics.DrawString("PEDIDO NO VÁLIDO COMO FACTURA - SIN DERECHO A CREDITO FISCAL", PrintFont1, System.Drawing.Brushes.LightGray, RectF4, formatL)
         Cory += PrintFont1.GetHeight(ev.Graphics) * 2
-        ' The totals, messages and barcode print only once the item index has reached MaximoTotal.
+        ' The totals, messages and barcode print only once the item index has passed MaximoTotal.
         ' Otherwise the Else branch asks for another page, and the whole handler runs again from
         ' the header.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             If CuponDesco.ToString() <> "" Then
                 ev.Graphics.DrawString(Microsoft.VisualBasic.Left(CuponDesco.ToString(), 90), PrintFont1, System.Drawing.Brushes.Black, 0, Cory)
                 Cory += PrintFont1.GetHeight(ev.Graphics)
