@@ -32,6 +32,7 @@ Partial Public Class Facturacion
             Cory += ALt
             ' The 7-point font stays in effect for the rest of the ticket, so the text size
             ' depends on whether this header block runs.
+            tipoFont.Dispose()
             tipoFont = New Font("Arial", 7, FontStyle.Regular)
             ev.Graphics.DrawString(Left(IDpais.ToString & ": " & RifEmpresa.ToString, AnchoMax), tipoFont, Brushes.Black, 0, Cory)
             Cory += ALt
@@ -102,9 +103,9 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(Cuerpo, tipoFont, Brushes.Black, 0, Cory)
             Cory += ALt
 
-            ' Description column: at width 40 it is 26 characters, then a space and the line
+            ' Description column: at width 40 it is 19 characters, then a space and the line
             ' amount right-aligned in 20.
-            Dim lgt_x As Int16 = (AnchoMax - 14)
+            Dim lgt_x As Int16 = (AnchoMax - 21)
             Dim Tex_FF As String = Left(XtrDesc & Space(lgt_x), lgt_x) & " " & _
                                    Right(Space(19) & My_Formati(LTmonedaCH(LocalVmoneda1, Objtt.Item(4, ItemsImpresos).Value, MonedaSe.ToString), decTot, 1), 20)
 
@@ -187,7 +188,7 @@ Partial Public Class Facturacion
                     Cory += ALt
                 End If
                 ev.Graphics.DrawString(Left("TOTAL    " & Space(AnchoMax), AnchoMax - 21) + " " + _
-                Right(Space(16) + My_Formati(LTmonedaCH(LocalVmoneda1, MontoApagar1, MonedaSe.ToString), decTot, 1), 20), tipoFont, Brushes.Black, 0, Cory)
+                Right(Space(19) + My_Formati(LTmonedaCH(LocalVmoneda1, MontoApagar1, MonedaSe.ToString), decTot, 1), 20), tipoFont, Brushes.Black, 0, Cory)
                 ' Plt_Opciones(60) sets the gap after the total in line heights; 0 puts the next
                 ' line on the same row.
                 Cory += (ALt * Plt_Opciones(60))
@@ -245,6 +246,7 @@ Partial Public Class Facturacion
             ev.HasMorePages = False
         End If
 
+        tipoFont.Dispose()
     End Sub
 
 End Class
