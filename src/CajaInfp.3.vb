@@ -543,7 +543,7 @@ Partial Public Class CajaInfp
                     Dim linea As String = LineInput(1)
                     If Microsoft.VisualBasic.Left(linea, 1) = "Ã" Then
                         Dim cortes() As String = Split(Mid(linea, 2), "|")
-                        If UBound(cortes) > 3 Then
+                        If UBound(cortes) > 4 Then
                             ' The status image is not stored, so every loaded row starts with the
                             ' error icon.
                             DbCuadre.Rows.Add(cortes(0), cortes(1), cortes(2), cortes(3), My.Resources._error, cortes(4), cortes(5))
