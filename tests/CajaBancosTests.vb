@@ -120,14 +120,19 @@ Public Class CajaBancosTests
         Datos()
         Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Mostrar(New CajaMain)
-            For Each intento In {({"1", "CAJA 9"}), ({"5", "CAJA 1"}), ({"0", "CAJA 9"})}
+            For Each intento In {({"1", "CAJA 9"}), ({"5", "CAJA 1"}), ({"6", "CAJA' 1"}), ({"0", "CAJA 9"})}
                 f.tlnew.PerformClick()
                 f.TxtIdCaja.Text = intento(0) : f.TxtNombreCaja.Text = intento(1)
                 f.tlsave.PerformClick()
                 f.tlcancel.PerformClick()
             Next
-            Assert.Equal({"Código de ID existente", "Nombre de Estación existente", "Datos incompletos"}, d.Titulos.ToArray())
+            Assert.Equal({"Código de ID existente", "Nombre de Estación existente", "Nombre de Estación existente", "Datos incompletos"}, d.Titulos.ToArray())
             Assert.Equal(1L, TestDb.Scalar("SELECT COUNT(*) FROM stations"))
+            ' A name made of digits is checked against the names, not the codes.
+            f.tlnew.PerformClick()
+            f.TxtIdCaja.Text = "7" : f.TxtNombreCaja.Text = "1"
+            f.tlsave.PerformClick()
+            Assert.Equal("1", TestDb.Scalar("SELECT nequipo FROM stations WHERE nidcaja=7"))
             f.Close()
         End Using
     End Sub
