@@ -374,6 +374,14 @@ Public Class CajaBancosTests
             Assert.Equal(M(1500), f.lblp1.Text)
             Assert.Equal(M(300.25), f.lblp2.Text)
             Assert.Equal(M(6200.25), f.lblp3.Text)
+            ' Editing the outflow to 400 puts the old amount back and takes the new one off.
+            f.db2.CurrentCell = f.db2.Item(0, f.db2.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(2).Value = "CH-7").Index)
+            Disparar(f.db2, "OnClick")
+            f.tleditc.PerformClick()
+            f.txtmontobs.Text = "400"
+            f.btnadd.PerformClick()
+            Assert.Equal(6100.5, CDbl(TestDb.Scalar("SELECT btotal FROM banco")))
+            Assert.Equal(M(400), f.lblp2.Text)
             Cerrar(f)
         End Using
     End Sub
