@@ -412,6 +412,9 @@ Public Class CajaBancosTests
             f.tlcremove.PerformClick()
             Assert.Equal(100.0, CDbl(TestDb.Scalar("SELECT btotal FROM banco")))
             Assert.Equal(0, f.db2.Rows.Count)
+            ' Stepping back stops at the month two years before the cash date.
+            For i As Integer = 1 To 30 : f.t2.PerformClick() : Next
+            Assert.Equal(Strings.Left(ModMain.Dev_Mes(Today.AddMonths(-24).Month), 3).ToUpper & "-" & Today.AddMonths(-24).Year, f.Lblmoving.Text)
             Cerrar(f)
         End Using
     End Sub
