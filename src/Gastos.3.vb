@@ -51,7 +51,7 @@ Partial Public Class Gastos
         txtprov.Text = "" : txtrifprov.Clear() : txtidprov.Clear() : LblCompran.Text = "0"
         lbldoc1.Text = "Documento No fiscal" : cmbcaracteristicas.Text = DevolverCaracteristicasSTR(0)
         lblpagadodeuda.Text = CType(0, String) : lblDefinition.Text = DevMonedaSTR(CuentasEnDivisasShort)
-        cmbtipodoc.Text = TipoDocCompraGastosINT(0) : cmbcondicion.Text = LoDevConditionSTR(0)
+        cmbtipodoc.Text = TipoDocCompraGastosSTR(0) : cmbcondicion.Text = LoDevConditionSTR(0)
 
         LblSaldoFavProveedor.Text = CType(0, String)
         cmbtipomenda.Text = Mone.ToString : txttasacambio.Text = CType(0, String)
