@@ -191,6 +191,8 @@ Namespace Clinicas.Tests
                     Assert.Equal(1L, CLng(TestDb.Scalar("SELECT lbtipo FROM lbcompras WHERE lbref=" & nota)))
                     Assert.Equal(-27.84, CDbl(TestDb.Scalar("SELECT lbtotal FROM lbcompras WHERE lbref=" & nota)), 2)
                     Assert.Equal("F100", TestDb.Scalar("SELECT lbnafec FROM lbcompras WHERE lbref=" & nota))
+                    f.tlnueva.PerformClick()
+                    Assert.Equal(ModMain.TipoDocCompraGastosSTR(0), f.cmbtipodoc.Text)
                 Finally
                     f.Close()
                 End Try
