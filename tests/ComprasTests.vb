@@ -224,6 +224,7 @@ Namespace Clinicas.Tests
                     Assert.Equal(5.0, Existencia("GASA"))
 
                     Assert.Equal(1, f.LeerComprasPorAplicarCompletas())
+                    Assert.Equal(582, f.TableLayoutPanel6.Height)
                     Assert.Equal(17.0, Existencia("GASA"))
                     Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT pdeposito1 FROM productos WHERE pcode='GASA'")))
                     Assert.Equal(2.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='GASA'")))
