@@ -248,6 +248,7 @@ Namespace Clinicas.Tests
                     f.imprimirtodos(1, False)
                     f.tlsalvar.PerformClick()
                     Assert.Equal(1, f.Dbcompra.RowCount)
+                    Assert.Equal(f.Dbcompra.Item(0, 0).Value, f.Dbcompra.Item(21, 0).Value)
                     f.imprimirtodos(0, False)
                     Assert.Equal(2, d.Paginas.Count)
                     Assert.True(d.Paginas.All(Function(n) n = 1))
