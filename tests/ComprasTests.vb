@@ -259,6 +259,29 @@ Namespace Clinicas.Tests
         End Sub
 
         <Fact>
+        Public Sub LaImportacionSumaSuCostoUnaVezYMuestraElImpuestoElegido()
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
+                Dim f = Abrir()
+                Try
+                    Documento(f, "F800", "00-800")
+                    f.cmbambito.Text = "De Importación"
+                    f.txtfobi.Text = "1000"
+                    f.txtderi.Text = "100"
+                    f.cmbivaImporta1.Text = ModMain.DevTaxNameSTR(0)
+                    f.sumarImporta()
+                    Assert.Equal(100.0, CDbl(f.lbltTcostoimport.Text), 2)
+                    Assert.Equal(100.0, CDbl(f.lbltotalr.Text), 2)
+                    f.cmbivaImporta1.Text = ModMain.DevTaxNameSTR(1)
+                    f.sumarImporta()
+                    Assert.StartsWith("IVA a 16", f.Label102.Text)
+                    f.tlcancel.PerformClick()
+                Finally
+                    f.Close()
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub LosErroresDelDocumentoYDeLasLineasNoGuardanNada()
             Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
                 Dim f = Abrir()
