@@ -307,6 +307,12 @@ Public Class CajaBancosTests
             Assert.Equal(1, f.Db1.Rows.Count)
             Assert.Equal("LUIS GOMEZ", f.Db1.Item(1, 0).Value)
             Assert.Equal(M(500), f.lbltotalfull.Text)
+            ' The categorized report closes each month with its total, the last one too.
+            TestDb.Exec("INSERT INTO deudacustomerlist (lidtipodeuda,lidcliente,ltipodoc,ldocnumber,lfecha,lfechavence,lmonedeuda,ltotaldeuda,ltotalpagado,ltasacambio) VALUES (0,2,1,'F-4',CURDATE() - INTERVAL 1 MONTH,CURDATE(),0,400,0,1)")
+            f.CmbMoving.Text = "COMPLETO"
+            f.BtnSearch.PerformClick()
+            f.ImprimirListadoCategorizadoToolStripMenuItem.PerformClick()
+            Assert.Equal(2, f.DbTemp.Rows.Cast(Of DataGridViewRow)().Count(Function(r) "=".Equals(r.Cells(0).Value)))
             f.Close()
         End Using
     End Sub
