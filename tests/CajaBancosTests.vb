@@ -330,6 +330,10 @@ Public Class CajaBancosTests
             f.BtnSearch.PerformClick()
             Assert.Contains("Criterio no definido", d.Titulos)
             Assert.Equal(2, f.Db1.Rows.Count)
+            ' Printing runs the search again; refused, it prints nothing.
+            d.Titulos.Clear()
+            f.ImprimirListadoToolStripMenuItem.PerformClick()
+            Assert.Equal({"Actualizando contenido", "Criterio no definido"}, d.Titulos)
             f.Close()
             f = Cuentas(1)
             Assert.Equal(1, f.Db1.Rows.Count)
