@@ -32,7 +32,8 @@ Public Class CajaBancosTests
                 l.db1.CurrentCell = l.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Nombre").Value.ToString = Elegir).Cells(0)
                 l.btnadd.PerformClick()
             Case TypeOf f Is proveedor
-                f.Close()
+                Dim p = DirectCast(f, proveedor)
+                If Elegir <> "" AndAlso p.FindProvee(Elegir, 1) Then p.btnelegir.PerformClick() Else f.Close()
             Case Else
                 Return False
         End Select
@@ -334,6 +335,15 @@ Public Class CajaBancosTests
             d.Titulos.Clear()
             f.ImprimirListadoToolStripMenuItem.PerformClick()
             Assert.Equal({"Actualizando contenido", "Criterio no definido"}, d.Titulos)
+            ' A supplier picked, then only the overdue documents of all suppliers.
+            Elegir = "J-1"
+            f.tlporproveedor.PerformClick()
+            f.BtnSearch.PerformClick()
+            Assert.Equal("DROGUERIA NORTE", f.Db1.Item(1, 0).Value)
+            f.tlvencidos.PerformClick()
+            f.BtnSearch.PerformClick()
+            Assert.Equal(1, f.Db1.Rows.Count)
+            Assert.Equal("INSUMOS SUR", f.Db1.Item(1, 0).Value)
             f.Close()
             f = Cuentas(1)
             Assert.Equal(1, f.Db1.Rows.Count)
