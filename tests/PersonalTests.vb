@@ -539,6 +539,25 @@ Public Class PersonalTests
         m.Close()
     End Sub
     <Fact>
+    Public Sub EditarUnaEspecialidadGuardaSuDetalleYUnaNuevaEmpiezaSinEl()
+        Datos()
+        TestDb.Exec("INSERT INTO especialities (especiality_code,especiality_name,especiality_describe) VALUES (1,'CARDIOLOGIA','CORAZON')")
+        Dim e = Abrir(Of Especility)()
+        e.db1.CurrentCell = e.db1.Rows(0).Cells(0)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(e.db1, {EventArgs.Empty})
+        e.tledit.PerformClick()
+        e.txtdescribe.Text = "Cardiologia Adultos"
+        Assert.Contains("Modificada la especialidad", Clic(e.tlsave))
+        Assert.Equal("CORAZON", TestDb.Scalar("SELECT especiality_describe FROM especialities WHERE especiality_code=1"))
+        e.db1.CurrentCell = e.db1.Rows(0).Cells(0)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(e.db1, {EventArgs.Empty})
+        e.tlnew.PerformClick()
+        e.txtdescribe.Text = "Neumologia"
+        Clic(e.tlsave)
+        Assert.Equal("", TestDb.Scalar("SELECT especiality_describe FROM especialities WHERE especiality_code=2"))
+        e.Close()
+    End Sub
+    <Fact>
     Public Sub LaCartaAvalDelPacienteSeBuscaYSeGuarda()
         Datos()
         TestDb.Exec("DELETE FROM acartas") : TestDb.Exec("DELETE FROM pacientes")
