@@ -367,7 +367,7 @@ Partial Public Class empleados
         End If
     End Sub
     Private Sub nh1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles nhorasxdia.ValueChanged
-        If txtsueldobase.Focused Then
+        If nhorasxdia.Focused Or txtsueldobase.Focused Then
             Calsuma()
         End If
     End Sub
