@@ -79,6 +79,10 @@ Partial Public Class RventasNew
             ' Errors raised while setting up or printing are shown to the user and are not passed
             ' on to the caller.
             MessageBox.Show(ex.Message)
+        Finally
+            objPrintPreviewDlg.Dispose()
+            objPrintDlg.Dispose()
+            objPrintDoc.Dispose()
         End Try
     End Sub
 
