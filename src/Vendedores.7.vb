@@ -147,6 +147,10 @@ Partial Public Class Vendedores
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            vistaprevia.Dispose()
+            setup1.Dispose()
+            documentoaimprimir.Dispose()
         End Try
     End Sub
 
