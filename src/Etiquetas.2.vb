@@ -59,11 +59,9 @@ Partial Public Class etiquet
                 Else
                     If yesIva Then
                         ' When yesIva is set the grid price already includes tax, so it is divided
-                        ' by 1 plus the rate. For example, Iva 16 builds "1.1600" with comma
-                        ' decimals or "1.16.00" with dot decimals, and Val reads both as 1.16, so
-                        ' a price of 116 gives a net of 100 and a tax of 16. This only holds for
-                        ' rates below 100.
-                        nofreeIva = My_Formati(CDbl(db1.Item(2, linea).Value) / Val("1." & Replace(Format(Iva, "00.00"), ",", "")), decTot, 0)
+                        ' by 1 plus the rate taken as a fraction. For example, Iva 16 gives 1.16,
+                        ' so a price of 116 gives a net of 100 and a tax of 16.
+                        nofreeIva = My_Formati(CDbl(db1.Item(2, linea).Value) / (1 + Iva / 100), decTot, 0)
                         sizeIva = My_Formati(nofreeIva * CDbl(Format(Iva, "00.00")) / 100, decTot, 0)
                         sizePrice = My_Formati(CDbl(db1.Item(2, linea).Value), decTot, 0)
                     Else
