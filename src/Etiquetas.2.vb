@@ -278,7 +278,7 @@ Partial Public Class etiquet
 
             ' Column 3 is the quantity of copies. PorActual counts the copies already drawn for
             ' the current row, so a quantity of 3 draws 0, 1 and 2 and then moves to the next row.
-            If PorActual = Val(db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else
