@@ -71,10 +71,9 @@ Partial Public Class etiquet
                 Else
                     If yesIva Then
                         ' When yesIva is set, the stored price already includes tax, so it is
-                        ' divided by 1.rate. With a 16% rate "1.16" is built, and 116 gives 100
-                        ' before tax and 16 tax. Val stops at a second dot, so both "16.00" and
-                        ' "16,00" yield 1.16.
-                        precliente = My_Formati(CDbl(db1(2, linea).Value) / Val("1." & Replace(Format(vtax, "00.00"), ",", "")), decTot, 0) 'precio sin iva
+                        ' divided by 1 plus the rate taken as a fraction. With a 16% rate 1.16 is
+                        ' used, and 116 gives 100 before tax and 16 tax.
+                        precliente = My_Formati(CDbl(db1(2, linea).Value) / (1 + vtax / 100), decTot, 0) 'precio sin iva
                         Iva = My_Formati((precliente * Format(vtax, "00.00")) / 100, decTot, 0) 'iva solo
                         preciomaxItems = My_Formati(db1(2, linea).Value, decTot, 0)
                     Else
@@ -123,7 +122,9 @@ Partial Public Class etiquet
             ' The logo file is checked and loaded again for every label. When it exists, ci shifts
             ' the barcode 70 px right, which covers the 50 px logo plus its margins.
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg"), left + 10, top + YPos + 5, 50, 50)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg")
+                    ev.Graphics.DrawImage(logo, left + 10, top + YPos + 5, 50, 50)
+                End Using
                 ci = 70
             End If
 
@@ -212,6 +213,7 @@ Partial Public Class etiquet
                 End If
                 ' The font size comes from nu1. tipo keeps its last value if the combo text
                 ' matches none of the four choices.
+                Category_Font.Dispose()
                 Category_Font = New System.Drawing.Font("Arial", Convert.ToSingle(nu1.Value), tipo)
                 Dim r6 As New Rectangle(left, top + YPos, Vwidth - 10, Category_Font.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(TextoAcumulado.ToString, Category_Font, Brushes.Black, r6, Fm2)
@@ -255,6 +257,7 @@ Partial Public Class etiquet
                     MonedaLinea = F1piva
                     tam = 2
                 End If
+                Category_Font.Dispose()
                 Category_Font = New System.Drawing.Font("Arial", Convert.ToSingle(nu2.Value), tipo)
                 Dim r6 As New Rectangle(left, top + YPos, Vwidth - 10, Category_Font.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(TextoAcumulado.ToString, Category_Font, Brushes.Black, r6, Fm2)
@@ -298,6 +301,7 @@ Partial Public Class etiquet
                     MonedaLinea = F1piva
                     tam = 3
                 End If
+                Category_Font.Dispose()
                 Category_Font = New System.Drawing.Font("Arial", Convert.ToSingle(nu3.Value), tipo)
                 Dim r6 As New Rectangle(left, top + YPos, Vwidth - 10, Category_Font.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(TextoAcumulado.ToString, Category_Font, Brushes.Black, r6, Fm2)
@@ -321,7 +325,7 @@ Partial Public Class etiquet
             ' Column 3 of the grid is the number of copies for a row. PorActual counts copies
             ' already drawn, so with 3 copies it goes 0, 1, 2 and then linea moves to the next
             ' row.
-            If PorActual = Val(db1(3, linea).Value) - 1 Then
+            If PorActual >= Val(db1(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else
