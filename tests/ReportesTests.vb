@@ -285,6 +285,27 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Correo_VistaPreviaNombraCadaTotalYCadaColumnaDeLotes()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM ispagos") : TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM lotes")
+        TestDb.Exec("INSERT INTO ispagos (sidped,stipopago,smontoa,smontob,sdatepay,sdebehaber) VALUES (1,1,116,116,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pdepartamento,pmedida,pexiste) VALUES ('A1','GASA','MATERIAL','UNIDAD',5)")
+        TestDb.Exec("INSERT INTO lotes (lpcode,lpcombo,lpvence,lexiste,lpprecio) VALUES ('A1','L-7','" & Hoy.AddDays(-1).ToString("yyyy-MM-dd") & "',5,10)")
+        ' The day's movements and the expired products and lots (positions 1 and 5 of the setting).
+        ModMain.ParamEmailSends.Length = 0 : ModMain.ParamEmailSends.Append("10001")
+        Dim n As New Espreports
+        n.PrepararElCorreoaEnviar(False)
+        ModMain.ParamEmailSends.Length = 0
+        Dim html As String = File.ReadAllText(carpeta & "Update/TestMail.htm")
+        Assert.Contains(">Ventas+Ingresos-Devol ", html)
+        ' The lots table has one cell under each header.
+        Dim lotes As String = html.Substring(html.IndexOf("LOTES de productos"))
+        lotes = lotes.Substring(0, lotes.IndexOf("</table>"))
+        Assert.Contains("L-7", lotes)
+        Assert.Equal(Text.RegularExpressions.Regex.Matches(lotes, "<th").Count, Text.RegularExpressions.Regex.Matches(lotes, "<td").Count)
+    End Sub
+
+    <Fact>
     Public Sub CartasAval_ListaLasDelMesYBuscaPorNumero()
         Preparar()
         TestDb.Exec("DELETE FROM acartas")
