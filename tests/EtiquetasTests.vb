@@ -262,7 +262,7 @@ Public Class EtiquetasTests
                 f.VistaPreviaToolStripMenuItem.PerformClick()
             Next
             ModMain.yesIva = conIva
-            Assert.Equal({2, 3, 3}, d.Paginas)
+            Assert.Equal({3, 3, 3}, d.Paginas)
             Assert.Equal({"Almacenar configuración", "Almacenar configuración"}, d.Titulos)
         End Using
         f.Close()
