@@ -39,6 +39,8 @@ Partial Public Class Etiquet
         ' maxItems caps the labels on this page and maximoTotal caps the whole job. The loop
         ' stops at whichever is reached first.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             ' Column 6 holds the tax name, and the rate comes from matching it against tax
             ' names 1 to 3. Any other name gets a rate of 0.
             If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(1) Then iva = ModMain.Iva1 Else If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(2) Then iva = ModMain.Iva2 Else If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(3) Then iva = ModMain.Iva3 Else iva = 0
