@@ -23,6 +23,8 @@ Partial Public Class Etiquet
         ' in the whole job. ItemsActuales counts labels on this page and ItemsImpresos counts them
         ' across pages.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             ' Draw a rectangle on the page
             ev.Graphics.DrawRectangle(Pens.Gray, pageMargin, yp - 5, Vwidth, Vheigh)
             ' The tax name in column 6 picks Iva1 to Iva3. Any other name leaves the rate at 0.
