@@ -31,6 +31,8 @@ Partial Public Class Etiquet
         Dim j2 As Short
         ' ItemsActuales limits the labels on each page and ItemsImpresos limits the whole run.
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             ev.Graphics.DrawRectangle(Pens.Gray, Left, Top - 5, Vwidth, Vheigh)
             'Verif iva
             If (Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(1)) Then
