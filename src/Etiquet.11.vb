@@ -47,6 +47,8 @@ Partial Public Class Etiquet
         ' Runs until this page holds maxItems labels or the whole job reaches maximoTotal. Labels
         ' stack downward from margintop with no check against the page height.
         While ((Me.ItemsActuales < Me.maxItems) And (Me.ItemsImpresos < Me.maximoTotal))
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If Me.chktitulo.CheckState = CheckState.Checked Then
                 Dim tif As Integer = Val(Me.nuoferta.Value)
                 css = New Font("Arial", tif, FontStyle.Bold)
@@ -374,9 +376,7 @@ Partial Public Class Etiquet
 
             End If
             ' Column 3 holds the copy count for the row, and PorActual counts copies already
-            ' printed. With 3 copies the row prints at PorActual 0, 1 and 2 before moving on. A
-            ' count of 0 or a non-numeric value makes Val give 0, so the test against -1 never
-            ' holds and the same row repeats until maximoTotal is reached.
+            ' printed. With 3 copies the row prints at PorActual 0, 1 and 2 before moving on.
             If Me.PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 Me.PorActual = 0
