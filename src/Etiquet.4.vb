@@ -70,11 +70,9 @@ Partial Public Class Etiquet
                 Else
                     If yesIva Then
                         ' Here the grid price already includes tax, so it is divided by 1 plus the
-                        ' rate. The "00.00" pad keeps 8% as 1.08 rather than 1.8. Val only reads
-                        ' "." as a decimal point, so any comma from the current culture is removed
-                        ' first. With a rate of 16 and a price of 116, this gives a net of 100 and
-                        ' tax of 16.
-                        xiva2 = My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." + Replace(Format(tota1, "00.00"), ",", "")), decTot, 0)
+                        ' rate over 100, the rate rounded to two decimals as for the tax below. With
+                        ' a rate of 16 and a price of 116, this gives a net of 100 and tax of 16.
+                        xiva2 = My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + CDbl(Format(tota1, "00.00")) / 100), decTot, 0)
                         xxiva1 = My_Formati((xiva2 * CDbl(Format(tota1, "00.00")) / 100), decTot, 0)
                         xstotal = My_Formati(Db1.Item(2, linea).Value, decTot, 0)
                     Else
