@@ -63,11 +63,9 @@ Partial Public Class Etiquet
                 Else
 
                     If yesIva Then 'si incluye iva
-                        ' When the grid price already includes tax, divide it by 1 plus the rate.
-                        ' The two-digit format gives "16.00" or "16,00", and the divisor reads as
-                        ' 1.16 in either locale, so 116 becomes 100. The rate must be below 100 to
-                        ' fit that format.
-                        price = My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(IVA, "00.00"), ",", "")), decTot, 0)
+                        ' When the grid price already includes tax, divide it by 1 plus the rate
+                        ' over 100, so 116 at 16% becomes 100 in either locale.
+                        price = My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + CDbl(Format(IVA, "00.00")) / 100), decTot, 0)
                         ' The rate is rounded to two decimals; a base of 100 at 16% gives 16.
                         piva = My_Formati(price * CDbl(Format(IVA, "00.00")) / 100, decTot, 0)
                         piva2 = My_Formati(Db1.Item(2, linea).Value, decTot, 0)
