@@ -79,13 +79,10 @@ Partial Public Class Etiquet
                 Else
                     If yesIva Then
                         ' When stored prices already include tax, the base is recovered by
-                        ' dividing by 1 plus the rate. Val always reads "." as the decimal point
-                        ' and stops at a second one, so the divisor comes out the same with either
-                        ' decimal separator. For example, 16 formats as "16.00" or "16,00", giving
-                        ' "1.16.00" or "1.1600", and both read as 1.16. A price of 116 then splits
-                        ' into a base of 100 and tax of 16. A rate of 5 gives "05.00" and a
-                        ' divisor of 1.05.
-                        Mimporte = My_Formati(CDbl(Db1(2, linea).Value) / Val("1." & Replace(Format(P_impuesto, "00.00"), ",", "")), decTot _
+                        ' dividing by 1 plus the rate over 100, with either decimal separator. A
+                        ' price of 116 at 16 splits into a base of 100 and tax of 16, and a rate of
+                        ' 12.5 gives a divisor of 1.125.
+                        Mimporte = My_Formati(CDbl(Db1(2, linea).Value) / (1 + CDbl(Format(P_impuesto, "00.00")) / 100), decTot _
                                           , 0)
                         M_iva = My_Formati(Mimporte * CDbl(Format(P_impuesto, "00.00")) / 100, decTot, 0)
                         m_totalMasIva = My_Formati(CDbl(Db1(2, linea).Value), decTot, 0)
