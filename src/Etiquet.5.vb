@@ -111,10 +111,9 @@ Partial Public Class Etiquet
                 leftMargin = leftMargin + fuente.GetHeight(ev.Graphics)
             End If
 
-            ' The margin is a tenth of the code width kept from the previous label, and the
-            ' code fills the rest, centred. With Vwidth 150 and a previous width of 120, the
-            ' margin is 12 and the width 126.
-            Dim mediocodeW As Integer = CType(sizecodeW / 10, Integer)
+            ' The margin is a tenth of the label width, and the code fills the rest, centred.
+            ' With Vwidth 150 the margin is 15 and the width 120.
+            Dim mediocodeW As Integer = CType(Vwidth / 10, Integer)
             sizecodeW = CType(Vwidth - (mediocodeW * 2), Int16)
 
             ' The code takes half the label height. QR draws a square of that height.
