@@ -51,6 +51,7 @@ Partial Public Class Etiquet
             Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If Me.chktitulo.CheckState = CheckState.Checked Then
                 Dim tif As Integer = Val(Me.nuoferta.Value)
+                css.Dispose()
                 css = New Font("Arial", tif, FontStyle.Bold)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth, tif)
                 ev.Graphics.DrawString(Me.txtmensoferta.Text, css, Brushes.Black, rectx, stl)
@@ -167,6 +168,7 @@ Partial Public Class Etiquet
             Dim heightRow As Integer = css.GetHeight(ev.Graphics) * 2
 
             If Me.chkdatos.CheckState = CheckState.Checked Then
+                css.Dispose()
                 css = New Font("Arial", CInt(Val(Me.NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth - 10, heightRow)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, css, Brushes.Black, rectx, stl)
@@ -238,6 +240,7 @@ Partial Public Class Etiquet
                     ' The font size comes from the slot's NumericUpDown, rounded to Integer. Font
                     ' throws ArgumentException for a size of zero or less, so checked slots need a
                     ' positive size.
+                    css.Dispose()
                     css = New Font("Arial", sibx(c), FStyle)
                     If Not p Then
 
@@ -360,6 +363,7 @@ Partial Public Class Etiquet
                 End If
             Next
             If Me.chkfecha.CheckState = CheckState.Checked Then
+                css.Dispose()
                 css = New Font("Arial", CInt(Val(Me.NuFecha.Value)), FontStyle.Regular)
                 Dim Fex As String = ""
                 ' Takes the first 10 characters of column 5. An empty string falls back to
@@ -386,6 +390,7 @@ Partial Public Class Etiquet
             Me.ItemsImpresos += 1
             Me.ItemsActuales += 1
         End While
+        css.Dispose()
         If Me.ItemsImpresos >= Me.maximoTotal Then
             ' Counters reset so a later print job starts from zero. linea and PorActual are not
             ' reset here.
