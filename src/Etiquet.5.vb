@@ -121,31 +121,41 @@ Partial Public Class Etiquet
             If chkbarra.CheckState = CheckState.Checked Then
 
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    End Using
                     leftMargin = leftMargin + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 needs a numeric code of at least 13 characters. Any other code is
                     ' printed as Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        End Using
 
                         leftMargin = leftMargin + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        End Using
 
                         leftMargin = leftMargin + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
 
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), Xpos + mediocodeW, YPos + leftMargin, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeH, sizecodeH)
+                    End Using
 
                     leftMargin = leftMargin + sizecodeH
                 Else
                     ' Any unrecognised choice prints Code128 and sets the combo to show that.
                     ComboBox1.Text = "Code128"
                     Dim ax As New CodigosBarraAll
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    End Using
                     leftMargin = leftMargin + sizecodeH
                 End If
             End If
