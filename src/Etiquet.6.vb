@@ -162,16 +162,22 @@ Partial Public Class Etiquet
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    End Using
                     iniciodatos = iniciodatos + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 is used only for numeric codes of at least 13 characters. Any other
                     ' code is printed as Code128, so the label still carries a code.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CType(Db1.Item(0, linea).Value, String).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value)), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
 
                     iniciodatos = iniciodatos + sizecodeH
@@ -179,14 +185,18 @@ Partial Public Class Etiquet
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' A QR code is drawn as a square of sizecodeH on each side, without the 5-unit
                     ' gap the other codes get.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value)), x + logotipoancho, y + (iniciodatos), sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos), sizecodeH, sizecodeH)
+                    End Using
 
                     iniciodatos = iniciodatos + sizecodeH
                 Else
                     ' An unrecognised choice is written back into the combo as "Code128", so later
                     ' labels and the form show the type actually printed.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    End Using
                     iniciodatos = iniciodatos + sizecodeH
                 End If
             Else
