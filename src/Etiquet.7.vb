@@ -120,25 +120,35 @@ Partial Public Class Etiquet
             ' start below by the gaps that follow.
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    End Using
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' Ean13 is drawn only for numeric codes of at least 13 characters. Anything
                     ' else falls back to Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value)), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' Only the QR code moves y, by its 50 px height, because it is drawn square
                     ' and without the 5 px offset.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value)), pageMargin + inilogo, yp + y, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + y, sizecodeH, sizecodeH)
+                    End Using
                     y = y + sizecodeH
                 Else
                     ' An unknown choice also changes the combo box to Code128, so later labels
                     ' take the Code128 path directly.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    End Using
 
                 End If
 
