@@ -120,25 +120,35 @@ Partial Public Class Etiquet
             sizecodeH = 50
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                    End Using
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' A code that is not numeric or is shorter than 13 characters is printed as
                     ' Code128 instead.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' The QR code is drawn square at sizecodeH and pushes the text down by its
                     ' height. The linear barcodes do not move PosY.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), Left + img, Top + (PosY), sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, Left + img, Top + (PosY), sizecodeH, sizecodeH)
+                    End Using
                     PosY = PosY + sizecodeH
                 Else
                     ' Any other choice is printed as Code128 and the combo box is changed to
                     ' match.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Left + img, Top + (PosY + 5), sizecodeW, sizecodeH)
+                    End Using
                 End If
             Else
                 ' With no barcode, the 100 unit logo alone pushes the text down 110.
