@@ -224,25 +224,35 @@ Partial Public Class Etiquet
             sizecodeH = 50
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                    End Using
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 needs a numeric code of at least 13 characters. Shorter or
                     ' non-numeric codes print as Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' The QR code is a square sizecodeH on each side. It follows the text flow at
                     ' tope instead of the fixed bottom block.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), VlEix + TamañoLogo, VlEiY + tope, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, VlEix + TamañoLogo, VlEiY + tope, sizecodeH, sizecodeH)
+                    End Using
                     tope += sizecodeH
                 Else
                     ' Any other choice is written back to the combo as Code128, so the label and
                     ' the combo agree.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, VlEix + TamañoLogo, VlEiY + (TamLogo + 5), sizecodeW, sizecodeH)
+                    End Using
                 End If
             End If
             If chkfecha.CheckState = CheckState.Checked Then
