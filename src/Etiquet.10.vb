@@ -169,27 +169,37 @@ Partial Public Class Etiquet
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), X, Y, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, X, Y, sizecodeW, sizecodeH)
+                    End Using
 
                 Else
                     If ComboBox1.Text = "Ean13" Then
                         ' Ean13 falls back to Code128 when the code is non-numeric or shorter than
                         ' 13 characters.
                         If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                            ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), X, Y, sizecodeW, sizecodeH)
+                            Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                                ev.Graphics.DrawImage(bcImg, X, Y, sizecodeW, sizecodeH)
+                            End Using
                         Else
-                            ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), X, Y, sizecodeW, sizecodeH)
+                            Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                                ev.Graphics.DrawImage(bcImg, X, Y, sizecodeW, sizecodeH)
+                            End Using
                         End If
                     ElseIf ComboBox1.Text = "Qr" Then
                         ' QR is square, sizecodeH on each side, and advances Y by its full height
                         ' on top of the common 40 below.
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), X, Y, sizecodeH, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, X, Y, sizecodeH, sizecodeH)
+                        End Using
                         Y = Y + sizecodeH
                     Else
                         ' Any unknown choice is written back to the combo as Code128, so later
                         ' labels use Code128 directly.
                         ComboBox1.Text = "Code128"
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), X, Y, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, X, Y, sizecodeW, sizecodeH)
+                        End Using
                     End If
                 End If
                 Y = Y + 40
