@@ -182,27 +182,37 @@ Partial Public Class Etiquet
             If Me.chkbarra.CheckState = CheckState.Checked Then
 
                 If Me.ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                    End Using
 
                 ElseIf Me.ComboBox1.Text = "Ean13" Then
                     ' Falls back to Code128 when the code is not numeric or is shorter than 13
                     ' characters.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CType(Me.Db1.Item(0, linea).Value, String).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), marginleft, margintop, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                        End Using
                     End If
 
                 ElseIf Me.ComboBox1.Text = "Qr" Then
                     ' The QR code is drawn square at sizecodeH. It advances its full height here
                     ' plus 40 below, 90 in total, while linear codes advance only 40.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), marginleft, margintop, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeH, sizecodeH)
+                    End Using
                     margintop += sizecodeH
                 Else
                     ' Any other selection is written back to the combo box as Code128, so later
                     ' labels in the job take this branch too.
                     Me.ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                    End Using
 
                 End If
                 margintop = margintop + 40
