@@ -131,28 +131,38 @@ Partial Public Class Etiquet
 
 
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 needs a numeric code of at least 13 characters; anything else prints
                     ' as Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         y = y + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         y = y + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
 
                     ' QR is square, so both sides use the half height.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), x + m, y, CInt(sizecodeH), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeH), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 Else
                     ' Any other choice is replaced by Code128, which also changes the text shown
                     ' in the combo.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 End If
 
