@@ -134,23 +134,39 @@ Partial Public Class Etiquet
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 is drawn only for numeric codes of at least 13 characters. Any other
                     ' code in this mode falls back to Code128, so the label still gets a barcode.
                     If Not IsNumeric(Db1(0, linea).Value) Or CStr(Db1(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
+                        IXX2 = IXX2 + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1(0, linea).Value)), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
+                        IXX2 = IXX2 + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' QR codes are square, so both sides use the barcode height.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1(0, linea).Value)), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeH), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeH), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 Else
                     ' Any unrecognised type is printed as Code128, and the selector is set to
                     ' match.
-                    ComboBox1.Text = "Code128" : ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    ComboBox1.Text = "Code128"
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 End If
             End If
 
