@@ -37,10 +37,10 @@ Partial Public Class Compraspro
 
 
             If txtpr1.Text > 0 Then
-                ' The tax multiplier is built as text: a rate of 16 formats as "16.00", giving
-                ' "1.16.00", and Val stops at the second dot, giving 1.16. With no tax it is
-                ' "1.00.00", giving 1. This holds only for rates below 100.
-                txtprecio1.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr1.Text, "+"c) * Val("1." & Replace(Format(ivituu, "00.00"), ",", "")), decTot, 0)
+                ' The tax multiplier is built as text: a rate of 16 formats as "16.00" or
+                ' "16,00", the separator is dropped, and Val reads "1.1600" as 1.16; 12.5 gives
+                ' 1.125 and no tax gives 1. This holds only for rates below 100.
+                txtprecio1.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr1.Text, "+"c) * Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", "")), decTot, 0)
 
                 lblpreciop1.Text = My_Formati(PriceInDifMoneyUPS(txtprecio1.Text, DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
 
@@ -56,7 +56,7 @@ Partial Public Class Compraspro
                 lblpreciop2.Text = 0
             End If
             If txtpr2.Text > 0 Then
-                txtprecio2.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr2.Text, "+"c) * Val("1." & Replace(Format(ivituu, "00.00"), ",", "")), decTot, 0)
+                txtprecio2.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr2.Text, "+"c) * Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop2.Text = My_Formati(PriceInDifMoneyUPS(txtprecio2.Text, DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
 
             Else
@@ -71,7 +71,7 @@ Partial Public Class Compraspro
                 lblpreciop3.Text = 0
             End If
             If txtpr3.Text > 0 Then
-                txtprecio3.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr3.Text, "+"c) * Val("1." & Replace(Format(ivituu, "00.00"), ",", "")), decTot, 0)
+                txtprecio3.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr3.Text, "+"c) * Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop3.Text = My_Formati(PriceInDifMoneyUPS(txtprecio3.Text, DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
 
             Else
@@ -86,7 +86,7 @@ Partial Public Class Compraspro
                 lblpreciop4.Text = 0
             End If
             If txtpr4.Text > 0 Then
-                txtprecio4.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr4.Text, "+"c) * Val("1." & Replace(Format(ivituu, "00.00"), ",", "")), decTot, 0)
+                txtprecio4.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text, txtpr4.Text, "+"c) * Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop4.Text = My_Formati(PriceInDifMoneyUPS(txtprecio4.Text, DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
 
             Else
@@ -102,7 +102,7 @@ Partial Public Class Compraspro
             If txtpr5.Text > 0 Then
                 ' Price 5 is per package, so its base cost is the unit cost times the package
                 ' quantity.
-                txtprecio5.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text * qtmpaque, txtpr5.Text, "+"c) * Val("1." & Replace(Format(ivituu, "00.00"), ",", "")), decTot, 0)
+                txtprecio5.Text = My_Formati(DevPrecioVal(lblCostoOtrMoney.Text * qtmpaque, txtpr5.Text, "+"c) * Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop5.Text = My_Formati(PriceInDifMoneyUPS(txtprecio5.Text, DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
 
             Else
@@ -127,7 +127,7 @@ Partial Public Class Compraspro
 
                 ' The tax is taken out of the sale price first, so the margin is measured against
                 ' the pre-tax price. For example, 116 at 16% gives 100.
-                Dim preciojj As Double = txtprecio1.Text / Val("1." & Replace(Format(ivituu, "00.00"), ",", ""))
+                Dim preciojj As Double = txtprecio1.Text / Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", ""))
 
                 txtpr1.Text = DevPorcent(lblCostoOtrMoney.Text, preciojj)
             Else
@@ -147,7 +147,7 @@ Partial Public Class Compraspro
             If txtprecio2.Text > 0 Then
 
 
-                Dim preciojj As Double = txtprecio2.Text / Val("1." & Replace(Format(ivituu, "00.00"), ",", ""))
+                Dim preciojj As Double = txtprecio2.Text / Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", ""))
 
                 txtpr2.Text = DevPorcent(lblCostoOtrMoney.Text, preciojj)
             Else
@@ -167,7 +167,7 @@ Partial Public Class Compraspro
             If txtprecio3.Text > 0 Then
 
 
-                Dim preciojj As Double = txtprecio3.Text / Val("1." & Replace(Format(ivituu, "00.00"), ",", ""))
+                Dim preciojj As Double = txtprecio3.Text / Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", ""))
 
                 txtpr3.Text = DevPorcent(lblCostoOtrMoney.Text, preciojj)
             Else
@@ -186,7 +186,7 @@ Partial Public Class Compraspro
 
             If txtprecio4.Text > 0 Then
 
-                Dim preciojj As Double = txtprecio4.Text / Val("1." & Replace(Format(ivituu, "00.00"), ",", ""))
+                Dim preciojj As Double = txtprecio4.Text / Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", ""))
 
                 txtpr4.Text = DevPorcent(lblCostoOtrMoney.Text, preciojj)
             Else
@@ -205,7 +205,7 @@ Partial Public Class Compraspro
             If txtprecio5.Text > 0 Then
 
 
-                Dim preciojj As Double = txtprecio5.Text / Val("1." & Replace(Format(ivituu, "00.00"), ",", ""))
+                Dim preciojj As Double = txtprecio5.Text / Val("1." & Replace(Replace(Format(ivituu, "00.00"), ",", ""), ".", ""))
 
                 ' Like price 5 above, this margin is measured against the cost of a whole package.
                 txtpr5.Text = DevPorcent(lblCostoOtrMoney.Text * qtmpaque, preciojj)
