@@ -330,15 +330,14 @@ Partial Public Class Compraspro
 
             ' The rate from txteiva1 becomes a multiplier by writing it as "00.00" and putting
             ' "1." in front. For example, 13 gives "1.13" and 7.5 gives "1.075". Removing the
-            ' comma handles cultures that format "13,00". Val always reads "." as the decimal
-            ' point and stops at a second one, so "1.13.00" still reads as 1.13. This holds only
-            ' for rates from 0 to 99.99.
-            vlue = CDbl(My_Formati(PVsiva / Val("1." & Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", "")), decTot, 0))
+            ' decimal separator, comma or dot, leaves the digits "1300", and Val reads "1.1300"
+            ' as 1.13. This holds only for rates from 0 to 99.99.
+            vlue = CDbl(My_Formati(PVsiva / Val("1." & Replace(Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", ""), ".", "")), decTot, 0))
             msgrrtx = Mone.ToString & " " & CStr(vlue)
         Else
 
             msgtt = " Precio de Venta con " + IVApais.ToString
-            vlue = CDbl(My_Formati(PVsiva * Val("1." & Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", "")), decTot, 0))
+            vlue = CDbl(My_Formati(PVsiva * Val("1." & Replace(Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", ""), ".", "")), decTot, 0))
             msgrrtx = Mone.ToString & " " & CStr(vlue)
 
         End If
