@@ -272,14 +272,14 @@ Partial Public Class Fiscales
 
         If yesIva Then
             ' Turns a tax-inclusive price into a net one by dividing by 1 + rate/100. Val reads
-            ' only "." as the decimal mark and stops at the second period. With rate 16, Format
-            ' gives "16.00", so Val("1.16.00") = 1.16. On a comma culture it gives "16,00", and
-            ' after removing the comma Val("1.1600") = 1.16. The "00" keeps single digits aligned:
+            ' only "." as the decimal mark, so the rate's own separator is removed: rate 16
+            ' formats as "16.00" or "16,00", and Val("1.1600") = 1.16; rate 12.5 gives 1.125.
+            ' The "00" keeps single digits aligned:
             ' rate 8 gives "08.00" and a divisor of 1.08. This works only while the rate is below
             ' 100. For cant = 3 and rate 16, 4 / 1.16 = 3.448..., which is then passed to
             ' My_Formati with decTot.
             preciotest = My_Formati(preciotest /
-                                        Val("1." & Replace(Format((DevTaxNowValorDbl(0)), "00.00"), ",", "")), decTot, 0)
+                                        Val("1." & Replace(Replace(Format((DevTaxNowValorDbl(0)), "00.00"), ",", ""), ".", "")), decTot, 0)
         End If
 
         ' Each sample row uses one tax entry; the product code, description and tax name all come
@@ -291,21 +291,21 @@ Partial Public Class Fiscales
         preciotest = 1 + cant
         If yesIva Then
             preciotest = My_Formati(preciotest /
-                                        Val("1." & Replace(Format((DevTaxNowValorDbl(1)), "00.00"), ",", "")), decTot, 0)
+                                        Val("1." & Replace(Replace(Format((DevTaxNowValorDbl(1)), "00.00"), ",", ""), ".", "")), decTot, 0)
         End If
         dgvData2.Rows.Add(1, "P2", "Prueba " & DevTaxNameSTR(1), preciotest, preciotest, DevTaxNameSTR(1), DevUniMedidaStr(0), "Sin Garantia", "Dep", "", "", 0, 0, 0, "", 0, 0, 0, 2)
 
         preciotest = 1 + cant
         If yesIva Then
             preciotest = My_Formati(preciotest /
-                                        Val("1." & Replace(Format((DevTaxNowValorDbl(2)), "00.00"), ",", "")), decTot, 0)
+                                        Val("1." & Replace(Replace(Format((DevTaxNowValorDbl(2)), "00.00"), ",", ""), ".", "")), decTot, 0)
         End If
         dgvData2.Rows.Add(1, "P3", "Prueba " & DevTaxNameSTR(2), preciotest, preciotest, DevTaxNameSTR(2), DevUniMedidaStr(0), "Sin Garantia", "Dep", "", "", 0, 0, 0, "", 0, 0, 0, 2)
 
         preciotest = 1 + cant
         If yesIva Then
             preciotest = My_Formati(preciotest /
-                                        Val("1." & Replace(Format((DevTaxNowValorDbl(3)), "00.00"), ",", "")), decTot, 0)
+                                        Val("1." & Replace(Replace(Format((DevTaxNowValorDbl(3)), "00.00"), ",", ""), ".", "")), decTot, 0)
         End If
         dgvData2.Rows.Add(1, "P4", "Prueba " & DevTaxNameSTR(3), preciotest, preciotest, DevTaxNameSTR(3), DevUniMedidaStr(0), "Sin Garantia", "Dep", "", "", 0, 0, 0, "", 0, 0, 0, 2)
 
