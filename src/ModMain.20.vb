@@ -117,14 +117,14 @@ Partial Module ModMain
                     ' the sale and profit sections as stored, after the currency conversion.
                     If yesIva Then
                         ' The divisor is built as text. The rate is formatted with two integer and
-                        ' two decimal digits, any comma is dropped, "1." is put in front, and Val
-                        ' reads the result with a period as the decimal point. A rate of 16 gives
-                        ' "16,00" or "16.00", which becomes "1.1600" or "1.16.00"; Val stops at
-                        ' the second period, so both yield 1.16. A rate of 8 gives 1.08 and a rate
+                        ' two decimal digits, its comma or period is dropped, "1." is put in front,
+                        ' and Val reads the result with a period as the decimal point. A rate of 16
+                        ' gives "16,00" or "16.00", which becomes "1.1600", so 1.16; 12.5 gives
+                        ' 1.125. A rate of 8 gives 1.08 and a rate
                         ' of 0 gives 1. The divisor equals 1 + rate/100 only while the rate stays
                         ' below 100.
-                        Precio_b04_Producto = My_Formati(Precio_b04_Producto / Val("1." & Replace(Format(TaxesDiferenciales2, "00.00"), ",", "")), decTot, 0)
-                        Precio_b05_Producto = My_Formati(Precio_b05_Producto / Val("1." & Replace(Format(TaxesDiferenciales2, "00.00"), ",", "")), decTot, 0)
+                        Precio_b04_Producto = My_Formati(Precio_b04_Producto / Val("1." & Replace(Replace(Format(TaxesDiferenciales2, "00.00"), ",", ""), ".", "")), decTot, 0)
+                        Precio_b05_Producto = My_Formati(Precio_b05_Producto / Val("1." & Replace(Replace(Format(TaxesDiferenciales2, "00.00"), ",", ""), ".", "")), decTot, 0)
                     End If
 
                     ' Only unit codes 0 and 6 get rows of their own, and their quantities are
