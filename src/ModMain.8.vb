@@ -94,7 +94,7 @@ Partial Module ModMain
                     If iAmount > 0 Then
                         ' Takes the tax out of a tax-inclusive total. A rate of 16 builds "1.16"
                         ' whether the culture writes "16.00" or "16,00", so 116 / 1.16 = 100.
-                        If yesIva Then iAmount = My_Formati(iAmount / Val("1." & Replace(Format(iTaxValor, "00.00"), ",", "")), decTot, 0)
+                        If yesIva Then iAmount = My_Formati(iAmount / Val("1." & Replace(Replace(Format(iTaxValor, "00.00"), ",", ""), ".", "")), decTot, 0)
                         ' Tax on the net amount at a rate rounded to two decimals: 100 * 16 / 100
                         ' = 16. When yesIva is off, ptotalsalidas is treated as already net.
                         iTexAmount = My_Formati(iAmount * CDbl(Format(iTaxValor, "00.00")) / 100, decTot, 0)
