@@ -248,9 +248,9 @@ Partial Public Class ReportsAll
                             tasa = DevTaxNowValorDbl(dato(6))
                             ' Strips tax from a tax-inclusive total. The divisor is built as text
                             ' so that a rate of 16 gives 1.16 whether Format writes "16.00" or
-                            ' "16,00". Val reads only up to a second dot, so "1.16.00" and
-                            ' "1.1600" both give 1.16. Example: 116 / 1.16 = 100.
-                            dato(8) = My_Formati(dato(8) / Val("1." & Replace(Format(tasa, "00.00"), ",", "")), decTot, 0)
+                            ' "16,00": the separator is dropped and Val reads "1.1600" as 1.16,
+                            ' and 12.5 as 1.125. Example: 116 / 1.16 = 100.
+                            dato(8) = My_Formati(dato(8) / Val("1." & Replace(Replace(Format(tasa, "00.00"), ",", ""), ".", "")), decTot, 0)
                             ' Uses the net value just written into dato(8), so this must stay
                             ' after the previous line. Example: 100 * 16 / 100 = 16.
                             dato(18) = My_Formati(dato(8) * Format(tasa, "00.00") / 100, decTot, 0)
@@ -370,7 +370,7 @@ Partial Public Class ReportsAll
                             tasa = 0
                         End If
 
-                        dato(8) = My_Formati(dato(8) / Val("1." & Replace(Format(tasa, "00.00"), ",", "")), decTot, 0)
+                        dato(8) = My_Formati(dato(8) / Val("1." & Replace(Replace(Format(tasa, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dato(18) = My_Formati(dato(8) * Format(tasa, "00.00") / 100, decTot, 0)
                     End If
                 End If
