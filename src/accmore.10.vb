@@ -73,22 +73,21 @@ Partial Public Class accmore
                         portaxx = 0
                     End If
                     ' Strips tax from the tier price. The rate is padded to two integer digits and
-                    ' appended after "1.", and Val stops at the second dot, so 16 gives 1.16 and 5
-                    ' gives 1.05. The comma is removed so the same digits result when the decimal
-                    ' separator is a comma.
-                    Dim costCal = costvi / Val("1." & Replace(Format(portaxx, "00.00"), ",", ""))
+                    ' appended after "1." without its decimal separator, so 16 gives 1.16, 5 gives
+                    ' 1.05 and 12.5 gives 1.125, whether the separator is a comma or a dot.
+                    Dim costCal = costvi / Val("1." & Replace(Replace(Format(portaxx, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(10, i).Value = My_Formati(DevPorcent(costp_, costCal), decTot, 1)
 
-                    costCal = costv1 / Val("1." & Replace(Format(portaxx, "00.00"), ",", ""))
+                    costCal = costv1 / Val("1." & Replace(Replace(Format(portaxx, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(12, i).Value = My_Formati(DevPorcent(costp_, costCal), decTot, 1)
 
-                    costCal = costv2 / Val("1." & Replace(Format(portaxx, "00.00"), ",", ""))
+                    costCal = costv2 / Val("1." & Replace(Replace(Format(portaxx, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(14, i).Value = My_Formati(DevPorcent(costp_, costCal), decTot, 1)
 
-                    costCal = costv3 / Val("1." & Replace(Format(portaxx, "00.00"), ",", ""))
+                    costCal = costv3 / Val("1." & Replace(Replace(Format(portaxx, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(16, i).Value = My_Formati(DevPorcent(costp_, costCal), decTot, 1)
 
-                    costCal = costv4 / Val("1." & Replace(Format(portaxx, "00.00"), ",", ""))
+                    costCal = costv4 / Val("1." & Replace(Replace(Format(portaxx, "00.00"), ",", ""), ".", ""))
                     ' Tier 5 is compared against the cost multiplied by column 23 (costUni), not
                     ' the unit cost. Example: unit cost 2.50 with column 23 = 12 is compared
                     ' against 30.
@@ -331,15 +330,15 @@ Partial Public Class accmore
 
                 ' Same tax divisor as in the cost adjustment: 12 gives 1.12. A tax name matching
                 ' none of the first three gives 0, so the divisor is 1.
-                Dim divii = prec2 / Val("1." & Replace(Format(porciva, "00.00"), ",", ""))
+                Dim divii = prec2 / Val("1." & Replace(Replace(Format(porciva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, i).Value = My_Formati(DevPorcent(prec1_, divii), decTot, 1)
-                divii = prec3 / Val("1." & Replace(Format(porciva, "00.00"), ",", ""))
+                divii = prec3 / Val("1." & Replace(Replace(Format(porciva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, i).Value = My_Formati(DevPorcent(prec1_, divii), decTot, 1)
-                divii = prec4 / Val("1." & Replace(Format(porciva, "00.00"), ",", ""))
+                divii = prec4 / Val("1." & Replace(Replace(Format(porciva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, i).Value = My_Formati(DevPorcent(prec1_, divii), decTot, 1)
-                divii = prec5 / Val("1." & Replace(Format(porciva, "00.00"), ",", ""))
+                divii = prec5 / Val("1." & Replace(Replace(Format(porciva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, i).Value = My_Formati(DevPorcent(prec1_, divii), decTot, 1)
-                divii = prec6 / Val("1." & Replace(Format(porciva, "00.00"), ",", ""))
+                divii = prec6 / Val("1." & Replace(Replace(Format(porciva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(18, i).Value = My_Formati(DevPorcent(prec1, divii), decTot, 1)
 
                 If dbchargue.Item(10, i).Value < 0 Then dbchargue.Item(10, i).Value = 0
