@@ -76,23 +76,23 @@ Partial Public Class accmore
                     'estableciendo nueva cantidad para unitario
                     If Lcacc = 0 Then
                         'establecer para unitario
-                        PUnit = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        PUnit = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(10, I).Value = My_Formati(Ab, decTot, 1)
                     ElseIf Lcacc = 1 Then
                         'establecer para distribuidor
-                        l6 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l6 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(12, I).Value = My_Formati(Ab, decTot, 1)
                     ElseIf Lcacc = 2 Then
                         'establecer para orden medica
-                        l7 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l7 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(14, I).Value = My_Formati(Ab, decTot, 1)
                     ElseIf Lcacc = 3 Then
                         'establecer para medmayor
-                        l8 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l8 = My_Formati((DevPrecioVal(l15, Ab, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(16, I).Value = My_Formati(Ab, decTot, 1)
                     ElseIf Lcacc = 4 Then
                         'establecer para unitario
-                        l9 = My_Formati((DevPrecioVal(l16, Ab, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l9 = My_Formati((DevPrecioVal(l16, Ab, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(18, I).Value = My_Formati(Ab, decTot, 1)
                     End If
                 Else
@@ -103,35 +103,35 @@ Partial Public Class accmore
                     ' leaves that price as it was.
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        PUnit = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        PUnit = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(10, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                     'establecer para distribuidor
                     Abl = CDbl(dbchargue.Item(12, I).Value)
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        l6 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l6 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(12, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                     'establecer para orden medica
                     Abl = CDbl(dbchargue.Item(14, I).Value)
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        l7 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l7 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(14, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                     'establecer para medmayor
                     Abl = CDbl(dbchargue.Item(16, I).Value)
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        l8 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l8 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(16, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                     'establecer para unitario
                     Abl = CDbl(dbchargue.Item(18, I).Value)
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        l9 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Format(Piva, "00.00"), ",", "")), decTot, 0)
+                        l9 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(18, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                 End If
@@ -209,15 +209,15 @@ Partial Public Class accmore
                 Dim parao As Double
                 ' Margins are taken on the price without tax. A price of 116 at rate 16 gives
                 ' parao = 100, which goes with the total cost into DevPorcent.
-                parao = Ung / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = Ung / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, I).Value = My_Formati(DevPorcent(l10, parao), decTot, 1)
-                parao = Lprecio2 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = Lprecio2 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, I).Value = My_Formati(DevPorcent(l10, parao), decTot, 1)
-                parao = Lprecio3 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = Lprecio3 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, I).Value = My_Formati(DevPorcent(l10, parao), decTot, 1)
-                parao = Lprecio4 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = Lprecio4 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, I).Value = My_Formati(DevPorcent(l10, parao), decTot, 1)
-                parao = Lprecio5 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = Lprecio5 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 ' The fifth level is measured against l12, the total cost times column 23.
                 dbchargue.Item(18, I).Value = My_Formati(DevPorcent(l12, parao), decTot, 1)
                 'si alguno de los porcentajes nos sale negativo..
@@ -352,15 +352,15 @@ Partial Public Class accmore
                 Dim parao As Double
                 ' Same rule as the other margin recalculations: the price net of tax against l15,
                 ' and against l16 for the fifth level.
-                parao = l5 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = l5 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, I).Value = My_Formati(DevPorcent(l15, parao), decTot, 1)
-                parao = l6 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = l6 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, I).Value = My_Formati(DevPorcent(l15, parao), decTot, 1)
-                parao = l7 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = l7 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, I).Value = My_Formati(DevPorcent(l15, parao), decTot, 1)
-                parao = l8 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = l8 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, I).Value = My_Formati(DevPorcent(l15, parao), decTot, 1)
-                parao = l9 / Val("1." & Replace(Format(Piva, "00.00"), ",", ""))
+                parao = l9 / Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(18, I).Value = My_Formati(DevPorcent(l16, parao), decTot, 1)
                 'si alguno de los porcentajes nos sale negativo..
                 If CDbl(dbchargue.Item(10, I).Value) < 0 Then dbchargue.Item(10, I).Value = 0
