@@ -350,18 +350,18 @@ finalizar:
                         dbchargue(8, n).Value = My_Formati(mipreciolibrei, decTot, 1)
 
                         ' Builds the tax divisor as text. With otroIva 12, Format gives "12.00" or
-                        ' "12,00"; the comma is removed and Val reads "1.12", stopping at any
-                        ' second dot. So an old price of 112 becomes 100 before tax. Val always
+                        ' "12,00"; the separator is removed and Val reads "1.1200" as 1.12. So an
+                        ' old price of 112 becomes 100 before tax. Val always
                         ' reads "." as the decimal point.
-                        ultimaConversion = viejoprecio1 / Val("1." + Replace(Format(otroIva, "00.00"), ",", ""))
+                        ultimaConversion = viejoprecio1 / Val("1." + Replace(Replace(Format(otroIva, "00.00"), ",", ""), ".", ""))
                         dbchargue(10, n).Value = My_Formati(DevPorcent(mipreciolibrei, ultimaConversion), decTot, 1)
-                        ultimaConversion = viejoprecio2 / Val("1." + Replace(Format(otroIva, "00.00"), ",", ""))
+                        ultimaConversion = viejoprecio2 / Val("1." + Replace(Replace(Format(otroIva, "00.00"), ",", ""), ".", ""))
                         dbchargue(12, n).Value = My_Formati(DevPorcent(mipreciolibrei, ultimaConversion), decTot, 1)
-                        ultimaConversion = viejoprecio3 / Val("1." + Replace(Format(otroIva, "00.00"), ",", ""))
+                        ultimaConversion = viejoprecio3 / Val("1." + Replace(Replace(Format(otroIva, "00.00"), ",", ""), ".", ""))
                         dbchargue(14, n).Value = My_Formati(DevPorcent(mipreciolibrei, ultimaConversion), decTot, 1)
-                        ultimaConversion = viejoprecio4 / Val("1." + Replace(Format(otroIva, "00.00"), ",", ""))
+                        ultimaConversion = viejoprecio4 / Val("1." + Replace(Replace(Format(otroIva, "00.00"), ",", ""), ".", ""))
                         dbchargue(16, n).Value = My_Formati(DevPorcent(mipreciolibrei, ultimaConversion), decTot, 1)
-                        ultimaConversion = viejoprecio5 / Val("1." + Replace(Format(otroIva, "00.00"), ",", ""))
+                        ultimaConversion = viejoprecio5 / Val("1." + Replace(Replace(Format(otroIva, "00.00"), ",", ""), ".", ""))
                         ' Price 5 is compared with the final price, not with the price before that
                         ' factor.
                         dbchargue(18, n).Value = My_Formati(DevPorcent(mipreciofinali, ultimaConversion), decTot, 1)
