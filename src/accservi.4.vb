@@ -135,18 +135,18 @@ Partial Public Class accservi
                 dbchargue.Item(15, i).Value = My_Formati(acc4, decTot, 1)
                 dbchargue.Item(17, i).Value = My_Formati(acc5, decTot, 1)
                 ' Val always reads "." as the decimal point, so the tax rate is turned into a
-                ' divisor by text. With a comma decimal separator, 21 formats as "21,00", the
-                ' comma is dropped, and "1.2100" gives 1.21, so a price of 121 nets 100. The
+                ' divisor by text. 21 formats as "21,00" or "21.00", the separator is dropped,
+                ' and "1.2100" gives 1.21, so a price of 121 nets 100. The
                 ' "00.00" pattern assumes a rate below 100 with at most two decimals.
-                precioSinIva = acc1 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc1 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1) '% Porcentaje1
-                precioSinIva = acc2 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc2 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio 2        % Porcentaje2
-                precioSinIva = acc3 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc3 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio 3 % Porcentaje3
-                precioSinIva = acc4 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc4 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio4  % Porcentaje4
-                precioSinIva = acc5 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc5 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 ' Price 5's margin is measured against cost times column 23, not against cost
                 ' alone like the other four prices.
                 dbchargue.Item(18, i).Value = My_Formati(DevPorcent(cantidad, precioSinIva), decTot, 1)  'Precio5 % Porcentaje5
@@ -261,15 +261,15 @@ Partial Public Class accservi
                 dbchargue.Item(15, i).Value = My_Formati(acc4, decTot, 1)
                 dbchargue.Item(17, i).Value = My_Formati(acc5, decTot, 1)
                 ' Same text-built divisor as in CambiarPrecios, so the same rate range applies.
-                precioSinIva = acc1 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc1 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1) '% Porcentaje1
-                precioSinIva = acc2 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc2 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio 2        % Porcentaje2
-                precioSinIva = acc3 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc3 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio 3 % Porcentaje3
-                precioSinIva = acc4 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc4 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, i).Value = My_Formati(DevPorcent(preciocosto, precioSinIva), decTot, 1)  'Precio4  % Porcentaje4
-                precioSinIva = acc5 / Val("1." & Replace(Format(CDbl(iva), "00.00"), ",", ""))
+                precioSinIva = acc5 / Val("1." & Replace(Replace(Format(CDbl(iva), "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(18, i).Value = My_Formati(DevPorcent(cantidad, precioSinIva), decTot, 1)  'Precio5 % Porcentaje5
                 If CDbl(dbchargue.Item(10, i).Value) < 0 Then dbchargue.Item(10, i).Value = 0
                 If CDbl(dbchargue.Item(12, i).Value) < 0 Then dbchargue.Item(12, i).Value = 0
