@@ -162,7 +162,7 @@ Partial Public Class Facturacion
 
         ' Only the page that prints the last row gets the totals. Every earlier page ends in the
         ' Else branch.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             ' Pads the gap left by unused row slots so the totals block stays at the same height
             ' on the page. For example, with MaxItems 20 and 12 rows on this page, it adds 8 Arial
