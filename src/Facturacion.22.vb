@@ -330,10 +330,11 @@ Partial Public Class Facturacion
 
             End If
 
-            ' The counters are reset so that the next print job starts again at the first row.
-            ' Page1 is not reset here.
+            ' The counters are reset so that the next print job starts again at the first row
+            ' and page.
             ItemsImpresos = 0
             ItemsActuales = 0
+            Page1 = 1
             CorX = 0
             Cory = 20
 
