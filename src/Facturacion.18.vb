@@ -395,6 +395,7 @@ Partial Public Class Facturacion
                 Cory += Fuentex.GetHeight(ev.Graphics)
                 Fuentex = New Font("Arial", 8, FontStyle.Bold)
                 ev.Graphics.DrawString(FisMsgDynamic.ToString, Fuentex, Brushes.Black, 0, Cory)
+                Cory += Fuentex.GetHeight(ev.Graphics)
             End If
             If MensajeEnFacturayNotas.ToString <> "" Then
                 Dim Revisar As Integer = Microsoft.VisualBasic.Len(MensajeEnFacturayNotas.ToString)
