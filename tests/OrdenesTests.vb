@@ -497,4 +497,39 @@ Public Class OrdenesTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>n lines as the order and the reception grids hold them: one unit of 1.00 at 16 %.</summary>
+    Private Shared Function Lineas(n As Integer) As DataGridView
+        Dim g As New DataGridView With {.AllowUserToAddRows = False}
+        For c As Integer = 0 To 10 : g.Columns.Add("c" & c, "") : Next
+        For i As Integer = 1 To n : g.Rows.Add("1", "C" & i, "ARTICULO " & i, "1", "", "1", "1", "UNI", "", "", "16") : Next
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub LaOrdenYLaRecepcionImprimenLaUltimaLineaTrasUnaHojaLlena()
+        Dim hoy As String = Today.ToShortDateString()
+        Dim orden = Function(modelo As String) New Func(Of DataGridView, Boolean)(Function(g) New Facturacion().OrdendeCompra("1", modelo, "", g, 10, 11.6, 0, 0, 0, 0, False, "SUMINISTROS ALFA", "J123456789",
+            "CARACAS", "0212", hoy, hoy, "", "", "", "", 11.6, "10", 0, 10, 0, 0, 0, 0, 1.6, 0, 0, "Bs", 1, 0, 0, "", True))
+        Dim recepcion As Func(Of DataGridView, Boolean) = Function(g) New Facturacion().RecepciiondeMercancia("1", "", g, 0, 0, 0, 0, 0, 0, False, "SUMINISTROS ALFA", "J123456789",
+            "Factura", "F-1001", hoy, hoy, "", "10:00", "", "", 0, "10", 0, 0, 0, 0, 0, 0, 0, 0, 0, "Bs", 1, 0, 0, "", True)
+        Using d As New Dialogos
+            Datos()
+            Dim Hojas = Function(vista As Func(Of DataGridView, Boolean), n As Integer)
+                            d.Paginas.Clear()
+                            vista(Lineas(n))
+                            Return d.Paginas.Single()
+                        End Function
+            For Each vista In {orden("Estandar"), orden("Ticket"), recepcion}
+                ' The fewest lines that take two sheets are one more than a full sheet holds, so
+                ' twice a full sheet fits on two sheets.
+                Dim bajo As Integer = 1, alto As Integer = 300
+                While bajo < alto
+                    Dim m As Integer = (bajo + alto) \ 2
+                    If Hojas(vista, m) >= 2 Then alto = m Else bajo = m + 1
+                End While
+                Assert.Equal(2, Hojas(vista, 2 * (bajo - 1)))
+            Next
+        End Using
+    End Sub
 End Class
