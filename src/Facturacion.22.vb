@@ -166,9 +166,8 @@ Partial Public Class Facturacion
 
             ' Pads the gap left by unused row slots so the totals block stays at the same height
             ' on the page. For example, with MaxItems 20 and 12 rows on this page, it adds 8 Arial
-            ' 7 bold line heights. If more than MaxItems rows fit, the padding is negative and
-            ' moves the totals up.
-            Cory += (MaxItems - ItemsActuales) * Fuente.GetHeight(ev.Graphics)
+            ' 7 bold line heights. When more than MaxItems rows fit, no padding is added.
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * Fuente.GetHeight(ev.Graphics)
 
             CorX = ev.MarginBounds.Left - 70
             If Plt_Opciones(58) = 1 Then
