@@ -198,7 +198,7 @@ Partial Public Class Facturacion
         ' On the last page, each unused row adds 15 units so the totals block lands at the same
         ' height however many items were printed. Example: MaxItems 20 and 12 rows used add 120.
         If ItemsImpresos > MaximoTotal Then
-            Cory += (MaxItems - ItemsActuales) * 15
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * 15
             Cory += 20
             If Plt_Opciones(4) = 1 Then
                 ev.Graphics.DrawString("Total Items " + CType(ItemsImpresos, String), New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
