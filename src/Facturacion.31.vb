@@ -515,7 +515,7 @@ Partial Public Class Facturacion
             ev.Graphics.DrawLine(px, CorX, Cory, ev.MarginBounds.Width + 160, Cory)
             Cory += 5
             If Plt_Opciones(4) = 1 Then
-                ev.Graphics.DrawString("Items Impresos " + CStr(ItemsActuales) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " + CStr(ItemsImpresos) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ' Only the per-page line count resets. ItemsImpresos is kept so the next page resumes
             ' at the next row. The number shown above counts lines, not rows.
