@@ -14,7 +14,7 @@ Partial Public Class Facturacion
     ''' Print handler for one page of a legal-format document; grouped documents go to Flegal_AGR
     ''' instead. State survives between pages in fields: ItemsImpresos is the next item row in Objtt
     ''' across the whole job, and ItemsActuales counts rows used on the current page. A page
-    ''' continues only while ItemsImpresos is below MaximoTotal.
+    ''' continues only while ItemsImpresos has not passed MaximoTotal.
     ''' </summary>
     Private Sub Flegalx(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         If Estagrupada Then
@@ -141,7 +141,7 @@ Partial Public Class Facturacion
             ' The loop stops when the page's row count reaches MaxItems or the item index passes
             ' MaximoTotal. A single item can use up to four rows: the item, a lot line and two
             ' serial lines.
-            While Not ItemsActuales = MaxItems
+            While ItemsActuales < MaxItems
                 If ItemsImpresos > MaximoTotal Then Exit While ' flegal
                 ' The font is reset for each item because the discount text shrinks it.
                 fuente = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
@@ -246,10 +246,10 @@ Partial Public Class Facturacion
 
             ' Last page: totals, legends and barcode are printed here, then the job state is
             ' reset.
-            If ItemsImpresos >= MaximoTotal Then
+            If ItemsImpresos > MaximoTotal Then
                 ' Skips the unused rows so the totals always start MaxItems rows below the column
                 ' heads. For example, 20 rows with 14 used and a row height of 17 moves down 102.
-                Cory += ((MaxItems - ItemsActuales) * alturaitems)
+                Cory += (Math.Max(0, MaxItems - ItemsActuales) * alturaitems)
 
                 fuente = New Font("Arial", 8, FontStyle.Bold)
 
@@ -683,8 +683,7 @@ Partial Public Class Facturacion
             Else
                 If Plt_Opciones(4) = 1 Then
                     Cory += margencasillas
-                    ' This shows page rows, including lot and serial lines, not the item count.
-                    ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font("Arial", 08, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                    ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", 08, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
                 End If
                 ' Only the page row counter and y reset here. ItemsImpresos keeps the position for
                 ' the next page.
