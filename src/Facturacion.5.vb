@@ -277,7 +277,7 @@ Partial Public Class Facturacion
         ' page to page. ItemsActuales counts the printed lines on this page, including wrapped
         ' descriptions, lot lines and serial lines. The loop ends when ItemsActuales reaches
         ' MaxItems, or when the row index passes MaximoTotal.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
 
             If ItemsImpresos > MaximoTotal Then Exit Do
             actualFont = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
@@ -427,11 +427,11 @@ Partial Public Class Facturacion
         End If
 
         '/////-------------Fin de Cuerpo total de items
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             ' This pads the unused lines of the page so the totals always start at the same
             ' height. For example, with MaxItems 20, 14 lines used and RetY 16, Cory moves down
             ' 96.
-            Cory += (MaxItems - ItemsActuales) * RetY
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * RetY
 
             actualFont = New Font("Arial", 8, FontStyle.Bold)
 
@@ -836,7 +836,7 @@ Partial Public Class Facturacion
         Else
             If Plt_Opciones(4) = 1 Then
                 Cory += RetX
-                ev.Graphics.DrawString("Items Impresos " & CStr(ItemsActuales) & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " & CStr(ItemsImpresos) & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ' Only the page line count is reset here. ItemsImpresos keeps its value, so the next
             ' page resumes at the next grid row.
