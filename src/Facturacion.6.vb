@@ -181,7 +181,7 @@ Partial Public Class Facturacion
         ' ItemsActuales is compared with MaxItems, the rows per page. ItemsImpresos indexes
         ' VirtualGrid and keeps counting from page to page. A wrapped description uses two rows of
         ' the page quota.
-        While ItemsActuales <> MaxItems
+        While ItemsActuales < MaxItems
             If ItemsImpresos > MaximoTotal Then
                 Exit While
             End If
@@ -226,13 +226,13 @@ Partial Public Class Facturacion
 
         ' Once every item has been printed, this page gets the totals and footer. Otherwise the
         ' page ends with a continuation note.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
 
             ' Blank rows are skipped for the unused part of the page quota, so the totals always
             ' start at the same height. For example, MaxItems 20, 14 used and a row height of 15
             ' give an extra 90.
-            Cory = Cory + ((MaxItems - ItemsActuales) * ArticuloAlto)
+            Cory = Cory + (Math.Max(0, MaxItems - ItemsActuales) * ArticuloAlto)
             f = New Font("Arial", 8, FontStyle.Bold)
             ' Cory_final1 marks the end of the item area. Footer messages grow downward from it in
             ' Y2b, apart from the totals, which grow in Cory on the right.
@@ -724,7 +724,7 @@ Partial Public Class Facturacion
             ' while ItemsActuales restarts the row quota for the next page.
             If Plt_Opciones(4) = 1 Then
                 Cory += FtopDatos
-                ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ItemsActuales = 0
             Cory = 0
