@@ -165,7 +165,7 @@ Partial Public Class Facturacion
         ' Each pass prints one item from Objtt, indexed by ItemsImpresos, which runs across all
         ' pages. ItemsActuales counts physical rows on this page, so a wrapped description or
         ' serial rows use up page capacity. A page can therefore hold fewer items than MaxItems.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
 
             ' Stops this page once the global index has passed MaximoTotal.
             If ItemsImpresos > MaximoTotal Then
@@ -262,12 +262,12 @@ Partial Public Class Facturacion
 
         ' Only the last page gets totals, legends and the barcode. Earlier pages end with a
         ' continuation note.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             ' Pads down to where a full page of rows would end, so the totals block starts at the
             ' same height however many rows were printed. For example, with MaxItems 20,
             ' ItemsActuales 12 and Filainter1 15, Cory moves 120 down.
-            Cory = Cory + (MaxItems - ItemsActuales) * Filainter1
+            Cory = Cory + Math.Max(0, MaxItems - ItemsActuales) * Filainter1
             Dim rtrning1 As String
 
             Dim ggty1 As Integer
@@ -676,7 +676,7 @@ Partial Public Class Facturacion
             ' row count and the vertical position restart.
             If (Plt_Opciones(4) = 1) Then
                 Cory = Cory + Filah1
-                ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font(("Arial"), 8.0F, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font(("Arial"), 8.0F, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ' The whole method runs again for the next page, so the header and column titles are
             ' redrawn there.
