@@ -190,7 +190,7 @@ Partial Public Class Facturacion
         ' Fills the page until the row budget MaxItems is used or the item index passes
         ' MaximoTotal. ItemsImpresos advances once per item, while ItemsActuales advances once per
         ' printed row, including wrapped description and serial rows.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
             If ItemsImpresos > MaximoTotal Then
                 Exit Do
             End If
@@ -295,12 +295,12 @@ Partial Public Class Facturacion
         ' Last page. The totals, legends and barcode are drawn only here. Otherwise the Else
         ' branch sets HasMorePages and keeps ItemsImpresos, so the next call resumes at the first
         ' item not yet printed.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             ' Moves the cursor past the unused item rows so the totals always start at the same
             ' height on the form. Example: with MaxItems 20 and 14 rows used, it adds 6 *
             ' FilaMinima.
-            Cory += (MaxItems - ItemsActuales) * FilaMinima
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * FilaMinima
             TFont = New Font("Arial", 8, FontStyle.Bold)
 
 
@@ -701,7 +701,7 @@ Partial Public Class Facturacion
             ' page continues the list.
             If Plt_Opciones(4) = 1 Then
                 Cory += EsPANTALLA
-                ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
 
             End If
             ItemsActuales = 0
