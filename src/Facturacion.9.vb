@@ -282,7 +282,7 @@ Partial Public Class Facturacion
             ' Runs until the lines used on this page reach MaxItems or the items run out. A
             ' wrapped description or a lot line each take an extra unit from the page capacity, so
             ' fewer items fit per page.
-            While Not ItemsActuales = MaxItems
+            While ItemsActuales < MaxItems
                 If (ItemsImpresos > MaximoTotal) Then
                     Exit While
                 End If
@@ -471,8 +471,8 @@ Partial Public Class Facturacion
             ' Totals are printed only after the last item. First Cory is pushed down by the unused
             ' item lines, so the totals always sit at the same height. Example: MaxItems 20, 12
             ' lines used, incy 12 gives 96 units down.
-            If ItemsImpresos >= MaximoTotal Then 'Si se totalizo la materia
-                Cory += (MaxItems - ItemsActuales) * incy
+            If ItemsImpresos > MaximoTotal Then 'Si se totalizo la materia
+                Cory += Math.Max(0, MaxItems - ItemsActuales) * incy
 
                 If Plt_Opciones(4) = 1 Then
                     ev.Graphics.DrawString("Total Items " & ItemsImpresos, New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
@@ -744,7 +744,7 @@ Partial Public Class Facturacion
                 ' last page.
                 If Plt_Opciones(4) = 1 Then
                     Cory += inc
-                    ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
+                    ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Drawing.Font("Arial", Plt_Opciones(47), FontStyle.Bold),
                                  Brushes.Black,
                              Plt_Opciones(24) + CorX,
                             Cory)
