@@ -161,7 +161,7 @@ Partial Public Class Facturacion
 
             ' ItemsActuales counts rows used on this page, while ItemsImpresos counts grid rows
             ' printed over the whole document and doubles as the grid row index.
-            While ItemsActuales <> MaxItems
+            While ItemsActuales < MaxItems
                 If ItemsImpresos > MaximoTotal Then Exit While
 
 
@@ -213,11 +213,11 @@ Partial Public Class Facturacion
                 Cory += incremento2
             End If
             '--------------------------------------------
-            If ItemsImpresos >= MaximoTotal Then
+            If ItemsImpresos > MaximoTotal Then
                 ' Pads the rows left empty on this page so the totals block always starts at the
                 ' same height. Example: MaxItems 20 with 12 rows used and incremento2 of 12 gives
                 ' 96 units of padding.
-                Cory += (MaxItems - ItemsActuales) * incremento2
+                Cory += Math.Max(0, MaxItems - ItemsActuales) * incremento2
 
                 ' Top edge of the totals frame.
                 cortepage = Cory - 1
@@ -391,7 +391,7 @@ Partial Public Class Facturacion
                 ' the first unprinted grid row.
                 If Plt_Opciones(4) = 1 Then
                     Cory += incremento
-                    ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(24) + CorX, Cory)
+                    ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(24) + CorX, Cory)
                 End If
                 ItemsActuales = 0
                 Cory = 0
