@@ -130,7 +130,7 @@ Partial Public Class Facturacion
 
         ' Each pass uses at least one row of the MaxItems page budget. A description that wraps
         ' uses a second row too, since it adds an extra increment to ItemsActuales.
-        While ItemsActuales <> MaxItems
+        While ItemsActuales < MaxItems
 
             ' Stops only once the index passes MaximoTotal, so the row at index MaximoTotal itself
             ' is still drawn.
@@ -230,10 +230,10 @@ Partial Public Class Facturacion
         End While
 
         ' Last page: the totals, notes, observations and barcode follow, then the counters reset.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             ' Moves the totals down by the rows left unused, so they land where a full page would
             ' end. Example: MaxItems 20 with 12 rows used adds 8 * AliX.
-            Cory += (MaxItems - ItemsActuales) * AliX 'Lineas Restantes
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * AliX 'Lineas Restantes
             If Plt_Opciones(4) = 1 Then
                 ev.Graphics.DrawString("Total Items " & ItemsImpresos, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
@@ -352,8 +352,7 @@ Partial Public Class Facturacion
             ev.HasMorePages = False
         Else
             If Plt_Opciones(4) = 1 Then
-                ' ItemsActuales counts rows used on this page, wrapped descriptions included.
-                ev.Graphics.DrawString("Items Impresos " & ItemsActuales & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
 
             ' ItemsImpresos is kept, so the next page resumes at the next unprinted item.
