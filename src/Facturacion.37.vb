@@ -244,7 +244,7 @@ Partial Public Class Facturacion
         Loop Until Cory >= ev.MarginBounds.Bottom - 85 OrElse ItemsImpresos > MaximoTotal
         ' These counters are fields kept between calls, so they are reset at the end. On the other
         ' branch ItemsImpresos is left as is, so the next page resumes at that item.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             CorX = ev.MarginBounds.Left - 70
             ev.Graphics.DrawLine(System.Drawing.Pens.Black, CorX, Cory, ev.MarginBounds.Width + 140, Cory)
             ItemsActuales = 0
