@@ -205,8 +205,8 @@ Partial Public Class Facturacion
             Cory += Letrasmalas.GetHeight(ev.Graphics) + 4
         Loop Until Cory >= ev.MarginBounds.Bottom Or ItemsImpresos > MaximoTotal
         ' The totals, disclaimer and barcode are drawn only on the page where ItemsImpresos has
-        ' reached MaximoTotal. Every earlier page ends with the continuation notice.
-        If Not (ItemsImpresos < MaximoTotal) Then
+        ' passed MaximoTotal. Every earlier page ends with the continuation notice.
+        If Not (ItemsImpresos <= MaximoTotal) Then
             Cory += Letrasmalas.GetHeight(ev.Graphics) + 2
             Me.CorX = 0
             Letrasmalas = New Font("Arial", 8, FontStyle.Bold)
