@@ -145,9 +145,9 @@ Partial Public Class Vendedores
 
             Letraitem = (New Font("Arial", 7, FontStyle.Regular))
             Linea += Letraitem.GetHeight(ev.Graphics)
-            ' Totals and the footer print only once the cursor reaches MaximoTotal. The footer is
+            ' Totals and the footer print only once the cursor passes MaximoTotal. The footer is
             ' drawn 20 units below the bottom margin.
-            If ItemsImpresos >= MaximoTotal Then
+            If ItemsImpresos > MaximoTotal Then
                 Dim NColum As Integer = (ev.MarginBounds.Width + 60) / 5
                 X = 20
                 Letraitem = (New Font("Arial", 8, FontStyle.Regular))
