@@ -59,8 +59,6 @@ Partial Public Class Facturacion
         IValorPagoMontos = MontosPagados : IValorPagoDetalles = MontosPagadosDet : LocalTaxIGTF = NmontoIGTF
         Cuufe1 = CUFE
         If Modeagrup = True Then
-            ' The grouped row count set here is replaced further down, where MaximoTotal is always
-            ' recomputed from Objtt.
             PreparaVirtualGrid(Objtt.ColumnCount) : Estagrupada = EpaPreplo() : MaximoTotal = VirtualGrid.RowCount - 1
         End If
         MontosPagos1.Length = 0
@@ -101,7 +99,7 @@ Partial Public Class Facturacion
         RetIslr = retencionislr
         Cond_pago1 = Cond_pago
         PedNum1 = PedNum
-        MaximoTotal = Objtt.Rows.Count - 1
+        If Modeagrup = False Then MaximoTotal = Objtt.Rows.Count - 1
         ' A new PrintDocument is created on every call, so each handler is attached only once.
         Dim LeafDocument As New PrintDocument
         LeafDocument.DefaultPageSettings.Landscape = False
