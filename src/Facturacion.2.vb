@@ -431,11 +431,12 @@ Partial Public Class Facturacion
                         MsgBox("Documento PDF Satisfactorio en Ruta (" & Left(RutaMain.ToString & EmpFolder & "Clientes\", 40) & "...)", MsgBoxStyle.Information, "Documento satisfactorio")
                         Return True
                     Else
+                        If nrft = "0" Then
+                            DisminuirNumbers("b"c)
+                        End If
                         Return False
                     End If
                 Catch ex As Exception
-                    ' Only an exception gives the new number back; this covers errors from both
-                    ' taking the number and writing the PDF.
                     If nrft = "0" Then
                         DisminuirNumbers("b"c)
                     End If
