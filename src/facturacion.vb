@@ -540,9 +540,7 @@ Partial Public Class Facturacion
                     ' VirtualGrid.
                     Dim pdff = New Clinicas.dPdf
                     ' The file is written to RutaMain & EmpFolder & "Clientes\FCT<number>.pdf".
-                    ' For example, number 125 gives "...Clientes\FCT125.pdf". The invoice number
-                    ' is rolled back only when an exception is thrown, not when this call returns
-                    ' False.
+                    ' For example, number 125 gives "...Clientes\FCT125.pdf".
                     If pdff.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\" & "FCT" & NFacturaGeneral & ".pdf",
                                          NFacturaGeneral, NControlft, 0, Obji, montoSub, MontoApagar1,
                                          MontoTotalThirds, prdes1,
@@ -560,6 +558,9 @@ Partial Public Class Facturacion
                                vbInformation, "Documento satisfactorio")
                         Return True
                     Else
+                        If nrft = "0" Then
+                            DisminuirNumbers("a")
+                        End If
                         Return False
                     End If
 
