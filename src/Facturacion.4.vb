@@ -230,7 +230,7 @@ Partial Public Class Facturacion
                         ItemsActuales += 1
                         ' A second line holds characters 91 to 180, and anything past 180
                         ' characters is not printed. Each line counts as a page row.
-                        If ouldinfo$.Length > 91 Then
+                        If ouldinfo$.Length > 90 Then
                             Cory += alturaitems
                             ev.Graphics.DrawString(Mid(ouldinfo$, 91, 90), fuente, Brushes.Black, Plt_Opciones(35), Cory)
                             ItemsActuales += 1
