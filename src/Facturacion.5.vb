@@ -408,7 +408,7 @@ Partial Public Class Facturacion
                     ItemsActuales += 1
                     ' Serials print in 90-character lines, at most two, so characters past 180 are
                     ' not shown.
-                    If Serial.Length > 91 Then
+                    If Serial.Length > 90 Then
                         Cory += RetY
                         ev.Graphics.DrawString((Microsoft.VisualBasic.Mid(Serial, 91, 90)), actualFont, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales += 1
