@@ -248,7 +248,7 @@ Partial Public Class Facturacion
                     Dim droga As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Left(droga, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
                     ItemsActuales = ItemsActuales + 1
-                    If droga.Length > 91 Then
+                    If droga.Length > 90 Then
                         Cory = Cory + Filainter1
                         ev.Graphics.DrawString(Mid(droga, 91, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales = ItemsActuales + 1
