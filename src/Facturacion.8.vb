@@ -277,7 +277,7 @@ Partial Public Class Facturacion
                     Dim SS As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Left(SS, 90), TFont, Brushes.Black, Plt_Opciones(35), Cory)
                     ItemsActuales += 1
-                    If SS.Length > 91 Then
+                    If SS.Length > 90 Then
                         Cory += FilaMinima
                         ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(SS, 91, 90), TFont, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales += 1
