@@ -363,6 +363,7 @@ Partial Public Class Facturacion
                         PrtDialog.Document = PDF
                         PrtDialog.Document.DefaultPageSettings.Landscape = False
                         PrtDialog.ShowDialog()
+                        PrtDialog.Dispose()
                         Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -415,6 +416,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = False
                         Pds.ShowDialog()
+                        Pds.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -467,6 +469,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = True
                         Pds.ShowDialog()
+                        Pds.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -515,6 +518,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = False
                         Pds.ShowDialog()
+                        Pds.Dispose()
                         Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
