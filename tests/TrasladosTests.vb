@@ -294,4 +294,15 @@ Public Class TrasladosTests
             f.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LaGuiaDeTrasladoQueLlenaLaHojaAntesDeSuUltimaLineaLaLlevaALaSiguiente()
+        Using g As New DataGridView With {.AllowUserToAddRows = False}, d As New Dialogos
+            For c As Integer = 0 To 13 : g.Columns.Add("c" & c, "") : Next
+            For i As Integer = 1 To 11 : g.Rows.Add("P" & i, "GASA " & i, 1, 5, 5, 5, "", "", "", "", "", "", "", "") : Next
+            Call New Facturacion().GuiaTraslados("1", "Carta", "", g, "CLINICA DEMO", "J-00000000-0", "Caracas", "Caracas", "0212-0000000", "", Today.ToShortDateString(),
+                "Deposito 1 (Dpto. 1) ", "ANA PEREZ", "", "2 kg, Bultos 1", "TRASLADO", "", 0, True)
+            Assert.Equal({2}, d.Paginas.ToArray())
+        End Using
+    End Sub
 End Class
