@@ -47,8 +47,11 @@ Partial Public Class Etiquet
         ' Runs until this page holds maxItems labels or the whole job reaches maximoTotal. Labels
         ' stack downward from margintop with no check against the page height.
         While ((Me.ItemsActuales < Me.maxItems) And (Me.ItemsImpresos < Me.maximoTotal))
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If Me.chktitulo.CheckState = CheckState.Checked Then
                 Dim tif As Integer = Val(Me.nuoferta.Value)
+                css.Dispose()
                 css = New Font("Arial", tif, FontStyle.Bold)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth, tif)
                 ev.Graphics.DrawString(Me.txtmensoferta.Text, css, Brushes.Black, rectx, stl)
@@ -165,6 +168,7 @@ Partial Public Class Etiquet
             Dim heightRow As Integer = css.GetHeight(ev.Graphics) * 2
 
             If Me.chkdatos.CheckState = CheckState.Checked Then
+                css.Dispose()
                 css = New Font("Arial", CInt(Val(Me.NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth - 10, heightRow)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, css, Brushes.Black, rectx, stl)
@@ -178,27 +182,37 @@ Partial Public Class Etiquet
             If Me.chkbarra.CheckState = CheckState.Checked Then
 
                 If Me.ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                    End Using
 
                 ElseIf Me.ComboBox1.Text = "Ean13" Then
                     ' Falls back to Code128 when the code is not numeric or is shorter than 13
                     ' characters.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CType(Me.Db1.Item(0, linea).Value, String).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), marginleft, margintop, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                        End Using
                     End If
 
                 ElseIf Me.ComboBox1.Text = "Qr" Then
                     ' The QR code is drawn square at sizecodeH. It advances its full height here
                     ' plus 40 below, 90 in total, while linear codes advance only 40.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), marginleft, margintop, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeH, sizecodeH)
+                    End Using
                     margintop += sizecodeH
                 Else
                     ' Any other selection is written back to the combo box as Code128, so later
                     ' labels in the job take this branch too.
                     Me.ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), marginleft, margintop, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, marginleft, margintop, sizecodeW, sizecodeH)
+                    End Using
 
                 End If
                 margintop = margintop + 40
@@ -236,6 +250,7 @@ Partial Public Class Etiquet
                     ' The font size comes from the slot's NumericUpDown, rounded to Integer. Font
                     ' throws ArgumentException for a size of zero or less, so checked slots need a
                     ' positive size.
+                    css.Dispose()
                     css = New Font("Arial", sibx(c), FStyle)
                     If Not p Then
 
@@ -358,6 +373,7 @@ Partial Public Class Etiquet
                 End If
             Next
             If Me.chkfecha.CheckState = CheckState.Checked Then
+                css.Dispose()
                 css = New Font("Arial", CInt(Val(Me.NuFecha.Value)), FontStyle.Regular)
                 Dim Fex As String = ""
                 ' Takes the first 10 characters of column 5. An empty string falls back to
@@ -374,9 +390,7 @@ Partial Public Class Etiquet
 
             End If
             ' Column 3 holds the copy count for the row, and PorActual counts copies already
-            ' printed. With 3 copies the row prints at PorActual 0, 1 and 2 before moving on. A
-            ' count of 0 or a non-numeric value makes Val give 0, so the test against -1 never
-            ' holds and the same row repeats until maximoTotal is reached.
+            ' printed. With 3 copies the row prints at PorActual 0, 1 and 2 before moving on.
             If Me.PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 Me.PorActual = 0
@@ -386,6 +400,7 @@ Partial Public Class Etiquet
             Me.ItemsImpresos += 1
             Me.ItemsActuales += 1
         End While
+        css.Dispose()
         If Me.ItemsImpresos >= Me.maximoTotal Then
             ' Counters reset so a later print job starts from zero. linea and PorActual are not
             ' reset here.

@@ -26,6 +26,8 @@ Partial Public Class Etiquet
         ' Stops at the page limit (maxItems) or once every copy of every row is printed
         ' (maximoTotal). y is never reset inside, so each label draws below the last.
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name; names 1 to 3 pick their rate and any other name gives
             ' 0.
@@ -61,11 +63,9 @@ Partial Public Class Etiquet
                 Else
 
                     If yesIva Then 'si incluye iva
-                        ' When the grid price already includes tax, divide it by 1 plus the rate.
-                        ' The two-digit format gives "16.00" or "16,00", and the divisor reads as
-                        ' 1.16 in either locale, so 116 becomes 100. The rate must be below 100 to
-                        ' fit that format.
-                        price = My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(IVA, "00.00"), ",", "")), decTot, 0)
+                        ' When the grid price already includes tax, divide it by 1 plus the rate
+                        ' over 100, so 116 at 16% becomes 100 in either locale.
+                        price = My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + CDbl(Format(IVA, "00.00")) / 100), decTot, 0)
                         ' The rate is rounded to two decimals; a base of 100 at 16% gives 16.
                         piva = My_Formati(price * CDbl(Format(IVA, "00.00")) / 100, decTot, 0)
                         piva2 = My_Formati(Db1.Item(2, linea).Value, decTot, 0)
@@ -113,6 +113,7 @@ Partial Public Class Etiquet
             End If
 
             If chkdatos.CheckState = CheckState.Checked Then
+                fontfor.Dispose()
                 fontfor = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -130,28 +131,38 @@ Partial Public Class Etiquet
 
 
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 needs a numeric code of at least 13 characters; anything else prints
                     ' as Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         y = y + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         y = y + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
 
                     ' QR is square, so both sides use the half height.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), x + m, y, CInt(sizecodeH), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeH), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 Else
                     ' Any other choice is replaced by Code128, which also changes the text shown
                     ' in the combo.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, x + m, y, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     y = y + sizecodeH
                 End If
 
@@ -196,6 +207,7 @@ Partial Public Class Etiquet
                     mediod = linea1
                     lineaPrecio = 1
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", NuLinea1.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -237,6 +249,7 @@ Partial Public Class Etiquet
                     mediod = linea1
                     lineaPrecio = 2
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", nu2.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -277,6 +290,7 @@ Partial Public Class Etiquet
                     lineaPrecio = 3
 
                 End If
+                fontfor.Dispose()
                 fontfor = New Font("Arial", nu3.Value, Weirder)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
@@ -294,6 +308,7 @@ Partial Public Class Etiquet
             End If
 
             If chkfecha.CheckState = CheckState.Checked Then
+                fontfor.Dispose()
                 fontfor = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim whichdate As String = ""
                 ' Column 5 supplies the date, first 10 characters; an empty cell falls back to
@@ -313,7 +328,7 @@ Partial Public Class Etiquet
 
 
             'Final del ciclo
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else
@@ -323,6 +338,7 @@ Partial Public Class Etiquet
             ItemsActuales += 1
 
         Loop
+        fontfor.Dispose()
         ' All labels are done, so both counters clear and the job ends.
         If ItemsImpresos >= maximoTotal Then
             ItemsImpresos = 0

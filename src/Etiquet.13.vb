@@ -54,6 +54,8 @@ Partial Public Class Etiquet
         Dim xEstilo As FontStyle
         Dim old_value As Short
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name, which is matched against the configured tax names. A
             ' name that matches none of them is treated as a 0% rate.
@@ -77,13 +79,10 @@ Partial Public Class Etiquet
                 Else
                     If yesIva Then
                         ' When stored prices already include tax, the base is recovered by
-                        ' dividing by 1 plus the rate. Val always reads "." as the decimal point
-                        ' and stops at a second one, so the divisor comes out the same with either
-                        ' decimal separator. For example, 16 formats as "16.00" or "16,00", giving
-                        ' "1.16.00" or "1.1600", and both read as 1.16. A price of 116 then splits
-                        ' into a base of 100 and tax of 16. A rate of 5 gives "05.00" and a
-                        ' divisor of 1.05.
-                        Mimporte = My_Formati(CDbl(Db1(2, linea).Value) / Val("1." & Replace(Format(P_impuesto, "00.00"), ",", "")), decTot _
+                        ' dividing by 1 plus the rate over 100, with either decimal separator. A
+                        ' price of 116 at 16 splits into a base of 100 and tax of 16, and a rate of
+                        ' 12.5 gives a divisor of 1.125.
+                        Mimporte = My_Formati(CDbl(Db1(2, linea).Value) / (1 + CDbl(Format(P_impuesto, "00.00")) / 100), decTot _
                                           , 0)
                         M_iva = My_Formati(Mimporte * CDbl(Format(P_impuesto, "00.00")) / 100, decTot, 0)
                         m_totalMasIva = My_Formati(CDbl(Db1(2, linea).Value), decTot, 0)
@@ -118,7 +117,7 @@ Partial Public Class Etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
                 ' Val and CInt round the size to whole points.
-                xFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
+                xFont.Dispose() : xFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 ' Each text line is centred in the column less its margin. The next line starts
                 ' one font height lower.
                 Dim rect4 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics))) : ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, xFont, Brushes.Black, rect4, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
@@ -135,23 +134,39 @@ Partial Public Class Etiquet
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 is drawn only for numeric codes of at least 13 characters. Any other
                     ' code in this mode falls back to Code128, so the label still gets a barcode.
                     If Not IsNumeric(Db1(0, linea).Value) Or CStr(Db1(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
+                        IXX2 = IXX2 + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1(0, linea).Value)), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
+                        IXX2 = IXX2 + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' QR codes are square, so both sides use the barcode height.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1(0, linea).Value)), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeH), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeH), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 Else
                     ' Any unrecognised type is printed as Code128, and the selector is set to
                     ' match.
-                    ComboBox1.Text = "Code128" : ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False), CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH)) : IXX2 = IXX2 + sizecodeH
+                    ComboBox1.Text = "Code128"
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, CInt(IXX + Is_widthImage), IXX2, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
+                    IXX2 = IXX2 + sizecodeH
                 End If
             End If
 
@@ -174,7 +189,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 1
                 End If
-                xFont = New Font("Arial", CSng(NuLinea1.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(NuLinea1.Value), xEstilo)
 
                 Dim rect4 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics)))
 
@@ -206,7 +221,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 2
                 End If
-                xFont = New Font("Arial", CSng(nu2.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(nu2.Value), xEstilo)
 
                 Dim rect778 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics)))
                 ev.Graphics.DrawString(stb.ToString, xFont, Brushes.Black, rect778, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
@@ -232,7 +247,7 @@ Partial Public Class Etiquet
                     stb.Length = 0 : stb.Append(muestraPrecio) : xEstilo = FontStyle.Bold
                     precioTex = tipoiva : pecioTex2 = precio2 : old_value = 3
                 End If
-                xFont = New Font("Arial", CSng(nu3.Value), xEstilo)
+                xFont.Dispose() : xFont = New Font("Arial", CSng(nu3.Value), xEstilo)
 
                 Dim rect778 As New Rectangle(IXX, IXX2, CInt(colunmMitad - WidthMargen), CInt(xFont.GetHeight(ev.Graphics))) : ev.Graphics.DrawString(stb.ToString, xFont, Brushes.Black, rect778, centro) : IXX2 = CInt(IXX2 + xFont.GetHeight(ev.Graphics))
 
@@ -245,7 +260,7 @@ Partial Public Class Etiquet
             End If
 
             If chkfecha.CheckState = CheckState.Checked Then
-                xFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
+                xFont.Dispose() : xFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim xoutfecha As String = ""
                 ' Column 5 supplies the date. Only its first 10 characters are used, and an empty
                 ' value falls back to the main screen's date.
@@ -265,7 +280,7 @@ Partial Public Class Etiquet
             ' Column 3 holds how many copies of the row to print. PorActual counts the copies
             ' already done, and the form moves to the next row only after the last one. For
             ' example, a quantity of 3 prints at PorActual 0, 1 and 2, then linea advances.
-            If PorActual = (CDbl(Val(Db1(3, linea).Value)) - 1) Then
+            If PorActual >= (CDbl(Val(Db1(3, linea).Value)) - 1) Then
                 linea += 1 : PorActual = 0
             Else
                 PorActual += 1
@@ -288,6 +303,7 @@ Partial Public Class Etiquet
         Else
             ItemsActuales = 0 : IXX2 = 4 : IXX = 15 : ev.HasMorePages = True
         End If
+        xFont.Dispose()
     End Sub
 
     Private Sub etiquet_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -39,6 +39,8 @@ Partial Public Class Etiquet
         ' maxItems caps the labels on this page and maximoTotal caps the whole job. The loop
         ' stops at whichever is reached first.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             ' Column 6 holds the tax name, and the rate comes from matching it against tax
             ' names 1 to 3. Any other name gets a rate of 0.
             If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(1) Then iva = ModMain.Iva1 Else If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(2) Then iva = ModMain.Iva2 Else If Db1.Item(6, linea).Value = ModMain.DevTaxNameSTR(3) Then iva = ModMain.Iva3 Else iva = 0
@@ -58,10 +60,10 @@ Partial Public Class Etiquet
                     preciolista = txtprex.Text & " " & lblhidemoneda.Text & ModMain.My_Formati(ivas, decTot, 1) & " " & IMPIVAetiquet
                 Else
                     If yesIva Then
-                        ' Builds the divisor from the rate text. For a rate of 16, "16,00"
-                        ' becomes "1.1600" and "16.00" becomes "1.16.00", which Val reads as
-                        ' 1.16. Either way a gross price of 116 gives a net of 100.
-                        ivas = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(iva, "00.00"), ",", "")), decTot, 0)
+                        ' Builds the divisor from the rate. For a rate of 16 the divisor is
+                        ' 1.16, and for 12.5 it is 1.125. A gross price of 116 at 16 gives a
+                        ' net of 100.
+                        ivas = ModMain.My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + iva / 100.0), decTot, 0)
                         ' The tax amount is the net price times the rate. For example, 100 at
                         ' 16 gives 16.
                         ivasiniva = ModMain.My_Formati(ivas * Format(iva, "00.00") / 100.0, decTot, 0)
@@ -102,16 +104,16 @@ Partial Public Class Etiquet
             ' leftMargin works as the vertical offset inside the label. Each drawn element
             ' moves it down by its own height.
             If chkdatos.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim descripDATOEMPRESA As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(ModMain.NombreEmpresa.ToString & " " & ModMain.RifEmpresa.ToString, fuente, Brushes.Black, descripDATOEMPRESA, formatcenter)
                 leftMargin = leftMargin + fuente.GetHeight(ev.Graphics)
             End If
 
-            ' The margin is a tenth of the code width kept from the previous label, and the
-            ' code fills the rest, centred. With Vwidth 150 and a previous width of 120, the
-            ' margin is 12 and the width 126.
-            Dim mediocodeW As Integer = CType(sizecodeW / 10, Integer)
+            ' The margin is a tenth of the label width, and the code fills the rest, centred.
+            ' With Vwidth 150 the margin is 15 and the width 120.
+            Dim mediocodeW As Integer = CType(Vwidth / 10, Integer)
             sizecodeW = CType(Vwidth - (mediocodeW * 2), Int16)
 
             ' The code takes half the label height. QR draws a square of that height.
@@ -119,31 +121,41 @@ Partial Public Class Etiquet
             If chkbarra.CheckState = CheckState.Checked Then
 
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    End Using
                     leftMargin = leftMargin + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 needs a numeric code of at least 13 characters. Any other code is
                     ' printed as Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                            ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        End Using
 
                         leftMargin = leftMargin + sizecodeH
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(Db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                        End Using
 
                         leftMargin = leftMargin + sizecodeH
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
 
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Db1.Item(0, linea).Value), Xpos + mediocodeW, YPos + leftMargin, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(Db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeH, sizecodeH)
+                    End Using
 
                     leftMargin = leftMargin + sizecodeH
                 Else
                     ' Any unrecognised choice prints Code128 and sets the combo to show that.
                     ComboBox1.Text = "Code128"
                     Dim ax As New CodigosBarraAll
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False), Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(Db1.Item(0, linea).Value, False)
+                        ev.Graphics.DrawImage(bcImg, Xpos + mediocodeW, YPos + leftMargin, sizecodeW, sizecodeH)
+                    End Using
                     leftMargin = leftMargin + sizecodeH
                 End If
             End If
@@ -183,6 +195,7 @@ Partial Public Class Etiquet
                     ' drawn under that line only, in the same font.
                     totaprecio = 1
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(NuLinea1.Value, Single), estilo)
                 Dim descripPRODUCTO As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descripPRODUCTO, formatcenter)
@@ -228,6 +241,7 @@ Partial Public Class Etiquet
                     mondifint = imprimiomondif
                     totaprecio = 2
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(nu2.Value, Single), estilo)
                 Dim desc22222222222222222222222222222222222222222222 As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, desc22222222222222222222222222222222222222222222, formatcenter)
@@ -270,6 +284,7 @@ Partial Public Class Etiquet
                     mondifint = imprimiomondif
                     totaprecio = 3
                 End If
+                fuente.Dispose()
                 fuente = New Font("Arial", CType(nu3.Value, Single), estilo)
                 Dim descinutil As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descinutil, formatcenter)
@@ -287,6 +302,7 @@ Partial Public Class Etiquet
                 End If
             End If
             If chkfecha.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim elfecha As String = ""
                 ' Column 5 supplies the date, cut to its first 10 characters. An empty value
@@ -360,6 +376,7 @@ Partial Public Class Etiquet
 
 
         End If
+        fuente.Dispose()
     End Sub
 
 End Class

@@ -37,6 +37,8 @@ Partial Public Class Etiquet
         ' maxItems caps the labels on one page and maximoTotal caps the whole job. ItemsImpresos
         ' counts across pages, while ItemsActuales counts only the current page.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ev.Graphics.DrawRectangle(Pens.Gray, x, y - 5, Vwidth, Vheigh)
 
@@ -83,11 +85,10 @@ Partial Public Class Etiquet
 
                     If yesIva Then
                         ' Here the stored price already includes tax, so net = price / (1 + rate).
-                        ' The rate is padded to "00.00" so that 8 becomes 1.08 and not 1.8.
-                        ' Removing the comma handles cultures with a comma decimal, and otherwise
-                        ' Val stops at the second dot. Example at 16%: 116 / 1.16 = 100 net, 16
+                        ' The rate is rounded to two decimals, as for the tax below, so that 8
+                        ' gives 1.08 and 12.5 gives 1.125. Example at 16%: 116 / 1.16 = 100 net, 16
                         ' tax, 116 subtotal.
-                        zaiva = My_Formati(Db1.Item(2, linea).Value / Val("1." & Replace(Format(yza, "00.00"), ",", "")), decTot, 0)
+                        zaiva = My_Formati(Db1.Item(2, linea).Value / (1 + CDbl(Format(yza, "00.00")) / 100), decTot, 0)
                         zasum = My_Formati(zaiva * CDbl(Format(yza, "00.00")) / 100, decTot, 0)
                         sub_total = My_Formati(Db1.Item(2, linea).Value, decTot, 0)
                     Else
@@ -132,6 +133,7 @@ Partial Public Class Etiquet
             If chkdatos.CheckState = CheckState.Checked Then
                 ' iniciodatos is the vertical offset inside the current label. Every drawn element
                 ' adds its height, and the offset returns to 0 once the label is finished.
+                font1.Dispose()
                 font1 = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rect As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
 
@@ -145,7 +147,9 @@ Partial Public Class Etiquet
             ' reserved on the left, so the code and the date start to the right of it.
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
 
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), x + 10, y + (iniciodatos + 5), 50, 50)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(logo, x + 10, y + (iniciodatos + 5), 50, 50)
+                End Using
 
                 logotipoancho = 70
             End If
@@ -158,16 +162,22 @@ Partial Public Class Etiquet
 
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    End Using
                     iniciodatos = iniciodatos + sizecodeH
                 ElseIf ComboBox1.Text = "Ean13" Then
 
                     ' EAN-13 is used only for numeric codes of at least 13 characters. Any other
                     ' code is printed as Code128, so the label still carries a code.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CType(Db1.Item(0, linea).Value, String).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value)), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
 
                     iniciodatos = iniciodatos + sizecodeH
@@ -175,14 +185,18 @@ Partial Public Class Etiquet
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' A QR code is drawn as a square of sizecodeH on each side, without the 5-unit
                     ' gap the other codes get.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value)), x + logotipoancho, y + (iniciodatos), sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos), sizecodeH, sizecodeH)
+                    End Using
 
                     iniciodatos = iniciodatos + sizecodeH
                 Else
                     ' An unrecognised choice is written back into the combo as "Code128", so later
                     ' labels and the form show the type actually printed.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, x + logotipoancho, y + (iniciodatos + 5), sizecodeW, sizecodeH)
+                    End Using
                     iniciodatos = iniciodatos + sizecodeH
                 End If
             Else
@@ -196,6 +210,7 @@ Partial Public Class Etiquet
             Dim templine As StringBuilder = New StringBuilder
 
             If chkfecha.CheckState = CheckState.Checked Then
+                font1.Dispose()
                 font1 = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim stringconfecha As String = ""
                 ' The row's date is cut to its first 10 characters. An empty date falls back to
@@ -241,6 +256,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", NuLinea1.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -291,6 +307,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", nu2.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -339,6 +356,7 @@ Partial Public Class Etiquet
 
                 End If
 
+                font1.Dispose()
                 font1 = New Font("Arial", nu3.Value, fentonyogo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
@@ -365,7 +383,7 @@ Partial Public Class Etiquet
 
             ' Column 3 holds the number of copies for the row, and PorActual counts the copies
             ' already printed. With 3 copies, PorActual goes 0, 1, 2 and then the next row starts.
-            If PorActual = CDbl(Val(Db1.Item(3, linea).Value)) - 1 Then
+            If PorActual >= CDbl(Val(Db1.Item(3, linea).Value)) - 1 Then
                 linea = linea + 1 'aumentamos la linea
                 PorActual = 0
             Else
@@ -384,6 +402,7 @@ Partial Public Class Etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        font1.Dispose()
 
         ' Clearing the counters when the job ends lets a new print run start again from zero.
         ' Setting HasMorePages to True makes the printing framework call this handler again for

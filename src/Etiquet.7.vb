@@ -23,6 +23,8 @@ Partial Public Class Etiquet
         ' in the whole job. ItemsActuales counts labels on this page and ItemsImpresos counts them
         ' across pages.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             ' Draw a rectangle on the page
             ev.Graphics.DrawRectangle(Pens.Gray, pageMargin, yp - 5, Vwidth, Vheigh)
             ' The tax name in column 6 picks Iva1 to Iva3. Any other name leaves the rate at 0.
@@ -55,10 +57,9 @@ Partial Public Class Etiquet
                 Else
                     If yesIva Then
                         ' With yesIva the stored price already includes tax, so the net price is
-                        ' the stored price divided by 1 plus the rate. For a rate of 16 the string
-                        ' is "1.16". Removing the comma lets a comma-decimal "16,00" give the same
-                        ' "1.1600".
-                        contot = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value) / Val("1." & Replace(Format(tiva, "00.00"), ",", "")), decTot, 0))
+                        ' the stored price divided by 1 plus the rate. For a rate of 16 the divisor
+                        ' is 1 + 16 / 100 = 1.16, whatever the decimal separator.
+                        contot = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value) / (1 + CDbl(Format(tiva, "00.00")) / 100), decTot, 0))
                         calciva = CDbl(My_Formati(contot * CDbl(Format(tiva, "00.00")) / 100, decTot, 0))
                         preciosa = CDbl(My_Formati(CDbl(Db1.Item(2, linea).Value), decTot, 0))
                     Else
@@ -95,7 +96,9 @@ Partial Public Class Etiquet
 
             Dim inilogo As Integer = 0
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), pageMargin + 10, yp + (y + 5), 100, 100)
+                Using logoImg As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(logoImg, pageMargin + 10, yp + (y + 5), 100, 100)
+                End Using
                 inilogo = 130
             End If
 
@@ -105,6 +108,7 @@ Partial Public Class Etiquet
 
 
             If chkdatos.CheckState = CheckState.Checked Then
+                elFont.Dispose()
                 elFont = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rc As New Rectangle(pageMargin + inilogo, yp + (y + 5), (Vwidth - 10), dim1)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, elFont, Brushes.Black, rc, sfd)
@@ -116,25 +120,35 @@ Partial Public Class Etiquet
             ' start below by the gaps that follow.
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode39(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    End Using
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' Ean13 is drawn only for numeric codes of at least 13 characters. Anything
                     ' else falls back to Code128.
                     If Not IsNumeric(Db1.Item(0, linea).Value) Or CStr(Db1.Item(0, linea).Value).Length < 13 Then
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                            ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
-                        ev.Graphics.DrawImage(ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value)), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        Using bcImg As Image = ax.ReturnCodeBarEan13(CStr(Db1.Item(0, linea).Value))
+                            ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
                 ElseIf ComboBox1.Text = "Qr" Then
                     ' Only the QR code moves y, by its 50 px height, because it is drawn square
                     ' and without the 5 px offset.
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value)), pageMargin + inilogo, yp + y, sizecodeH, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarQR(CStr(Db1.Item(0, linea).Value))
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + y, sizecodeH, sizecodeH)
+                    End Using
                     y = y + sizecodeH
                 Else
                     ' An unknown choice also changes the combo box to Code128, so later labels
                     ' take the Code128 path directly.
                     ComboBox1.Text = "Code128"
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False), pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    Using bcImg As Image = ax.ReturnCodeBarCode128(CStr(Db1.Item(0, linea).Value), False)
+                        ev.Graphics.DrawImage(bcImg, pageMargin + inilogo, yp + (y + 5), sizecodeW, sizecodeH)
+                    End Using
 
                 End If
 
@@ -149,6 +163,7 @@ Partial Public Class Etiquet
             Dim elemento1 As New StringBuilder
 
             If chkfecha.CheckState = CheckState.Checked Then
+                elFont.Dispose()
                 elFont = New Font("Arial", CInt(Val(NuFecha.Value)), FontStyle.Regular)
                 Dim fecstr As String = ""
                 ' The first 10 characters of column 5 are used as the date. If it is empty, the
@@ -218,6 +233,7 @@ Partial Public Class Etiquet
                         precio9 = precot
                         shadd1 = 1
                     End If
+                    elFont.Dispose()
                     elFont = New Font("Arial", myvals(shadd), estilo)
                     Dim rc As New Rectangle(pageMargin, yp + y, Vwidth - 10, CInt(elFont.GetHeight(ev.Graphics)))
                     ev.Graphics.DrawString(elemento1.ToString, elFont, Brushes.Black, rc, sfe)
@@ -266,6 +282,7 @@ Partial Public Class Etiquet
             ItemsActuales += 1
 
         End While
+        elFont.Dispose()
 
         ' Once the job is finished, the counters return to zero so the next print starts from the
         ' first label. linea and PorActual are not reset here. Between pages they carry over so

@@ -162,17 +162,16 @@ Partial Public Class Facturacion
 
         ' Only the page that prints the last row gets the totals. Every earlier page ends in the
         ' Else branch.
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
 
             ' Pads the gap left by unused row slots so the totals block stays at the same height
             ' on the page. For example, with MaxItems 20 and 12 rows on this page, it adds 8 Arial
-            ' 7 bold line heights. If more than MaxItems rows fit, the padding is negative and
-            ' moves the totals up.
-            Cory += (MaxItems - ItemsActuales) * Fuente.GetHeight(ev.Graphics)
+            ' 7 bold line heights. When more than MaxItems rows fit, no padding is added.
+            Cory += Math.Max(0, MaxItems - ItemsActuales) * Fuente.GetHeight(ev.Graphics)
 
             CorX = ev.MarginBounds.Left - 70
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, CorX + anchoLines, Cory)
             End If
 
             Cory += Fuente.GetHeight(ev.Graphics)
@@ -215,7 +214,7 @@ Partial Public Class Facturacion
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
                 ev.Graphics.DrawString("Total Exento " + MonedaSe.ToString, Fuente, Brushes.Black, Plt_Opciones(82), Cory)
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Bold)
-                ev.Graphics.DrawString(My_Formati(Be, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(82), Cory, format)
+                ev.Graphics.DrawString(My_Formati(Be, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(84), Cory, format)
                 Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
@@ -253,6 +252,7 @@ Partial Public Class Facturacion
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
                 ev.Graphics.DrawString("TOTAL " & DevTaxNameSTR(4) & " " & My_Formati(B4, decTot, 1), Fuente, Brushes.Black, Plt_Opciones(84), Cory)
                 Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Bold)
+                Cory += Fuente.GetHeight(ev.Graphics) + 2
             End If
 
             Fuente = New Font("Arial", Plt_Opciones(53), FontStyle.Regular)
@@ -264,7 +264,7 @@ Partial Public Class Facturacion
 
             Fuente = New Font("Arial", Plt_Opciones(53) + 2, FontStyle.Bold)
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Left - 70 + anchoLines, Cory)
             End If
             ' Leaves half a line between the rule and the order total.
             Cory += Fuente.GetHeight(ev.Graphics) / 2
@@ -275,7 +275,7 @@ Partial Public Class Facturacion
             ' Adds Plt_Opciones(60) line heights of the enlarged total font below the order total.
             Cory += Fuente.GetHeight(ev.Graphics) * Plt_Opciones(60)
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, ev.MarginBounds.Left - 70 + anchoLines, Cory)
             End If
 
             Cory += Fuente.GetHeight(ev.Graphics)
@@ -307,7 +307,7 @@ Partial Public Class Facturacion
             End If
 
             If Plt_Opciones(58) = 1 Then
-                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, anchoLines, Cory)
+                ev.Graphics.DrawLine(Pens.Black, CorX, Cory, CorX + anchoLines, Cory)
             End If
 
             If Plt_Opciones(16) = 1 Then
@@ -329,10 +329,11 @@ Partial Public Class Facturacion
 
             End If
 
-            ' The counters are reset so that the next print job starts again at the first row.
-            ' Page1 is not reset here.
+            ' The counters are reset so that the next print job starts again at the first row
+            ' and page.
             ItemsImpresos = 0
             ItemsActuales = 0
+            Page1 = 1
             CorX = 0
             Cory = 20
 

@@ -59,8 +59,6 @@ Partial Public Class Facturacion
         IValorPagoMontos = MontosPagados : IValorPagoDetalles = MontosPagadosDet : LocalTaxIGTF = NmontoIGTF
         Cuufe1 = CUFE
         If Modeagrup = True Then
-            ' The grouped row count set here is replaced further down, where MaximoTotal is always
-            ' recomputed from Objtt.
             PreparaVirtualGrid(Objtt.ColumnCount) : Estagrupada = EpaPreplo() : MaximoTotal = VirtualGrid.RowCount - 1
         End If
         MontosPagos1.Length = 0
@@ -101,7 +99,7 @@ Partial Public Class Facturacion
         RetIslr = retencionislr
         Cond_pago1 = Cond_pago
         PedNum1 = PedNum
-        MaximoTotal = Objtt.Rows.Count - 1
+        If Modeagrup = False Then MaximoTotal = Objtt.Rows.Count - 1
         ' A new PrintDocument is created on every call, so each handler is attached only once.
         Dim LeafDocument As New PrintDocument
         LeafDocument.DefaultPageSettings.Landscape = False
@@ -248,12 +246,15 @@ Partial Public Class Facturacion
                     ' are produced in this branch.
                     If DpD.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\NDB" & NDebitogeneral & ".pdf", NDebitogeneral, NControlft, 2, Objtt, montoSub, MontoApagar1, MontoTotalThirds, prdes1, Tot_Desc, prRec1, Tot_Recargo1,
                     CBool(Cond_pago1.ToString), clinti1.ToString, cii1.ToString, diri1.ToString, tili1.ToString, FechaEmite1.ToString, FechaVence1.ToString, vendedor1.ToString, Transportes1.ToString, CajasBulticos1.ToString, MontosPagados, MontosPagadosDet, Mipago1, mensajeNuevo1.ToString, PedNum1,
-                    BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaVence1.ToString, NmontoIGTF) = True Then
+                    BasesImpo, TaxAmount, BasesImpoThrids, TaxAmountThirds, MonedaSe.ToString, MoneTCambio, retencionIva, retencionislr, NdocAfectado1.ToString, FechaAfecta1.ToString, NmontoIGTF) = True Then
                         ' Only the first 40 characters of the folder path are shown. 64 is the
                         ' information icon.
                         MsgBox("Documento PDF Satisfactorio en Ruta (" & Microsoft.VisualBasic.Left(RutaMain.ToString & EmpFolder & "Clientes\", 40) & "...)", 0 + 64, "Documento satisfactorio")
                         Return True
                     Else
+                        If nrft = "0" Then
+                            DisminuirNumbers("c"c)
+                        End If
                         Return False
                     End If
                 Catch ex As Exception

@@ -172,7 +172,7 @@ Partial Public Class Facturacion
         ' ItemsImpresos is the row index into Objtt across all pages. ItemsActuales counts lines
         ' used on this page, and MaxItems is the page's line capacity. Wrapped descriptions and
         ' lot lines also add to ItemsActuales, so one row can use up to three lines.
-        Do Until ItemsActuales = MaxItems
+        Do Until ItemsActuales >= MaxItems
             If (ItemsImpresos > MaximoTotal) Then
                 Exit Do
             End If
@@ -314,10 +314,10 @@ Partial Public Class Facturacion
             ContADW += lineaden
         Loop
 
-        If ItemsImpresos >= MaximoTotal Then
+        If ItemsImpresos > MaximoTotal Then
             ' Moves down by the unused line capacity so the item box always reaches its full
             ' height. Example: MaxItems 30 with 12 lines used adds 18 * lineaden.
-            Dim VV As Integer = MaxItems - ItemsActuales
+            Dim VV As Integer = Math.Max(0, MaxItems - ItemsActuales)
 
             Cory += VV * lineaden
             ContADW += VV * lineaden
@@ -515,7 +515,7 @@ Partial Public Class Facturacion
             ev.Graphics.DrawLine(px, CorX, Cory, ev.MarginBounds.Width + 160, Cory)
             Cory += 5
             If Plt_Opciones(4) = 1 Then
-                ev.Graphics.DrawString("Items Impresos " + CStr(ItemsActuales) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
+                ev.Graphics.DrawString("Items Impresos " + CStr(ItemsImpresos) + ",  Continua en la siguiente página ", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             End If
             ' Only the per-page line count resets. ItemsImpresos is kept so the next page resumes
             ' at the next row. The number shown above counts lines, not rows.

@@ -363,6 +363,7 @@ Partial Public Class Facturacion
                         PrtDialog.Document = PDF
                         PrtDialog.Document.DefaultPageSettings.Landscape = False
                         PrtDialog.ShowDialog()
+                        PrtDialog.Dispose()
                         Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -415,6 +416,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = False
                         Pds.ShowDialog()
+                        Pds.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -467,6 +469,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = True
                         Pds.ShowDialog()
+                        Pds.Dispose()
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -515,6 +518,7 @@ Partial Public Class Facturacion
                         Pds.Document = PDF
                         Pds.Document.DefaultPageSettings.Landscape = False
                         Pds.ShowDialog()
+                        Pds.Dispose()
                         Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
@@ -540,9 +544,7 @@ Partial Public Class Facturacion
                     ' VirtualGrid.
                     Dim pdff = New Clinicas.dPdf
                     ' The file is written to RutaMain & EmpFolder & "Clientes\FCT<number>.pdf".
-                    ' For example, number 125 gives "...Clientes\FCT125.pdf". The invoice number
-                    ' is rolled back only when an exception is thrown, not when this call returns
-                    ' False.
+                    ' For example, number 125 gives "...Clientes\FCT125.pdf".
                     If pdff.PDFDocFiscal(RutaMain.ToString & EmpFolder & "Clientes\" & "FCT" & NFacturaGeneral & ".pdf",
                                          NFacturaGeneral, NControlft, 0, Obji, montoSub, MontoApagar1,
                                          MontoTotalThirds, prdes1,
@@ -560,6 +562,9 @@ Partial Public Class Facturacion
                                vbInformation, "Documento satisfactorio")
                         Return True
                     Else
+                        If nrft = "0" Then
+                            DisminuirNumbers("a")
+                        End If
                         Return False
                     End If
 

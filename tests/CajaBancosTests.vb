@@ -32,7 +32,8 @@ Public Class CajaBancosTests
                 l.db1.CurrentCell = l.db1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Nombre").Value.ToString = Elegir).Cells(0)
                 l.btnadd.PerformClick()
             Case TypeOf f Is proveedor
-                f.Close()
+                Dim p = DirectCast(f, proveedor)
+                If Elegir <> "" AndAlso p.FindProvee(Elegir, 1) Then p.btnelegir.PerformClick() Else f.Close()
             Case Else
                 Return False
         End Select
@@ -120,14 +121,19 @@ Public Class CajaBancosTests
         Datos()
         Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Dim f = Mostrar(New CajaMain)
-            For Each intento In {({"1", "CAJA 9"}), ({"5", "CAJA 1"}), ({"0", "CAJA 9"})}
+            For Each intento In {({"1", "CAJA 9"}), ({"5", "CAJA 1"}), ({"6", "CAJA' 1"}), ({"0", "CAJA 9"})}
                 f.tlnew.PerformClick()
                 f.TxtIdCaja.Text = intento(0) : f.TxtNombreCaja.Text = intento(1)
                 f.tlsave.PerformClick()
                 f.tlcancel.PerformClick()
             Next
-            Assert.Equal({"Código de ID existente", "Nombre de Estación existente", "Datos incompletos"}, d.Titulos.ToArray())
+            Assert.Equal({"Código de ID existente", "Nombre de Estación existente", "Nombre de Estación existente", "Datos incompletos"}, d.Titulos.ToArray())
             Assert.Equal(1L, TestDb.Scalar("SELECT COUNT(*) FROM stations"))
+            ' A name made of digits is checked against the names, not the codes.
+            f.tlnew.PerformClick()
+            f.TxtIdCaja.Text = "7" : f.TxtNombreCaja.Text = "1"
+            f.tlsave.PerformClick()
+            Assert.Equal("1", TestDb.Scalar("SELECT nequipo FROM stations WHERE nidcaja=7"))
             f.Close()
         End Using
     End Sub
@@ -302,6 +308,12 @@ Public Class CajaBancosTests
             Assert.Equal(1, f.Db1.Rows.Count)
             Assert.Equal("LUIS GOMEZ", f.Db1.Item(1, 0).Value)
             Assert.Equal(M(500), f.lbltotalfull.Text)
+            ' The categorized report closes each month with its total, the last one too.
+            TestDb.Exec("INSERT INTO deudacustomerlist (lidtipodeuda,lidcliente,ltipodoc,ldocnumber,lfecha,lfechavence,lmonedeuda,ltotaldeuda,ltotalpagado,ltasacambio) VALUES (0,2,1,'F-4',CURDATE() - INTERVAL 1 MONTH,CURDATE(),0,400,0,1)")
+            f.CmbMoving.Text = "COMPLETO"
+            f.BtnSearch.PerformClick()
+            f.ImprimirListadoCategorizadoToolStripMenuItem.PerformClick()
+            Assert.Equal(2, f.DbTemp.Rows.Cast(Of DataGridViewRow)().Count(Function(r) "=".Equals(r.Cells(0).Value)))
             f.Close()
         End Using
     End Sub
@@ -319,6 +331,19 @@ Public Class CajaBancosTests
             f.BtnSearch.PerformClick()
             Assert.Contains("Criterio no definido", d.Titulos)
             Assert.Equal(2, f.Db1.Rows.Count)
+            ' Printing runs the search again; refused, it prints nothing.
+            d.Titulos.Clear()
+            f.ImprimirListadoToolStripMenuItem.PerformClick()
+            Assert.Equal({"Actualizando contenido", "Criterio no definido"}, d.Titulos)
+            ' A supplier picked, then only the overdue documents of all suppliers.
+            Elegir = "J-1"
+            f.tlporproveedor.PerformClick()
+            f.BtnSearch.PerformClick()
+            Assert.Equal("DROGUERIA NORTE", f.Db1.Item(1, 0).Value)
+            f.tlvencidos.PerformClick()
+            f.BtnSearch.PerformClick()
+            Assert.Equal(1, f.Db1.Rows.Count)
+            Assert.Equal("INSUMOS SUR", f.Db1.Item(1, 0).Value)
             f.Close()
             f = Cuentas(1)
             Assert.Equal(1, f.Db1.Rows.Count)
@@ -369,6 +394,14 @@ Public Class CajaBancosTests
             Assert.Equal(M(1500), f.lblp1.Text)
             Assert.Equal(M(300.25), f.lblp2.Text)
             Assert.Equal(M(6200.25), f.lblp3.Text)
+            ' Editing the outflow to 400 puts the old amount back and takes the new one off.
+            f.db2.CurrentCell = f.db2.Item(0, f.db2.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(2).Value = "CH-7").Index)
+            Disparar(f.db2, "OnClick")
+            f.tleditc.PerformClick()
+            f.txtmontobs.Text = "400"
+            f.btnadd.PerformClick()
+            Assert.Equal(6100.5, CDbl(TestDb.Scalar("SELECT btotal FROM banco")))
+            Assert.Equal(M(400), f.lblp2.Text)
             Cerrar(f)
         End Using
     End Sub
@@ -399,6 +432,9 @@ Public Class CajaBancosTests
             f.tlcremove.PerformClick()
             Assert.Equal(100.0, CDbl(TestDb.Scalar("SELECT btotal FROM banco")))
             Assert.Equal(0, f.db2.Rows.Count)
+            ' Stepping back stops at the month two years before the cash date.
+            For i As Integer = 1 To 30 : f.t2.PerformClick() : Next
+            Assert.Equal(Strings.Left(ModMain.Dev_Mes(Today.AddMonths(-24).Month), 3).ToUpper & "-" & Today.AddMonths(-24).Year, f.Lblmoving.Text)
             Cerrar(f)
         End Using
     End Sub

@@ -191,6 +191,8 @@ Namespace Clinicas.Tests
                     Assert.Equal(1L, CLng(TestDb.Scalar("SELECT lbtipo FROM lbcompras WHERE lbref=" & nota)))
                     Assert.Equal(-27.84, CDbl(TestDb.Scalar("SELECT lbtotal FROM lbcompras WHERE lbref=" & nota)), 2)
                     Assert.Equal("F100", TestDb.Scalar("SELECT lbnafec FROM lbcompras WHERE lbref=" & nota))
+                    f.tlnueva.PerformClick()
+                    Assert.Equal(ModMain.TipoDocCompraGastosSTR(0), f.cmbtipodoc.Text)
                 Finally
                     f.Close()
                 End Try
@@ -222,6 +224,7 @@ Namespace Clinicas.Tests
                     Assert.Equal(5.0, Existencia("GASA"))
 
                     Assert.Equal(1, f.LeerComprasPorAplicarCompletas())
+                    Assert.Equal(582, f.TableLayoutPanel6.Height)
                     Assert.Equal(17.0, Existencia("GASA"))
                     Assert.Equal(24.0, CDbl(TestDb.Scalar("SELECT pdeposito1 FROM productos WHERE pcode='GASA'")))
                     Assert.Equal(2.0, CDbl(TestDb.Scalar("SELECT pcosto FROM productos WHERE pcode='GASA'")))
@@ -245,9 +248,33 @@ Namespace Clinicas.Tests
                     f.imprimirtodos(1, False)
                     f.tlsalvar.PerformClick()
                     Assert.Equal(1, f.Dbcompra.RowCount)
+                    Assert.Equal(f.Dbcompra.Item(0, 0).Value, f.Dbcompra.Item(21, 0).Value)
                     f.imprimirtodos(0, False)
                     Assert.Equal(2, d.Paginas.Count)
                     Assert.True(d.Paginas.All(Function(n) n = 1))
+                Finally
+                    f.Close()
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub LaImportacionSumaSuCostoUnaVezYMuestraElImpuestoElegido()
+            Using d As New Dialogos(DialogResult.Yes, AddressOf Unidades)
+                Dim f = Abrir()
+                Try
+                    Documento(f, "F800", "00-800")
+                    f.cmbambito.Text = "De Importación"
+                    f.txtfobi.Text = "1000"
+                    f.txtderi.Text = "100"
+                    f.cmbivaImporta1.Text = ModMain.DevTaxNameSTR(0)
+                    f.sumarImporta()
+                    Assert.Equal(100.0, CDbl(f.lbltTcostoimport.Text), 2)
+                    Assert.Equal(100.0, CDbl(f.lbltotalr.Text), 2)
+                    f.cmbivaImporta1.Text = ModMain.DevTaxNameSTR(1)
+                    f.sumarImporta()
+                    Assert.StartsWith("IVA a 16", f.Label102.Text)
+                    f.tlcancel.PerformClick()
                 Finally
                     f.Close()
                 End Try
