@@ -62,6 +62,7 @@ Partial Public Class Facturacion
 
             Dim iml = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
             ev.Graphics.DrawImage(iml, pbr1, Corey, NsizeLogoH, NsizeLogoW)
+            iml.Dispose()
         End If
         Corey += cy
         ev.Graphics.DrawString(NombreEmpresa.ToString, TituloE, Brushes.DarkBlue, Corex + ancho_x, Corey)
@@ -149,6 +150,7 @@ Partial Public Class Facturacion
             ' The text starts 10 pixels below it.
             Dim xz As Integer = (tam_ancho / 2) - (65)
             ev.Graphics.DrawImage(iml, xz, corey, 130, 130)
+            iml.Dispose()
             corey += 140
         End If
 
