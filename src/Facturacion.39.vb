@@ -39,6 +39,7 @@ Partial Public Class Facturacion
         ' through CByte, so it must be between 0 and 255.
         Cory = TituloFacturaTicket_Best(ev, Cory, CorX, aubic, wi, CByte(Val(Plt_Opciones(44))))
 
+        fnt.Dispose()
         fnt = New Font(fuenteNombre, 12, FontStyle.Bold)
         ' Strings.Left of an empty string draws nothing. Only the following advance counts,
         ' leaving a 12-point blank gap above the heading.
@@ -49,6 +50,7 @@ Partial Public Class Facturacion
         Cory += fnt.GetHeight(ev.Graphics)
 
 
+        fnt.Dispose()
         fnt = New Font(fuenteNombre, 10, FontStyle.Regular)
         ' Every line is cut to aubic characters (40), whatever its content.
         ev.Graphics.DrawString(Strings.Left("CLIENTE: " & pagosMe(2), aubic), fnt, Brushes.Black, 0, Cory)
@@ -68,6 +70,7 @@ Partial Public Class Facturacion
             ev.Graphics.DrawString(Strings.Left("SERIAL IMPRESORA FISCAL: " & pagosMe(7), aubic), fnt, Brushes.Black, 0, Cory)
             Cory += fnt.GetHeight(ev.Graphics)
         End If
+        fnt.Dispose()
         fnt = New Font(fuenteNombre, 11, FontStyle.Bold)
         ' CDbl parses field 1 with the current culture, so a non-numeric or differently formatted
         ' amount throws here and nothing more is printed.
@@ -76,6 +79,10 @@ Partial Public Class Facturacion
 
         ev.Graphics.DrawString(Strings.Left("-", aubic), fnt, Brushes.Black, 0, Cory)
         Cory += fnt.GetHeight(ev.Graphics)
+        fnt.Dispose()
+        mdl.Dispose()
+        centrado.Dispose()
+        wid.Dispose()
         ' The coupon always fits on one page.
         ev.HasMorePages = False
     End Sub
