@@ -667,11 +667,11 @@ Public Class FiscalPrinters_Bematech
                 Next
                 _str = "Total cuadre Operador " & Mone.ToString & " " & parts(13)
                 Bematech_FI_InformeGerencial(_str)
-                If CDbl(parts(20)) > 0 Then
+                If CDbl(parts(14)) > 0 Then
                     _str = "Total cuadre Operador " & Monex1.ToString & " " & parts(14) & vbNewLine
                     Bematech_FI_InformeGerencial(_str)
                 End If
-                If CDbl(parts(21)) > 0 Then
+                If CDbl(parts(15)) > 0 Then
                     _str = "Total cuadre Operador " & Monex2.ToString & " " & parts(15) & vbNewLine
                     Bematech_FI_InformeGerencial(_str)
                 End If
@@ -838,14 +838,14 @@ Public Class FiscalPrinters_Bematech
                         Dim Nxbands As Integer
                         If fer.Length > isizes Then
                             For vixim = isizes + 1 To fer.Length
-                                If coris = isizes Or vixim = fer.Length Then
+                                If coris = isizes - 1 Or vixim = fer.Length Then
                                     Nxbands = 1
                                     coris = 0
                                 Else
                                     coris = coris + 1
                                 End If
                                 If Nxbands = 1 Then
-                                    _str = Mid(fer, isizes + 1, isizes) & vbNewLine
+                                    _str = Mid(fer, vixim - ((vixim - isizes - 1) Mod isizes), isizes) & vbNewLine
                                     Bematech_FI_InformeGerencial(_str)
                                     Nxbands = 0
                                 End If
@@ -1058,7 +1058,7 @@ Public Class FiscalPrinters_Bematech
                     If ElIGTF > 0 Then
                         xMipago = My_Formati(Mipago - ElIGTF, decTot, 0)
                     End If
-                Case _Prods.DevCategoriaMedioPagoSTR(10)
+                Case _Prods.DevCategoriaMedioPagoSTR(0), _Prods.DevCategoriaMedioPagoSTR(5)
                     If ElIGTF > 0 Then
                         xMipago = My_Formati(Mipago - ElIGTF, decTot, 0)
                     End If
@@ -1247,8 +1247,9 @@ Public Class FiscalPrinters_Bematech
             End If
             If MontosPagados(10) > 0 Then ' Transferencia $ 
                 Dim _monto As Double = MontosPagados(10)
-                ' Slot 10 also has ElIGTF taken off before sending, the same way as slot 4.
-                If ElIGTF > 0 Then
+                ' Slot 10 also has ElIGTF taken off before sending, the same way as slot 4, unless
+                ' slot 4 already took it off.
+                If ElIGTF > 0 And Not MontosPagados(4) > 0 Then
                     _monto = My_Formati(MontosPagados(10) - ElIGTF, decTot, 0)
                 End If
                 If _monto > 0 Then
@@ -1643,13 +1644,13 @@ Public Class FiscalPrinters_Bematech
                 preitpp = CDbl(dbGrilla.Item(3, ProdID).Value)  'Get the value 
                 Dim prsaDL As Double = My_Formati((preitpp * PrdesLin / 100), decTot, 0)
                 preitpp = preitpp - prsaDL
-                ' Unlike BM_Legal, the global discount is added and the surcharge subtracted here.
-                ' Example with two decimals: 100 with prdes 5 gives 105, then prRec 2 gives
-                ' 102.90.
+                ' As in BM_Legal, the global discount is subtracted and the surcharge added here.
+                ' Example with two decimals: 100 with prdes 5 gives 95, then prRec 2 gives
+                ' 96.90.
                 Dim _DesctoXL As Double = My_Formati(preitpp * prdes / 100, decTot, 0)
-                preitpp = preitpp + _DesctoXL
+                preitpp = preitpp - _DesctoXL
                 Dim _RecargoX As Double = My_Formati(preitpp * prRec / 100, decTot, 0)
-                preitpp = preitpp - _RecargoX
+                preitpp = preitpp + _RecargoX
                 preitpp = My_Formati(preitpp, decTot, 0)
                 Dim DescripcionItem As String = dbGrilla.Item(2, ProdID).Value
                 Dim renggix As Integer = 29 'Limite de caracteres para la descripcion del producto variable caracters
@@ -1941,7 +1942,7 @@ Public Class FiscalPrinters_Bematech
             'Lanzar los renglones con totales
             _str = StrDup(40, "-") & vbNewLine
             Bematech_FI_InformeGerencial(_str)
-            _str = "SUBTTL   " & Space(20) & Right(Space(9) & My_Formati(Tot_Desc, 3, 0), 11) & vbNewLine
+            _str = "SUBTTL   " & Space(20) & Right(Space(9) & My_Formati(SubTotal, 3, 0), 11) & vbNewLine
             Bematech_FI_InformeGerencial(_str)
             _str = StrDup(40, "-") & vbNewLine
             Bematech_FI_InformeGerencial(_str)
@@ -2113,7 +2114,7 @@ Public Class FiscalPrinters_Bematech
             'Lanzar los renglones con totales
             _str = StrDup(40, "-") & vbNewLine
             Bematech_FI_InformeGerencial(_str)
-            _str = "SUBTTL   " & Space(20) & Right(Space(9) & My_Formati(Tot_Desc, 3, 0), 11) & vbNewLine
+            _str = "SUBTTL   " & Space(20) & Right(Space(9) & My_Formati(SubTotal, 3, 0), 11) & vbNewLine
             Bematech_FI_InformeGerencial(_str)
             _str = StrDup(40, "-") & vbNewLine
             Bematech_FI_InformeGerencial(_str)
