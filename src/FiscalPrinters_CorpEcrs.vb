@@ -228,10 +228,11 @@ Public Class FiscalPrinters_CorpEcrs
 
         Try
             QUO_Iniciopts()
-            ' True means only that ReporteZ raised no exception. On an exception a message is
-            ' shown, status is read, and the function returns its default False.
-            ModMain.Dfiscal.ReporteZ()
+            ' True means ReporteZ raised no exception and returned no error code. On an exception
+            ' a message is shown, status is read, and the function returns its default False.
+            Dim lrespz As Integer = ModMain.Dfiscal.ReporteZ()
             QUO_CerrarPuerto()
+            If lrespz > 0 Then Return False
             Return True
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical, "Impresora Fiscal")
@@ -311,9 +312,9 @@ Public Class FiscalPrinters_CorpEcrs
         QUO_Iniciopts()
         lresp = ModMain.Dfiscal.AbrirCajonDinero(0)
         QUO_CerrarPuerto()
-        ' Returns True only when AbrirCajonDinero returns a nonzero value; a zero result falls
-        ' through to the default False.
-        If lresp <> 0 Then Return True
+        ' Returns True only when AbrirCajonDinero returns no error code above zero; an error
+        ' falls through to the default False.
+        If lresp <= 0 Then Return True
     End Function
     ''' <summary>
     ''' Does not open the port; it cancels the open fiscal document on the current connection.
@@ -606,6 +607,9 @@ Public Class FiscalPrinters_CorpEcrs
                 Loop
                 FileClose(1)
             Catch ex As Exception
+                QUO_CerrarPuerto()
+                MsgBox("Ocurrió un Error en documento", MsgBoxStyle.Critical, "Error al imprimir")
+                Return False
             Finally
                 FileClose(1)
             End Try
@@ -704,15 +708,17 @@ Public Class FiscalPrinters_CorpEcrs
                         If textao.Length > isizes Then
                             Dim nc As Integer
                             Dim ras As Integer
+                            Dim ini As Integer = isizes + 1
                             For ll = isizes + 1 To textao.Length Step 1
-                                If nc = isizes Or ll = textao.Length Then
+                                If nc = isizes - 1 Or ll = textao.Length Then
                                     ras = 1
                                     nc = 0
                                 Else
                                     nc = nc + 1
                                 End If
                                 If ras = 1 Then
-                                    ModMain.Dfiscal.LineaDNF(Mid(textao, isizes + 1, isizes))
+                                    ModMain.Dfiscal.LineaDNF(Mid(textao, ini, isizes))
+                                    ini = ini + isizes
                                     ras = 0
                                 End If
                             Next ll
@@ -753,7 +759,8 @@ Public Class FiscalPrinters_CorpEcrs
         Dim lcheck As Integer
         lcheck = ModMain.Dfiscal.ConfigurarTasa(Lt1)
         acheck = acheck + 1
-        ' acheck is always 1 here, so the result is True whenever ConfigurarTasa does not throw.
+        ' acheck is always 1 here, so the result is True whenever ConfigurarTasa accepts the rate.
+        If lcheck > 0 Then Return False
         If acheck > 0 Then Return True
         Return False
     End Function
@@ -832,7 +839,7 @@ Public Class FiscalPrinters_CorpEcrs
             lcheck = ModMain.Dfiscal.ConfigurarLineasEncabezado(6, t6)
             achecke = achecke + 1
         End If
-        If achecke > 0 Then Return True
+        If achecke > 0 And lcheck = 0 Then Return True
         Return False
     End Function
 
@@ -861,7 +868,7 @@ Public Class FiscalPrinters_CorpEcrs
             lcheck = ModMain.Dfiscal.ConfigurarLineasCola(6, t6)
             achecke = achecke + 1
         End If
-        If achecke > 0 Then Return True
+        If achecke > 0 And lcheck = 0 Then Return True
         Return False
     End Function
 
@@ -1133,7 +1140,7 @@ Public Class FiscalPrinters_CorpEcrs
 
             If diri <> Nothing Then
                 lresp = ModMain.Dfiscal.LineaComentarioCF(Left(diri, isizes))
-                If diri.Length > (isizes + 1) Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(diri, isizes + 1, isizes))
+                If diri.Length > isizes Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(diri, isizes + 1, isizes))
             End If
             Dim lcadena As String = ""
             If tili <> Nothing Then lcadena = lcadena & "Tlf: " & tili & " "
@@ -1185,7 +1192,7 @@ Public Class FiscalPrinters_CorpEcrs
                 Else
                     lstatus = 5
                 End If
-                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then ltasaIva = LineabyLineaDGV.Item(16, lcont).Value
+                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then ltasaIva = LineabyLineaDGV.Item(16, lcont).Value Else ltasaIva = 0
                 precioUNI = LineabyLineaDGV.Item(3, lcont).Value
                 Artcant = precioUNI * CDbl(LineabyLineaDGV.Item(0, lcont).Value)
 
@@ -1242,12 +1249,12 @@ Public Class FiscalPrinters_CorpEcrs
                         QUO_CancelTR()
                     End If
                 End If
-                ' A nonzero column 16 percentage adds a type 2 item worth that share of one unit
-                ' price, whatever the quantity: price 100 at 10 gives 10. A rejection cancels the
+                ' A nonzero column 16 percentage adds a type 2 item worth that share of the line
+                ' total: price 100 at 10 with quantity 3 gives 30. A rejection cancels the
                 ' document and returns False.
                 If ltasaIva > 0 Then
                     Dim vess As String = Format(CDbl(ltasaIva), "0.00")
-                    Dim lfd As String = Replace(My_Formati(precioUNI * vess / 100, decTot, 0), ",", "")
+                    Dim lfd As String = Replace(My_Formati(Artcant * vess / 100, decTot, 0), ",", "")
                     lresp = ModMain.Dfiscal.ItemFactura(2, Left(ModMain.ReemP("***DESCUENTO X PRODUCTO***"), isize), lfd, lstatus)
                     If lresp > 0 Then
                         QUO_CancelTR()
@@ -1343,7 +1350,7 @@ Public Class FiscalPrinters_CorpEcrs
                 Mipago = Replace(My_Formati(Mipago1, decTot, 0), ",", "")
                 lresp = ModMain.Dfiscal.PagoCF(1, det_Pago, Mipago, False)
             Else
-                lresp = QUO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar)
+                lresp = If(QUO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar), 0, 1)
             End If
 
 
@@ -1419,7 +1426,7 @@ Public Class FiscalPrinters_CorpEcrs
 
             If diri <> Nothing Then
                 lresp = ModMain.Dfiscal.LineaComentarioCF(Left(diri, isizes))
-                If diri.Length > (isizes + 1) Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(diri, isizes + 1, isizes))
+                If diri.Length > isizes Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(diri, isizes + 1, isizes))
             End If
             Dim lcadena As String = ""
             If tili <> Nothing Then lcadena = lcadena & "Tlf: " & tili & " "
@@ -1468,7 +1475,7 @@ Public Class FiscalPrinters_CorpEcrs
                 Else
                     lstatus = 5
                 End If
-                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then ltasaIva = LineabyLineaDGV.Item(16, lcont).Value
+                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then ltasaIva = LineabyLineaDGV.Item(16, lcont).Value Else ltasaIva = 0
                 precioUNI = LineabyLineaDGV.Item(3, lcont).Value
                 Artcant = precioUNI * CDbl(LineabyLineaDGV.Item(0, lcont).Value)
 
@@ -1515,7 +1522,7 @@ Public Class FiscalPrinters_CorpEcrs
                 End If
                 If ltasaIva > 0 Then
                     Dim vess As String = Format(CDbl(ltasaIva), "0.00")
-                    Dim lfd As String = Replace(My_Formati(precioUNI * vess / 100, decTot, 0), ",", "")
+                    Dim lfd As String = Replace(My_Formati(Artcant * vess / 100, decTot, 0), ",", "")
                     ' The product discount here goes through ItemNotaCredito type 2, while the
                     ' item itself goes through ItemFactura type 0.
                     lresp = ModMain.Dfiscal.ItemNotaCredito(2, Left(ModMain.ReemP("***DESCUENTO X PRODUCTO***"), isize), lfd, lstatus)
@@ -1597,7 +1604,7 @@ Public Class FiscalPrinters_CorpEcrs
                 Mipago = Replace(My_Formati(Mipago1, decTot, 0), ",", "")
                 lresp = ModMain.Dfiscal.PagoCF(1, det_Pago, Mipago, False)
             Else
-                lresp = QUO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar)
+                lresp = If(QUO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar), 0, 1)
             End If
 
 
@@ -1729,7 +1736,7 @@ Public Class FiscalPrinters_CorpEcrs
                     lper = "(E)"
                 End If
                 Dim lupercent As Double
-                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then lupercent = LineabyLineaDGV.Item(16, lcont).Value
+                If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then lupercent = LineabyLineaDGV.Item(16, lcont).Value Else lupercent = 0
                 ' The unit price is shown net of the column 16 discount: 100 at 10 shows 90, and a
                 ' quantity of 3 gives 270.
                 precioUNI = CDbl(LineabyLineaDGV.Item(3, lcont).Value) - (CDbl(LineabyLineaDGV.Item(3, lcont).Value) * lupercent / 100)
