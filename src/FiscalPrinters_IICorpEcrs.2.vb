@@ -154,6 +154,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Dim reserror As Integer = DTPDfiscal.AbrirCajonDinero(CInt(elcmd))
         If reserror > 0 Then
             QUO_GavetaOpenIt = QUO_StatusErroRCMD(CStr(reserror))
+            QUO_CerrarPuerto()
             Exit Function
         Else
             QUO_CerrarPuerto()
@@ -203,11 +204,13 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If nresult = 0 Then
                 Return True
             Else
-                Return QUO_StatusErroRCMD(CStr(nresult))
+                QUO_StatusErroRCMD(CStr(nresult))
+                Return False
             End If
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre X ", MsgBoxStyle.Critical, "Impresora Fiscal")
             QUO_GetReadStatus()
+            QUO_CerrarPuerto()
             Return False
         End Try
     End Function
@@ -226,9 +229,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' Only a result of zero or below counts as success. The address and SSID are read only
             ' in that case.
             If nResultado > 0 Then
-                If QUO_StatusErroRCMD(CStr(nResultado)) Then
-                    NError = QUO_StatusErroRCMD(CStr(nResultado))
-                End If
+                QUO_StatusErroRCMD(CStr(nResultado))
+                NError = False
             Else
                 Dim output As String = "Ip: " & DTPDfiscal.RetornoObtenerEstadoWiFi.sDireccionIP & vbNewLine & "SSID: " & DTPDfiscal.RetornoObtenerEstadoWiFi.sSSID
                 MsgBox(output, MsgBoxStyle.Information, "Dirección Ip de Equipo Fiscal")
@@ -251,9 +253,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Dim NError As Boolean = False
             nResultado = DTPDfiscal.ConfigurarConexionWiFi(t1, t2Pass)
             If nResultado > 0 Then
-                If QUO_StatusErroRCMD(CStr(nResultado)) Then
-                    NError = QUO_StatusErroRCMD(CStr(nResultado))
-                End If
+                QUO_StatusErroRCMD(CStr(nResultado))
+                NError = False
             Else
                 NError = True
                 ' QUO_GetIpPrinterFP opens and closes the port on its own, so the address is
@@ -296,6 +297,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 If QUO_StatusErroRCMD(CStr(nreserror)) = True Then
                     DTPDfiscal.CerrarDNF()
                 End If
+                QUO_CerrarPuerto()
+                Return False
             End If
             'HEADER---------------------------------------------------------------------------------------
             HeaderDocsPrint(isizes)
@@ -355,7 +358,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Dim resu As Boolean = False
             If nreserror > 0 Then
                 QUO_GetReadStatus()
-                resu = QUO_StatusErroRCMD(CStr(nreserror))
+                resu = Not QUO_StatusErroRCMD(CStr(nreserror))
             Else
                 resu = True
             End If
@@ -364,6 +367,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrió un Error en Impresión de documento", MsgBoxStyle.Critical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
     End Function
