@@ -24,11 +24,12 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
             Dim ret As Integer
             ' A return above zero is treated as an error code. When QUO_StatusErroRCMD returns
-            ' True for it, the document is closed.
+            ' True for it, the document is closed and opened again.
             ret = DTPDfiscal.AbrirDNF()
             If ret > 0 Then
                 If QUO_StatusErroRCMD(ret) = True Then
                     ret = DTPDfiscal.CerrarDNF()
+                    ret = DTPDfiscal.AbrirDNF()
                 End If
             End If
             'encabezado de Factura
@@ -45,6 +46,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
             If ret > 0 Then
                 'falla algo
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 Return False
 
             End If
@@ -227,8 +230,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Dim sb As New StringBuilder
             sb.Length = 0
             Try
-                ' Read errors are swallowed by the empty Catch, so a partly read file still prints
-                ' the lines appended before the failure.
+                ' A read error ends the function with False, so a partly read file is not
+                ' printed.
                 FileOpen(1, archivo, OpenMode.Input)
                 Dim Arts(6) As String
                 Dim TextLine As String
@@ -238,6 +241,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 Loop
                 FileClose(1)
             Catch ex1 As Exception
+                QUO_CerrarPuerto()
+                Return False
             Finally
                 FileClose(1)
             End Try
@@ -265,6 +270,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If ret > 0 Then
                 If QUO_StatusErroRCMD(ret) = True Then
                     ret = DTPDfiscal.CerrarDNF()
+                    ret = DTPDfiscal.AbrirDNF()
                 End If
             End If
             'encabezado de Factura
@@ -272,6 +278,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             '=====================================================
             ret = DTPDfiscal.LineaDNF("   ", 0, 0, 0)
             If ret > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 Return False
             End If
             Dim intFallas As Integer
@@ -294,6 +302,9 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 Flag = QUO_StatusErroRCMD(ret)
             Else
                 Flag = True
+            End If
+            If intFallas > 0 Then
+                Flag = False
             End If
             QUO_CerrarPuerto()
             Return Flag
