@@ -100,14 +100,15 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                             Dim addy As Integer
                             Dim grabe As Integer
                             For z = ini To cant
-                                If addy = isizes Or z = iSum.Length Then
+                                If addy = isizes - 1 Or z = iSum.Length Then
                                     grabe = 1
                                     addy = 0
                                 Else
                                     addy = addy + 1
                                 End If
                                 If grabe = 1 Then
-                                    DTPDfiscal.LineaDNF(Mid(iSum, isizes + 1, isizes), 0, 0, 0)
+                                    DTPDfiscal.LineaDNF(Mid(iSum, ini, isizes), 0, 0, 0)
+                                    ini = ini + isizes
                                     grabe = 0
                                 End If
                             Next
@@ -144,6 +145,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' it.
             MsgBox("Ocurrió un Error en documento", vbCritical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             result = False
         End Try
 
@@ -174,6 +176,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
             i_ven = DTPDfiscal.LineaDNF("   ")
             If i_ven > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 Return False
             End If
             i_ven = DTPDfiscal.LineaDNF(textTest)
@@ -197,6 +201,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
         Catch ex As Exception
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
 
@@ -563,7 +568,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 End If
             End If
         Else
-            QUO_StatusErroRCMD(i)
+            cc = i
         End If
 
 
