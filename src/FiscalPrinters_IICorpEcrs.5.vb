@@ -55,7 +55,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If diri <> Nothing Then
                 iret = DTPDfiscal.LineaComentarioCF(Left(diri, abr))
                 ' At most 200 characters of the address are printed, split over two comment lines.
-                If diri.Length > (abr + 1) Then iret = DTPDfiscal.LineaComentarioCF(Mid(diri, abr + 1, abr))
+                If diri.Length > abr Then iret = DTPDfiscal.LineaComentarioCF(Mid(diri, abr + 1, abr))
             End If
             Dim Lin1 As String = ""
             If tili <> Nothing Then Lin1 += "Tlf: " & tili & " "
@@ -103,7 +103,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     ptaxSys = 5       'D
                 End If
 
-                If IsNumeric(DgvTabla.Item(16, filDgv).Value) Then prRecItem = DgvTabla.Item(16, filDgv).Value
+                If IsNumeric(DgvTabla.Item(16, filDgv).Value) Then prRecItem = DgvTabla.Item(16, filDgv).Value Else prRecItem = 0
                 ' Column 3 is read as the unit price and column 2 as the printed description, so
                 ' Cantidad and PrecioUnit hold the reverse of what their names suggest.
                 Dim Cantidad As Double = DgvTabla.Item(3, filDgv).Value 'Cantidad es Unitario
@@ -124,7 +124,10 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     Dim PrUnit As String = Replace(Replace(My_Formati(Cantidad, decTot, 0), ",", ""), ".", "")
                     iret = DTPDfiscal.ItemCF(0, Left(ReemP(PrecioUnit), abr), CStr(DgvTabla.Item(1, filDgv).Value), CLng(strCantidad), Left(DgvTabla.Item(6, filDgv).Value, 3), CLng(PrUnit), ptaxSys, decTot, decCant)
                     If iret > 0 Then
-                        If QUO_StatusErroRCMD(iret) Then QUO_CancelTR()
+                        If QUO_StatusErroRCMD(iret) Then
+                            QUO_CancelTR()
+                            Return False
+                        End If
                     End If
                 End If
 
@@ -135,7 +138,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     ' quantity. For example, price 50 at 10% gives 5 per unit, and 3 units give
                     ' 15.
                     Dim montoDesc As Double = My_Formati(Cantidad * prDesc / 100, decTot, 0)
-                    Dim difPRUnit As String = Replace(My_Formati(montoDesc * cantidadReal, decTot, 0), ",", "")
+                    Dim difPRUnit As String = Replace(Replace(My_Formati(montoDesc * cantidadReal, decTot, 0), ",", ""), ".", "")
 
                     ' The whole line discount goes as one unit (quantity 1) under the same tax
                     ' rate as the item it follows.
@@ -232,7 +235,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             End If
             If FisMsgDynamic.Length > 2 Then
                 iret = DTPDfiscal.LineaComentarioCF(Left(FisMsgDynamic.ToString, abr))
-                If FisMsgDynamic.Length > abr + 1 Then iret = DTPDfiscal.LineaComentarioCF(Mid(FisMsgDynamic.ToString, abr + 1, abr))
+                If FisMsgDynamic.Length > abr Then iret = DTPDfiscal.LineaComentarioCF(Mid(FisMsgDynamic.ToString, abr + 1, abr))
             End If
             If Fis8 Then
                 iret = DTPDfiscal.LineaComentarioCF(ColetillaTasaCambioFiscal(MontoApagar, 0))
