@@ -90,7 +90,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 mret = DTPDfiscal.LineaComentarioCF(Strings.Left(diri, lenLineaComentario), 0, 0, 0)
                 ' The address gets at most two comment lines. The second line carries characters
                 ' 101 to 200, and anything beyond that is not printed.
-                If diri.Length > lenLineaComentario + 1 Then
+                If diri.Length > lenLineaComentario Then
                     mret = DTPDfiscal.LineaComentarioCF(Strings.Mid(diri, lenLineaComentario + 1, lenLineaComentario), 0, 0, 0)
                 End If
             End If
@@ -153,7 +153,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     TipoRet = 5
                 End If
 
-                If IsNumeric(e.Item(16, tloop).Value) = True Then pres = e.Item(16, tloop).Value
+                If IsNumeric(e.Item(16, tloop).Value) = True Then pres = e.Item(16, tloop).Value Else pres = 0
                 prec = e.Item(3, tloop).Value
                 cant = CDbl(prec * CDbl(e.Item(0, tloop).Value))
                 Dim tmpPresenta As String = e.Item(2, tloop).Value
@@ -171,7 +171,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                         Dim MontoPor As Double
                         porcSegunUnid = e.Item(16, tloop).Value
                         ' Worked example: a price of 100 with 10 in column 16 gives MontoPor 10,
-                        ' so the item is sent at 90.
+                        ' so precioAcalculo is 90; the item is sent at 100 and the discount line takes off 10.
                         MontoPor = CDbl(My_Formati(montoN * porcSegunUnid / 100, decTot, 0))
                         Dim montoDesc As Double = CDbl(My_Formati(montoN - MontoPor, decTot, 0))
                         precioAcalculo = montoDesc
@@ -179,14 +179,17 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
                     tmpPresenta = ReemP(tmpPresenta)
                     Dim tmpDevdecUnid As String = My_Formati(cantItem, DevDecMon, 0)
-                    Dim tmpDevDecMont As String = My_Formati(precioAcalculo, decTot, 0)
+                    Dim tmpDevDecMont As String = My_Formati(montoN, decTot, 0)
                     ' Separators are removed so the digits form whole numbers. ItemCF reads their
                     ' decimal places from decTot and DevDecMon, which are passed with them.
                     tmpDevdecUnid = Replace(Replace(tmpDevdecUnid, ",", ""), ".", "")
                     tmpDevDecMont = Replace(Replace(tmpDevDecMont, ",", ""), ".", "")
                     mret = DTPDfiscal.ItemCF(0, Strings.Left(ReemP(tmpPresenta), lenNombre), e.Item(1, tloop).Value, CLng(tmpDevdecUnid), "", CLng(tmpDevDecMont), TipoRet, decTot, DevDecMon)
                     If mret > 0 Then
-                        If QUO_StatusErroRCMD(mret) Then QUO_CancelTR()
+                        If QUO_StatusErroRCMD(mret) Then
+                            QUO_CancelTR()
+                            Return False
+                        End If
                     End If
                 End If
                 If pres > 0 Then
@@ -241,9 +244,9 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Next tloop
             'Descuento global
             If prdes > 0 Then
-                ' The percentage is sent with two implied decimals when the culture uses a comma
-                ' as decimal separator. For example, 5.5 becomes "05,50", then 550.
-                Dim montodes As String = Replace(Format((prdes), "00.00"), ",", "")
+                ' The percentage is sent with two implied decimals, whichever decimal separator the
+                ' culture uses. For example, 5.5 becomes "05,50" or "05.50", then 550.
+                Dim montodes As String = Replace(Replace(Format((prdes), "00.00"), ",", ""), ".", "")
                 mret = DTPDfiscal.ModificacionGlobalCF(0, "Descuento Gral", CInt(montodes))
                 If mret > 0 Then
                     If QUO_StatusErroRCMD(mret) Then
@@ -254,7 +257,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             End If
             'RECARGO GLOBAL
             If prRec > 0 Then
-                Dim montodes As String = Replace(Format(prRec, "00.00"), ",", "")
+                Dim montodes As String = Replace(Replace(Format(prRec, "00.00"), ",", ""), ".", "")
                 mret = DTPDfiscal.ModificacionGlobalCF(2, "Recargo Gral", CInt(montodes))
                 If mret > 0 Then
                     If QUO_StatusErroRCMD(mret) Then
@@ -295,7 +298,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             End If
             If FisMsgDynamic.Length > 2 Then
                 mret = DTPDfiscal.LineaComentarioCF(Strings.Left(FisMsgDynamic.ToString, lenLineaComentario), 0, 0, 0)
-                If FisMsgDynamic.Length > lenLineaComentario + 1 Then
+                If FisMsgDynamic.Length > lenLineaComentario Then
                     mret = DTPDfiscal.LineaComentarioCF(Strings.Mid(FisMsgDynamic.ToString, lenLineaComentario + 1, lenLineaComentario), 0, 0, 0)
                 End If
             End If
