@@ -54,7 +54,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 RetVal = DTPDfiscal.LineaComentarioCF(Left(diri, largo_titulos), 0, 0, 0)
                 ' The address spans at most two 42-character lines, and anything past 84
                 ' characters is dropped.
-                If diri.Length > largo_titulos + 1 Then
+                If diri.Length > largo_titulos Then
                     RetVal = DTPDfiscal.LineaComentarioCF(Mid(diri, largo_titulos + 1, largo_titulos), 0, 0, 0)
                 End If
             End If
@@ -113,6 +113,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
                 If IsNumeric(newdataG.Item(16, i).Value) Then
                     prDesItem = newdataG.Item(16, i).Value
+                Else
+                    prDesItem = 0
                 End If
 
                 ' Column 3 is read as the unit price and column 0 as the quantity, whatever the
@@ -134,7 +136,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     If prDesItem > 0 Then
                         Dim newdcto As Double = newdataG.Item(16, i).Value
                         ' This is the discounted unit price: 100.00 at 10 percent gives a 10.00
-                        ' discount, and 90.00 is sent.
+                        ' discount and 90.00; the full price is sent and the discount goes on its own line.
                         Dim newdcto2 As Double = My_Formati((wPreUnit * newdcto) / 100, decTot, 0)
                         Dim newdcto3 As Double = My_Formati(wPreUnit - newdcto2, decTot, 0)
                         wPreUnit_lesGdesc = newdcto3
@@ -143,10 +145,11 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     ' Separators are stripped so the printer gets bare digits. ItemCF learns the
                     ' decimal places from decTot for the price and wDFormatoU for the quantity.
                     Dim Precio As String = Replace(Replace(My_Formati(cant0, wDFormatoU, 0), ",", ""), ".", "")
-                    Dim wPreUnit_pto As String = Replace(Replace(My_Formati(wPreUnit_lesGdesc, decTot, 0), ",", ""), ".", "")
+                    Dim wPreUnit_pto As String = Replace(Replace(My_Formati(wPreUnit, decTot, 0), ",", ""), ".", "")
                     RetVal = DTPDfiscal.ItemCF(0, Left(ReemP(desc), Long_desc), newdataG.Item(1, i).Value, Precio, "", wPreUnit_pto, Tipo_Tax, decTot, wDFormatoU)
                     If RetVal > 0 AndAlso QUO_StatusErroRCMD(RetVal) Then
                             QUO_CancelTR()
+                            Return False
                         End If
                 End If
 
@@ -158,7 +161,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                     ' by the quantity. For example, price 50.00 at 10 percent with quantity 3
                     ' gives 5.00 per unit and a 15.00 discount line.
                     Dim Wpredcto As Double = My_Formati(((Cant * wdto) / 100), decTot, 0)
-                    Dim dtop As String = Replace((My_Formati(Wpredcto * cant0, decTot, 0)), ",", "")
+                    Dim dtop As String = Replace(Replace((My_Formati(Wpredcto * cant0, decTot, 0)), ",", ""), ".", "")
                     RetVal = DTPDfiscal.ItemCF(2, Left(ReemP("***DESCUENTO X PRODUCTO***"), Long_desc), newdataG.Item(1, i).Value, 1, "", dtop, Tipo_Tax, decTot, wDFormatoU)
                     If RetVal > 0 AndAlso QUO_StatusErroRCMD(RetVal) Then
                             QUO_CancelTR()
@@ -249,7 +252,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             End If
             If FisMsgDynamic.Length > 2 Then
                 RetVal = DTPDfiscal.LineaComentarioCF(Left(FisMsgDynamic.ToString, largo_titulos), 0, 0, 0)
-                If FisMsgDynamic.Length > largo_titulos + 1 Then RetVal = DTPDfiscal.LineaComentarioCF(Mid(FisMsgDynamic.ToString, largo_titulos + 1, largo_titulos), 0, 0, 0)
+                If FisMsgDynamic.Length > largo_titulos Then RetVal = DTPDfiscal.LineaComentarioCF(Mid(FisMsgDynamic.ToString, largo_titulos + 1, largo_titulos), 0, 0, 0)
             End If
 
             'Cerrando el documento
