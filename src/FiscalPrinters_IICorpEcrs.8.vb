@@ -65,10 +65,12 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' MANDAMOS ENCABEZADO
             HeaderDocsPrint(isizes)
 
-            ' Only this first line's answer is checked. A nonzero answer returns False at once,
-            ' without reaching CerrarDNF or QUO_CerrarPuerto.
+            ' Only this first line's answer is checked. A nonzero answer closes the document and
+            ' the port and returns False at once.
             Answer = DTPDfiscal.LineaDNF("COPIA", 0, 0, 0)
             If Answer > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 QUO_CopiaFull = False
                 Exit Function
             End If
@@ -78,13 +80,13 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' This continues the customer name from where the first line stopped. At isizes 40,
             ' "CLIENTE: " takes 9 characters and 31 of the name, so this line starts at character
             ' 32. Anything past that plus isizes is dropped.
-            If clinti <> Nothing And clinti.Length > isizes - 9 Then DTPDfiscal.LineaDNF(Mid(UCase(clinti), isizes - 9 + 1, isizes), 0, 0, 0)
+            If clinti <> Nothing AndAlso clinti.Length > isizes - 9 Then DTPDfiscal.LineaDNF(Mid(UCase(clinti), isizes - 9 + 1, isizes), 0, 0, 0)
             If cii <> Nothing Then DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left(IDpais.ToString & ": " & cii, isizes), 0, 0, 0)
 
             'MANDAR DIRECCION
             If diri <> Nothing Then DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left(diri, isizes), 0, 0, 0)
             ' The address wraps to one extra line only. Text beyond twice isizes is not printed.
-            If diri <> Nothing And diri.Length > isizes Then DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Mid(diri, isizes + 1, isizes), 0, 0, 0)
+            If diri <> Nothing AndAlso diri.Length > isizes Then DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Mid(diri, isizes + 1, isizes), 0, 0, 0)
             'TELEFONO
             If tili <> Nothing Then DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("Tlf: " & tili, isizes), 0, 0, 0)
 
@@ -353,6 +355,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' Only this blank line's answer is checked before the coupon body.
             Answer = DTPDfiscal.LineaDNF("   ", 0, 0, 0)
             If Answer > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 QUO_CuponSorteoPRT = False
                 Exit Function
             End If
