@@ -34,10 +34,14 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 If QUO_StatusErroRCMD(CStr(RetVal)) = True Then DTPDfiscal.CerrarDNF()
             End If
             HeaderDocsPrint(isizes)
-            ' Only this line's result is checked. On failure the method returns at once, before
-            ' CerrarDNF and QUO_CerrarPuerto.
+            ' Only this line's result is checked. On failure the document and the port are closed
+            ' and the method returns False.
             RetVal = DTPDfiscal.LineaDNF("PEDIDO #: " & npedido, 0, 0, 0)
-            If RetVal > 0 Then Return False
+            If RetVal > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
+                Return False
+            End If
             DTPDfiscal.LineaDNF(StrDup(isizes, "-"), 0, 0, 0)
             DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left(IDpais.ToString + ": " & n2, isizes), 0, 0, 0)
             DTPDfiscal.LineaDNF(Microsoft.VisualBasic.Left("CLIENTE: " & n3, isizes), 0, 0, 0)
@@ -64,6 +68,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 End If
 
 
+                DescProd = 0
                 If IsNumeric(GD.Item(16, I).Value) Then DescProd = GD.Item(16, I).Value
                 ' The price is reduced by the line discount percentage. For example, a price of
                 ' 100 with 10% off gives Mservic 90, and a quantity of 3 gives C 270.
@@ -149,6 +154,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' Any exception cancels the open transaction and reports failure to the cashier.
             MsgBox("Ocurrió un Error en Impresión de documento", MsgBoxStyle.Critical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
     End Function
