@@ -19,7 +19,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         ' the second attempt also returns above zero.
         If identificador > 0 Then
             DTPDfiscal.CerrarPuerto()
-            identificador = DTPDfiscal.AbrirPuerto(PFpuerto.ToString())
+            identificador = DTPDfiscal.AbrirPuerto(port)
             If identificador > 0 Then
                 PFNerror = True
             End If
@@ -295,6 +295,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical, "Impresora Fiscal")
             bErr = QUO_GetReadStatus()
+            Call QUO_CerrarPuerto()
             Return bErr
         End Try
 
@@ -323,6 +324,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical, "Impresora Fiscal")
             bErr = QUO_GetReadStatus()
+            Call QUO_CerrarPuerto()
             Return bErr
         End Try
 
