@@ -83,7 +83,7 @@ Partial Public Class FiscalPrinters_Lannerel
 
         LANNEREL_Closeport()
 
-        Return True
+        Return FP > 0
     End Function
 
     ''' <summary>
@@ -189,8 +189,11 @@ Partial Public Class FiscalPrinters_Lannerel
 
             LANNEREL_Iniciopts()
 
-            ' If a string is not a date, its variable keeps the default of midnight, 1 January of
-            ' year 1, and the timestamp sent for it is far below zero.
+            ' If either string is not a date, the port is closed and False is returned.
+            If Not IsDate(lFEcHA1) OrElse Not IsDate(lFEcHA2) Then
+                LANNEREL_Closeport()
+                Return False
+            End If
             If IsDate(lFEcHA1) Then cFEchA1 = lFEcHA1
             If IsDate(lFEcHA2) Then cFEchA2 = lFEcHA2
 
@@ -340,6 +343,10 @@ Partial Public Class FiscalPrinters_Lannerel
             LANNEREL_Iniciopts()
             Dim cFEchA1, cFEchA2 As DateTime
 
+            If Not IsDate(lfecha1) OrElse Not IsDate(lfecha2) Then
+                LANNEREL_Closeport()
+                Return False
+            End If
             If IsDate(lfecha1) Then cFEchA1 = lfecha1
             If IsDate(lfecha2) Then cFEchA2 = lfecha2
 
@@ -384,9 +391,9 @@ Partial Public Class FiscalPrinters_Lannerel
             Dim retp As Object = False
 
             LANNEREL_Iniciopts()
-            ' The SSID and password are placed between quotes as given. A quote or backslash in
-            ' either one changes the JSON that is sent.
-            Dim data As String = "{""cmd"":""wifiConf"",""data"": {""ssid"":""" & t1 & """,""pass"":""" & t2Pass & """}}"
+            ' The SSID and password are placed between quotes, with any backslash or quote in
+            ' either one escaped for JSON.
+            Dim data As String = "{""cmd"":""wifiConf"",""data"": {""ssid"":""" & t1.Replace("\", "\\").Replace("""", "\""") & """,""pass"":""" & t2Pass.Replace("\", "\\").Replace("""", "\""") & """}}"
             Dim ok As Boolean
 
             ok = bEnviar_Mensaje(data)
@@ -685,7 +692,7 @@ Partial Public Class FiscalPrinters_Lannerel
             ' The legend count is kept within 1 to 3. Zero or anything above 3 becomes 1.
             If nleyendas = 0 Or nleyendas > 3 Then nleyendas = 1
 
-            Dim data As String = "{""cmd"":""codBar"",""data"":{""type"":" & TipoCodeQR & ",""leyen"":" & nleyendas & ",""data"":""" & ndatoscode & """}" & vbCrLf & "                  }"
+            Dim data As String = "{""cmd"":""codBar"",""data"":{""type"":""" & TipoCodeQR & """,""leyen"":" & nleyendas & ",""data"":""" & ndatoscode & """}" & vbCrLf & "                  }"
 
             Dim ok As Boolean
             ok = bEnviar_Mensaje(data)
