@@ -24,7 +24,7 @@ Partial Public Class FiscalPrinters_Lannerel
             If ElIGTF > 0 Then
                 Dim nformaPag As Byte = 11
                 If Not Fis_PayWyAll(ndonde, nformaPag, ElIGTF) Then
-                    nMontoPendiente += MontosPagados(4)
+                    nMontoPendiente += ElIGTF
                 End If
             End If
             'efectivo bolivares
@@ -272,7 +272,7 @@ bLeer_Resp:
             dirCliente = ReemP(dirCliente)
             Dim RtaComando As New System.Text.StringBuilder(256)
             Dim strComandos As String = "{""cmd"":""" & strCom & """,""data"": {""razSoc"":[""" & ReemP(nombreCliente) & """" & nombreCliente2 & "]," _
-                & """LineAd"":[""Direccion:" & Left(dirCliente, 48) & dirCliente2 & """" & "," & """Telefono: " & ReemP(tili) & """,""" & npedido & """," & """Operador: " & ReemP(nOperador) & """" & nVendedor1 & "]}}"
+                & """LineAd"":[""Direccion:" & Left(dirCliente, 38) & dirCliente2 & """" & "," & """Telefono: " & ReemP(tili) & """,""" & npedido & """," & """Operador: " & ReemP(nOperador) & """" & nVendedor1 & "]}}"
             If bEnviar_Mensaje(strComandos) Then
 bLeer_Resp:
 
@@ -427,8 +427,8 @@ bLeer_Resp:
             Dim DPSup As Boolean = False
 
             Dim MontoStg = PrepararMontosDBLparaDB(My_Formati(nMOnto, decTot, 0))
-            MontoStg.Replace(".", "")
-            MontoStg.Replace(",", "")
+            MontoStg = MontoStg.Replace(".", "")
+            MontoStg = MontoStg.Replace(",", "")
 
             Dim comando = "desPoF"
             If nTipeDesc = 1 Then comando = "desMoF"
@@ -641,8 +641,8 @@ bLeer_Resp:
             Dim DPSup As Boolean = False
 
             Dim MontoStg = PrepararMontosDBLparaDB(My_Formati(nMOnto, decTot, 0))
-            MontoStg.Replace(".", "")
-            MontoStg.Replace(",", "")
+            MontoStg = MontoStg.Replace(".", "")
+            MontoStg = MontoStg.Replace(",", "")
 
             Dim comando = "desPoNC"
             If nTipeDesc = 1 Then comando = "desMoNC"
