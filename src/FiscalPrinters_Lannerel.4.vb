@@ -499,7 +499,8 @@ Partial Public Class FiscalPrinters_Lannerel
     End Function
 
     ''' <summary>
-    ''' Opens the non-fiscal document with aperDNF, and xmsgOpen goes into data as given.
+    ''' Opens the non-fiscal document with aperDNF, and xmsgOpen goes into data after it is cleaned
+    ''' and passed through ReemP.
     ''' </summary>
     Private Function LANNEREL_OpenDocNofiscal(ByVal xmsgOpen As String) As Boolean
 
@@ -508,7 +509,7 @@ Partial Public Class FiscalPrinters_Lannerel
 
             Dim nComando As String = "{" &
             """cmd"":" & """" & "aperDNF" & """," &
-            """data"": """ & xmsgOpen & """}"
+            """data"": """ & ReemP(nx.CleanStringForUTF8(xmsgOpen)) & """}"
             'validamos la respuesta negativa
             Dim bOK As Boolean = False
             '2) asignamos el comando a enviar
