@@ -309,6 +309,7 @@ Partial Public Class FiscalPrinters_Lannerel
         Catch ex As Exception
             MsgBox("Ocurrió un Error en Impresión de documento", MsgBoxStyle.Exclamation, "Error al imprimir")
             Call LANNEREL_CancelTR()
+            Call LANNEREL_Closeport()
             Return False
         End Try
     End Function
@@ -401,6 +402,7 @@ Partial Public Class FiscalPrinters_Lannerel
         Catch ex As Exception
             MsgBox("Ocurrió un Error en documento", MsgBoxStyle.Critical, "Error al imprimir")
             Call LANNEREL_CancelTR()
+            Call LANNEREL_Closeport()
             Return False
 
         End Try
