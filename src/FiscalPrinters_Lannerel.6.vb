@@ -84,15 +84,16 @@ Partial Public Class FiscalPrinters_Lannerel
 
                         LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left(strdetalleP, isizes))
                         If strdetalleP.Length > isizes Then
+                            xLANNEREL_MaxRows = 0
                             For n = isizes + 1 To strdetalleP.Length
-                                If xLANNEREL_MaxRows = isizes Or n = strdetalleP.Length Then
+                                If xLANNEREL_MaxRows = isizes - 1 Or n = strdetalleP.Length Then
                                     Ilist_ = 1
                                     xLANNEREL_MaxRows = 0
                                 Else
                                     xLANNEREL_MaxRows = xLANNEREL_MaxRows + 1
                                 End If
                                 If Ilist_ = 1 Then
-                                    LANNEREL_SendItemDocNofiscal("", Mid(strdetalleP, isizes + 1, isizes))
+                                    LANNEREL_SendItemDocNofiscal("", Mid(strdetalleP, n - ((n - isizes - 1) Mod isizes), isizes))
                                     Ilist_ = 0
                                 End If
                             Next n
@@ -188,9 +189,9 @@ Partial Public Class FiscalPrinters_Lannerel
                 Else
                     alicuot = "(E)"
                 End If
-                ' Column 16 is the row's discount percentage; a non-numeric value does not set
-                ' descuen.
-                If IsNumeric(gr.Item(16, i).Value) Then descuen = gr.Item(16, i).Value
+                ' Column 16 is the row's discount percentage; a non-numeric value counts as no
+                ' discount.
+                If IsNumeric(gr.Item(16, i).Value) Then descuen = gr.Item(16, i).Value Else descuen = 0
 
                 ' Unit price after the row's percentage discount: 200 at 10% gives 180, and 3
                 ' units give a line of 540.
@@ -462,7 +463,7 @@ Partial Public Class FiscalPrinters_Lannerel
                 End If
 
                 Dim cantidad As Double = CDbl(gv.Item(0, i).Value)
-                If IsNumeric(gv.Item(16, i).Value) Then descuen = gv.Item(16, i).Value
+                If IsNumeric(gv.Item(16, i).Value) Then descuen = gv.Item(16, i).Value Else descuen = 0
                 precio = CDbl(gv.Item(3, i).Value)
 
                 totalItem = precio * cantidad ' Cantidad * Precio
