@@ -95,7 +95,7 @@ Partial Public Class FiscalPrinters_Lannerel
 
                 mipreciov = Grid.Item(0, i).Value
 
-                If IsNumeric(Grid.Item(16, i).Value) Then detrecar = Grid.Item(16, i).Value
+                If IsNumeric(Grid.Item(16, i).Value) Then detrecar = Grid.Item(16, i).Value Else detrecar = 0
 
                 mipreciod = Grid.Item(3, i).Value
 
@@ -307,7 +307,7 @@ Partial Public Class FiscalPrinters_Lannerel
 
                 mipreciov = Grid.Item(0, i).Value
 
-                If IsNumeric(Grid.Item(16, i).Value) Then detrecar = Grid.Item(16, i).Value
+                If IsNumeric(Grid.Item(16, i).Value) Then detrecar = Grid.Item(16, i).Value Else detrecar = 0
 
                 mipreciod = Grid.Item(3, i).Value
 
