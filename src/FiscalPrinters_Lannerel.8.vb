@@ -132,6 +132,8 @@ Partial Public Class FiscalPrinters_Lannerel
                 End If
                 If IsNumeric(G.Item(16, f).Value) Then
                     desproD = CDbl(G.Item(16, f).Value)
+                Else
+                    desproD = 0
                 End If
                 ' Unit price after the line's percentage discount, then times quantity. Price 100
                 ' with 10% off gives 90; quantity 2 gives 180.
