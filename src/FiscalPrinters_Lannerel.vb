@@ -128,6 +128,7 @@ Partial Public Class FiscalPrinters_Lannerel
         Dim jsonCadena As String = "{""cmd"":""StaInf"",""data"": {""status"":""StaPtr""}}"
         Dim exitoEnvio As Boolean = bEnviar_Mensaje(jsonCadena)
         If exitoEnvio = False Then
+            LANNEREL_Closeport()
             Return False
         Else
             Dim sbArrayResp As New Text.StringBuilder(256)
