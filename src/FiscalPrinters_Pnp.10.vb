@@ -48,7 +48,7 @@ Partial Public Class FiscalPrinters_Pnp
                 Dim precnew As Double
                 Dim MtoTotal As Double
 
-                Dim prDescMax As Double
+                Dim prDescMax As Double = 0
 
                 ' Column 5 holds the tax name. A name that matches none of the four is printed as
                 ' exempt.
