@@ -24,11 +24,10 @@ Partial Public Class FiscalPrinters_Pnp
             ' Fields are read by position: 1 operator, 2 start, 3 close, 4-6 cash float, 7-9 cash
             ' balance, 13-18 income and expenses, 19-34 and 37-39 settlement lines, 10-12 and 36
             ' settlement totals. Index 0 is never read, and at least 40 fields are needed. A
-            ' missing field, or a non-numeric field compared with > 0, throws and the function
-            ' returns False without reaching PNPCerrarDNF.
+            ' missing field, or a non-numeric field compared with > 0, throws, the document is
+            ' closed and the function returns False.
             Dim pAc() = Split(parametros, "|")
             PNPTextoNF(Left("INFORME OPERADOR " & pAc(1), isizes))
-            PNPTextoNF("Fecha de Reporte: " & Main.LblFecaja.Text)
             PNPTextoNF("Fecha de Reporte: " & Main.LblFecaja.Text)
             PNPTextoNF(StrDup(isizes, "-"))
 
@@ -195,6 +194,7 @@ Partial Public Class FiscalPrinters_Pnp
 
             Return True
         Catch ex As Exception
+            PNPCerrarDNF()
             Return False
         End Try
 
@@ -306,6 +306,7 @@ Partial Public Class FiscalPrinters_Pnp
             ' In VB an empty string also equals Nothing, so "" returns False here, after the
             ' document was already opened.
             If detmon = Nothing Then
+                PNPCerrarDNF()
                 Return False
             End If
 
