@@ -89,7 +89,7 @@ Partial Public Class FiscalPrinters_Pnp
             largoY = UBound(DataStream1)
             ' Sized for both data fields; each field contributes UBound bytes between its
             ' separators.
-            Dim MyPackage(12 + largox + largoY) As Byte
+            Dim MyPackage(11 + largox + largoY) As Byte
             MyPackage(0) = STX
             MyPackage(1) = SEC
             MyPackage(2) = CMDTest
@@ -147,7 +147,7 @@ Partial Public Class FiscalPrinters_Pnp
             largox = UBound(DataStream)
             Dim largoY As Integer
             largoY = UBound(DataStream1)
-            Dim MyPackage(12 + largox + largoY) As Byte
+            Dim MyPackage(11 + largox + largoY) As Byte
             MyPackage(0) = STX
             MyPackage(1) = SEC
             MyPackage(2) = CMDTest
@@ -205,7 +205,7 @@ Partial Public Class FiscalPrinters_Pnp
             largox = UBound(DataStream)
             Dim largoY As Integer
             largoY = UBound(DataStream1)
-            Dim MyPackage(12 + largox + largoY) As Byte
+            Dim MyPackage(11 + largox + largoY) As Byte
             MyPackage(0) = STX
             MyPackage(1) = SEC
             MyPackage(2) = CMDTest
@@ -263,7 +263,7 @@ Partial Public Class FiscalPrinters_Pnp
             largox = UBound(DataStream)
             Dim largoY As Integer
             largoY = UBound(DataStream1)
-            Dim MyPackage(12 + largox + largoY) As Byte
+            Dim MyPackage(11 + largox + largoY) As Byte
             MyPackage(0) = STX
             MyPackage(1) = SEC
             MyPackage(2) = CMDTest
@@ -370,7 +370,7 @@ Partial Public Class FiscalPrinters_Pnp
                 Dim recargom As Double = (Cant * prdes) / 100
                 Cant = Cant - recargom
                 Dim RecMontoItemFinal As Double = (Cant * prRec) / 100
-                Cant = Cant - RecMontoItemFinal
+                Cant = Cant + RecMontoItemFinal
 
                 Dim DESCRIp As String = TablaMP.Item(2, icount).Value
                 'Ver si concatenamos el codigo de producto al nombre
@@ -444,7 +444,7 @@ Partial Public Class FiscalPrinters_Pnp
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
             If Cond_pago = False Then
@@ -484,7 +484,9 @@ Partial Public Class FiscalPrinters_Pnp
 
             If PFNerror = False Then Return True Else Return False
         Catch ex As Exception
-            ' Shows the message and returns False; PFNerror is left as it was.
+            ' Cancels the document, sets PFNerror, shows the message and returns False.
+            PNPCancelDocFiscal()
+            PFNerror = True
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical, "Error al facturar")
             Return False
         End Try
