@@ -70,6 +70,9 @@ Partial Public Class FiscalPrinters_Pnp
 
                 precio = precio - Des
 
+                Dim Dpd As Double = (precio * prdes) / 100
+                precio = precio - Dpd
+
                 Dim Dp As Double = (precio * prRec) / 100
                 precio = precio - Dp
 
@@ -122,7 +125,7 @@ Partial Public Class FiscalPrinters_Pnp
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
 
@@ -190,6 +193,7 @@ Partial Public Class FiscalPrinters_Pnp
             Return False
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
+            PNPCancelDocFiscal() : PFNerror = True
             Return False
         End Try
     End Function
@@ -345,7 +349,7 @@ Partial Public Class FiscalPrinters_Pnp
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
             If Cond_pago = False Then
@@ -429,6 +433,7 @@ Partial Public Class FiscalPrinters_Pnp
 
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
+            PNPCancelDocFiscal() : PFNerror = True
             Return False
         End Try
 
