@@ -140,7 +140,7 @@ LMH:
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
             'IMPRESION DEL DESCUENTO GLOBAL
@@ -212,6 +212,8 @@ LMH:
 
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical, "Error al facturar")
+            PNPCancelDocFiscal()
+            PFNerror = True
             PNPLegalNotaCr300 = False
         End Try
 
