@@ -131,8 +131,8 @@ Partial Public Class FiscalPrinters_Pnp
             PNPTextoNF(StrDup(isizes, "-"))
 
             Dim ix As Integer
-            ' Grid columns used are: 0 quantity, 1 product code, 2 name, 4 unit price, 5 tax name,
-            ' 10 serials joined by "#".
+            ' Grid columns used are: 0 quantity, 1 product code, 2 name, 4 line total (over the
+            ' quantity, the unit price), 5 tax name, 10 serials joined by "#".
             For ix = 0 To Grilla.Rows.Count - 1
                 ' A tax name that matches none of the three rates prints as exempt. Every taxed
                 ' rate gets the class "(G)".
@@ -148,6 +148,7 @@ Partial Public Class FiscalPrinters_Pnp
                     Strin = "(E)"
                 End If
 
+                dd = CDbl(Grilla.Item(4, ix).Value) / CDbl(Grilla.Item(0, ix).Value)
                 adding_total = dd * CDbl(Grilla.Item(0, ix).Value)
 
                 Dim ProdNAme As String
