@@ -34,7 +34,7 @@ Partial Public Class FiscalPrinters_Pnp
                     ' No autorizado a cambiar de estatus
                     ' Simplemente ignoramos Y seguimos
                     Losopne = OpenPort(PFpuerto.ToString)
-                    If Losopne = "OK" Then Return True
+                    If Losopne = "OK" Then Yesisopne = True : Return True
 
                 ElseIf Losopne = "TO" Then
 
@@ -465,16 +465,16 @@ Partial Public Class FiscalPrinters_Pnp
                         PNPTextoNF(Left(xjirr, isizes))
                         If xjirr.Length > isizes Then
                             For xnines = isizes + 1 To xjirr.Length
-                                If Xcuenta = isizes Or xnines = xjirr.Length Then
+                                If Xcuenta = isizes - 1 Or xnines = xjirr.Length Then
                                     xjeje = 1
-                                    Xcuenta = 0
                                 Else
                                     Xcuenta = Xcuenta + 1
                                 End If
 
                                 If xjeje = 1 Then
-                                    PNPTextoNF(Mid(xjirr, isizes + 1, isizes))
+                                    PNPTextoNF(Mid(xjirr, xnines - Xcuenta, Xcuenta + 1))
                                     xjeje = 0
+                                    Xcuenta = 0
                                 End If
                             Next
                         End If
