@@ -67,7 +67,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                 End If
 
-                If clinti.Length > (lencutoAdi - 9) + 1 Then
+                If clinti.Length > (lencutoAdi - 9) Then
                     fiscal1 += 1
                     ' Mid is 1-based, so the continuation starts at character 48, right after the
                     ' 47 already printed.
@@ -77,7 +77,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If diri <> Nothing Then
                     fiscal1 += 1
                     st = Impr_thfka.SendCmd("i" & Format(fiscal1, "00") & Left(diri, lencutoAdi))
-                    If diri.Length > lencutoAdi + 1 Then
+                    If diri.Length > lencutoAdi Then
                         fiscal1 += 1
                         st = Impr_thfka.SendCmd("i" & Format(fiscal1, "00") & Mid(diri, lencutoAdi + 1, lencutoAdi))
                     End If
@@ -117,7 +117,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     wAlicuota = "0"
                 End If
 
-                Dim iTAX As Double
+                Dim iTAX As Double = 0
                 If IsNumeric(Objid.Item(16, pos).Value) Then
                     iTAX = Objid.Item(16, pos).Value
 
@@ -161,15 +161,16 @@ Partial Public Class FiscalPrinters_TheFactory
                         Dim estado As Boolean
                         estado = BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
                 End If
 
                 If iTAX > 0 Then
-                    ' Only the comma is removed. In a comma-decimal culture, 5 becomes "05,00" and
+                    ' Both separators are removed. In a comma-decimal culture, 5 becomes "05,00" and
                     ' is sent as "0500".
                     Dim IGTAX As String = Format(iTAX, "00.00")
-                    st = Impr_thfka.SendCmd("p-" & Replace(IGTAX, ",", ""))
+                    st = Impr_thfka.SendCmd("p-" & Replace(Replace(IGTAX, ",", ""), ".", ""))
                     Thread.Sleep(50)
                     If Not (st) Then
                         BIO_CancelTR()
@@ -234,7 +235,7 @@ Partial Public Class FiscalPrinters_TheFactory
             '''''''''''''Descuento
             If prdes > 0 Then
                 Dim Descu As String = Format(CDbl(prdes), "00.00")
-                st = Impr_thfka.SendCmd("p-" & Replace(Descu, ",", ""))
+                st = Impr_thfka.SendCmd("p-" & Replace(Replace(Descu, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If Not (st) Then
                     BIO_CancelTR()
@@ -244,7 +245,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prRec > 0 Then
                 Dim recar As String = Format(CDbl(prRec), "00.00")
-                st = Impr_thfka.SendCmd("p+" & Replace(recar, ",", ""))
+                st = Impr_thfka.SendCmd("p+" & Replace(Replace(recar, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If Not (st) Then
                     BIO_CancelTR()
