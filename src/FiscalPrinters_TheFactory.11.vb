@@ -81,9 +81,9 @@ Partial Public Class FiscalPrinters_TheFactory
                     BIO_CancelTR()
                     Return False
                 End If
-                ' Names over 48 characters continue on a second line from position 48. A
+                ' Names over 47 characters continue on a second line from position 48. A
                 ' 60-character name prints 47 characters, then characters 48 to 60.
-                If clinti.Length > NmzChr - 9 + 1 Then
+                If clinti.Length > NmzChr - 9 Then
                     linkPrincipal = linkPrincipal + 1
                     Det_Artcd = "i" & Format(linkPrincipal, "00") & Mid(UCase(clinti), NmzChr - 9 + 1, NmzChr)
                     RiFi = impr_thfka.SendCmd(Det_Artcd)
@@ -100,7 +100,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     RiFi = impr_thfka.SendCmd(Det_Artcd)
                     ' The second address line holds at most characters 57 to 112. Longer text is
                     ' dropped.
-                    If diri.Length > NmzChr + 1 Then linkPrincipal = linkPrincipal + 1 : Det_Artcd = "i" & Format(linkPrincipal, "00") & di1 : RiFi = impr_thfka.SendCmd(Det_Artcd)
+                    If diri.Length > NmzChr Then linkPrincipal = linkPrincipal + 1 : Det_Artcd = "i" & Format(linkPrincipal, "00") & di1 : RiFi = impr_thfka.SendCmd(Det_Artcd)
 
 
                 End If
@@ -213,6 +213,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = tot_w
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
 
@@ -342,7 +343,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             End If
 
-            If PFNerror = False Then
+            If PFNerror = False And enviodo Then
                 Return True
             Else
                 If BIO_GetReadStatus() = True Then BIO_CancelTR()
