@@ -87,7 +87,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
                 ' The name continues from character 48. For example, a 60-character name prints
                 ' characters 1–47 and then 48–60.
-                If clinti.Length > C_LIMITE - 9 + 1 Then
+                If clinti.Length > C_LIMITE - 9 Then
                     liLinMensj = liLinMensj + 1
                     ret = Impr_thfka.SendCmd("i" & Format(liLinMensj, "00") & Mid(UCase(clinti), C_LIMITE - 9 + 1, C_LIMITE))
                 End If
@@ -96,7 +96,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     ret = Impr_thfka.SendCmd("i" & Format(liLinMensj, "00") & Left(diri, C_LIMITE))
                     ' The address continues from character 57. For example, an 80-character
                     ' address prints 1–56 and then 57–80.
-                    If diri.Length > C_LIMITE + 1 Then
+                    If diri.Length > C_LIMITE Then
                         liLinMensj = liLinMensj + 1
                         ret = Impr_thfka.SendCmd("i" & Format(liLinMensj, "00") & Mid(diri, C_LIMITE + 1, C_LIMITE))
                     End If
@@ -132,7 +132,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Else
                     TaxCode = "0"  'Exento
                 End If
-                If IsNumeric(Obj.Item(16, nLinea).Value) Then DiscRec = Obj.Item(16, nLinea).Value
+                If IsNumeric(Obj.Item(16, nLinea).Value) Then DiscRec = Obj.Item(16, nLinea).Value Else DiscRec = 0
                 Amount = Obj.Item(3, nLinea).Value ' Precio
                 ' Monto de Bs. como SubTotal  PsSubTo = PsCant * PnPrecio
                 TotalLinea = Amount * CDbl(Obj.Item(0, nLinea).Value)
@@ -163,15 +163,16 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = TotalLinea
                         LleidoGet = BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
                 If DiscRec > 0 Then
-                    ' For example, 5 formats as "05.00". Only a comma separator is removed, so
-                    ' with a comma culture this becomes "0500".
+                    ' For example, 5 formats as "05.00". The decimal separator is removed, so
+                    ' this becomes "0500".
                     Dim strcDP As String = Format(DiscRec, "00.00")
                     ' PD Por Defecto montos enteros es -000000000.00 o +- 12 digitos.
-                    ret = Impr_thfka.SendCmd("p-" & Replace(strcDP, ",", ""))
+                    ret = Impr_thfka.SendCmd("p-" & Replace(Replace(strcDP, ",", ""), ".", ""))
                     Thread.Sleep(50)
                     If ret = False Then
                         BIO_CancelTR()
