@@ -81,7 +81,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                     ' The first name line holds 31 characters after "CLIENTE: ". The continuation
                     ' starts at character 32.
-                    If clinti.Length > AnchoPapel - 9 + 1 Then
+                    If clinti.Length > AnchoPapel - 9 Then
                         NcampI += 1
                         Salim = Impr_thfka.SendCmd("i" + Format(NcampI, "00") + Strings.Mid(UCase(clinti), AnchoPapel - 9 + 1, AnchoPapel))
                     End If
@@ -92,7 +92,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         Salim = Impr_thfka.SendCmd("i" + Format(NcampI, "00") + Strings.Left(Dir1, AnchoPapel))
                         ' The address continuation starts at character 41, right after the first
                         ' 40-column slice.
-                        If Dir1.Length > AnchoPapel + 1 And SItamPapel = 0 Then
+                        If Dir1.Length > AnchoPapel And SItamPapel = 0 Then
                             NcampI += 1
                             Salim = Impr_thfka.SendCmd("i" + Format(NcampI, "00") + Strings.Mid(Dir1, AnchoPapel + 1, AnchoPapel))
                         End If
@@ -134,7 +134,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     NcampI += 1
                     Salim = Impr_thfka.SendCmd("i" + Format(NcampI, "00") + Strings.Left("Paciente: " + cpaciente + " " + ciipaciente, AnchoPapel))
                 End If
-                If clinti.Length > 1 And diri.Length > 1 Then
+                If clinti.Length > 1 And cii.Length <= 1 And Len(diri) > 1 Then
                     Dim Dir1 As String = diri + " " + tili
                     NcampI += 1
                     Salim = Impr_thfka.SendCmd("i" + Format(NcampI, "00") + Strings.Left(Dir1, AnchoPapel))
@@ -159,7 +159,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     TaxIndex = " "
                 End If
 
-                Dim MontoRec As Double
+                Dim MontoRec As Double = 0
                 If IsNumeric(O1.Item(16, CurRow).Value) Then
                     MontoRec = O1.Item(16, CurRow).Value
                 End If
@@ -194,17 +194,17 @@ Partial Public Class FiscalPrinters_TheFactory
                         TryOkR += 1
                     Loop Until OkSend = True Or TryOkR = 15
                     ' PreBs is unit price times quantity, e.g. 12.5 × 2 = 25.
-                    If TryOkR = 15 And OkSend = False Then : TotalWorkBs = PreBs : BIO_GetReadStatus() : BIO_CancelTR() : End If
+                    If TryOkR = 15 And OkSend = False Then : TotalWorkBs = PreBs : BIO_GetReadStatus() : BIO_CancelTR() : Return False : End If
                     'OKI
 
                 End If
 
                 'TASAS descuento 
                 If MontoRec > 0 Then
-                    ' Only commas are removed. With a comma decimal separator, 5 becomes "05,00"
-                    ' and is sent as "0500". With a dot separator it stays "05.00".
+                    ' Commas and dots are removed. 5 becomes "05,00" or "05.00" and is sent as
+                    ' "0500".
                     Dim prD As String = Strings.Format(CDbl(MontoRec), "00.00")
-                    OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(prD, ",", ""))
+                    OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                     Threading.Thread.Sleep(50)
                     If OkSend = False Then : BIO_CancelTR() : Return False : End If
 
@@ -309,6 +309,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Threading.Thread.Sleep(50)
 
             End If
+            If OkSend = False Then : BIO_CancelTR() : Return False : End If
             ' Cancels only if the status read still reports an error. Either way the call returns
             ' False.
             If PFNerror = True Then : If BIO_GetReadStatus() = True Then : BIO_CancelTR() : End If : Return False : End If
