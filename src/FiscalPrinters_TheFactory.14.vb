@@ -75,7 +75,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     BIO_CancelTR()
                     Return False
                 End If
-                If clinti.Length > (N_Col - 9) + 1 Then
+                If clinti.Length > N_Col - 9 Then
                     I2 = I2 + 1
                     Est = Impr_thfka.SendCmd("i" & Format(I2, "00") & Microsoft.VisualBasic.Mid(UCase$(clinti), (N_Col - 9) + 1, N_Col))
                 End If
@@ -87,7 +87,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Est = Impr_thfka.SendCmd("i" & Format(I2, "00") & Microsoft.VisualBasic.Left(dir_cli, N_Col))
                     ' The address continuation line is only printed on the SItamPapel 0 layout.
                     ' The other layout keeps the address to one line.
-                    If dir_cli.Length > N_Col + 1 And SItamPapel = 0 Then
+                    If dir_cli.Length > N_Col And SItamPapel = 0 Then
                         I2 = I2 + 1
                         Est = Impr_thfka.SendCmd("i" & Format(I2, "00") & Microsoft.VisualBasic.Mid(dir_cli, N_Col + 1, N_Col))
                     End If
@@ -151,7 +151,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Descr = "0"
                 End If
 
-                Dim Des As Double
+                Dim Des As Double = 0
                 ' Column 16 is the line discount. It is only read when it is numeric and only sent
                 ' when it is above zero.
                 If IsNumeric(_Dg.Item(16, p).Value) Then
@@ -191,6 +191,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         Dim NumeroCopiasPeronalizada As Integer = 0
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
 
 
@@ -355,16 +356,16 @@ Partial Public Class FiscalPrinters_TheFactory
                     BIO_CancelTR()
                     Return False
                 End If
-                ' A name longer than 35 characters is continued from character 35 on an "i00"
+                ' A name longer than 34 characters is continued from character 35 on an "i00"
                 ' line.
-                If clinti.Length > N_Col - 13 Then
+                If clinti.Length > N_Col - 14 Then
                     Est = Impr_thfka.SendCmd("i00" & Microsoft.VisualBasic.Mid(UCase$(clinti), N_Col - 13, N_Col))
                 End If
                 If diri <> Nothing Then
 
                     I2 = I2 + 1
                     Est = Impr_thfka.SendCmd("i" & Format(I2, "00") & Microsoft.VisualBasic.Left(diri, N_Col))
-                    If diri.Length > N_Col + 1 Then
+                    If diri.Length > N_Col Then
                         I2 = I2 + 1
                         Est = Impr_thfka.SendCmd("i" & Format(I2, "00") & Microsoft.VisualBasic.Mid(diri, N_Col + 1, N_Col))
                     End If
@@ -432,7 +433,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Descr = "0"
                 End If
 
-                Dim Des As Double
+                Dim Des As Double = 0
                 If IsNumeric(_Dg.Item(16, p).Value) Then
                     Des = CType(_Dg.Item(16, p).Value, Double)
                 End If
@@ -468,6 +469,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         Dim NumeroCopiasPeronalizada As Integer = 0
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
                 Else
                     Est = Impr_thfka.SendCmd("@" & Microsoft.VisualBasic.Left(Detalle, LimiteCaracteres))
