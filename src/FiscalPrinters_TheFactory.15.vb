@@ -144,12 +144,11 @@ Partial Public Class FiscalPrinters_TheFactory
             If Not lLinx Then PFNerror = True
 
             ' The address uses numbered lines of 48 characters, "i01" and then "i02". The second
-            ' chunk is sent only when the length exceeds 49, so a 49-character address prints its
-            ' first 48 only. Anything past 96 characters is dropped.
+            ' chunk is sent only when the length exceeds 48. Anything past 96 characters is dropped.
             If Not diri = vbNullString Then
                 ComanT = ComanT + 1
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("i" & Format(ComanT, "00") & Microsoft.VisualBasic.Left(diri, devlittx)) 'analisis
-                If diri.Length > (devlittx + 1) Then
+                If diri.Length > devlittx Then
                     ComanT = ComanT + 1
                     lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("i" & Format(ComanT, "00") & Microsoft.VisualBasic.Mid(diri, devlittx + 1, devlittx))
                 End If
@@ -187,11 +186,12 @@ Partial Public Class FiscalPrinters_TheFactory
                 Else
                     TipoIva = "0"c
                 End If
-                ' GValPos is declared outside the loop and assigned only when column 16 is
-                ' numeric. A row with a non-numeric value therefore reuses the previous row's
-                ' amount.
+                ' GValPos is declared outside the loop and taken from column 16 when it is
+                ' numeric. A row with a non-numeric value gets 0.
                 If IsNumeric(DataGridC.Item(16, xLin).Value) Then
                     GValPos = CType(DataGridC.Item(16, xLin).Value, Double)
+                Else
+                    GValPos = 0
                 End If
                 MontoUnit = CType(DataGridC.Item(3, xLin).Value, Double)
                 MontCargo = CType((MontoUnit * CType(DataGridC.Item(0, xLin).Value, Double)), Double)
@@ -232,6 +232,8 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = MontCargo
                         CmdSP9 = BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        ACLPP9_LegNotaCr = False
+                        Exit Function
                     End If
                 End If
 
@@ -350,12 +352,13 @@ Partial Public Class FiscalPrinters_TheFactory
                 lLinx = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF) 'analisis
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not lLinx Then PFNerror = True
             If VlFlag50 = 1 Then
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("199")
             End If
 
-            ' The result depends only on PFNerror. lLinx from the payment, "199" and barcode
-            ' commands is not looked at.
+            ' The result depends only on PFNerror. lLinx from the "199" and barcode commands is
+            ' not looked at.
             If Not PFNerror Then
                 ACLPP9_LegNotaCr = True
             Else
@@ -579,6 +582,8 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = MontCargo
                         CmdSP9 = BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        ACLPP9_LegNotaDebito = False
+                        Exit Function
                     End If
                 End If
 
