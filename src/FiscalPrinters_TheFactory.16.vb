@@ -49,19 +49,19 @@ Partial Public Class FiscalPrinters_TheFactory
             Try
                 Dim lenCliInfo As Integer = 48
                 ' "iR*" carries the ID cut to 30 characters and "iS*" the name cut to 34. A name
-                ' longer than 35 characters continues on an "i00" line from character 35.
+                ' longer than 34 characters continues on an "i00" line from character 35.
                 If clinti <> Nothing And cii <> Nothing Then
                     rst = Impr_thfka.SendCmd("iR*" & Microsoft.VisualBasic.Left(cii, 30)) : If rst = False Then : BIO_CancelTR() : Return False : End If
 
                     rst = Impr_thfka.SendCmd("iS*" & Microsoft.VisualBasic.Left(clinti, 34)) : If rst = False Then : BIO_CancelTR() : Return False : End If
-                    If clinti.Length > 35 Then : rst = Impr_thfka.SendCmd("i00" & Microsoft.VisualBasic.Mid(UCase(clinti), 35, lenCliInfo)) : End If
+                    If clinti.Length > 34 Then : rst = Impr_thfka.SendCmd("i00" & Microsoft.VisualBasic.Mid(UCase(clinti), 35, lenCliInfo)) : End If
 
                     If diri <> Nothing Then
                         ' Numbered header lines use counter i formatted as two digits (1 gives
-                        ' "01"). An address longer than 49 characters spills into a second
+                        ' "01"). An address longer than 48 characters spills into a second
                         ' numbered line starting at character 49.
                         i = i + 1 : rst = Impr_thfka.SendCmd("i" & Format(i, "00") & Left(diri, lenCliInfo))
-                        If diri.Length > lenCliInfo + 1 Then : i = i + 1 : rst = Impr_thfka.SendCmd("i" & Format(i, "00") & Microsoft.VisualBasic.Mid(diri, lenCliInfo + 1, lenCliInfo)) : End If
+                        If diri.Length > lenCliInfo Then : i = i + 1 : rst = Impr_thfka.SendCmd("i" & Format(i, "00") & Microsoft.VisualBasic.Mid(diri, lenCliInfo + 1, lenCliInfo)) : End If
                     End If
                     If tili <> Nothing Then : i = i + 1 : rst = Impr_thfka.SendCmd("i" & Format(i, "00") & Microsoft.VisualBasic.Left("Tlf: " + tili, lenCliInfo)) : End If
                 End If
@@ -110,7 +110,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         i_tasaIva = "0"
                     End If
 
-                    If IsNumeric(Gst.Item(16, L).Value) Then : montoRetencionIva = Gst.Item(16, L).Value : End If
+                    If IsNumeric(Gst.Item(16, L).Value) Then : montoRetencionIva = Gst.Item(16, L).Value : Else : montoRetencionIva = 0 : End If
                     PrecioLinea = CDbl(Gst.Item(3, L).Value)
                     MontoTotalLin = CDbl(PrecioLinea * CDbl(Gst.Item(0, L).Value))
                     Dim DescripLarga As String = Gst.Item(2, L).Value
@@ -140,6 +140,7 @@ Partial Public Class FiscalPrinters_TheFactory
                             TotalWorkBs = MontoTotalLin
                             BIO_GetReadStatus()
                             BIO_CancelTR()
+                            Return False
                         End If
                     End If
 
@@ -224,6 +225,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     rst = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                     Thread.Sleep(50)
                 End If
+                If rst = False Then : BIO_CancelTR() : Return False : End If
 
                 ' "199" is sent only when VlFlag50 is 1, after the receipt is closed.
                 If VlFlag50 = 1 Then
