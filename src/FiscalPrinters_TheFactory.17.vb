@@ -90,12 +90,12 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
             marcafinimpr = Impr_thfka.SendCmd("iD*" & Left$(nota2, 6) & Right$(nota2, 2))
             If Not marcafinimpr Then PFNerror = True
             ' The address fills up to two numbered 48-character lines, starting at "i01". The
-            ' second line is sent only when the address is longer than 49 characters. The phone
+            ' second line is sent only when the address is longer than 48 characters. The phone
             ' line takes the next number.
             If diri <> Nothing Then
                 POr1 += 1
                 marcafinimpr = Impr_thfka.SendCmd("i" & Format(POr1, "00") & Left$(diri, textolong))
-                If diri.Length > textolong + 1 Then
+                If diri.Length > textolong Then
                     POr1 += 1
                     marcafinimpr = Impr_thfka.SendCmd("i" & Format(POr1, "00") & Mid$(diri, textolong + 1, textolong))
                 End If
@@ -124,6 +124,7 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
                 Else
                     Cpart = "0"c
                 End If
+                tasifi = 0
                 If IsNumeric(dg(16, i8).Value) Then
                     tasifi = dg(16, i8).Value
                 End If
@@ -159,6 +160,8 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
                         TotalWorkBs = MontoSumaMasIva
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        BIO_LegNotaCr = False
+                        Exit Function
                     End If
                 End If
                 ' The column 16 value is sent as a percentage with the same "GP-*" command as the
@@ -266,6 +269,7 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
                 marcafinimpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Thread.Sleep(1000 * 0.05)
             End If
+            If Not marcafinimpr Then PFNerror = True
             If VlFlag50 = 1 Then
                 marcafinimpr = Impr_thfka.SendCmd("199")
             End If
@@ -366,7 +370,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
             If diri <> Nothing Then
                 POr1 += 1
                 marcafinimpr = Impr_thfka.SendCmd("i" & Format(POr1, "00") & Left$(diri, textolong))
-                If diri.Length > textolong + 1 Then
+                If diri.Length > textolong Then
                     POr1 += 1
                     marcafinimpr = Impr_thfka.SendCmd("i" & Format(POr1, "00") & Mid$(diri, textolong + 1, textolong))
                 End If
@@ -393,6 +397,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                 Else
                     Cpart = "0"c
                 End If
+                tasifi = 0
                 If IsNumeric(dg(16, i8).Value) Then
                     tasifi = dg(16, i8).Value
                 End If
@@ -417,6 +422,8 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                         TotalWorkBs = MontoSumaMasIva
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        BIO_LegNotaDebito = False
+                        Exit Function
                     End If
                 End If
                 If tasifi > 0 Then
@@ -503,6 +510,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                 marcafinimpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Thread.Sleep(1000 * 0.05)
             End If
+            If Not marcafinimpr Then PFNerror = True
             If VlFlag50 = 1 Then
                 marcafinimpr = Impr_thfka.SendCmd("199")
             End If
