@@ -99,14 +99,14 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' Characters from position 28 onward go on the extra line "i00", uppercased and at
                 ' most 40 characters. For example, a 50-character name sends characters 1 to 27
                 ' with "iS*" and characters 28 to 50 here.
-                If clinti.Length > MaxPos - 13 + 1 Then
+                If clinti.Length > MaxPos - 13 Then
                     st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd("i" & "00" & Microsoft.VisualBasic.Mid(Microsoft.VisualBasic.UCase(clinti), MaxPos - 13 + 1, MaxPos))
                 End If
                 If Not diri = Nothing Then
                     va = va + 1
                     st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(va, "00") + Microsoft.VisualBasic.Left(diri, MaxPos))
 
-                    If diri.Length > MaxPos + 1 Then
+                    If diri.Length > MaxPos Then
                         va = va + 1
                         st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(va, "00") + Microsoft.VisualBasic.Mid(diri, MaxPos + 1, MaxPos))
                     End If
@@ -151,6 +151,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
                 ' The line surcharge is taken from column 16 only when that cell is numeric.
+                preciolinea = 0
                 If IsNumeric(objGrid.Item(16, j).Value) = True Then
                     preciolinea = objGrid.Item(16, j).Value
                 End If
@@ -208,6 +209,9 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = totlinea
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        PFNerror = True
+                        Pantum_Legal = False
+                        Exit Function
 
                     End If
 
@@ -368,19 +372,19 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If Not cpaciente = Nothing Then
-                va = va + 1
-                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(va, "00") + Microsoft.VisualBasic.Left("Paciente: " & cpaciente & IDpais.ToString & " " & ciipaciente, MaxPos))
+                vb = vb + 1
+                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(vb, "00") + Microsoft.VisualBasic.Left("Paciente: " & cpaciente & IDpais.ToString & " " & ciipaciente, MaxPos))
 
             End If
 
             If Not ciipaciente = Nothing Then
-                va = va + 1
-                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(va, "00") + Microsoft.VisualBasic.Left("Intervencion: " & cintervencion & " Historia: " & chistoria, MaxPos))
+                vb = vb + 1
+                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(vb, "00") + Microsoft.VisualBasic.Left("Intervencion: " & cintervencion & " Historia: " & chistoria, MaxPos))
 
             End If
             If Not cartaAval = Nothing Then
-                va = va + 1
-                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(va, "00") + Microsoft.VisualBasic.Left("Carta Aval #: " & cartaAval.ToUpper & " De Fecha: " & cartafecha, MaxPos))
+                vb = vb + 1
+                st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd(Chr(105) + Microsoft.VisualBasic.Format(vb, "00") + Microsoft.VisualBasic.Left("Carta Aval #: " & cartaAval.ToUpper & " De Fecha: " & cartafecha, MaxPos))
             End If
 
             If mensajeNuevo.Length > 2 Then
