@@ -141,6 +141,8 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If IsNumeric(dvg.Item(16, i).Value) Then
                     prdesLinea = dvg.Item(16, i).Value
+                Else
+                    prdesLinea = 0
                 End If
 
                 prID = dvg.Item(3, i).Value
@@ -183,6 +185,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = Total
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
@@ -314,11 +317,13 @@ Partial Public Class FiscalPrinters_TheFactory
                 LS = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Threading.Thread.Sleep(50)
             End If
+            If Not LS Then : BIO_CancelTR() : Return False
+            End If
             If VlFlag50 = 1 Then
                 LS = Impr_thfka.SendCmd("199")
             End If
 
-            ' The result depends on PFNerror alone. The LS values from footer and payment commands
+            ' From here the result depends on PFNerror alone. The LS values from footer commands
             ' are not checked here.
             If PFNerror = False Then
                 Return True
@@ -454,6 +459,8 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If IsNumeric(dvg.Item(16, i).Value) Then
                     prdesLinea = dvg.Item(16, i).Value
+                Else
+                    prdesLinea = 0
                 End If
 
                 prID = dvg.Item(3, i).Value
@@ -486,6 +493,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = Total
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
@@ -598,6 +606,8 @@ Partial Public Class FiscalPrinters_TheFactory
             Else
                 LS = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Threading.Thread.Sleep(50)
+            End If
+            If Not LS Then : BIO_CancelTR() : Return False
             End If
             If VlFlag50 = 1 Then
                 LS = Impr_thfka.SendCmd("199")
