@@ -68,7 +68,7 @@ Partial Public Class FiscalPrinters_TheFactory
         If repflag Then
             repflag = SendCmdToLast("PF" & chora, 50)
             BIO_Closeport()
-            Return True
+            Return repflag
         Else
             BIO_Closeport()
             Return False
@@ -664,13 +664,17 @@ Partial Public Class FiscalPrinters_TheFactory
             ' Stops with a message when the slip sensor does not report a cheque.
             If Val(mydata.Bit_Slip) <> 1 Then
                 MsgBox("¡No esta Colocado el Cheque en el Slip de Impresión!", MsgBoxStyle.Exclamation, "No esta el Cheque en el Slip")
+                BIO_Closeport()
                 Return False
             End If
 
             ' ":1" and ":0" bracket the cheque command.
             repflag = SendCmdToLast(":1", 50)
 
-            If repflag = False Then Return False
+            If repflag = False Then
+                BIO_Closeport()
+                Return False
+            End If
             Dim eamontocheque As String = Format(etotalcheque, IdBsFormat)
             ' Payee and date are padded or cut to exactly 50 characters each; only commas are
             ' stripped from the amount.
