@@ -66,14 +66,14 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                 End If
 
-                If clinti.Length > imppal + 1 Then
+                If clinti.Length > imppal Then
                     R = Impr_thfka.SendCmd("i00" & Mid(UCase(clinti), imppal + 1, imppal))
                 End If
 
                 If diri <> Nothing Then
                     npago = npago + 1
                     R = Impr_thfka.SendCmd("i" & Format(npago, "00") & Microsoft.VisualBasic.Left(diri, imppal))
-                    If diri.Length > imppal + 1 Then
+                    If diri.Length > imppal Then
                         npago = npago + 1
                         R = Impr_thfka.SendCmd("i" & Format(npago, "00") & Mid(diri, imppal + 1, imppal))
                     End If
@@ -136,6 +136,8 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If IsNumeric(Grid.Item(16, i1).Value) Then
                     MontoDes = Grid.Item(16, i1).Value
+                Else
+                    MontoDes = 0
                 End If
                 CantidadItem = CDbl(Grid.Item(3, i1).Value)
                 ' Despite its name, this holds quantity × unit price, the line total. It is read
