@@ -93,11 +93,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
             ' Header lines are numbered "i01", "i02" and so on through Format(Nlin, "00"). The
             ' second address line holds characters 41 to 80 and is sent only when the address is
-            ' longer than 41 characters.
+            ' longer than 40 characters.
             If diri <> Nothing Then
                 Nlin = Nlin + 1
                 Status = Impr_thfka.SendCmd("i" & Format(Nlin, "00") & Left(diri, line))
-                If diri.Length > line + 1 Then
+                If diri.Length > line Then
                     Nlin = Nlin + 1
                     Status = Impr_thfka.SendCmd("i" & Format(Nlin, "00") & Mid(diri, line + 1, line))
                 End If
@@ -129,6 +129,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     IndTasa = "0"
                 End If
 
+                PMonto = 0
                 If IsNumeric(Wdg.Item(16, C).Value) Then
                     PMonto = Wdg.Item(16, C).Value
                 End If
@@ -168,6 +169,8 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = i
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+
+                        Return False
                     End If
                 End If
                 ' The item discount is sent right after the item it belongs to. If it fails, the
@@ -275,6 +278,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Status = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Threading.Thread.Sleep(50)
             End If
+            If Not Status Then PFNerror = True
             If VlFlag50 = 1 Then
                 Status = Impr_thfka.SendCmd("199")
             End If
@@ -386,7 +390,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If diri <> Nothing Then
                 Nlin = Nlin + 1
                 Status = Impr_thfka.SendCmd("i" & Format(Nlin, "00") & Left(diri, line))
-                If diri.Length > line + 1 Then
+                If diri.Length > line Then
                     Nlin = Nlin + 1
                     Status = Impr_thfka.SendCmd("i" & Format(Nlin, "00") & Mid(diri, line + 1, line))
                 End If
@@ -414,6 +418,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     IndTasa = "0"
                 End If
 
+                PMonto = 0
                 If IsNumeric(Wdg.Item(16, C).Value) Then
                     PMonto = Wdg.Item(16, C).Value
                 End If
@@ -448,6 +453,8 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = i
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+
+                        Return False
                     End If
                 End If
                 If PMonto > 0 Then
@@ -544,6 +551,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Status = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Threading.Thread.Sleep(50)
             End If
+            If Not Status Then PFNerror = True
             If VlFlag50 = 1 Then
                 Status = Impr_thfka.SendCmd("199")
             End If
