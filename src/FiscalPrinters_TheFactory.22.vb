@@ -59,9 +59,9 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                     Exit Function
                 End If
-                ' A name over 41 characters continues on line "i00" from character 41. For
+                ' A name over 40 characters continues on line "i00" from character 41. For
                 ' example, a 60-character name sends characters 41 to 60 there.
-                If clinti.Length > CaracRenglon + 1 Then
+                If clinti.Length > CaracRenglon Then
                     fstr = Impr_thfka.SendCmd("i00" & Mid(UCase(clinti), CaracRenglon + 1, CaracRenglon)) 'Continua el nombre del cliente
                 End If
 
@@ -70,7 +70,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     ' takes the next number, so the order of these blocks sets the line numbers.
                     cd1 = cd1 + 1
                     fstr = Impr_thfka.SendCmd("i" & Format(cd1, "00") & Left(diri, CaracRenglon)) 'direccion
-                    If diri.Length > CaracRenglon + 1 Then
+                    If diri.Length > CaracRenglon Then
                         cd1 = cd1 + 1
                         fstr = Impr_thfka.SendCmd("i" & Format(cd1, "00") & Mid(diri, CaracRenglon + 1, CaracRenglon)) 'direccion
                     End If
@@ -140,6 +140,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Dc = "0"
                 End If
 
+                imp0 = 0
                 If IsNumeric(dg1(16, mm).Value) Then
                     imp0 = dg1(16, mm).Value
                 End If
@@ -178,6 +179,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = iret
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
@@ -437,6 +439,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Dc = "0"
                 End If
 
+                imp0 = 0
                 If IsNumeric(dg1(16, mm).Value) Then
                     imp0 = dg1(16, mm).Value
                 End If
@@ -465,6 +468,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = iret
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
