@@ -77,9 +77,9 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                 End If
 
-                ' Names longer than 40 characters send characters 40 to 78 as header line i00,
+                ' Names longer than 39 characters send characters 40 to 78 as header line i00,
                 ' ahead of the numbered lines.
-                If clinti.Length > ImpCliDir + 1 Then   'Enviando el Nombre
+                If clinti.Length > ImpCliDir Then   'Enviando el Nombre
                     swa = Impr_thfka.SendCmd("i00" & Mid(UCase(clinti), ImpCliDir + 1, ImpCliDir))
                 End If
 
@@ -87,7 +87,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     ' Tx starts at 0, so the first address line goes out as i01.
                     Tx = Tx + 1
                     swa = Impr_thfka.SendCmd("i" & Format(Tx, "00") & Microsoft.VisualBasic.Left(diri, ImpCliDir))
-                    If diri.Length > ImpCliDir + 1 Then     'Enviando Dirección 2
+                    If diri.Length > ImpCliDir Then     'Enviando Dirección 2
                         Tx = Tx + 1
                         swa = Impr_thfka.SendCmd("i" & Format(Tx, "00") & Mid(diri, ImpCliDir + 1, ImpCliDir))
                     End If
@@ -141,6 +141,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
 
+                Swmontoiva = 0
                 If IsNumeric(Obilig.Item(16, Ti).Value) Then
                     Swmontoiva = Obilig.Item(16, Ti).Value
                 End If
@@ -171,6 +172,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = ValorFactura
                         Call BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
@@ -406,7 +408,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If diri <> Nothing Then  'Enviando Dirección 1
                 Tx = Tx + 1
                 swa = Impr_thfka.SendCmd("i" & Format(Tx, "00") & Microsoft.VisualBasic.Left(diri, ImpCliDir))
-                If diri.Length > ImpCliDir + 1 Then     'Enviando Dirección 2
+                If diri.Length > ImpCliDir Then     'Enviando Dirección 2
                     Tx = Tx + 1
                     swa = Impr_thfka.SendCmd("i" & Format(Tx, "00") & Mid(diri, ImpCliDir + 1, ImpCliDir))
                 End If
@@ -437,6 +439,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
 
+                Swmontoiva = 0
                 If IsNumeric(Obilig.Item(16, Ti).Value) Then
                     Swmontoiva = Obilig.Item(16, Ti).Value
                 End If
@@ -463,6 +466,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = ValorFactura
                         Call BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
