@@ -53,7 +53,7 @@ Partial Class FiscalPrinters_TheFactory
                 ' character 32.
                 resp = Impr_thfka.SendCmd("800" & "CLIENTE: " & Left(clinti, isizes - 9))
             End If
-            If clinti <> Nothing And clinti.Length > (isizes - 9) Then
+            If clinti <> Nothing AndAlso clinti.Length > (isizes - 9) Then
                 resp = Impr_thfka.SendCmd("800" & Mid(UCase(clinti), isizes - 9 + 1, isizes))
             End If
 
@@ -64,7 +64,7 @@ Partial Class FiscalPrinters_TheFactory
             If diri <> Nothing Then
                 resp = Impr_thfka.SendCmd("800" & Left(diri, isizes))
             End If
-            If diri <> Nothing And diri.Length > isizes Then
+            If diri <> Nothing AndAlso diri.Length > isizes Then
                 resp = Impr_thfka.SendCmd("800" & Mid(diri, isizes + 1, isizes))
             End If
             If tili <> Nothing Then
@@ -154,6 +154,7 @@ Partial Class FiscalPrinters_TheFactory
                 End If
 
 
+                precioItem = CDbl(grilla.Rows(i).Cells(4).Value) / CDbl(grilla.Rows(i).Cells(0).Value)
                 montoitem = (precioItem * CDbl(grilla.Rows(i).Cells(0).Value))
                 listen = grilla.Rows(i).Cells(2).Value
                 If Fis1 = True Then
