@@ -20,6 +20,7 @@ Partial Public Class FiscalPrinters_TheFactory
             ' warned and nothing is sent.
             If Val(actual_S6.Bit_Slip) <> 1 Then
                 MsgBox("¡No esta Colocado el Cheque en el Slip de Impresión!", MsgBoxStyle.Exclamation, "No esta el Cheque en el Slip")
+                BIO_Closeport()
                 Return False
             End If
 
@@ -28,6 +29,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             Threading.Thread.Sleep(50)
             If Not Anulapago Then
+                BIO_Closeport()
                 Return False
             End If
 
@@ -70,6 +72,7 @@ Partial Public Class FiscalPrinters_TheFactory
         Dim actual_S6 = Impr_thfka.GetS6PrinterData
         If Val(actual_S6.Bit_Slip) <> 1 Then
             MsgBox("¡No esta Colocado el Cheque en el Slip de Impresión!", MsgBoxStyle.Exclamation, "No esta el Cheque en el Slip")
+            BIO_Closeport()
             Return ""
         End If
         Dim Mic As String = ""
@@ -189,6 +192,7 @@ Partial Public Class FiscalPrinters_TheFactory
             ' Only this first line's failure stops the report. After it, only the result of the
             ' final "810" is checked.
             If Not Anulacierre Then
+                BIO_Closeport()
                 Return False
             End If
             Anulacierre = SendCmdToLast("800" & "Fecha de Reporte: " & Main.LblFecaja.Text, 50)     'PrintDocument a la impresora Fiscal
@@ -377,6 +381,7 @@ Partial Public Class FiscalPrinters_TheFactory
             ''---------------------------    Imprime los Detalles del Archivo FT
             Anulacierre = SendCmdToLast("80$" & Left(TituloSTR, isizes), 50)     'PrintDocument a la impresora Fiscal
             If Not Anulacierre Then
+                BIO_Closeport()
                 Return False
             End If
 
