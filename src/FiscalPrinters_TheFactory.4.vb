@@ -326,6 +326,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Else
                     ajusteiva = "(E)"
                 End If
+                porcent = 0
                 If (IsNumeric(grDataView.Item(16, iLinea1).Value) = True) Then
                     porcent = grDataView.Item(16, iLinea1).Value
                 End If
