@@ -64,7 +64,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If diri <> Nothing Then
                     count += 1
                     sTa = Impr_thfka.SendCmd("i" + Format(count, "00") + Microsoft.VisualBasic.Strings.Left(diri, N1))
-                    If diri.Length > N1 + 1 Then
+                    If diri.Length > N1 Then
                         count += 1
                         sTa = Impr_thfka.SendCmd("i" + Format(count, "00") + Microsoft.VisualBasic.Strings.Mid(diri, N1 + 1, N1))
                     End If
@@ -133,7 +133,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Impu = " "
                 End If
 
-                If IsNumeric(GVentas.Item(16, x).Value) Then impreGarantia = CDbl(GVentas.Item(16, x).Value)
+                If IsNumeric(GVentas.Item(16, x).Value) Then impreGarantia = CDbl(GVentas.Item(16, x).Value) Else impreGarantia = 0
                 pr_d = CDbl(GVentas.Item(3, x).Value)
                 impTrabajo = pr_d * CDbl(GVentas.Item(0, x).Value)
 
@@ -174,6 +174,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = impTrabajo
                         Call BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
