@@ -104,13 +104,13 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            ' The address gets a second line only above 43 characters. That line holds characters
+            ' The address gets a second line only above 42 characters. That line holds characters
             ' 43 to 84, and anything past 84 is not sent.
             If diri <> Nothing Then
                 ' The counter starts at 0, so the first header line is "i01".
                 iCountLinePag += 1
                 success = Impr_thfka.SendCmd("i" & Format(iCountLinePag, "00") & Left(diri, SpaciosCliente)) ' dir del Cliente 
-                If diri.Length > SpaciosCliente + 1 Then
+                If diri.Length > SpaciosCliente Then
                     iCountLinePag += 1
                     success = Impr_thfka.SendCmd("i" & Format(iCountLinePag, "00") & Mid(diri, SpaciosCliente + 1, SpaciosCliente))
                 End If
@@ -159,9 +159,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 End If
 
-                ' recargo keeps the previous row's value when this cell is not numeric.
+                ' recargo is 0 when this cell is not numeric.
                 If IsNumeric(DGV1.Item(16, c).Value) Then
                     recargo = CDbl(DGV1.Item(16, c).Value)
+                Else
+                    recargo = 0
                 End If
 
                 Precio = CDbl(DGV1.Item(3, c).Value)
@@ -205,6 +207,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = importe
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
 
