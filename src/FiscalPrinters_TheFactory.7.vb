@@ -80,7 +80,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
                 ' Longer names continue on a second line starting at character 48.
-                If clinti.Length > MaxCaracter - 9 + 1 Then
+                If clinti.Length > MaxCaracter - 9 Then
                     Renglon = Renglon + 1
                     estadorespuesta = Impr_thfka.SendCmd("i" & Format(Renglon, "00") & Mid(UCase(clinti), MaxCaracter - 9 + 1, MaxCaracter))
                 End If
@@ -88,7 +88,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If diri <> Nothing Then
                     Renglon = Renglon + 1
                     estadorespuesta = Impr_thfka.SendCmd("i" & Format(Renglon, "00") & Left(diri, MaxCaracter))
-                    If diri.Length > MaxCaracter + 1 Then
+                    If diri.Length > MaxCaracter Then
                         Renglon = Renglon + 1
                         estadorespuesta = Impr_thfka.SendCmd("i" & Format(Renglon, "00") & Mid(diri, MaxCaracter + 1, MaxCaracter))
                     End If
@@ -156,9 +156,8 @@ Partial Public Class FiscalPrinters_TheFactory
                 Else
                     cl = " "
                 End If
-                ' A non-numeric cell leaves iva at the previous row's value, or 0 on the first
-                ' row.
-                If IsNumeric(Grilla.Item(16, N).Value) Then iva = Grilla.Item(16, N).Value
+                ' A non-numeric cell sets iva to 0 for this row.
+                If IsNumeric(Grilla.Item(16, N).Value) Then iva = Grilla.Item(16, N).Value Else iva = 0
 
                 pr = Grilla.Item(3, N).Value
                 ' Tot is used only to record TotalWorkBs when the item command fails.
@@ -202,17 +201,18 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = Tot
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
 
                 End If
 
 
-                ' Only a comma is removed. Under a comma-decimal culture, 12.5 becomes "12,50" and
-                ' is sent as "p-1250".
+                ' The decimal separator is removed. 12.5 becomes "12,50" or "12.50" and is sent
+                ' as "p-1250".
                 If iva > 0 Then
                     itax = Format(iva, "00.00")
-                    estadorespuesta = Impr_thfka.SendCmd("p-" & Replace(itax, ",", "", 1, -1, CompareMethod.Binary))
+                    estadorespuesta = Impr_thfka.SendCmd("p-" & Replace(Replace(itax, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary))
                     Thread.Sleep(50)
                     If Not estadorespuesta Then
                         BIO_CancelTR()
