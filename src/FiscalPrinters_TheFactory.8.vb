@@ -63,7 +63,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                 End If
 
-                If clinti.Length > (numCarac - 9) + 1 Then
+                If clinti.Length > (numCarac - 9) Then
                     mensajes = mensajes + 1
                     s = Impr_thfka.SendCmd("i" + Format(mensajes, "00") + Mid(UCase(clinti), (numCarac - 9) + 1, numCarac))
                 End If
@@ -71,7 +71,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If diri <> Nothing Then
                     mensajes = mensajes + 1
                     s = Impr_thfka.SendCmd("i" + Format(mensajes, "00") + Left(diri, numCarac))
-                    If diri.Length > numCarac + 1 Then
+                    If diri.Length > numCarac Then
                         mensajes = mensajes + 1
                         s = Impr_thfka.SendCmd("i" + Format(mensajes, "00") + Mid(diri, numCarac + 1, numCarac))
                     End If
@@ -111,6 +111,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     x = "0"
                 End If
                 '@@@@@@ % Desc
+                porcent = 0
                 If IsNumeric(e.Item(16, i).Value) Then
                     porcent = e.Item(16, i).Value
                 End If
@@ -152,6 +153,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = jj
                         Dim zz As Boolean = BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
@@ -160,7 +162,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Dim prRecob As String
                     ' With a comma decimal separator, 5.5 becomes "05,50" and is sent as "p-0550".
                     prRecob = Format(porcent, "00.00")
-                    s = Impr_thfka.SendCmd("p" & "-" & Replace(prRecob, ",", ""))
+                    s = Impr_thfka.SendCmd("p" & "-" & Replace(Replace(prRecob, ",", ""), ".", ""))
                     Thread.Sleep(50)
                     If s = False Then
                         Call BIO_CancelTR()
