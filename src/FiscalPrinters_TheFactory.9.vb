@@ -49,7 +49,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If ret = False Then BIO_CancelTR() : Return False
                 ' The first client line holds 47 characters of the name (56 minus the 9 of
                 ' "CLIENTE: "), and the rest continues from position 48.
-                If clinti.Length > (ancho - 9) + 1 Then
+                If clinti.Length > (ancho - 9) Then
                     indice += 1
                     ret = Impr_thfka.SendCmd("i" & Format(indice, "00") & Mid(UCase(clinti), (ancho - 9) + 1, ancho))
                 End If
@@ -58,7 +58,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     indice += 1
                     ret = Impr_thfka.SendCmd("i" & Format(indice, "00") & Left(diri, ancho))
                     '----
-                    If diri.Length > ancho + 1 Then
+                    If diri.Length > ancho Then
                         indice += 1
                         ret = Impr_thfka.SendCmd("i" & Format(indice, "00") & Mid(diri, ancho + 1, ancho))
                     End If
@@ -128,7 +128,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     mtasstr = " "c
                 End If
                 '-----
-                If IsNumeric(Grid.Item(16, i).Value) Then MontoIVAstr = Grid.Item(16, i).Value
+                If IsNumeric(Grid.Item(16, i).Value) Then MontoIVAstr = Grid.Item(16, i).Value Else MontoIVAstr = 0
                 '-----
                 '          Cantidad*precio       t.asa+%iva
                 MontoCantidad = CDbl(Grid.Item(3, i).Value)
@@ -166,14 +166,15 @@ Partial Public Class FiscalPrinters_TheFactory
                     If contador = 15 And ret = False Then
                         TotalWorkBs = MontoDesc
                         mREADst = BIO_GetReadStatus() : BIO_CancelTR()
+                        Return False
                     End If
                 End If
                 '------
                 If MontoIVAstr > CDbl(0) Then
-                    ' If the decimal separator is a comma, 5 becomes "05,00" and then "0500". Only
-                    ' commas are removed, so a dot would stay in the command.
+                    ' If the decimal separator is a comma, 5 becomes "05,00" and then "0500". Both
+                    ' commas and dots are removed, so a dot separator gives the same digits.
                     Dim h As String = Format(CDbl(MontoIVAstr), "00.00")
-                    ret = Impr_thfka.SendCmd("p-" & Replace(h, ",", ""))
+                    ret = Impr_thfka.SendCmd("p-" & Replace(Replace(h, ",", ""), ".", ""))
                     System.Threading.Thread.Sleep(50)
                     If ret = False Then BIO_CancelTR() : Return False
                 End If
@@ -217,14 +218,14 @@ Partial Public Class FiscalPrinters_TheFactory
             '----
             If prdes > 0 Then
                 Dim d As String = Format(CDbl(prdes), "00.00")
-                ret = Impr_thfka.SendCmd("p-" & Replace(d, ",", ""))
+                ret = Impr_thfka.SendCmd("p-" & Replace(Replace(d, ",", ""), ".", ""))
                 System.Threading.Thread.Sleep(50)
                 If ret = False Then BIO_CancelTR() : Return False
             End If
             '-----
             If prRec > 0 Then
                 Dim d As String = Format(CDbl(prRec), "00.00")
-                ret = Impr_thfka.SendCmd("p+" & Replace(d, ",", ""))
+                ret = Impr_thfka.SendCmd("p+" & Replace(Replace(d, ",", ""), ".", ""))
                 System.Threading.Thread.Sleep(50)
                 If ret = False Then BIO_CancelTR() : Return False
             End If
@@ -244,7 +245,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 System.Threading.Thread.Sleep(50)
             End If
             '-----
-            If Not PFNerror Then
+            If Not PFNerror And ret Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then BIO_CancelTR()
