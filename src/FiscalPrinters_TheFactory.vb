@@ -261,6 +261,7 @@ Repit:
                 Return True
             Catch ex As Exception
                 BIO_GetReadStatus()
+                BIO_Closeport()
                 Return False
 
             End Try
@@ -279,6 +280,9 @@ Repit:
                     Return False
                 End If
             Catch ex As Exception
+                BIO_GetReadStatus()
+                BIO_Closeport()
+                Return False
             End Try
         End If
     End Function
@@ -295,6 +299,7 @@ Repit:
                 Return True
             Catch ex As Exception
                 BIO_GetReadStatus()
+                BIO_Closeport()
                 Return False
             End Try
         Else
@@ -318,6 +323,9 @@ Repit:
                     Return False
                 End If
             Catch ex As Exception
+                BIO_GetReadStatus()
+                BIO_Closeport()
+                Return False
             End Try
         End If
     End Function
@@ -336,6 +344,7 @@ Repit:
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly,
                     "Impresora Fiscal")
             Dim ValReport As Boolean = BIO_GetReadStatus()
+            BIO_Closeport()
 
         End Try
 
@@ -353,6 +362,7 @@ Repit:
             MsgBox("Ocurrio un Error al realizar el cierre X ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly,
                     "Impresora Fiscal")
             Dim ValReport As Boolean = BIO_GetReadStatus()
+            BIO_Closeport()
 
         End Try
 
@@ -529,7 +539,7 @@ Repit:
             ' Text past 40 characters goes to a second line, PH93. Its result does not change the
             ' True return.
             If elMensajel.Length > 40 Then
-                okSendSend = SendCmdToLast("PH93" + Mid(MensajeEnFacturayNotas.ToString, 41, 40))
+                okSendSend = SendCmdToLast("PH93" + Mid(elMensajel, 41, 40))
             End If
             BIO_Closeport()
             Return True 'retorno al creador
@@ -556,7 +566,7 @@ Repit:
     Friend Function BIO_RepMemAuditoriaNro(ByVal desde As String,
                                            ByVal hasta As String, ByVal tipa As String) As Boolean
         BIO_Iniciopts()
-        If desde <= hasta Then
+        If Val(desde) <= Val(hasta) Then
             ' Both limits are sent as seven-digit numbers; for example, "15" becomes "0000015".
             Dim okprint As Boolean = SendCmdToLast("R" + tipa + Format(Val(desde), "0000000") + Format(Val(hasta), "0000000"))
             Threading.Thread.Sleep(50)
