@@ -25,13 +25,12 @@ Partial Public Class FiscalPrinters_TorroBex
         Try
             Dim partefc2() As String
             ' Fields are pipe-delimited and indexes up to 39 are read, so parametros needs at
-            ' least 40 fields. If there are fewer, the exception is caught and False is returned
-            ' before RIGCerrarDNF runs.
+            ' least 40 fields. If there are fewer, the exception is caught, RIGCerrarDNF is called
+            ' and False is returned.
             partefc2 = Split(parametros, "|")
             ' The title is cut to the line width. partefc2(1) also appears as the Operador line.
             RIGTextoNF(Microsoft.VisualBasic.Left("INFORME OPERADOR " & partefc2(1), isizes))
             If iniciaabrirgaveta = False Then Return False : Exit Function
-            RIGTextoNF("Fecha de Reporte: " & Main.LblFecaja.Text)
             RIGTextoNF("Fecha de Reporte: " & Main.LblFecaja.Text)
             RIGTextoNF(Microsoft.VisualBasic.StrDup(isizes, "-"))
             RIGTextoNF("Operador: " & partefc2(1))
@@ -89,7 +88,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If partefc2(37) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Pago Movil " & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(37), 17))
             If partefc2(38) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Pago Movil " & Monex1.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(38), 17))
             If partefc2(39) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Pago Movil " & Monex2.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(39), 17))
-            If partefc2(31) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Por Cobrar" & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(31), 17))
+            If partefc2(31) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Por Cobrar " & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(31), 17))
             If partefc2(32) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Notas de Crédito " & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(32), 17))
             If partefc2(33) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Cheques " & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(33), 17))
             If partefc2(34) > 0 Then RIGTextoNF(Microsoft.VisualBasic.Left("Retenciones " & Mone.ToString & Microsoft.VisualBasic.Space(isizes), (isizes - 18)) + " " + Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & " " & partefc2(34), 17))
@@ -108,6 +107,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If iniciaabrirgaveta = False Then Return False : Exit Function
             Return True
         Catch ex As Exception
+            RIGCerrarDNF()
             Return False
         End Try
     End Function
@@ -128,9 +128,9 @@ Partial Public Class FiscalPrinters_TorroBex
         End If
         Try
             Dim partefc2(12) As String
-            ' A Nothing or empty detmon leaves the Try. The function then returns False without
-            ' printing or calling RIGCerrarDNF.
-            If detmon = Nothing Then Exit Try
+            ' A Nothing or empty detmon calls RIGCerrarDNF and leaves the Try. The function then
+            ' returns False without printing.
+            If detmon = Nothing Then RIGCerrarDNF() : Exit Try
 
             ' The fields are tab-delimited and indexes 0 to 9 are read. The array declared above
             ' is replaced by the Split result.
@@ -168,6 +168,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If iniciaabrirgaveta = False Then Return False : Exit Function
             Return True
         Catch ex As Exception
+            RIGCerrarDNF()
             Return False
         End Try
     End Function
