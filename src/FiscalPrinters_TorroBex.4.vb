@@ -46,9 +46,9 @@ Partial Public Class FiscalPrinters_TorroBex
             PuertoFiscalPrinter.Write(outputbuffer, 0, outputbuffer.Length)
 
             Dim Rescomm As String = RecibirComando()
-            ' No separator is appended here, so the loop below stops one short and leaves out the
-            ' text after the final separator.
-            Dim Separador() As String = Split(Rescomm, Chr(28))
+            ' A separator is appended here, so the loop below, which stops one short, still takes
+            ' the text after the final separator.
+            Dim Separador() As String = Split(Rescomm + Chr(28), Chr(28))
             ' A reply with fewer than four fields makes Separador(3) throw, and the Catch returns
             ' the generic error. This includes "ER" and "TO" from RecibirComando.
             Dim Separador2() As String = Split(ValidarRespuestas(Separador(3)), "|")
@@ -275,7 +275,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim Cf As Integer = UBound(nFechaX)
             Dim Ch As Integer = UBound(nHoraX)
 
-            Dim outputbuffer(10 + Cf + Ch) As Byte
+            Dim outputbuffer(9 + Cf + Ch) As Byte
             outputbuffer(0) = STX
             outputbuffer(1) = SEC
             outputbuffer(2) = ComandoX
@@ -338,7 +338,7 @@ Partial Public Class FiscalPrinters_TorroBex
         Try
 
             Dim ComandoX As String = Convert.ToDecimal(72)
-            Dim outputbuffer(8) As Byte
+            Dim outputbuffer(7) As Byte
             outputbuffer(0) = STX
             outputbuffer(1) = SEC
             outputbuffer(2) = ComandoX
@@ -436,7 +436,7 @@ Partial Public Class FiscalPrinters_TorroBex
     Private Function CerrarDNFl() As String
         Try
             Dim ComandoX As String = Convert.ToDecimal(74)
-            Dim outputbuffer(10) As Byte
+            Dim outputbuffer(9) As Byte
 
             outputbuffer(0) = STX
             outputbuffer(1) = SEC
@@ -483,7 +483,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim ComandoX As String = Convert.ToDecimal(64)
             Dim Cf As Integer = UBound(bNombre)
             Dim Rf As Integer = UBound(bRif)
-            Dim outputbuffer(20 + Cf + Rf) As Byte
+            Dim outputbuffer(20 + Math.Max(Cf, 1) + Math.Max(Rf, 1)) As Byte
 
             outputbuffer(0) = STX
             outputbuffer(1) = SEC
@@ -597,7 +597,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim PsF As Integer = UBound(nPrinterSerial)
             Dim FecF As Integer = UBound(nfecha)
             Dim HorF As Integer = UBound(nhora)
-            Dim outputbuffer(21 + Cf + Rf + DocF + PsF + FecF + HorF) As Byte
+            Dim outputbuffer(19 + Math.Max(Cf, 1) + Math.Max(Rf, 1) + Math.Max(DocF, 1) + PsF + FecF + HorF) As Byte
 
             outputbuffer(0) = STX
             outputbuffer(1) = SEC
