@@ -494,7 +494,7 @@ Partial Public Class FiscalPrinters_TorroBex
             TamNum1 = UBound(BytesNum1)
             Dim TamNum2 As Integer = UBound(BytesNum2)
 
-            Dim ComandoItem(12 + TamNum1 + TamNum2) As Byte
+            Dim ComandoItem(11 + TamNum1 + TamNum2) As Byte
             ComandoItem(0) = STX
             ComandoItem(1) = SEC
             ComandoItem(2) = CMD
@@ -550,7 +550,7 @@ Partial Public Class FiscalPrinters_TorroBex
             TamNum1 = UBound(BytesNfecha1)
             Dim TamNum2 As Integer = UBound(BytesNfecha2)
 
-            Dim ComandoItem(12 + TamNum1 + TamNum2) As Byte
+            Dim ComandoItem(11 + TamNum1 + TamNum2) As Byte
             ComandoItem(0) = STX
             ComandoItem(1) = SEC
             ComandoItem(2) = CMD
