@@ -172,11 +172,11 @@ Partial Public Class FiscalPrinters_TorroBex
                 End If
                 monto = IngDgv(3, a).Value
                 ' With price 100, a 10% line discount and prRec 5, the amount sent is 100 - 10 =
-                ' 90, then 90 - 4.5 = 85.5.
+                ' 90, then 90 + 4.5 = 94.5.
                 Dim ValDecto As Double = monto * DctoLinea / 100
                 monto = monto - ValDecto
                 Dim ValRecargo As Double = monto * prRec / 100
-                monto = monto - ValRecargo
+                monto = monto + ValRecargo
                 Dim XX As String = IngDgv(2, a).Value
                 If Fis1 Then
                     XX = IngDgv(1, a).Value.ToString & "-" & IngDgv(2, a).Value
@@ -308,6 +308,8 @@ Partial Public Class FiscalPrinters_TorroBex
             End If
             Return False
         Catch ex As Exception
+            RIGCancelDocFiscal()
+            PFNerror = True
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
             Return False
         End Try
