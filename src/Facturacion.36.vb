@@ -128,6 +128,8 @@ Partial Public Class Facturacion
 
         ev.Graphics.DrawString("PEDIDO NO VÁLIDO COMO FACTURA - SIN DERECHO A CREDITO FISCAL", New Font("Arial", 20, FontStyle.Bold), Brushes.LightGray, rect2, FormatoTEXTOIZQ)
 
+        Dim FuenteItem As New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
+        Dim FuenteSerie As New Font("Arial", 8, FontStyle.Regular)
         ' Each pass uses at least one row of the MaxItems page budget. A description that wraps
         ' uses a second row too, since it adds an extra increment to ItemsActuales.
         While ItemsActuales < MaxItems
@@ -151,10 +153,10 @@ Partial Public Class Facturacion
                     End If
 
                 End If
-                ev.Graphics.DrawString(Objtt(0, ItemsImpresos).Value & TXTUMLocal, New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(33), Cory, s)
+                ev.Graphics.DrawString(Objtt(0, ItemsImpresos).Value & TXTUMLocal, FuenteItem, Brushes.Black, Plt_Opciones(33), Cory, s)
             End If
             If Plt_Opciones(27) = 1 Then
-                ev.Graphics.DrawString(VB.Left(CStr(Objtt(1, ItemsImpresos).Value), 15), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(34), Cory)
+                ev.Graphics.DrawString(VB.Left(CStr(Objtt(1, ItemsImpresos).Value), 15), FuenteItem, Brushes.Black, Plt_Opciones(34), Cory)
             End If
             Dim TXLtLoteCaduc As String = ""
             ' Lot text is added only when both column 18 and column 19 are non-empty.
@@ -165,7 +167,7 @@ Partial Public Class Facturacion
             Dim Aimprimi As String = Objtt(2, ItemsImpresos).Value & TXLtLoteCaduc
             ' Only the exact casings "total" and "TOTAL" get the asterisk. The text is then cut to
             ' Plt_Opciones(42) characters.
-            ev.Graphics.DrawString(VB.Left(Aimprimi.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42)), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(35), Cory)
+            ev.Graphics.DrawString(VB.Left(Aimprimi.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42)), FuenteItem, Brushes.Black, Plt_Opciones(35), Cory)
             ' The wrap test measures the description column alone, not the lot text. With
             ' Plt_Opciones(42) = 40, a 55-character description prints characters 1-40, then 41-80
             ' on a second line. Anything past 80 is not printed.
@@ -174,26 +176,26 @@ Partial Public Class Facturacion
                 ' Later columns (warranty, price, tax) use this advanced Cory, so they line up
                 ' with the continuation line.
                 Cory += AliX
-                ev.Graphics.DrawString(Mid(Aimprimi, Plt_Opciones(42) + 1, Plt_Opciones(42)), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Aimprimi, Plt_Opciones(42) + 1, Plt_Opciones(42)), FuenteItem, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then
-                ev.Graphics.DrawString(Objtt(7, ItemsImpresos).Value, New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(36), Cory)
+                ev.Graphics.DrawString(Objtt(7, ItemsImpresos).Value, FuenteItem, Brushes.Black, Plt_Opciones(36), Cory)
 
             End If
 
             If CDbl(Objtt(0, ItemsImpresos).Value) > 0 Then
                 If Plt_Opciones(30) = 1 Then 'Precio Moneda
-                    ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, Objtt(3, ItemsImpresos).Value, MonedaSe.ToString), "#,##0.00"), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(37), Cory, s)
+                    ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, Objtt(3, ItemsImpresos).Value, MonedaSe.ToString), "#,##0.00"), FuenteItem, Brushes.Black, Plt_Opciones(37), Cory, s)
                 End If
 
                 If Plt_Opciones(31) = 1 Then
-                    ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, Objtt(4, ItemsImpresos).Value, MonedaSe.ToString), "#,##0.00"), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(38), Cory, s)
+                    ev.Graphics.DrawString(Format(LTmonedaCH(LocalVmoneda1, Objtt(4, ItemsImpresos).Value, MonedaSe.ToString), "#,##0.00"), FuenteItem, Brushes.Black, Plt_Opciones(38), Cory, s)
                 End If
 
                 If IsNumeric(Objtt(16, ItemsImpresos).Value) Then
                     If Plt_Opciones(50) = 1 And CDbl(Objtt(16, ItemsImpresos).Value) > 0 Then
-                        ev.Graphics.DrawString(Format(CDbl(Objtt(16, ItemsImpresos).Value), "00.00"), New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(51), Cory)
+                        ev.Graphics.DrawString(Format(CDbl(Objtt(16, ItemsImpresos).Value), "00.00"), FuenteItem, Brushes.Black, Plt_Opciones(51), Cory)
                     End If
                 End If
             End If
@@ -204,7 +206,7 @@ Partial Public Class Facturacion
                     Dim xTaxTxthh As String = "(E)"
                     ' Shows "(E)" when the returned rate is zero or negative.
                     If xTaxVhh > 0 Then xTaxTxthh = My_Formati(xTaxVhh, decTot, 0)
-                    ev.Graphics.DrawString(xTaxTxthh, New Font("Arial", Plt_Opciones(48), FontStyle.Regular), Brushes.Black, Plt_Opciones(39), Cory, s)
+                    ev.Graphics.DrawString(xTaxTxthh, FuenteItem, Brushes.Black, Plt_Opciones(39), Cory, s)
                 End If
             End If
 
@@ -216,10 +218,10 @@ Partial Public Class Facturacion
                     ' '#' separators become two spaces. The text is split at 90 characters, and
                     ' anything past 180 is dropped.
                     Dim Aimprimiser As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
-                    ev.Graphics.DrawString(VB.Left(Aimprimiser, 90), New Font("Arial", 8, FontStyle.Regular), Brushes.Black, Plt_Opciones(35), Cory)
+                    ev.Graphics.DrawString(VB.Left(Aimprimiser, 90), FuenteSerie, Brushes.Black, Plt_Opciones(35), Cory)
                     If Aimprimiser.Length > 90 Then
                         Cory += AliX
-                        ev.Graphics.DrawString(Mid(Aimprimiser, 91, 90), New Font("Arial", 8, FontStyle.Regular), Brushes.Black, Plt_Opciones(35), Cory)
+                        ev.Graphics.DrawString(Mid(Aimprimiser, 91, 90), FuenteSerie, Brushes.Black, Plt_Opciones(35), Cory)
                     End If
                 End If
             End If
@@ -228,6 +230,8 @@ Partial Public Class Facturacion
             ItemsActuales += 1
             Cory += AliX
         End While
+        FuenteItem.Dispose()
+        FuenteSerie.Dispose()
 
         ' Last page: the totals, notes, observations and barcode follow, then the counters reset.
         If ItemsImpresos > MaximoTotal Then
@@ -362,5 +366,9 @@ Partial Public Class Facturacion
             ev.HasMorePages = True
         End If
 
+        Fuente.Dispose()
+        FormatoFrase.Dispose()
+        FormatoTEXTOIZQ.Dispose()
+        s.Dispose()
     End Sub
 End Class
