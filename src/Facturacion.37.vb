@@ -49,7 +49,7 @@ Partial Public Class Facturacion
                 ' "A#B#" prints A and B, and a value without any "#" prints nothing.
                 items = Split(Objtt(10, L1).Value, "#")
                 Dim XI As Int32
-                Dim ise As Single
+                Dim ise As Single = 0
                 For XI = LBound(items) To UBound(items) - 1
                     ' Starting from zero, the fifth serial finds the counter at 4, is appended and
                     ' flushes the line. Seven serials give a line of five and a line of two.
