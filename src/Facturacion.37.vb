@@ -229,7 +229,7 @@ Partial Public Class Facturacion
         ' Fills the page until the cursor comes within 85 units of the bottom margin, leaving room
         ' for the continuation note, or until ItemsImpresos passes MaximoTotal.
         Do
-            If Objtt1.Items.Item(ItemsActuales).ToString <> "" Then
+            If ItemsImpresos <= MaximoTotal AndAlso Objtt1.Items.Item(ItemsActuales).ToString <> "" Then
                 If Microsoft.VisualBasic.Left(Objtt1.Items.Item(ItemsImpresos).ToString, 1) = "*" Then
                     Miparrafo1 = New System.Drawing.Font("Arial", 9, System.Drawing.FontStyle.Bold)
                     ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Objtt1.Items.Item(ItemsImpresos).ToString, 2), New System.Drawing.Font("Arial", 9, System.Drawing.FontStyle.Bold), System.Drawing.Brushes.Black, CorX, Cory)
