@@ -231,9 +231,11 @@ Partial Public Class Facturacion
         Do
             If ItemsImpresos <= MaximoTotal AndAlso Objtt1.Items.Item(ItemsActuales).ToString <> "" Then
                 If Microsoft.VisualBasic.Left(Objtt1.Items.Item(ItemsImpresos).ToString, 1) = "*" Then
+                    Miparrafo1.Dispose()
                     Miparrafo1 = New System.Drawing.Font("Arial", 9, System.Drawing.FontStyle.Bold)
-                    ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Objtt1.Items.Item(ItemsImpresos).ToString, 2), New System.Drawing.Font("Arial", 9, System.Drawing.FontStyle.Bold), System.Drawing.Brushes.Black, CorX, Cory)
+                    ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Objtt1.Items.Item(ItemsImpresos).ToString, 2), Miparrafo1, System.Drawing.Brushes.Black, CorX, Cory)
                 Else
+                    Miparrafo1.Dispose()
                     Miparrafo1 = New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
                     ev.Graphics.DrawString(Objtt1.Items.Item(ItemsImpresos).ToString, Miparrafo1, System.Drawing.Brushes.Black, CorX + 20, Cory)
                 End If
@@ -308,7 +310,9 @@ Partial Public Class Facturacion
                 sumawy = 0
                 corxl = ev.MarginBounds.Width + 60 - (NsizeLogoH - 100)
             End If
-            ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.png"), corxl, Corey, NsizeLogoH, NsizeLogoW)
+            Using imgLogo As Image = Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.png")
+                ev.Graphics.DrawImage(imgLogo, corxl, Corey, NsizeLogoH, NsizeLogoW)
+            End Using
         End If
         ' The logo height is added even when SinoEncabezado is not 1, so the space stays reserved.
         Corey = Corey + sumawy
@@ -389,7 +393,9 @@ Partial Public Class Facturacion
         p_format.Alignment = StringAlignment.Far
         If My.Computer.FileSystem.FileExists(RutaMain.ToString + EmpFolder + "Servicios\logo.png") And siIMprimeLogo = 1 Then
             Dim corxl As Integer = tam_ancho / 2 - 65
-            ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.png"), corxl, corey, 130, 130)
+            Using imgLogo As Image = Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.png")
+                ev.Graphics.DrawImage(imgLogo, corxl, corey, 130, 130)
+            End Using
             corey = corey + 140
         End If
         Dim tamy As Integer = Miparrafo.GetHeight(ev.Graphics)
