@@ -87,6 +87,7 @@ Partial Public Class Facturacion
             LeyAduan = "    Nro. Control: " & NControlft
             ' The digital-invoice note is drawn one header line above the title.
             Dim alto As Integer = Cory - RetX
+            If Plt_Opciones(0) = 1 Then alto = Cory : Cory += RetX
             actualFont = New Font("Arial", 8, FontStyle.Italic)
             ev.Graphics.DrawString("Documento procesado mediante " & ImpFact.ToString(), actualFont, Brushes.Gray, Plt_Opciones(23), alto, drawFormat)
         End If
