@@ -281,6 +281,7 @@ Partial Public Class Facturacion
         Do Until ItemsActuales >= MaxItems
 
             If ItemsImpresos > MaximoTotal Then Exit Do
+            actualFont.Dispose()
             actualFont = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
 
             Dim LeyendaEstatercero As String = ""
