@@ -748,7 +748,7 @@ Partial Public Class Facturacion
                     ev.Graphics.DrawString("Responsable: _____________________________________________", actualFont, Brushes.Black, Re_IM, format2)
                 End If
 
-                If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX + 2, cory1, ev.MarginBounds.Width + 140, Cory - cory1)
+                If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX - 2, cory1, ev.MarginBounds.Width + 140, Cory - cory1)
 
             End If
 
