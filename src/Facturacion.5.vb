@@ -815,14 +815,15 @@ Partial Public Class Facturacion
 
             If Cuufe1 <> "" Then
                 Try
-                    ' The QR is placed from Cory, which sits below the totals, not from the notes
-                    ' position in RecY1_Mon.
-                    Cory += RetX
+                    ' The QR is placed from the notes position in RecY1_Mon, below the notes and
+                    ' the barcode.
+                    RecY1_Mon += RetX * 2 + 7
+                    If Plt_Opciones(16) = 1 Then RecY1_Mon += 50
                     Dim ttwidth As Short = 100
                     Dim ttheight As Short = 100
                     Dim anchoAPrint As Integer = CInt(((ev.MarginBounds.Width + 60) - (ttwidth)) / 2)
 
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Cuufe1), CorX + anchoAPrint, Cory, ttwidth, ttheight)
+                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Cuufe1), CorX + anchoAPrint, RecY1_Mon, ttwidth, ttheight)
                 Catch ex As Exception
                 End Try
             End If
