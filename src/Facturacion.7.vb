@@ -172,6 +172,7 @@ Partial Public Class Facturacion
                 Exit Do
             End If
 
+            fuente1.Dispose()
             fuente1 = New Font(("Arial"), CInt(Val(Plt_Opciones(48))), FontStyle.Regular)
             ' A quantity of zero or less leaves quantity, prices, percentage and tax blank, so the
             ' row shows only code and description.
