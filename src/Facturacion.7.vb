@@ -206,7 +206,7 @@ Partial Public Class Facturacion
                 ItemsActuales = ItemsActuales + 1
 
                 Cory = Cory + Filainter1
-                ev.Graphics.DrawString(Mid(Descripcion, Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Descripcion.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then ev.Graphics.DrawString(Objtt(7, ItemsImpresos).Value, fuente1, Brushes.Black, Plt_Opciones(36), Cory)
