@@ -642,13 +642,6 @@ Partial Public Class Facturacion
                 nny1 = 800
             End If
 
-            If MensajeINAlldocs.ToString <> vbNullString Then
-                mmty1 = mmty1 + Filah1 * 2
-                fuente1 = New Font(("Arial"), 7.0F, FontStyle.Regular)
-                RectangleNew2 = New Rectangle(Plt_Opciones(24), mmty1, nny1, mmty1 + Filah1 + 3)
-                ev.Graphics.DrawString(MensajeINAlldocs.ToString, fuente1, Brushes.Black, RectangleNew2, cs)
-
-            End If
             If Plt_Opciones(16) = 1 Then
                 Try
                     mmty1 = mmty1 + Filah1 * 2
