@@ -664,13 +664,6 @@ Partial Public Class Facturacion
             If TotaleY > TotaleX And Small < 800 Then
                 Small = 800
             End If
-            If MensajeINAlldocs.ToString <> Nothing Then
-                TotaleY += EsPANTALLA * 2
-                TFont = New Font("Arial", 7, FontStyle.Regular)
-                ObjTamano1 = New Rectangle(Plt_Opciones(24), TotaleY, Small, TotaleY + EsPANTALLA + 3)
-                ev.Graphics.DrawString(MensajeINAlldocs.ToString, TFont, Brushes.Black, ObjTamano1, sf1)
-            End If
-
             ' Code128 barcode of PedNum1, 100 x 50, centred on the frame width. Example: with
             ' MarginBounds.Width 650, x = CorX + 355 - 50. Any failure building or drawing it is
             ' swallowed, so the page still prints.
