@@ -270,7 +270,7 @@ Partial Public Class Facturacion
             End If
             ' Serial numbers go on their own rows under the item, with '#' separators shown as two
             ' spaces. Each row holds up to 90 characters and counts against MaxItems; text longer
-            ' than 91 characters gets a second row, starting at character 91.
+            ' than 90 characters gets a second row, starting at character 91.
             If Serfact = False And PREPARAsERIAL = False Then
                 If Trim(Objtt(10, ItemsImpresos).Value) <> Nothing Then
                     Cory += FilaMinima
