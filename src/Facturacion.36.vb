@@ -176,7 +176,7 @@ Partial Public Class Facturacion
                 ' Later columns (warranty, price, tax) use this advanced Cory, so they line up
                 ' with the continuation line.
                 Cory += AliX
-                ev.Graphics.DrawString(Mid(Aimprimi, Plt_Opciones(42) + 1, Plt_Opciones(42)), FuenteItem, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Aimprimi.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), FuenteItem, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then
