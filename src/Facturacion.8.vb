@@ -233,7 +233,7 @@ Partial Public Class Facturacion
             If NombreProducto.Length > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory += FilaMinima
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(NombreProducto, Plt_Opciones(42) + 1, Plt_Opciones(42)), TFont, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(NombreProducto.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), TFont, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then
