@@ -207,7 +207,7 @@ Partial Public Class Facturacion
             If Descri0.Length > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory = Cory + ArticuloAlto
-                ev.Graphics.DrawString(Mid(Descri0, Plt_Opciones(42) + 1, Plt_Opciones(42)), f, Brushes.Black, Plt_Opciones(33), Cory)
+                ev.Graphics.DrawString(Mid(Descri0.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), f, Brushes.Black, Plt_Opciones(33), Cory)
             End If
 
 
