@@ -418,7 +418,7 @@ Partial Public Class Facturacion
                 If Item_descrip.Length > Plt_Opciones(42) Then
                     ItemsActuales += 1
                     Cory += incy
-                    ev.Graphics.DrawString(Mid(Item_descrip, Plt_Opciones(42) + 1, Plt_Opciones(42)), mifont,
+                    ev.Graphics.DrawString(Mid(Item_descrip.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), mifont,
                                          Brushes.Black,
                              Plt_Opciones(35) + CorX,
                             Cory)
