@@ -186,7 +186,7 @@ Partial Public Class Facturacion
                 If TItem.Length > Plt_Opciones(42) Then
                     ItemsActuales += 1
                     Cory += incremento2
-                    ev.Graphics.DrawString(Mid(TItem, Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(33), Cory)
+                    ev.Graphics.DrawString(Mid(TItem.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(33), Cory)
                 End If
 
                 ' The amount lands on the last line of a wrapped description, since Cory was
