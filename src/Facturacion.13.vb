@@ -297,7 +297,7 @@ Partial Public Class Facturacion
             If Descripcion.Length > Val(Plt_Opciones(42)) Then
                 ItemsActuales += 1
                 Cory += AltoLineaItem
-                ev.Graphics.DrawString(Mid(Descripcion, Val(Plt_Opciones(42)) + 1, Val(Plt_Opciones(42))), tfont, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Descripcion.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Val(Plt_Opciones(42)) + 1, Val(Plt_Opciones(42))), tfont, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If DescripcionLote <> "" Then
