@@ -120,8 +120,7 @@ Partial Public Class Facturacion
             ' or push text off the second line.
             If Ltrue = False And LdemoX <> 2 Then Productos = "VERSIÓN DEMOSTRATIVA "
             Dim Productosm As String = Productos & Objtt(2, ItemsImpresos).Value
-            ' Replace is case-sensitive, so only "total" and "TOTAL" are changed, and only on this
-            ' first line.
+            ' Replace is case-sensitive, so only "total" and "TOTAL" are changed, on both lines.
             ev.Graphics.DrawString(Left(Productosm.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(35), Cory)
 
             ' A description longer than Plt_Opciones(42) gets a second line with the next
@@ -131,7 +130,7 @@ Partial Public Class Facturacion
             If Productosm.Length > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory += (SaltoOp)
-                ev.Graphics.DrawString(Mid(Productosm, Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Productosm.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             ' Cory has already moved down for a wrapped description, so warranty, prices and tax
