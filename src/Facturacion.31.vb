@@ -225,7 +225,7 @@ Partial Public Class Facturacion
             If Len(Ftio) > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory += lineaden
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Ftio, CInt(Plt_Opciones(42) + 1), CInt(Plt_Opciones(42))), fuente, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(Ftio.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), CInt(Plt_Opciones(42) + 1), CInt(Plt_Opciones(42))), fuente, Brushes.Black, Plt_Opciones(35), Cory)
 
             End If
 
