@@ -182,7 +182,7 @@ Partial Public Class Facturacion
                 If Len(descripcion1) > Plt_Opciones(42) Then
                     ItemsActuales = ItemsActuales + 1
                     Cory = Cory + 15
-                    ev.Graphics.DrawString(Mid(descripcion1, Plt_Opciones(42) + 1, Plt_Opciones(42)), CaractFila, Brushes.Black, Plt_Opciones(35), Cory)
+                    ev.Graphics.DrawString(Mid(descripcion1.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), CaractFila, Brushes.Black, Plt_Opciones(35), Cory)
                 End If
 
                 If Plt_Opciones(30) = 1 Then
