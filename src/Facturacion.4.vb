@@ -651,12 +651,6 @@ Partial Public Class Facturacion
                     ev.Graphics.DrawString(MensajeINAlldocs.ToString(), fuente, Brushes.Black, rectanguleyendas, System)
                 End If
                 If AltoXTotales > CoryTotalesImp And LargoBox < 800 Then LargoBox = 800
-                If MensajeINAlldocs.ToString() <> Nothing Then
-                    AltoXTotales += (margencasillas * 2)
-                    fuente = New Font("Arial", 7, FontStyle.Regular)
-                    rectanguleyendas = New Rectangle(Plt_Opciones(24), AltoXTotales, LargoBox, AltoXTotales + margencasillas + 3)
-                    ev.Graphics.DrawString(MensajeINAlldocs.ToString(), fuente, Brushes.Black, rectanguleyendas, System)
-                End If
                 '_______________typo imp2ss_________________________
 
                 If Plt_Opciones(16) = 1 Then
