@@ -681,14 +681,6 @@ Partial Public Class Facturacion
             If Y2b > Cory_final1 And X2b < 800 Then
                 X2b = 800
             End If
-
-            If ModMain.MensajeINAlldocs.ToString <> Nothing Then
-                Y2b = Y2b + FtopDatos * 2
-                f = New Font("Arial", 7, FontStyle.Regular)
-                rect = New Rectangle(Plt_Opciones(24), Y2b, X2b, Y2b + FtopDatos + 3)
-                ev.Graphics.DrawString(ModMain.MensajeINAlldocs.ToString, f, Brushes.Black, rect, AciaDerecha)
-
-            End If
             ' The barcode of PedNum1 is centred. For example, a margin width of 650 gives
             ' (650+60)/2 − 50 = 305 from CorX. Any failure while building or drawing it leaves the
             ' page without a barcode, and printing continues.
