@@ -676,7 +676,7 @@ Partial Public Class Facturacion
                     If Plt_Opciones(58) = 1 Then
                         ' The frame spans from corytop to the last totals line, so it encloses
                         ' header, items and totals.
-                        ev.Graphics.DrawRectangle(Pens.Black, (CorX + 2), corytop, ev.MarginBounds.Width + 140, Cory - corytop)
+                        ev.Graphics.DrawRectangle(Pens.Black, (CorX - 2), corytop, ev.MarginBounds.Width + 140, Cory - corytop)
                     End If
                 End If
                 ' The legal legend, dynamic message and extra message print on the last page even
