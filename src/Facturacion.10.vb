@@ -335,7 +335,7 @@ Partial Public Class Facturacion
 
                     End If
                     '-------------------Rectangulo en pagina-------------------
-                    If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX + 2, cortepage, ev.MarginBounds.Width + 140, Cory - cortepage)
+                    If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX - 2, cortepage, ev.MarginBounds.Width + 140, Cory - cortepage)
 
                 End If
 
