@@ -94,6 +94,7 @@ Partial Public Class Facturacion
                 ' Placed one line above the document number. It is drawn without CorX, so every
                 ' section puts it at the same x.
                 cortex = Cory - incremento
+                If Plt_Opciones(0) = 1 Then cortex = Cory : Cory += incremento
                 fuente = New Font("Arial", 8, FontStyle.Italic)
                 ev.Graphics.DrawString("Documento procesado mediante " & ImpFact.ToString, fuente, Brushes.Gray, Plt_Opciones(23), cortex, MyStringFormat)
             End If
