@@ -4,8 +4,8 @@ Imports System.Reflection
 ''' Answers, on a timer, the modal windows that a test's steps open, the topmost first, as the
 ''' user would. Accion gets each window once (it returns True when it dealt with it); a window
 ''' still open after its answer refused it and is closed. Print previews are closed once laid
-''' out, keeping their pages; the other windows (message boxes) get Respuesta, or are closed
-''' when it is None, keeping their titles. Each answer runs after the tick, so a window that
+''' out, keeping their page counts and images; the other windows (message boxes) get Respuesta,
+''' or are closed when it is None, keeping their titles. Each answer runs after the tick, so a window that
 ''' it opens in turn is answered too.
 ''' </summary>
 Public Class Dialogos
@@ -15,6 +15,7 @@ Public Class Dialogos
     Private ReadOnly enCurso As New HashSet(Of Form)
     Public ReadOnly Titulos As New List(Of String)
     Public ReadOnly Paginas As New List(Of Integer)
+    Public ReadOnly Imagenes As New List(Of Bitmap)
     Private ReadOnly Respuesta As DialogResult
     Private ReadOnly Accion As Func(Of Form, Boolean)
 
@@ -39,7 +40,11 @@ Public Class Dialogos
         If vista IsNot Nothing Then
             ' The pages are laid out on the preview's first paint.
             Dim hojas = TryCast(GetType(PrintPreviewControl).GetField("page_infos", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(vista.PrintPreviewControl), Array)
-            If hojas IsNot Nothing Then Paginas.Add(hojas.Length) : f.Close()
+            If hojas IsNot Nothing Then
+                Paginas.Add(hojas.Length)
+                For Each h As Printing.PreviewPageInfo In hojas : Imagenes.Add(New Bitmap(h.Image)) : Next
+                f.Close()
+            End If
         ElseIf Not atendidas.Add(f) Then
             f.Close()
         Else
