@@ -556,14 +556,14 @@ Partial Public Class FiscalPrinters_TorroBex
 
                         If msg.Length > isizes Then
                             For cb = isizes + 1 To msg.Length
-                                If zm = isizes Or cb = msg.Length Then
+                                If zm = isizes - 1 Or cb = msg.Length Then
                                     userPagetal = 1
                                     zm = 0
                                 Else
                                     zm = zm + 1
                                 End If
                                 If userPagetal = 1 Then
-                                    RIGTextoNF(Mid(msg, isizes + 1, isizes))
+                                    RIGTextoNF(Mid(msg, cb - ((cb - isizes - 1) Mod isizes), isizes))
                                     userPagetal = 0
                                 End If
                             Next
