@@ -672,6 +672,7 @@ Partial Public Class FiscalPrinters_TorroBex
 
 
         Catch EXCE As Exception
+            RIGCerrarDNF()
             Return False
         End Try
 
