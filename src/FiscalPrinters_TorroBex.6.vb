@@ -13,8 +13,8 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim intTamano_nom2 As Integer = UBound(bnum2)
             ' Holds 4 header bytes, the copied bytes of both values, two separators, the key byte,
             ' ETX and 4 BCC bytes. With two 6-byte values, 5 bytes of each are copied and the
-            ' array is 23 long.
-            Dim bytComando(11 + intTamano_nom1 + intTamano_nom2 + 1) As Byte
+            ' array is 22 long.
+            Dim bytComando(11 + intTamano_nom1 + intTamano_nom2) As Byte
             bytComando(0) = STX
             bytComando(1) = SEC
             bytComando(2) = comando
@@ -74,7 +74,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim i As Integer
             Dim intTamano_Fecha1 As Integer = UBound(bFecha1)
             Dim intTamano_Fecha2 As Integer = UBound(bFecha2)
-            Dim bytComando(11 + intTamano_Fecha1 + intTamano_Fecha2 + 1) As Byte
+            Dim bytComando(11 + intTamano_Fecha1 + intTamano_Fecha2) As Byte
             bytComando(0) = STX
             bytComando(1) = SEC
             bytComando(2) = comando
