@@ -296,7 +296,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If IsContribuyente = False Then RIG_LineaEXFiscal(ElTipo_Contribuyente(MyContribuyentE, MyCodeCountry))
             If FisMsgDynamic.Length > 2 Then
                 RIG_LineaEXFiscal(Left(FisMsgDynamic.ToString, 40))
-                If FisMsgDynamic.Length > 41 Then RIG_LineaEXFiscal(Mid(FisMsgDynamic.ToString, 41, 40))
+                If FisMsgDynamic.Length > 40 Then RIG_LineaEXFiscal(Mid(FisMsgDynamic.ToString, 41, 40))
             End If
             If Fis8 Then RIG_LineaEXFiscal(Left(ColetillaTasaCambioFiscal(MontoApagar, 0), 40))
             RIG_CierreTotal()
