@@ -62,7 +62,7 @@ Partial Public Class FiscalPrinters_TorroBex
                 ' The surcharge percentage is applied to the amount already reduced by the product
                 ' discount.
                 Dim MRecar0 As Double = MontoNeto * prRec / 100
-                MontoNeto = MontoNeto - MRecar0
+                MontoNeto = MontoNeto + MRecar0
 
                 confno = Obje.Item(2, ik).Value
                 If Fis1 Then
