@@ -205,6 +205,8 @@ Partial Public Class FiscalPrinters_TorroBex
 
 
         Catch ex As Exception
+            RIGCancelDocFiscal()
+            PFNerror = True
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical, "Error al facturar")
             Return False
         End Try
