@@ -132,7 +132,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If diri.Length > 1 Then
                 RIG_LineaEXFiscal(("Direccion Fiscal:"))
                 RIG_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then RIG_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then RIG_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then RIG_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
 
