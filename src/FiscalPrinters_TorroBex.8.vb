@@ -146,7 +146,7 @@ Partial Public Class FiscalPrinters_TorroBex
                 End If
                 ' Column 16 holds the line discount percent, and column 3 the unit price. Example:
                 ' price 100 with 10 gives 90 per unit, and 3 units give 270.
-                Dim NtDesc As Double
+                Dim NtDesc As Double = 0
                 If IsNumeric(i.Item(16, fila).Value) Then NtDesc = i.Item(16, fila).Value
 
                 Dim Tpxu As Double
