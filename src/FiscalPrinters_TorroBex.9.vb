@@ -42,6 +42,8 @@ Partial Public Class FiscalPrinters_TorroBex
                 End If
                 If IsNumeric(g.Item(16, i).Value) Then
                     xPDes = g.Item(16, i).Value
+                Else
+                    xPDes = 0
                 End If
                 ' Unit price after the line discount. Example: price 100.00 at 15% gives Csubt
                 ' 85.00, and quantity 2 gives prec 170.00.
