@@ -119,9 +119,10 @@ Partial Public Class FiscalPrinters_Lannerel
             LANNEREL_Closeport()
             Return Strret
         Catch ex As Exception
-            ' Any exception cancels the transaction and returns False.
+            ' Any exception cancels the transaction, closes the port and returns False.
             MsgBox("Ocurrió un Error en documento", MsgBoxStyle.Critical, "Error al imprimir")
             LANNEREL_CancelTR()
+            LANNEREL_Closeport()
             Return False
         End Try
 
