@@ -201,8 +201,9 @@ Partial Public Class FiscalPrinters_Pnp
     
 
     ''' <summary>
-    ''' Prints a sales invoice. The item discount, the global discount prdes and prRec are all taken
-    ''' off the unit price before it is sent, so the printer never applies them itself.
+    ''' Prints a sales invoice. The item discount and the global discount prdes are taken off the unit
+    ''' price and the surcharge prRec added to it before it is sent, so the printer never applies them
+    ''' itself.
     ''' </summary>
     Friend Function PNPLegal300(det_Pago As String, Obji As Object, MontoApagar As Double, prdes As Double, Tot_Desc As Double, prRec As Double, Tot_Recargo As Double, Cond_pago As Boolean, clinti As String, cii As String,
                                 diri As String, tili As String, FechaEmite As String, FechaVence As String, vendedor As String, cartaAval As String, cartafecha As String, ciipaciente As String, cpaciente As String, chistoria As String, cintervencion As String,
@@ -263,7 +264,7 @@ Partial Public Class FiscalPrinters_Pnp
             precio = precio - Dp
 
             Dim Dpp As Double = (precio * prRec) / 100
-            precio = precio - Dpp
+            precio = precio + Dpp
 
             Dim Producto As String = CType(Det.Item(2, I).Value, String)
             If Fis1 = True Then
