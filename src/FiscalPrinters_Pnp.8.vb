@@ -74,11 +74,13 @@ Partial Public Class FiscalPrinters_Pnp
                 End If
                 Precio = CDbl(e.Item(3, i).Value)
 
-                ' The second percentage is taken on the already discounted price. For example,
-                ' price 100 with prdesproducto 10 gives 90, and prRec 5 then takes off 4.5,
-                ' leaving 85.5.
+                ' Each percentage is taken on the already discounted price. For example, price
+                ' 100 with prdesproducto 10 gives 90, and prRec 5 then takes off 4.5, leaving
+                ' 85.5; a global discount prdes comes off between the two.
                 Dim mtDes As Double = Precio * prdesproducto / 100
                 Precio = Precio - mtDes
+                Dim mtDsc As Double = Precio * prdes / 100
+                Precio = Precio - mtDsc
                 Dim mtRec As Double = Precio * prRec / 100
                 Precio = Precio - mtRec
 
