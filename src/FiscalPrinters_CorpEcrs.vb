@@ -1336,7 +1336,7 @@ Public Class FiscalPrinters_CorpEcrs
             If mensajeNuevo.Length > 2 Then lresp = ModMain.Dfiscal.LineaComentarioCF(Left(mensajeNuevo, isizes))
             If ModMain.FisMsgDynamic.Length > 2 Then
                 lresp = ModMain.Dfiscal.LineaComentarioCF(Left(ModMain.FisMsgDynamic.ToString(), isizes))
-                If ModMain.FisMsgDynamic.Length > (isizes + 1) Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(ModMain.FisMsgDynamic.ToString(), (isizes + 1), isizes))
+                If ModMain.FisMsgDynamic.Length > isizes Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(ModMain.FisMsgDynamic.ToString(), (isizes + 1), isizes))
             End If
 
             If NmontoIGTF > 0 Then
@@ -1595,7 +1595,7 @@ Public Class FiscalPrinters_CorpEcrs
             If mensajeNuevo.Length > 2 Then lresp = ModMain.Dfiscal.LineaComentarioCF(Left(mensajeNuevo, isizes))
             If ModMain.FisMsgDynamic.Length > 2 Then
                 lresp = ModMain.Dfiscal.LineaComentarioCF(Left(ModMain.FisMsgDynamic.ToString(), isizes))
-                If ModMain.FisMsgDynamic.Length > (isizes + 1) Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(ModMain.FisMsgDynamic.ToString(), (isizes + 1), isizes))
+                If ModMain.FisMsgDynamic.Length > isizes Then lresp = ModMain.Dfiscal.LineaComentarioCF(Mid(ModMain.FisMsgDynamic.ToString(), (isizes + 1), isizes))
             End If
             If NmontoIGTF > 0 Then lresp = ModMain.Dfiscal.LineaComentarioCF(Left("PAGO DIVISAS IGTF 3,00% " & CStr((NmontoIGTF)), isizes))
 
