@@ -181,7 +181,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Dim Flag As Boolean = False
             If ret > 0 Then
                 QUO_GetReadStatus()
-                Flag = QUO_StatusErroRCMD(ret)
+                Flag = Not QUO_StatusErroRCMD(ret)
             Else
                 Flag = True
             End If
@@ -299,7 +299,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Dim Flag As Boolean = False
             If ret > 0 Then
                 QUO_GetReadStatus()
-                Flag = QUO_StatusErroRCMD(ret)
+                Flag = Not QUO_StatusErroRCMD(ret)
             Else
                 Flag = True
             End If
