@@ -8,8 +8,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
     ''' <summary>
     ''' The receipt is printed as a non-fiscal document with every line cut to the paper width. The
-    ''' result is True when the close returns 0, and otherwise it is what QUO_StatusErroRCMD reports
-    ''' for the close code. Any exception cancels the transaction and returns False.
+    ''' result is True when the close returns 0, and False when QUO_StatusErroRCMD reports the close
+    ''' code as an error. Any exception cancels the transaction and returns False.
     ''' </summary>
     Friend Function QUO_ReciboPago(ByVal NroRecibo As Integer, ByVal alldata As Object, ByVal isizes As Int16) As Boolean
         Dim i As Integer
@@ -132,7 +132,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i > 0 Then
                 Dim campstatus As Boolean
                 campstatus = QUO_GetReadStatus()
-                quoStatusErr_recibo = QUO_StatusErroRCMD(i)
+                quoStatusErr_recibo = Not QUO_StatusErroRCMD(i)
             Else
                 quoStatusErr_recibo = True
             End If
@@ -190,7 +190,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i_ven > 0 Then
                 Dim campstatus As Boolean
                 campstatus = QUO_GetReadStatus()
-                quoStatusErr = QUO_StatusErroRCMD(i_ven)
+                quoStatusErr = Not QUO_StatusErroRCMD(i_ven)
             Else
                 quoStatusErr = True
             End If
