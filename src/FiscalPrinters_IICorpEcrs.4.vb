@@ -170,6 +170,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i_ven > 0 Then
                 If QUO_StatusErroRCMD(i_ven) Then
                     DTPDfiscal.CerrarDNF()
+                    i_ven = DTPDfiscal.AbrirDNF()
                 End If
             End If
             HeaderDocsPrint(42)
