@@ -55,11 +55,14 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' A positive width reported by the printer replaces the isizes passed in.
             Dim Ancho As Integer = Quo_AnchoCarro()
             If Ancho > 0 Then isizes = Ancho
-            ' A nonzero answer is passed to QUO_StatusErroRCMD, and CerrarDNF is called when that
-            ' reports True. Printing continues in either case.
+            ' A nonzero answer is passed to QUO_StatusErroRCMD, and when that reports True the
+            ' document is closed and opened again. Printing continues in either case.
             Answer = DTPDfiscal.AbrirDNF
             If Answer > 0 Then
-                If QUO_StatusErroRCMD(Answer) = True Then Call DTPDfiscal.CerrarDNF()
+                If QUO_StatusErroRCMD(Answer) = True Then
+                    Call DTPDfiscal.CerrarDNF()
+                    Answer = DTPDfiscal.AbrirDNF
+                End If
             End If
 
             ' MANDAMOS ENCABEZADO
@@ -343,7 +346,10 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If Ancho > 0 Then isizes = Ancho
             Answer = DTPDfiscal.AbrirDNF
             If Answer > 0 Then
-                If QUO_StatusErroRCMD(Answer) = True Then Call DTPDfiscal.CerrarDNF()
+                If QUO_StatusErroRCMD(Answer) = True Then
+                    Call DTPDfiscal.CerrarDNF()
+                    Answer = DTPDfiscal.AbrirDNF
+                End If
             End If
 
             ' MANDAMOS ENCABEZADO
