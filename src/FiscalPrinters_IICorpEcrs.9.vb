@@ -29,9 +29,12 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             End If
             RetVal = DTPDfiscal.AbrirDNF()
             ' A nonzero open result goes to QUO_StatusErroRCMD, and when that returns True the
-            ' document is closed. Printing goes on in either case.
+            ' document is closed and opened again. Printing goes on in either case.
             If RetVal > 0 Then
-                If QUO_StatusErroRCMD(CStr(RetVal)) = True Then DTPDfiscal.CerrarDNF()
+                If QUO_StatusErroRCMD(CStr(RetVal)) = True Then
+                    DTPDfiscal.CerrarDNF()
+                    RetVal = DTPDfiscal.AbrirDNF()
+                End If
             End If
             HeaderDocsPrint(isizes)
             ' Only this line's result is checked. On failure the document and the port are closed
