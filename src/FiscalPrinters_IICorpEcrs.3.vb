@@ -185,13 +185,14 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             Else
                 Flag = True
             End If
-            ' QUO_CerrarPuerto is reached only after CerrarDNF, and the Catch calls QUO_CancelTR
-            ' instead.
+            ' QUO_CerrarPuerto is reached after CerrarDNF; the Catch calls QUO_CancelTR and
+            ' closes the port too.
             QUO_CerrarPuerto()
             Return Flag
         Catch ex As Exception
             MsgBox("Ocurrió un Error en Impresión de documento", MsgBoxStyle.Critical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
 
@@ -311,6 +312,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrió un Error en documento", MsgBoxStyle.Critical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
     End Function
