@@ -317,6 +317,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrió un Error en Impresión de documento", vbCritical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             QUO_CopiaFull = False
         End Try
 
@@ -398,6 +399,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
         Catch ex As Exception
             MsgBox("Ocurrió un Error en documento", vbCritical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             QUO_CuponSorteoPRT = False
         End Try
 
