@@ -221,11 +221,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
                 If suma > 0 Then
-                    ' A discount of 5.5 gives "05,50" with a comma decimal separator and is sent
-                    ' as 0550. Only commas are removed.
+                    ' A discount of 5.5 gives "05,50" (or "05.50") and is sent as 0550. Both
+                    ' separators are removed.
                     Dim DT_Desc As String = Format(CDbl(suma), "00.00")
                     'Descuentos por producto
-                    enviodo = impr_thfka.SendCmd("p-" & Replace(DT_Desc, ",", ""))
+                    enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(DT_Desc, ",", ""), ".", ""))
 
                     Thread.Sleep(50)
 
@@ -293,7 +293,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' Descuentos en total que aplicaran a los productos 
                 Dim prDes2 As String = Format(CDbl(prdes), "00.00")
 
-                enviodo = impr_thfka.SendCmd("p-" & Replace(prDes2, ",", ""))
+                enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(prDes2, ",", ""), ".", ""))
 
                 Thread.Sleep(50)
 
@@ -307,7 +307,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
                 Dim prRec2 As String = Format(CDbl(prRec), "00.00")
                 'incluir recargo en total que aplicaran a los productos
-                enviodo = impr_thfka.SendCmd("p+" & Replace(prRec2, ",", ""))
+                enviodo = impr_thfka.SendCmd("p+" & Replace(Replace(prRec2, ",", ""), ".", ""))
 
                 Thread.Sleep(50)
 
