@@ -224,7 +224,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             If prdes > 0 Then     ' p-DP (Descuento) Por Defecto montos enteros es 000000000000.00 o 12 digitos.
                 Dim strcDP As String = Format(prdes, "00.00")
-                ret = Impr_thfka.SendCmd("p-" & Replace(strcDP, ",", ""))
+                ret = Impr_thfka.SendCmd("p-" & Replace(Replace(strcDP, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If ret = False Then
                     BIO_CancelTR()
@@ -234,7 +234,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             If prRec > 0 Then    ' p+DP (Recargo) Por Defecto montos enteros es 000000000000.00 o 12 digitos.
                 Dim strRP As String = Format(prRec, "00.00")
-                ret = Impr_thfka.SendCmd("p+" & Replace(strRP, ",", ""))
+                ret = Impr_thfka.SendCmd("p+" & Replace(Replace(strRP, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If ret = False Then
                     BIO_CancelTR()
