@@ -269,7 +269,7 @@ Partial Public Class FiscalPrinters_TheFactory
             'TOTAL DESCUENTO GENERAL
             If prdes > 0 Then
                 Dim prD As String = Strings.Format(CDbl(prdes), "00.00")
-                OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(prD, ",", ""))
+                OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If OkSend = False Then : BIO_CancelTR() : Return False : End If
 
@@ -278,7 +278,7 @@ Partial Public Class FiscalPrinters_TheFactory
             'TOTAL CARGO GENERAL
             If prRec > 0 Then
                 Dim prD As String = Strings.Format(CDbl(prRec), "00.00")
-                OkSend = Impr_thfka.SendCmd("p+" + Strings.Replace(prD, ",", ""))
+                OkSend = Impr_thfka.SendCmd("p+" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If OkSend = False Then : BIO_CancelTR() : Return False : End If
             End If
