@@ -200,7 +200,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If Des > 0 Then
                     'p-
                     strComand = Format(CDbl(Des), "00.00")
-                    Est = Impr_thfka.SendCmd("p-" & Replace(strComand, ",", ""))
+                    Est = Impr_thfka.SendCmd("p-" & Replace(Replace(strComand, ",", ""), ".", ""))
                     Threading.Thread.Sleep(50)
                     If Est = False Then
                         BIO_CancelTR()
@@ -235,7 +235,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 'p-
                 Dim strComand As String = Format(CDbl(prdes), "00.00")
-                Est = Impr_thfka.SendCmd("p-" & Replace(strComand, ",", ""))
+                Est = Impr_thfka.SendCmd("p-" & Replace(Replace(strComand, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If Est = False Then
                     BIO_CancelTR()
@@ -246,7 +246,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
                 'p+
                 Dim strComand As String = Format(CDbl(prRec), "00.00")
-                Est = Impr_thfka.SendCmd("p+" & Replace(strComand, ",", ""))
+                Est = Impr_thfka.SendCmd("p+" & Replace(Replace(strComand, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If Est = False Then
                     BIO_CancelTR()
