@@ -273,9 +273,9 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            ' The result depends on PFNerror, not on the last st, so earlier unchecked sends do
-            ' not decide it.
-            If Not (PFNerror) Then
+            ' The result depends on PFNerror and on the payment or closing command (st); earlier
+            ' unchecked sends do not decide it.
+            If Not (PFNerror) And st Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then BIO_CancelTR()
