@@ -255,8 +255,8 @@ Partial Public Class FiscalPrinters_TheFactory
                 ret = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 Thread.Sleep(50)
             End If
-            ' Success depends only on PFNerror, not on the result of the payment commands.
-            If PFNerror = False Then
+            ' Success depends on PFNerror and on the result of the payment commands.
+            If PFNerror = False And ret Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then
