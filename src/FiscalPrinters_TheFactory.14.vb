@@ -277,7 +277,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Thread.Sleep(50)
             End If
 
-            If PFNerror = False Then
+            If PFNerror = False And Est Then
                 Return True
             Else
                 ' Cancels only if the printer still reports an error. Either way the call returns
@@ -566,6 +566,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 Est = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 Thread.Sleep(50)
             End If
+            If Not Est Then PFNerror = True
 
             ' When VlFlag50 is 1, the close command is sent after the payment step.
             If VlFlag50 = 1 Then
