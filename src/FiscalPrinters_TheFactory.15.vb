@@ -505,14 +505,14 @@ Partial Public Class FiscalPrinters_TheFactory
             lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("iD*" & Microsoft.VisualBasic.Left(nota2, 6) & VB.Right(nota2, 2))
             If Not lLinx Then PFNerror = True
 
-            ' Same 48-character split as the credit note. Only lengths above 49 get the second "i"
+            ' Same 48-character split as the credit note. Only lengths above 48 get the second "i"
             ' line.
             If Not diri = vbNullString Then
                 ComanT = ComanT + 1
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("i" & Format(ComanT, "00") & Microsoft.VisualBasic.Left(diri, devlittx)) 'analisis
 
 
-                If diri.Length > (devlittx + 1) Then
+                If diri.Length > devlittx Then
                     ComanT = ComanT + 1
                     lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("i" & Format(ComanT, "00") & Microsoft.VisualBasic.Mid(diri, devlittx + 1, devlittx))
                 End If
@@ -543,10 +543,11 @@ Partial Public Class FiscalPrinters_TheFactory
                 Else
                     TipoIva = "0"c
                 End If
-                ' As in the credit note, a non-numeric column 16 reuses the previous row's
-                ' discount.
+                ' As in the credit note, a non-numeric column 16 gets 0.
                 If IsNumeric(DataGridC.Item(16, xLin).Value) Then
                     GValPos = CType(DataGridC.Item(16, xLin).Value, Double)
+                Else
+                    GValPos = 0
                 End If
                 MontoUnit = CType(DataGridC.Item(3, xLin).Value, Double)
                 MontCargo = CType((MontoUnit * CType(DataGridC.Item(0, xLin).Value, Double)), Double)
@@ -687,6 +688,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 lLinx = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF) 'analisis
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not lLinx Then PFNerror = True
             If VlFlag50 = 1 Then
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("199")
             End If
