@@ -168,12 +168,12 @@ Partial Public Class FiscalPrinters_TheFactory
                         System.Threading.Thread.Sleep(60)
                         z5 = z5 + 1
                     Loop Until R = True Or z5 = 15
-                    ' After a timeout the transaction is cancelled, but the function does not
-                    ' return here and the row loop goes on.
+                    ' After a timeout the transaction is cancelled and the invoice fails.
                     If z5 = 15 And R = False Then
                         TotalWorkBs = PrecioUnitario
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
