@@ -408,7 +408,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If diri <> Nothing Then
                 cd1 = cd1 + 1
                 fstr = Impr_thfka.SendCmd("i" & Format(cd1, "00") & Left(diri, CaracRenglon)) 'direccion
-                If diri.Length > CaracRenglon + 1 Then
+                If diri.Length > CaracRenglon Then
                     cd1 = cd1 + 1
                     fstr = Impr_thfka.SendCmd("i" & Format(cd1, "00") & Mid(diri, CaracRenglon + 1, CaracRenglon)) 'direccion
                 End If
