@@ -416,6 +416,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not st_Impr_fiscal Then PFNerror = True
 
             ' When VlFlag50 is 1, one more command is sent after payment.
             If VlFlag50 = 1 Then
