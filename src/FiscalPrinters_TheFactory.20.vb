@@ -269,6 +269,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 R = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If R = False Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 R = Impr_thfka.SendCmd("199")
