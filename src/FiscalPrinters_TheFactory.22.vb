@@ -286,6 +286,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 fstr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 System.Threading.Thread.Sleep(200)
             End If
+            If fstr = False Then PFNerror = True
 
             ' The result comes from PFNerror, not from the last fstr.
             If PFNerror = False Then
@@ -565,6 +566,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 fstr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 System.Threading.Thread.Sleep(200)
             End If
+            If fstr = False Then PFNerror = True
 
             If PFNerror = False Then
                 Return True
