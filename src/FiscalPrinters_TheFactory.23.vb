@@ -293,9 +293,10 @@ Partial Public Class FiscalPrinters_TheFactory
                 swa = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 Thread.Sleep(200)
             End If
+            If swa = False Then ModMain.PFNerror = True
 
-            ' The result comes from ModMain.PFNerror, not from the last swa, so a failed payment
-            ' or close command only counts if it set that flag.
+            ' The result comes from ModMain.PFNerror, which a failed payment or close command
+            ' sets.
             If ModMain.PFNerror = False Then
                 Return True
             Else
@@ -565,6 +566,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 swa = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 Thread.Sleep(200)
             End If
+            If swa = False Then ModMain.PFNerror = True
 
             ' The result rests on ModMain.PFNerror, not on the last command sent.
             If ModMain.PFNerror = False Then
