@@ -81,7 +81,7 @@ Partial Public Class FiscalPrinters_Pnp
             trama(9) = bcc(3)
             ModMain.PuertoFiscalPrinter.Write(trama, 0, trama.Length)
             Dim respuesta As String = RecibirComando()
-            Dim campos As String() = Split(respuesta, Chr(28))
+            Dim campos As String() = Split(respuesta & Chr(28), Chr(28))
             Dim estado As String() = Split(ValidarRespuestas(campos(3)), "|")
             Dim resultado As String
             If estado(0) = "OK" Then
@@ -258,7 +258,7 @@ Partial Public Class FiscalPrinters_Pnp
             Dim comando As String = CStr(Convert.ToDecimal(88))
             Dim largoFecha As Integer = UBound(fecha, 1)
             Dim largoHora As Integer = UBound(hora, 1)
-            Dim trama(10 + largoFecha + largoHora) As Byte
+            Dim trama(9 + largoFecha + largoHora) As Byte
             trama(0) = CByte(STX)
             trama(1) = CByte(SEC)
             trama(2) = CByte(comando)
@@ -307,7 +307,7 @@ Partial Public Class FiscalPrinters_Pnp
     Private Function AbrirDNFl() As String
         Try
             Dim comando As String = CStr(Convert.ToDecimal(72))
-            Dim trama(8) As Byte
+            Dim trama(7) As Byte
             trama(0) = CByte(STX)
             trama(1) = CByte(SEC)
             trama(2) = CByte(comando)
@@ -381,7 +381,7 @@ Partial Public Class FiscalPrinters_Pnp
     Private Function CerrarDNFl() As String
         Try
             Dim comando As String = CStr(Convert.ToDecimal(74))
-            Dim trama(10) As Byte
+            Dim trama(9) As Byte
             trama(0) = CByte(STX)
             trama(1) = CByte(SEC)
             trama(2) = CByte(comando)
@@ -416,7 +416,7 @@ Partial Public Class FiscalPrinters_Pnp
             Dim comando As String = CStr(Convert.ToDecimal(64))
             Dim largoNombre As Integer = UBound(nombre, 1)
             Dim largoRif As Integer = UBound(rif, 1)
-            Dim trama(20 + largoNombre + largoRif) As Byte
+            Dim trama(20 + Math.Max(largoNombre, 1) + Math.Max(largoRif, 1)) As Byte
             trama(0) = CByte(STX)
             trama(1) = CByte(SEC)
             trama(2) = CByte(comando)
