@@ -33,7 +33,7 @@ Partial Public Class FiscalPrinters_Pnp
             Dim TamanoNfecha As Integer = UBound(nfecha)
             Dim TamanoNhora As Integer = UBound(nhora)
 
-            Dim Todo(21 + TamanonNnombre + TamanonNrif + TamanoNnumdoc + TamanoNserial + TamanoNfecha + TamanoNhora) As Byte
+            Dim Todo(19 + Math.Max(TamanonNnombre, 1) + Math.Max(TamanonNrif, 1) + Math.Max(TamanoNnumdoc, 1) + TamanoNserial + TamanoNfecha + TamanoNhora) As Byte
 
             Todo(0) = STX
             Todo(1) = SEC
