@@ -74,7 +74,7 @@ Partial Public Class FiscalPrinters_Pnp
                 precio = precio - Dpd
 
                 Dim Dp As Double = (precio * prRec) / 100
-                precio = precio - Dp
+                precio = precio + Dp
 
                 Dim Producto As String = CType(Det.Item(2, I).Value, String)
                 If Fis1 = True Then

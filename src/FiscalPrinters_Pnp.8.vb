@@ -75,14 +75,14 @@ Partial Public Class FiscalPrinters_Pnp
                 Precio = CDbl(e.Item(3, i).Value)
 
                 ' Each percentage is taken on the already discounted price. For example, price
-                ' 100 with prdesproducto 10 gives 90, and prRec 5 then takes off 4.5, leaving
-                ' 85.5; a global discount prdes comes off between the two.
+                ' 100 with prdesproducto 10 gives 90, and prRec 5 then adds 4.5, giving
+                ' 94.5; a global discount prdes comes off between the two.
                 Dim mtDes As Double = Precio * prdesproducto / 100
                 Precio = Precio - mtDes
                 Dim mtDsc As Double = Precio * prdes / 100
                 Precio = Precio - mtDsc
                 Dim mtRec As Double = Precio * prRec / 100
-                Precio = Precio - mtRec
+                Precio = Precio + mtRec
 
                 Dim Codproducto As String = CStr(e.Item(2, i).Value)
                 If Fis1 Then Codproducto = e.Item(1, i).Value.ToString & "-" & e.Item(2, i).Value
