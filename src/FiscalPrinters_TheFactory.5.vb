@@ -278,9 +278,9 @@ Partial Public Class FiscalPrinters_TheFactory
                 Thread.Sleep(50)
             End If
 
-            ' The result depends on PFNerror, not on the last sTa. A True here only means no error
-            ' flag was raised.
-            If ModMain.PFNerror = False Then
+            ' The receipt counts as printed only when no error flag was raised and the payment or
+            ' closing command was accepted.
+            If ModMain.PFNerror = False And sTa Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then
