@@ -9,9 +9,9 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
     ''' <summary>
-    ''' Returns True only when PFNerror is still False after the payment step. Item rows are read by
-    ''' column index: 0 quantity, 2 code, 3 price, 5 tax name, 10 serials, 16 surcharge, 18 and 19
-    ''' lot.
+    ''' Returns True only when PFNerror is still False and the payment step was accepted. Item rows
+    ''' are read by column index: 0 quantity, 2 code, 3 price, 5 tax name, 10 serials, 16 surcharge,
+    ''' 18 and 19 lot.
     ''' </summary>
     Friend Function BIO280_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, ByVal MontoApagar As Double,
                                     ByVal prdes As Double, ByVal Tot_Desc As Double, ByVal prRec As Double, ByVal Tot_Recargo As Double,
@@ -354,7 +354,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            If Not PFNerror Then
+            If Not PFNerror And success Then
                 Return True
             End If
 
