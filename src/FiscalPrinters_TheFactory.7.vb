@@ -5,7 +5,8 @@ Imports System.Data.SqlClient
 Partial Public Class FiscalPrinters_TheFactory
     ''' <summary>
     ''' Sends one invoice to the fiscal printer. It returns True only when PFNerror is still clear
-    ''' at the end. Early failures cancel the invoice and return False.
+    ''' at the end and the payment or closing command was accepted. Early failures cancel the
+    ''' invoice and return False.
     ''' </summary>
     Friend Function BIO_350_Legal(ByVal det_Pago As String, ByVal Obji As Object, ByVal MontoApagar As Double, ByVal prdes As Double,
                                 ByVal Tot_Desc As Double, ByVal prRec As Double, ByVal Tot_Recargo As Double,
@@ -316,9 +317,9 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            ' The result depends only on PFNerror. The invoice is cancelled only when the status
-            ' read returns True.
-            If PFNerror Then
+            ' The result depends on PFNerror and on the payment or closing command. The invoice is
+            ' cancelled only when the status read returns True.
+            If PFNerror Or Not estadorespuesta Then
                 If BIO_GetReadStatus() Then BIO_CancelTR()
             Else
                 Return True
