@@ -255,8 +255,8 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            ' The result depends on PFNerror, not on the last send's return value.
-            If PFNerror = False Then
+            ' The result depends on PFNerror and on the payment or closing command's result.
+            If PFNerror = False And s Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then Call BIO_CancelTR()
