@@ -183,7 +183,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If impreGarantia > 0 Then
                     ' With a comma-decimal culture, 5 becomes "05,00" and is sent as "p-0500".
                     Dim Pgarantia As String = Format(CDbl(impreGarantia), "00.00")
-                    sTa = Impr_thfka.SendCmd("p-" + Replace(Pgarantia, ",", "")) 'precio Garantia
+                    sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pgarantia, ",", ""), ".", "")) 'precio Garantia
                     Thread.Sleep(50)
                     If sTa = False Then
                         BIO_CancelTR()
@@ -244,7 +244,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' Discount and surcharge are only sent after the "3" command, and a rejected one
                 ' cancels the receipt.
                 Dim Pdescuento As String = Format(CDbl(prdes), "00.00")
-                sTa = Impr_thfka.SendCmd("p-" + Replace(Pdescuento, ",", "")) 'precio descuento
+                sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pdescuento, ",", ""), ".", "")) 'precio descuento
                 Thread.Sleep(50)
                 If sTa = False Then
                     BIO_CancelTR()
@@ -254,7 +254,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prRec > 0 Then
                 Dim Precargo As String = Format(CDbl(prRec), "00.00")
-                sTa = Impr_thfka.SendCmd("p+" + Replace(Precargo, ",", "")) 'precio Recargo
+                sTa = Impr_thfka.SendCmd("p+" + Replace(Replace(Precargo, ",", ""), ".", "")) 'precio Recargo
                 Thread.Sleep(50)
                 If sTa = False Then
                     BIO_CancelTR()
