@@ -215,7 +215,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If recargo > 0 Then
                     Dim recF As String = Format(recargo, "00.00")
-                    success = Impr_thfka.SendCmd("p-" & Replace(recF, ",", ""))
+                    success = Impr_thfka.SendCmd("p-" & Replace(Replace(recF, ",", ""), ".", ""))
                     Thread.Sleep(50)
 
                     If success = False Then
@@ -309,7 +309,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 ' With a comma decimal separator, 5.5 formats as "05,50" and is sent as "0550".
                 Dim prdesF As String = Format(prdes, "00.00")
-                success = Impr_thfka.SendCmd("p-" & Replace(prdesF, ",", ""))
+                success = Impr_thfka.SendCmd("p-" & Replace(Replace(prdesF, ",", ""), ".", ""))
                 Thread.Sleep(50)
 
                 If success = False Then
@@ -324,7 +324,7 @@ Partial Public Class FiscalPrinters_TheFactory
             'Recargo
             If prRec > 0 Then
                 Dim subR As String = Format(prRec, "00.00")
-                success = Impr_thfka.SendCmd("p+" & Replace(subR, ",", ""))
+                success = Impr_thfka.SendCmd("p+" & Replace(Replace(subR, ",", ""), ".", ""))
                 Thread.Sleep(50)
 
                 If success = False Then
