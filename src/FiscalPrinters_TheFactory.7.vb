@@ -275,7 +275,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 'Descuento Global Porcentaje
                 PrValor = Format(prdes, "00.00")
-                estadorespuesta = Impr_thfka.SendCmd("p-" & Replace(PrValor, ",", "", 1, -1, CompareMethod.Binary))
+                estadorespuesta = Impr_thfka.SendCmd("p-" & Replace(Replace(PrValor, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary))
                 Thread.Sleep(50)
 
                 If Not estadorespuesta Then
@@ -288,7 +288,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
                 'Recargo Global Porcentaje
                 PrValor = Format(prRec, "00.00")
-                estadorespuesta = Impr_thfka.SendCmd("p+" & Replace(PrValor, ",", "", 1, -1, CompareMethod.Binary))
+                estadorespuesta = Impr_thfka.SendCmd("p+" & Replace(Replace(PrValor, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary))
                 Thread.Sleep(50)
 
                 If Not estadorespuesta Then
