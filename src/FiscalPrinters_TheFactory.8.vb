@@ -222,7 +222,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 Dim prDes_s As String
                 prDes_s = Format(prdes, "00.00")
-                s = Impr_thfka.SendCmd("p" & "-" & Replace(prDes_s, ",", ""))
+                s = Impr_thfka.SendCmd("p" & "-" & Replace(Replace(prDes_s, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If s = False Then
                     Call BIO_CancelTR()
@@ -233,7 +233,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
                 Dim prRec_s As String
                 prRec_s = Format(prRec, "00.00")
-                s = Impr_thfka.SendCmd("p" & "+" & Replace(prRec_s, ",", ""))
+                s = Impr_thfka.SendCmd("p" & "+" & Replace(Replace(prRec_s, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If s = False Then
                     Call BIO_CancelTR()
