@@ -70,6 +70,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             yy = SendCmdToLast("80$   ", 50)
             If yy = False Then
+                BIO_Closeport()
                 Exit Function
             End If
             ' Start Display POS Text ""
@@ -143,6 +144,7 @@ Partial Public Class FiscalPrinters_TheFactory
             yy = SendCmdToLast("80*" + Microsoft.VisualBasic.Left(pagoreporte.reciboNro + CStr(Microsoft.VisualBasic.Format(Val(ModMain.NreciboX), "000000")), isizes), 50) '2)
 
             If yy = False Then
+                BIO_Closeport()
                 Exit Function
             End If
 
@@ -278,6 +280,7 @@ Partial Public Class FiscalPrinters_TheFactory
             ' The order number and equipment lines are not cut to isizes.
             yy = SendCmdToLast("80$" + "PEDIDO #: " & npedido, 50)
             If yy = False Then
+                BIO_Closeport()
                 Exit Function
             End If
 
@@ -423,6 +426,7 @@ Partial Public Class FiscalPrinters_TheFactory
         Try
             yy = SendCmdToLast("80$   ", 50)
             If yy = False Then
+                BIO_Closeport()
                 Exit Function
             End If
             ' textTest is sent in full, not cut to a width. Unlike the other methods, this one
@@ -476,6 +480,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             yy = SendCmdToLast("80$   ", 50)
             If yy = False Then
+                BIO_Closeport()
                 Exit Function
             End If
             SendCmdToLast("800CUPON", 50)
