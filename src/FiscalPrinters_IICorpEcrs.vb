@@ -281,10 +281,10 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             System.Threading.Thread.Sleep(500) 'asegura un tiempo de espera a la impresora
 
             bErrx = True
-            ' Only results above zero go to QUO_StatusErroRCMD; zero or negative counts as
-            ' success.
+            ' Only results above zero go to QUO_StatusErroRCMD, which shows the error and
+            ' answers True for it; zero or negative counts as success.
             If i > 0 Then
-                bErrx = QUO_StatusErroRCMD(i)
+                bErrx = Not QUO_StatusErroRCMD(i)
             Else
                 bErrx = True
             End If
