@@ -94,6 +94,7 @@ Partial Public Class Facturacion
                 ' Placed one line above the document number. It is drawn without CorX, so every
                 ' section puts it at the same x.
                 cortex = Cory - incremento
+                If Plt_Opciones(0) = 1 Then cortex = Cory : Cory += incremento
                 fuente = New Font("Arial", 8, FontStyle.Italic)
                 ev.Graphics.DrawString("Documento procesado mediante " & ImpFact.ToString, fuente, Brushes.Gray, Plt_Opciones(23), cortex, MyStringFormat)
             End If
@@ -186,7 +187,7 @@ Partial Public Class Facturacion
                 If TItem.Length > Plt_Opciones(42) Then
                     ItemsActuales += 1
                     Cory += incremento2
-                    ev.Graphics.DrawString(Mid(TItem, Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(33), Cory)
+                    ev.Graphics.DrawString(Mid(TItem.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente, Brushes.Black, Plt_Opciones(33), Cory)
                 End If
 
                 ' The amount lands on the last line of a wrapped description, since Cory was
@@ -335,7 +336,7 @@ Partial Public Class Facturacion
 
                     End If
                     '-------------------Rectangulo en pagina-------------------
-                    If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX + 2, cortepage, ev.MarginBounds.Width + 140, Cory - cortepage)
+                    If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX - 2, cortepage, ev.MarginBounds.Width + 140, Cory - cortepage)
 
                 End If
 

@@ -87,6 +87,7 @@ Partial Public Class Facturacion
             LeyAduan = "    Nro. Control: " & NControlft
             ' The digital-invoice note is drawn one header line above the title.
             Dim alto As Integer = Cory - RetX
+            If Plt_Opciones(0) = 1 Then alto = Cory : Cory += RetX
             actualFont = New Font("Arial", 8, FontStyle.Italic)
             ev.Graphics.DrawString("Documento procesado mediante " & ImpFact.ToString(), actualFont, Brushes.Gray, Plt_Opciones(23), alto, drawFormat)
         End If
@@ -280,6 +281,7 @@ Partial Public Class Facturacion
         Do Until ItemsActuales >= MaxItems
 
             If ItemsImpresos > MaximoTotal Then Exit Do
+            actualFont.Dispose()
             actualFont = New Font("Arial", Plt_Opciones(48), FontStyle.Regular)
 
             Dim LeyendaEstatercero As String = ""
@@ -746,7 +748,7 @@ Partial Public Class Facturacion
                     ev.Graphics.DrawString("Responsable: _____________________________________________", actualFont, Brushes.Black, Re_IM, format2)
                 End If
 
-                If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX + 2, cory1, ev.MarginBounds.Width + 140, Cory - cory1)
+                If Plt_Opciones(58) = 1 Then ev.Graphics.DrawRectangle(Pens.Black, CorX - 2, cory1, ev.MarginBounds.Width + 140, Cory - cory1)
 
             End If
 
@@ -813,14 +815,15 @@ Partial Public Class Facturacion
 
             If Cuufe1 <> "" Then
                 Try
-                    ' The QR is placed from Cory, which sits below the totals, not from the notes
-                    ' position in RecY1_Mon.
-                    Cory += RetX
+                    ' The QR is placed from the notes position in RecY1_Mon, below the notes and
+                    ' the barcode.
+                    RecY1_Mon += RetX * 2 + 7
+                    If Plt_Opciones(16) = 1 Then RecY1_Mon += 50
                     Dim ttwidth As Short = 100
                     Dim ttheight As Short = 100
                     Dim anchoAPrint As Integer = CInt(((ev.MarginBounds.Width + 60) - (ttwidth)) / 2)
 
-                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Cuufe1), CorX + anchoAPrint, Cory, ttwidth, ttheight)
+                    ev.Graphics.DrawImage(ax.ReturnCodeBarQR(Cuufe1), CorX + anchoAPrint, RecY1_Mon, ttwidth, ttheight)
                 Catch ex As Exception
                 End Try
             End If

@@ -172,6 +172,7 @@ Partial Public Class Facturacion
                 Exit Do
             End If
 
+            fuente1.Dispose()
             fuente1 = New Font(("Arial"), CInt(Val(Plt_Opciones(48))), FontStyle.Regular)
             ' A quantity of zero or less leaves quantity, prices, percentage and tax blank, so the
             ' row shows only code and description.
@@ -205,7 +206,7 @@ Partial Public Class Facturacion
                 ItemsActuales = ItemsActuales + 1
 
                 Cory = Cory + Filainter1
-                ev.Graphics.DrawString(Mid(Descripcion, Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Mid(Descripcion.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then ev.Graphics.DrawString(Objtt(7, ItemsImpresos).Value, fuente1, Brushes.Black, Plt_Opciones(36), Cory)
@@ -641,13 +642,6 @@ Partial Public Class Facturacion
                 nny1 = 800
             End If
 
-            If MensajeINAlldocs.ToString <> vbNullString Then
-                mmty1 = mmty1 + Filah1 * 2
-                fuente1 = New Font(("Arial"), 7.0F, FontStyle.Regular)
-                RectangleNew2 = New Rectangle(Plt_Opciones(24), mmty1, nny1, mmty1 + Filah1 + 3)
-                ev.Graphics.DrawString(MensajeINAlldocs.ToString, fuente1, Brushes.Black, RectangleNew2, cs)
-
-            End If
             If Plt_Opciones(16) = 1 Then
                 Try
                     mmty1 = mmty1 + Filah1 * 2

@@ -233,7 +233,7 @@ Partial Public Class Facturacion
             If NombreProducto.Length > Plt_Opciones(42) Then
                 ItemsActuales += 1
                 Cory += FilaMinima
-                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(NombreProducto, Plt_Opciones(42) + 1, Plt_Opciones(42)), TFont, Brushes.Black, Plt_Opciones(35), Cory)
+                ev.Graphics.DrawString(Microsoft.VisualBasic.Mid(NombreProducto.Replace("total", "t*tal").Replace("TOTAL", "T*TAL"), Plt_Opciones(42) + 1, Plt_Opciones(42)), TFont, Brushes.Black, Plt_Opciones(35), Cory)
             End If
 
             If Plt_Opciones(29) = 1 Then
@@ -270,7 +270,7 @@ Partial Public Class Facturacion
             End If
             ' Serial numbers go on their own rows under the item, with '#' separators shown as two
             ' spaces. Each row holds up to 90 characters and counts against MaxItems; text longer
-            ' than 91 characters gets a second row, starting at character 91.
+            ' than 90 characters gets a second row, starting at character 91.
             If Serfact = False And PREPARAsERIAL = False Then
                 If Trim(Objtt(10, ItemsImpresos).Value) <> Nothing Then
                     Cory += FilaMinima
@@ -664,13 +664,6 @@ Partial Public Class Facturacion
             If TotaleY > TotaleX And Small < 800 Then
                 Small = 800
             End If
-            If MensajeINAlldocs.ToString <> Nothing Then
-                TotaleY += EsPANTALLA * 2
-                TFont = New Font("Arial", 7, FontStyle.Regular)
-                ObjTamano1 = New Rectangle(Plt_Opciones(24), TotaleY, Small, TotaleY + EsPANTALLA + 3)
-                ev.Graphics.DrawString(MensajeINAlldocs.ToString, TFont, Brushes.Black, ObjTamano1, sf1)
-            End If
-
             ' Code128 barcode of PedNum1, 100 x 50, centred on the frame width. Example: with
             ' MarginBounds.Width 650, x = CorX + 355 - 50. Any failure building or drawing it is
             ' swallowed, so the page still prints.

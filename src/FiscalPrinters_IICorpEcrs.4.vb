@@ -8,8 +8,8 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
     ''' <summary>
     ''' The receipt is printed as a non-fiscal document with every line cut to the paper width. The
-    ''' result is True when the close returns 0, and otherwise it is what QUO_StatusErroRCMD reports
-    ''' for the close code. Any exception cancels the transaction and returns False.
+    ''' result is True when the close returns 0, and False when QUO_StatusErroRCMD reports the close
+    ''' code as an error. Any exception cancels the transaction and returns False.
     ''' </summary>
     Friend Function QUO_ReciboPago(ByVal NroRecibo As Integer, ByVal alldata As Object, ByVal isizes As Int16) As Boolean
         Dim i As Integer
@@ -100,14 +100,15 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                             Dim addy As Integer
                             Dim grabe As Integer
                             For z = ini To cant
-                                If addy = isizes Or z = iSum.Length Then
+                                If addy = isizes - 1 Or z = iSum.Length Then
                                     grabe = 1
                                     addy = 0
                                 Else
                                     addy = addy + 1
                                 End If
                                 If grabe = 1 Then
-                                    DTPDfiscal.LineaDNF(Mid(iSum, isizes + 1, isizes), 0, 0, 0)
+                                    DTPDfiscal.LineaDNF(Mid(iSum, ini, isizes), 0, 0, 0)
+                                    ini = ini + isizes
                                     grabe = 0
                                 End If
                             Next
@@ -131,7 +132,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i > 0 Then
                 Dim campstatus As Boolean
                 campstatus = QUO_GetReadStatus()
-                quoStatusErr_recibo = QUO_StatusErroRCMD(i)
+                quoStatusErr_recibo = Not QUO_StatusErroRCMD(i)
             Else
                 quoStatusErr_recibo = True
             End If
@@ -144,6 +145,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             ' it.
             MsgBox("Ocurrió un Error en documento", vbCritical, "Error al imprimir")
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             result = False
         End Try
 
@@ -168,12 +170,15 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i_ven > 0 Then
                 If QUO_StatusErroRCMD(i_ven) Then
                     DTPDfiscal.CerrarDNF()
+                    i_ven = DTPDfiscal.AbrirDNF()
                 End If
             End If
             HeaderDocsPrint(42)
 
             i_ven = DTPDfiscal.LineaDNF("   ")
             If i_ven > 0 Then
+                DTPDfiscal.CerrarDNF()
+                QUO_CerrarPuerto()
                 Return False
             End If
             i_ven = DTPDfiscal.LineaDNF(textTest)
@@ -186,7 +191,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
             If i_ven > 0 Then
                 Dim campstatus As Boolean
                 campstatus = QUO_GetReadStatus()
-                quoStatusErr = QUO_StatusErroRCMD(i_ven)
+                quoStatusErr = Not QUO_StatusErroRCMD(i_ven)
             Else
                 quoStatusErr = True
             End If
@@ -197,6 +202,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
 
         Catch ex As Exception
             QUO_CancelTR()
+            QUO_CerrarPuerto()
             Return False
         End Try
 
@@ -563,7 +569,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 End If
             End If
         Else
-            QUO_StatusErroRCMD(i)
+            cc = i
         End If
 
 

@@ -70,8 +70,11 @@ Partial Public Class FiscalPrinters_Pnp
 
                 precio = precio - Des
 
+                Dim Dpd As Double = (precio * prdes) / 100
+                precio = precio - Dpd
+
                 Dim Dp As Double = (precio * prRec) / 100
-                precio = precio - Dp
+                precio = precio + Dp
 
                 Dim Producto As String = CType(Det.Item(2, I).Value, String)
                 If Fis1 = True Then
@@ -122,7 +125,7 @@ Partial Public Class FiscalPrinters_Pnp
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
 
@@ -190,6 +193,7 @@ Partial Public Class FiscalPrinters_Pnp
             Return False
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
+            PNPCancelDocFiscal() : PFNerror = True
             Return False
         End Try
     End Function
@@ -197,8 +201,9 @@ Partial Public Class FiscalPrinters_Pnp
     
 
     ''' <summary>
-    ''' Prints a sales invoice. The item discount, the global discount prdes and prRec are all taken
-    ''' off the unit price before it is sent, so the printer never applies them itself.
+    ''' Prints a sales invoice. The item discount and the global discount prdes are taken off the unit
+    ''' price and the surcharge prRec added to it before it is sent, so the printer never applies them
+    ''' itself.
     ''' </summary>
     Friend Function PNPLegal300(det_Pago As String, Obji As Object, MontoApagar As Double, prdes As Double, Tot_Desc As Double, prRec As Double, Tot_Recargo As Double, Cond_pago As Boolean, clinti As String, cii As String,
                                 diri As String, tili As String, FechaEmite As String, FechaVence As String, vendedor As String, cartaAval As String, cartafecha As String, ciipaciente As String, cpaciente As String, chistoria As String, cintervencion As String,
@@ -259,7 +264,7 @@ Partial Public Class FiscalPrinters_Pnp
             precio = precio - Dp
 
             Dim Dpp As Double = (precio * prRec) / 100
-            precio = precio - Dpp
+            precio = precio + Dpp
 
             Dim Producto As String = CType(Det.Item(2, I).Value, String)
             If Fis1 = True Then
@@ -345,7 +350,7 @@ Partial Public Class FiscalPrinters_Pnp
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
             If Cond_pago = False Then
@@ -429,6 +434,7 @@ Partial Public Class FiscalPrinters_Pnp
 
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
+            PNPCancelDocFiscal() : PFNerror = True
             Return False
         End Try
 

@@ -74,13 +74,15 @@ Partial Public Class FiscalPrinters_Pnp
                 End If
                 Precio = CDbl(e.Item(3, i).Value)
 
-                ' The second percentage is taken on the already discounted price. For example,
-                ' price 100 with prdesproducto 10 gives 90, and prRec 5 then takes off 4.5,
-                ' leaving 85.5.
+                ' Each percentage is taken on the already discounted price. For example, price
+                ' 100 with prdesproducto 10 gives 90, and prRec 5 then adds 4.5, giving
+                ' 94.5; a global discount prdes comes off between the two.
                 Dim mtDes As Double = Precio * prdesproducto / 100
                 Precio = Precio - mtDes
+                Dim mtDsc As Double = Precio * prdes / 100
+                Precio = Precio - mtDsc
                 Dim mtRec As Double = Precio * prRec / 100
-                Precio = Precio - mtRec
+                Precio = Precio + mtRec
 
                 Dim Codproducto As String = CStr(e.Item(2, i).Value)
                 If Fis1 Then Codproducto = e.Item(1, i).Value.ToString & "-" & e.Item(2, i).Value
@@ -140,7 +142,7 @@ LMH:
             If diri.Length > 1 Then
                 PNP_LineaEXFiscal("Direccion Fiscal:")
                 PNP_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then PNP_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then PNP_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
             'IMPRESION DEL DESCUENTO GLOBAL
@@ -212,6 +214,8 @@ LMH:
 
         Catch ex As Exception
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical, "Error al facturar")
+            PNPCancelDocFiscal()
+            PFNerror = True
             PNPLegalNotaCr300 = False
         End Try
 

@@ -81,9 +81,9 @@ Partial Public Class FiscalPrinters_TheFactory
                     BIO_CancelTR()
                     Return False
                 End If
-                ' Names over 48 characters continue on a second line from position 48. A
+                ' Names over 47 characters continue on a second line from position 48. A
                 ' 60-character name prints 47 characters, then characters 48 to 60.
-                If clinti.Length > NmzChr - 9 + 1 Then
+                If clinti.Length > NmzChr - 9 Then
                     linkPrincipal = linkPrincipal + 1
                     Det_Artcd = "i" & Format(linkPrincipal, "00") & Mid(UCase(clinti), NmzChr - 9 + 1, NmzChr)
                     RiFi = impr_thfka.SendCmd(Det_Artcd)
@@ -100,7 +100,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     RiFi = impr_thfka.SendCmd(Det_Artcd)
                     ' The second address line holds at most characters 57 to 112. Longer text is
                     ' dropped.
-                    If diri.Length > NmzChr + 1 Then linkPrincipal = linkPrincipal + 1 : Det_Artcd = "i" & Format(linkPrincipal, "00") & di1 : RiFi = impr_thfka.SendCmd(Det_Artcd)
+                    If diri.Length > NmzChr Then linkPrincipal = linkPrincipal + 1 : Det_Artcd = "i" & Format(linkPrincipal, "00") & di1 : RiFi = impr_thfka.SendCmd(Det_Artcd)
 
 
                 End If
@@ -213,6 +213,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = tot_w
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
 
@@ -220,11 +221,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
                 If suma > 0 Then
-                    ' A discount of 5.5 gives "05,50" with a comma decimal separator and is sent
-                    ' as 0550. Only commas are removed.
+                    ' A discount of 5.5 gives "05,50" (or "05.50") and is sent as 0550. Both
+                    ' separators are removed.
                     Dim DT_Desc As String = Format(CDbl(suma), "00.00")
                     'Descuentos por producto
-                    enviodo = impr_thfka.SendCmd("p-" & Replace(DT_Desc, ",", ""))
+                    enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(DT_Desc, ",", ""), ".", ""))
 
                     Thread.Sleep(50)
 
@@ -292,7 +293,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' Descuentos en total que aplicaran a los productos 
                 Dim prDes2 As String = Format(CDbl(prdes), "00.00")
 
-                enviodo = impr_thfka.SendCmd("p-" & Replace(prDes2, ",", ""))
+                enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(prDes2, ",", ""), ".", ""))
 
                 Thread.Sleep(50)
 
@@ -306,7 +307,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
                 Dim prRec2 As String = Format(CDbl(prRec), "00.00")
                 'incluir recargo en total que aplicaran a los productos
-                enviodo = impr_thfka.SendCmd("p+" & Replace(prRec2, ",", ""))
+                enviodo = impr_thfka.SendCmd("p+" & Replace(Replace(prRec2, ",", ""), ".", ""))
 
                 Thread.Sleep(50)
 
@@ -342,7 +343,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             End If
 
-            If PFNerror = False Then
+            If PFNerror = False And enviodo Then
                 Return True
             Else
                 If BIO_GetReadStatus() = True Then BIO_CancelTR()

@@ -66,14 +66,14 @@ Partial Public Class FiscalPrinters_TheFactory
                     Return False
                 End If
 
-                If clinti.Length > imppal + 1 Then
+                If clinti.Length > imppal Then
                     R = Impr_thfka.SendCmd("i00" & Mid(UCase(clinti), imppal + 1, imppal))
                 End If
 
                 If diri <> Nothing Then
                     npago = npago + 1
                     R = Impr_thfka.SendCmd("i" & Format(npago, "00") & Microsoft.VisualBasic.Left(diri, imppal))
-                    If diri.Length > imppal + 1 Then
+                    If diri.Length > imppal Then
                         npago = npago + 1
                         R = Impr_thfka.SendCmd("i" & Format(npago, "00") & Mid(diri, imppal + 1, imppal))
                     End If
@@ -136,6 +136,8 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If IsNumeric(Grid.Item(16, i1).Value) Then
                     MontoDes = Grid.Item(16, i1).Value
+                Else
+                    MontoDes = 0
                 End If
                 CantidadItem = CDbl(Grid.Item(3, i1).Value)
                 ' Despite its name, this holds quantity × unit price, the line total. It is read
@@ -166,12 +168,12 @@ Partial Public Class FiscalPrinters_TheFactory
                         System.Threading.Thread.Sleep(60)
                         z5 = z5 + 1
                     Loop Until R = True Or z5 = 15
-                    ' After a timeout the transaction is cancelled, but the function does not
-                    ' return here and the row loop goes on.
+                    ' After a timeout the transaction is cancelled and the invoice fails.
                     If z5 = 15 And R = False Then
                         TotalWorkBs = PrecioUnitario
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
@@ -267,6 +269,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 R = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If R = False Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 R = Impr_thfka.SendCmd("199")

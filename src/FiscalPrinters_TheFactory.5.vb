@@ -64,7 +64,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If diri <> Nothing Then
                     count += 1
                     sTa = Impr_thfka.SendCmd("i" + Format(count, "00") + Microsoft.VisualBasic.Strings.Left(diri, N1))
-                    If diri.Length > N1 + 1 Then
+                    If diri.Length > N1 Then
                         count += 1
                         sTa = Impr_thfka.SendCmd("i" + Format(count, "00") + Microsoft.VisualBasic.Strings.Mid(diri, N1 + 1, N1))
                     End If
@@ -133,7 +133,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     Impu = " "
                 End If
 
-                If IsNumeric(GVentas.Item(16, x).Value) Then impreGarantia = CDbl(GVentas.Item(16, x).Value)
+                If IsNumeric(GVentas.Item(16, x).Value) Then impreGarantia = CDbl(GVentas.Item(16, x).Value) Else impreGarantia = 0
                 pr_d = CDbl(GVentas.Item(3, x).Value)
                 impTrabajo = pr_d * CDbl(GVentas.Item(0, x).Value)
 
@@ -174,6 +174,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = impTrabajo
                         Call BIO_GetReadStatus()
                         Call BIO_CancelTR()
+                        Return False
                     End If
 
                 End If
@@ -182,7 +183,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If impreGarantia > 0 Then
                     ' With a comma-decimal culture, 5 becomes "05,00" and is sent as "p-0500".
                     Dim Pgarantia As String = Format(CDbl(impreGarantia), "00.00")
-                    sTa = Impr_thfka.SendCmd("p-" + Replace(Pgarantia, ",", "")) 'precio Garantia
+                    sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pgarantia, ",", ""), ".", "")) 'precio Garantia
                     Thread.Sleep(50)
                     If sTa = False Then
                         BIO_CancelTR()
@@ -243,7 +244,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' Discount and surcharge are only sent after the "3" command, and a rejected one
                 ' cancels the receipt.
                 Dim Pdescuento As String = Format(CDbl(prdes), "00.00")
-                sTa = Impr_thfka.SendCmd("p-" + Replace(Pdescuento, ",", "")) 'precio descuento
+                sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pdescuento, ",", ""), ".", "")) 'precio descuento
                 Thread.Sleep(50)
                 If sTa = False Then
                     BIO_CancelTR()
@@ -253,7 +254,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prRec > 0 Then
                 Dim Precargo As String = Format(CDbl(prRec), "00.00")
-                sTa = Impr_thfka.SendCmd("p+" + Replace(Precargo, ",", "")) 'precio Recargo
+                sTa = Impr_thfka.SendCmd("p+" + Replace(Replace(Precargo, ",", ""), ".", "")) 'precio Recargo
                 Thread.Sleep(50)
                 If sTa = False Then
                     BIO_CancelTR()
@@ -277,9 +278,9 @@ Partial Public Class FiscalPrinters_TheFactory
                 Thread.Sleep(50)
             End If
 
-            ' The result depends on PFNerror, not on the last sTa. A True here only means no error
-            ' flag was raised.
-            If ModMain.PFNerror = False Then
+            ' The receipt counts as printed only when no error flag was raised and the payment or
+            ' closing command was accepted.
+            If ModMain.PFNerror = False And sTa Then
                 Return True
             Else
                 If BIO_GetReadStatus() Then

@@ -9,9 +9,9 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
     ''' <summary>
-    ''' Returns True only when PFNerror is still False after the payment step. Item rows are read by
-    ''' column index: 0 quantity, 2 code, 3 price, 5 tax name, 10 serials, 16 surcharge, 18 and 19
-    ''' lot.
+    ''' Returns True only when PFNerror is still False and the payment step was accepted. Item rows
+    ''' are read by column index: 0 quantity, 2 code, 3 price, 5 tax name, 10 serials, 16 surcharge,
+    ''' 18 and 19 lot.
     ''' </summary>
     Friend Function BIO280_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, ByVal MontoApagar As Double,
                                     ByVal prdes As Double, ByVal Tot_Desc As Double, ByVal prRec As Double, ByVal Tot_Recargo As Double,
@@ -104,13 +104,13 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            ' The address gets a second line only above 43 characters. That line holds characters
+            ' The address gets a second line only above 42 characters. That line holds characters
             ' 43 to 84, and anything past 84 is not sent.
             If diri <> Nothing Then
                 ' The counter starts at 0, so the first header line is "i01".
                 iCountLinePag += 1
                 success = Impr_thfka.SendCmd("i" & Format(iCountLinePag, "00") & Left(diri, SpaciosCliente)) ' dir del Cliente 
-                If diri.Length > SpaciosCliente + 1 Then
+                If diri.Length > SpaciosCliente Then
                     iCountLinePag += 1
                     success = Impr_thfka.SendCmd("i" & Format(iCountLinePag, "00") & Mid(diri, SpaciosCliente + 1, SpaciosCliente))
                 End If
@@ -159,9 +159,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 End If
 
-                ' recargo keeps the previous row's value when this cell is not numeric.
+                ' recargo is 0 when this cell is not numeric.
                 If IsNumeric(DGV1.Item(16, c).Value) Then
                     recargo = CDbl(DGV1.Item(16, c).Value)
+                Else
+                    recargo = 0
                 End If
 
                 Precio = CDbl(DGV1.Item(3, c).Value)
@@ -205,6 +207,7 @@ Partial Public Class FiscalPrinters_TheFactory
                         TotalWorkBs = importe
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
 
                     End If
 
@@ -212,7 +215,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If recargo > 0 Then
                     Dim recF As String = Format(recargo, "00.00")
-                    success = Impr_thfka.SendCmd("p-" & Replace(recF, ",", ""))
+                    success = Impr_thfka.SendCmd("p-" & Replace(Replace(recF, ",", ""), ".", ""))
                     Thread.Sleep(50)
 
                     If success = False Then
@@ -306,7 +309,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 ' With a comma decimal separator, 5.5 formats as "05,50" and is sent as "0550".
                 Dim prdesF As String = Format(prdes, "00.00")
-                success = Impr_thfka.SendCmd("p-" & Replace(prdesF, ",", ""))
+                success = Impr_thfka.SendCmd("p-" & Replace(Replace(prdesF, ",", ""), ".", ""))
                 Thread.Sleep(50)
 
                 If success = False Then
@@ -321,7 +324,7 @@ Partial Public Class FiscalPrinters_TheFactory
             'Recargo
             If prRec > 0 Then
                 Dim subR As String = Format(prRec, "00.00")
-                success = Impr_thfka.SendCmd("p+" & Replace(subR, ",", ""))
+                success = Impr_thfka.SendCmd("p+" & Replace(Replace(subR, ",", ""), ".", ""))
                 Thread.Sleep(50)
 
                 If success = False Then
@@ -351,7 +354,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
 
-            If Not PFNerror Then
+            If Not PFNerror And success Then
                 Return True
             End If
 

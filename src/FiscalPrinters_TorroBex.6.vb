@@ -13,8 +13,8 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim intTamano_nom2 As Integer = UBound(bnum2)
             ' Holds 4 header bytes, the copied bytes of both values, two separators, the key byte,
             ' ETX and 4 BCC bytes. With two 6-byte values, 5 bytes of each are copied and the
-            ' array is 23 long.
-            Dim bytComando(11 + intTamano_nom1 + intTamano_nom2 + 1) As Byte
+            ' array is 22 long.
+            Dim bytComando(11 + intTamano_nom1 + intTamano_nom2) As Byte
             bytComando(0) = STX
             bytComando(1) = SEC
             bytComando(2) = comando
@@ -74,7 +74,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Dim i As Integer
             Dim intTamano_Fecha1 As Integer = UBound(bFecha1)
             Dim intTamano_Fecha2 As Integer = UBound(bFecha2)
-            Dim bytComando(11 + intTamano_Fecha1 + intTamano_Fecha2 + 1) As Byte
+            Dim bytComando(11 + intTamano_Fecha1 + intTamano_Fecha2) As Byte
             bytComando(0) = STX
             bytComando(1) = SEC
             bytComando(2) = comando
@@ -172,11 +172,11 @@ Partial Public Class FiscalPrinters_TorroBex
                 End If
                 monto = IngDgv(3, a).Value
                 ' With price 100, a 10% line discount and prRec 5, the amount sent is 100 - 10 =
-                ' 90, then 90 - 4.5 = 85.5.
+                ' 90, then 90 + 4.5 = 94.5.
                 Dim ValDecto As Double = monto * DctoLinea / 100
                 monto = monto - ValDecto
                 Dim ValRecargo As Double = monto * prRec / 100
-                monto = monto - ValRecargo
+                monto = monto + ValRecargo
                 Dim XX As String = IngDgv(2, a).Value
                 If Fis1 Then
                     XX = IngDgv(1, a).Value.ToString & "-" & IngDgv(2, a).Value
@@ -296,7 +296,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If IsContribuyente = False Then RIG_LineaEXFiscal(ElTipo_Contribuyente(MyContribuyentE, MyCodeCountry))
             If FisMsgDynamic.Length > 2 Then
                 RIG_LineaEXFiscal(Left(FisMsgDynamic.ToString, 40))
-                If FisMsgDynamic.Length > 41 Then RIG_LineaEXFiscal(Mid(FisMsgDynamic.ToString, 41, 40))
+                If FisMsgDynamic.Length > 40 Then RIG_LineaEXFiscal(Mid(FisMsgDynamic.ToString, 41, 40))
             End If
             If Fis8 Then RIG_LineaEXFiscal(Left(ColetillaTasaCambioFiscal(MontoApagar, 0), 40))
             RIG_CierreTotal()
@@ -308,6 +308,8 @@ Partial Public Class FiscalPrinters_TorroBex
             End If
             Return False
         Catch ex As Exception
+            RIGCancelDocFiscal()
+            PFNerror = True
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Error al facturar")
             Return False
         End Try

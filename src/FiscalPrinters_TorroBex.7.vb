@@ -62,7 +62,7 @@ Partial Public Class FiscalPrinters_TorroBex
                 ' The surcharge percentage is applied to the amount already reduced by the product
                 ' discount.
                 Dim MRecar0 As Double = MontoNeto * prRec / 100
-                MontoNeto = MontoNeto - MRecar0
+                MontoNeto = MontoNeto + MRecar0
 
                 confno = Obje.Item(2, ik).Value
                 If Fis1 Then
@@ -132,7 +132,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If diri.Length > 1 Then
                 RIG_LineaEXFiscal(("Direccion Fiscal:"))
                 RIG_LineaEXFiscal(ReemP(Left(diri, 40)))
-                If diri.Length > 28 Then RIG_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
+                If diri.Length > 40 Then RIG_LineaEXFiscal(Mid(ReemP(diri), 41, 40))
                 If tili.Length > 1 Then RIG_LineaEXFiscal(Left("Telefono: " & tili, 40))
             End If
 
@@ -205,6 +205,8 @@ Partial Public Class FiscalPrinters_TorroBex
 
 
         Catch ex As Exception
+            RIGCancelDocFiscal()
+            PFNerror = True
             MsgBox("Ocurrió un Error durante la facturación, ¡Se cancelará la Impresión!", MsgBoxStyle.Critical, "Error al facturar")
             Return False
         End Try
