@@ -54,9 +54,9 @@ Partial Public Class FiscalPrinters_TorroBex
             ' longer than isizes makes the count negative, and Space then throws into the Catch.
             RIGTextoNF(Space(CInt((isizes - "SENIAT".Length) / 2)) & "SENIAT")
             RIGTextoNF(Space(CInt((isizes - RifEmpresa.ToString.Length) / 2)) & RifEmpresa.ToString)
-            RIGTextoNF(Space(CInt((isizes - Left(NombreEmpresa.ToString, isizes).Length) / 2)) & Left(NombreEmpresa.ToString, 78))
-            RIGTextoNF(Space(CInt((isizes - Left(DirEmpresa.ToString, isizes).Length) / 2)) & Left(DirEmpresa.ToString, 78))
-            RIGTextoNF(Space(CInt((isizes - Left(TelEmpresa.ToString, isizes).Length) / 2)) & Left(TelEmpresa.ToString, 78))
+            RIGTextoNF(Space(CInt((isizes - Left(NombreEmpresa.ToString, isizes).Length) / 2)) & Left(NombreEmpresa.ToString, isizes))
+            RIGTextoNF(Space(CInt((isizes - Left(DirEmpresa.ToString, isizes).Length) / 2)) & Left(DirEmpresa.ToString, isizes))
+            RIGTextoNF(Space(CInt((isizes - Left(TelEmpresa.ToString, isizes).Length) / 2)) & Left(TelEmpresa.ToString, isizes))
 
             RIGTextoNF(" ")
             ' 0 is an invoice, 1 a credit note, and any other value a debit note.
