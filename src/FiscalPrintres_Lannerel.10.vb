@@ -45,10 +45,10 @@ Partial Public Class FiscalPrintres_Lannerel
                         BIO_CancelTR()
                         Return False
                     End If
-                    ' The second line goes out only when the name is longer than 39
+                    ' The second line goes out only when the name is longer than 38
                     ' characters, and it holds characters 39 to 76 in upper case, under line
                     ' number "00".
-                    If clinti.Length > CantLineasDir + 1 Then
+                    If clinti.Length > CantLineasDir Then
                         Resultado = SendCmdToLast("i00" & Mid(UCase(clinti), CantLineasDir + 1, CantLineasDir), 50)
                     End If
                     If Not diri = Nothing Then
@@ -94,10 +94,12 @@ Partial Public Class FiscalPrintres_Lannerel
                         tasa = " "c
                     End If
 
-                    ' mon_Desc is assigned only when column 16 is numeric; otherwise the value
-                    ' from the previous row is kept and applied again as this row's discount.
+                    ' mon_Desc is taken from column 16 when it is numeric; otherwise it is
+                    ' zero and no discount is sent for this row.
                     If IsNumeric(Obje.Item(16, s).Value) Then
                         mon_Desc = CDbl(Obje.Item(16, s).Value)
+                    Else
+                        mon_Desc = 0
                     End If
                     PrecioI = CDbl(Obje.Item(3, s).Value)
                     MontoItem = PrecioI * CDbl(Obje.Item(0, s).Value)
@@ -398,6 +400,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(Obje.Item(16, s).Value) Then
                         mon_Desc = CDbl(Obje.Item(16, s).Value)
+                    Else
+                        mon_Desc = 0
                     End If
                     PrecioI = CDbl(Obje.Item(3, s).Value)
                     MontoItem = PrecioI * CDbl(Obje.Item(0, s).Value)
