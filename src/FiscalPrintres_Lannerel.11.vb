@@ -80,11 +80,11 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 ' autori1 numbers the header lines "i01", "i02" and so on. The address uses 48
                 ' characters per line, and a second line with characters 49 to 96 is sent only
-                ' when it is longer than 49 characters.
+                ' when it is longer than 48 characters.
                 If diri <> Nothing Then
                     autori1 = autori1 + 1
                     flag = SendCmdToLast("i" & Format(autori1, "00") & Left(diri, Acumcli), 50)
-                    If Len(diri) > Acumcli + 1 Then
+                    If Len(diri) > Acumcli Then
                         autori1 = autori1 + 1
                         flag = SendCmdToLast("i" & Format(autori1, "00") & Mid(diri, Acumcli + 1, Acumcli), 50)
                     End If
@@ -162,6 +162,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Tasaim = "0"
                 End If
+                prod = 0
                 If IsNumeric(ObjGrid.Item(prDesc, i).Value) Then
                     prod = ObjGrid.Item(prDesc, i).Value
                 End If
@@ -502,6 +503,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Tasaim = "0"
                 End If
+                prod = 0
                 If IsNumeric(ObjGrid.Item(prDesc, i).Value) Then
                     prod = ObjGrid.Item(prDesc, i).Value
                 End If
