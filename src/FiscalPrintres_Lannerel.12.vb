@@ -83,9 +83,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' order they are sent.
                 numcor += 1
                 res_BIO = SendCmdToLast("i" + Format(numcor, "00") + Left(diri, long_imprt), 50)
-                ' An address longer than 49 characters continues on the next numbered line with
+                ' An address longer than 48 characters continues on the next numbered line with
                 ' characters 49–96. Anything past that is not printed.
-                If diri.Length > long_imprt + 1 Then
+                If diri.Length > long_imprt Then
                     numcor += 1
                     res_BIO = SendCmdToLast("i" + Format(numcor, "00") + Mid(diri, long_imprt + 1, long_imprt), 50)
                 End If
@@ -124,7 +124,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     tasa = "0"
                 End If
 
-                Dim dRec As Double
+                Dim dRec As Double = 0
                 If IsNumeric(dg.Item(16, k).Value) Then dRec = dg.Item(16, k).Value
                 Dim prNeto As Double = dg.Item(3, k).Value
                 Dim nmbr As String = dg.Item(2, k).Value
@@ -350,9 +350,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                ' A name longer than 41 characters continues, upper-cased, on header line "00"
+                ' A name longer than 40 characters continues, upper-cased, on header line "00"
                 ' with characters 41–80.
-                If clinti.Length > long_imprt + 1 Then
+                If clinti.Length > long_imprt Then
                     res_BIO = SendCmdToLast("i" + "00" + Mid(UCase(clinti), long_imprt + 1, long_imprt), 50)
                 End If
 
@@ -447,7 +447,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     tasa = "0"
                 End If
 
-                Dim dRec As Double
+                Dim dRec As Double = 0
                 If IsNumeric(dg.Item(16, k).Value) Then dRec = dg.Item(16, k).Value
                 Dim prNeto As Double = dg.Item(3, k).Value
                 Dim nmbr As String = dg.Item(2, k).Value
