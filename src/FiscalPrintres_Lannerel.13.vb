@@ -131,8 +131,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Alicuota = "0"
                 End If
-                Dim MiMonDes As Double
-                ' Column 16 is the per-item discount. A non-numeric cell leaves it unassigned
+                Dim MiMonDes As Double = 0
+                ' Column 16 is the per-item discount. A non-numeric cell leaves it at zero
                 ' here.
                 If IsNumeric(Grid_detalles.Item(16, xj).Value) Then
                     MiMonDes = Grid_detalles.Item(16, xj).Value
@@ -175,6 +175,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         TotalWorkBs = pRc
                         BIO_GetReadStatus()
                         BIO_CancelTR()
+                        Return False
                     End If
                 End If
 
@@ -422,7 +423,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Alicuota = "0"
                 End If
-                Dim MiMonDes As Double
+                Dim MiMonDes As Double = 0
                 If IsNumeric(Grid_detalles.Item(16, xj).Value) Then
                     MiMonDes = Grid_detalles.Item(16, xj).Value
                 End If
