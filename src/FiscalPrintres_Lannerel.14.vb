@@ -69,7 +69,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' anything past 80 is dropped.
                         idx1 += 1
                         limpr = SendCmdToLast("i" & Format(idx1, "00") & Left(diri, maxcar), 50)
-                        If diri.Length > maxcar + 1 Then
+                        If diri.Length > maxcar Then
                             idx1 += 1
                             limpr = SendCmdToLast("i" & Format(idx1, "00") & Mid(diri, maxcar + 1, maxcar), 50)
                         End If
@@ -144,9 +144,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     Else
                         CodTax = "0"
                     End If
-                    ' Monto is declared outside the loop and is only assigned when column 16 is
+                    ' Monto is declared outside the loop and is set to 0 when column 16 is not
                     ' numeric.
-                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value)
+                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value) Else Monto = 0
                     Precio = CDbl(Grid1.Item(3, idx).Value)
                     X1 = CDbl(Precio * CDbl(Grid1.Item(0, idx).Value))
                     Dim estr As String = CStr(Grid1.Item(2, idx).Value)
@@ -246,7 +246,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     ' index error, which the Catch turns into a cancelled document.
                     Dim myCupon() As String = Split(CuponDesc, "|")
                     Dim mensaje As String = "*** DCTO " & myCupon(1) & " - " & myCupon(2) & " ***"
-                    limpr = SendCmdToLast("@" & Mid(mensaje, maxlen + 1, maxlen), 50)
+                    limpr = SendCmdToLast("@" & Microsoft.VisualBasic.Left$(mensaje, maxlen), 50)
                     System.Threading.Thread.Sleep(50)
                 End If
                 ' Command 3 ends the item section. The document barcode, total discount and
@@ -450,7 +450,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Else
                         CodTax = "0"
                     End If
-                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value)
+                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value) Else Monto = 0
                     Precio = CDbl(Grid1.Item(3, idx).Value)
                     X1 = Precio * CDbl(Grid1.Item(0, idx).Value)
                     Dim estr As String = CStr(Grid1.Item(2, idx).Value)
@@ -477,6 +477,7 @@ Partial Public Class FiscalPrintres_Lannerel
                             TotalWorkBs = X1
                             BIO_GetReadStatus() 'leer lo que hay en cola de lectura
                             BIO_CancelTR()
+                            Return False
                         End If
                     End If
                     If Monto > 0 Then
