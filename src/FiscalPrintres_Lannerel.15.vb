@@ -78,7 +78,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Respok = SendCmdToLast("i" & Format(CorrAdiccional, "00") & Left(diri, Ld), 50)
                 ' The address fills two 40-character lines, and text past character 80 is not
                 ' sent.
-                If diri.Length > Ld + 1 Then
+                If diri.Length > Ld Then
                     CorrAdiccional = CorrAdiccional + 1
                     Respok = SendCmdToLast("i" & Format(CorrAdiccional, "00") & Mid(diri, Ld + 1, Ld), 50)
                 End If
@@ -115,6 +115,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If IsNumeric(TI0(16, ROWindex).Value) Then
                     Monto_Desc = TI0(16, ROWindex).Value
+                Else
+                    Monto_Desc = 0
                 End If
                 PrecioU = TI0(3, ROWindex).Value
                 ' Mpago is only kept when the item fails. For example, 12.50 × 2 = 25.00 goes to
@@ -237,6 +239,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Respok = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not Respok Then PFNerror = True
             If VlFlag50 = 1 Then
                 Respok = SendCmdToLast("199", 50)
             End If
@@ -320,7 +323,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
                 'mensaje de mas de una linea 
-                If clinti.Length > Ld - 13 + 1 Then
+                If clinti.Length > Ld - 13 Then
                     Respok = SendCmdToLast("i" & "00" & Mid(UCase(clinti), Ld - 13 + 1, Ld), 50)
                 End If
                 If diri <> Nothing Then
@@ -361,6 +364,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If IsNumeric(TI0(16, ROWindex).Value) Then
                     Monto_Desc = TI0(16, ROWindex).Value
+                Else
+                    Monto_Desc = 0
                 End If
                 PrecioU = TI0(3, ROWindex).Value
                 Mpago = PrecioU * TI0(0, ROWindex).Value
@@ -509,7 +514,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 bndsubt18 = bndsubt18 + 1
                 Respok = SendCmdToLast("i" & Format(bndsubt18, "00") & Left(FisMsgDynamic.ToString(), Ld), 50)
                 'Enviando mensajes de Hasta 80 caracteres 
-                If FisMsgDynamic.Length > Ld + 1 Then
+                If FisMsgDynamic.Length > Ld Then
                     bndsubt18 = bndsubt18 + 1
                     Respok = SendCmdToLast("i" & Format(bndsubt18, "00") & Mid(FisMsgDynamic.ToString(), Ld + 1, Ld), 50)
                 End If
@@ -531,6 +536,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Respok = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not Respok Then PFNerror = True
             If VlFlag50 = 1 Then
                 Respok = SendCmdToLast("199", 50)
             End If
