@@ -87,7 +87,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             ' For example, a 35-character name sends characters 1 to 27 on the first line and
             ' characters 28 to 35 here.
-            If clinti.Length > MaximoCaracteresporRenglon - 13 + 1 Then
+            If clinti.Length > MaximoCaracteresporRenglon - 13 Then
                 vltm1 = SendCmdToLast("i00" & Mid(UCase(clinti), MaximoCaracteresporRenglon - 13 + 1, MaximoCaracteresporRenglon), 50)
             End If
             If serialprt1 = "" Then serialprt1 = "N/A"
@@ -150,7 +150,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     vicodtax = "0"
                 End If
 
-                If IsNumeric(Detal.Item(16, lpas).Value) Then mpr = Detal.Item(16, lpas).Value
+                If IsNumeric(Detal.Item(16, lpas).Value) Then mpr = Detal.Item(16, lpas).Value Else mpr = 0
 
                 PrecioOper = Detal.Item(3, lpas).Value
                 TotaldOperac = PrecioOper * Detal.Item(0, lpas).Value
@@ -327,7 +327,7 @@ Mandalinea:
             End If
 
             ' Credit sales without IGTF send "109". Credit sales with IGTF and all cash sales go
-            ' through BIO_MediosdePagos. Neither result is checked here.
+            ' through BIO_MediosdePagos. A rejected result cancels the document.
             If Cond_pago Then
                 If NmontoIGTF > 0 Then
                     vltm1 = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
@@ -339,6 +339,11 @@ Mandalinea:
             Else
                 vltm1 = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
+            End If
+
+            If vltm1 = False Then
+                BIO_CancelTR()
+                Return False
             End If
 
             ' VlFlag50 is a class field, so it carries over between calls.
