@@ -190,6 +190,8 @@ ByVal MontosPagados() As Double, MontosPagadosDet() As String, ByVal Mipago1 As 
                 'DESCUENTOS
                 If IsNumeric(DG.Item(16, I).Value) Then
                     pcon19 = DG.Item(16, I).Value
+                Else
+                    pcon19 = 0
                 End If
 
                 PrpUn = DG.Item(3, I).Value
@@ -580,6 +582,8 @@ ByVal MontosPagados() As Double, MontosPagadosDet() As String, ByVal Mipago1 As 
                 'DESCUENTOS
                 If IsNumeric(DG.Item(16, I).Value) Then
                     pcon19 = DG.Item(16, I).Value
+                Else
+                    pcon19 = 0
                 End If
 
                 PrpUn = DG.Item(3, I).Value
