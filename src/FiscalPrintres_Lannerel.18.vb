@@ -82,7 +82,7 @@ Partial Public Class FiscalPrintres_Lannerel
             respuesta = SendCmdToLast("iI*" & Left(serialprt1, 32), 50)
             If respuesta = False Then PFNerror = True
             '-----------------------------------------------
-            respuesta = SendCmdToLast("iD*" & Left(nota2, 6) & Right(nota2, 2), 50)
+            respuesta = SendCmdToLast("iD*" & Left(nota2, 6) & Right(Mid(nota2, 7), 2), 50)
             If respuesta = False Then PFNerror = True
             '-----------------------------------------------
 
@@ -92,9 +92,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' separately, so each block starts at 01.
                 y = y + 1
                 respuesta = SendCmdToLast("i" & Format(y, "00") & Left(diri, larg), 50)
-                ' An address longer than 41 characters continues on a second numbered line from
+                ' An address longer than 40 characters continues on a second numbered line from
                 ' character 41.
-                If diri.Length > larg + 1 Then y = y + 1 : respuesta = SendCmdToLast("i" & Format(y, "00") & Mid(diri, larg + 1, larg), 50)
+                If diri.Length > larg Then y = y + 1 : respuesta = SendCmdToLast("i" & Format(y, "00") & Mid(diri, larg + 1, larg), 50)
 
             End If
             Dim infa As String = ""
@@ -127,7 +127,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Taxsel = "0"
                 End If
-                If IsNumeric(dgvLineas.Item(16, m).Value) Then WIva = dgvLineas.Item(16, m).Value
+                If IsNumeric(dgvLineas.Item(16, m).Value) Then WIva = dgvLineas.Item(16, m).Value Else WIva = 0
                 pricuni = dgvLineas.Item(3, m).Value
 
                 montoitem = (pricuni * CDbl(dgvLineas.Item(0, m).Value))
@@ -329,15 +329,15 @@ Partial Public Class FiscalPrintres_Lannerel
                 respuesta = SendCmdToLast("iR*" & Left(cii, 30), 50)
                 If respuesta = False Then BIO_CancelTR() : Return False
 
-                ' A name longer than 39 characters continues in upper case on line i00, before the
+                ' A name longer than 38 characters continues in upper case on line i00, before the
                 ' numbered address lines.
-                If clinti.Length > larg + 1 Then respuesta = SendCmdToLast("i00" & Mid(UCase(clinti), larg + 1, larg), 50)
+                If clinti.Length > larg Then respuesta = SendCmdToLast("i00" & Mid(UCase(clinti), larg + 1, larg), 50)
 
                 If diri <> Nothing Then
 
                     y = y + 1
                     respuesta = SendCmdToLast("i" & Format(y, "00") & Left(diri, larg), 50)
-                    If diri.Length > larg + 1 Then y = y + 1 : respuesta = SendCmdToLast("i" & Format(y, "00") & Mid(diri, larg + 1, larg), 50)
+                    If diri.Length > larg Then y = y + 1 : respuesta = SendCmdToLast("i" & Format(y, "00") & Mid(diri, larg + 1, larg), 50)
 
                 End If
                 Dim infa As String = ""
@@ -372,7 +372,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Taxsel = "0"
                 End If
-                If IsNumeric(dgvLineas.Item(16, m).Value) Then WIva = dgvLineas.Item(16, m).Value
+                If IsNumeric(dgvLineas.Item(16, m).Value) Then WIva = dgvLineas.Item(16, m).Value Else WIva = 0
                 pricuni = dgvLineas.Item(3, m).Value
 
                 montoitem = (pricuni * CDbl(dgvLineas.Item(0, m).Value))
@@ -506,8 +506,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 y2 = y2 + 1
                 respuesta = SendCmdToLast("i" & Format(y2, "00") & Left(FisMsgDynamic.ToString, larg), 50)
                 ' The dynamic message uses up to two lines of 38 characters. The second line
-                ' starts at character 39 and prints only when the message is longer than 39.
-                If FisMsgDynamic.Length > larg + 1 Then
+                ' starts at character 39 and prints only when the message is longer than 38.
+                If FisMsgDynamic.Length > larg Then
                     y2 = y2 + 1
                     respuesta = SendCmdToLast("i" & Format(y2, "00") & Mid(FisMsgDynamic.ToString, larg + 1, larg), 50)
                 End If
