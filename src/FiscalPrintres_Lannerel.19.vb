@@ -97,8 +97,9 @@ Friend Function Tas_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, By
                     impns = "0"
                 End If
 
-                ' iva100 is declared outside the loop, so a row with a non-numeric column 16
-                ' reuses the previous row's percentage.
+                ' iva100 is declared outside the loop and is reset for each row, so a row with a
+                ' non-numeric column 16 gets no percentage.
+                iva100 = 0
                 If IsNumeric(nccr(16, I).Value) = True Then
 
                     iva100 = CDbl(nccr(16, I).Value)
