@@ -34,11 +34,11 @@ Partial Public Class FiscalPrintres_Lannerel
         Dim ctsa1 As String
         Dim ctsa2 As String
         Dim ctsa3 As String
-        ' The comma is stripped before sending, so under a culture with a comma decimal separator
+        ' The decimal separator is stripped before sending, so under a culture with a comma decimal separator
         ' 16 becomes "16,00" and then "1600".
-        ctsa1 = Replace(Format(t1, "00.00"), ",", "")
-        ctsa2 = Replace(Format(t2, "00.00"), ",", "")
-        ctsa3 = Replace(Format(t3, "00.00"), ",", "")
+        ctsa1 = Replace(Replace(Format(t1, "00.00"), ",", ""), ".", "")
+        ctsa2 = Replace(Replace(Format(t2, "00.00"), ",", ""), ".", "")
+        ctsa3 = Replace(Replace(Format(t3, "00.00"), ",", ""), ".", "")
         BIO_Iniciopts()
         ' Each of the three rates is preceded by a "0" digit in the command, for example
         ' "PT01600008000..." for rates 16 and 8.
@@ -631,11 +631,13 @@ Partial Public Class FiscalPrintres_Lannerel
             ' 1).
             If Val(nuevotp.Bit_Slip) <> 1 Then
                 MsgBox("¡No esta Colocado el Cheque en el Slip de Impresión!", MsgBoxStyle.Exclamation, "No esta el Cheque en el Slip")
+                BIO_Closeport()
                 Return False
             End If
             '1 control de comando imprimir cheque
             RetSts = SendCmdToLast(":1", 50)
             If RetSts = False Then
+                BIO_Closeport()
                 Return False
             End If
             'envio el comando 
