@@ -73,7 +73,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 ' A long name continues on line i00 from character 41. Example: a 45-character
                 ' name sends characters 41 to 45 there.
-                If clinti.Length > canttres + 1 Then
+                If clinti.Length > canttres Then
                     retInt = SendCmdToLast("i00" & Mid$(UCase(clinti), canttres + 1, canttres), 50)
                 End If
 
@@ -331,7 +331,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 oppado = oppado + 1
                 retInt = SendCmdToLast("i" & oppado.ToString("00") & Microsoft.VisualBasic.Left(FisMsgDynamic.ToString, canttres), 50)
 
-                If FisMsgDynamic.Length > (canttres + 1) Then
+                If FisMsgDynamic.Length > canttres Then
                     oppado = oppado + 1
                     retInt = SendCmdToLast("i" & oppado.ToString("00") & Mid(FisMsgDynamic.ToString, canttres + 1, canttres), 50)
                 End If
@@ -349,6 +349,11 @@ Partial Public Class FiscalPrintres_Lannerel
             Else
                 retInt = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 System.Threading.Thread.Sleep(50)
+            End If
+
+            If retInt = False Then
+                Call BIO_CancelTR()
+                Return False
             End If
 
             ' BIO_Closeport runs only on the success path. If PFNerror is set but the status read
