@@ -30,10 +30,10 @@ Partial Public Class FiscalPrintres_Lannerel
         Try
 
             ' Only this opening command's result is checked early; if it fails nothing else is
-            ' sent and the port is left open.
+            ' sent and the port is closed.
             puedoaceptar = SendCmdToLast("80" & "¡COPIA", 50)
             If puedoaceptar = False Then
-
+                BIO_Closeport()
                 Return False
 
             End If
@@ -42,12 +42,12 @@ Partial Public Class FiscalPrintres_Lannerel
             ' "CLIENTE: " is 9 characters, so the name gets isizes - 9. With isizes 40, characters
             ' 1 to 31 go here and the next line continues uppercased from character 32.
             If clinti <> Nothing Then SendCmdToLast("800" & "CLIENTE: " & Microsoft.VisualBasic.Left(clinti, isizes - 9), 50)
-            If clinti <> Nothing And clinti.Length > (isizes - 9) Then SendCmdToLast("800" & Microsoft.VisualBasic.Mid(UCase(clinti), (isizes - 9) + 1, isizes), 50)
+            If clinti <> Nothing AndAlso clinti.Length > (isizes - 9) Then SendCmdToLast("800" & Microsoft.VisualBasic.Mid(UCase(clinti), (isizes - 9) + 1, isizes), 50)
 
             If cii <> Nothing Then SendCmdToLast("800" & Microsoft.VisualBasic.Left(Clinicas.ModMain.IDpais.ToString + ": " & cii, isizes), 50)
 
             If diri <> Nothing Then SendCmdToLast("800" & Microsoft.VisualBasic.Left(diri, isizes), 50)
-            If diri <> Nothing And diri.Length > isizes Then SendCmdToLast("800" & Microsoft.VisualBasic.Mid(diri, isizes + 1, isizes), 50)
+            If diri <> Nothing AndAlso diri.Length > isizes Then SendCmdToLast("800" & Microsoft.VisualBasic.Mid(diri, isizes + 1, isizes), 50)
 
             If tili <> Nothing Then SendCmdToLast("800" & Microsoft.VisualBasic.Left("Tlf: " & tili, isizes), 50)
 
@@ -129,6 +129,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Ebi = "(E)"
                 End If
 
+                descurento = 0
                 If IsNumeric(Elgrid.Item(16, r).Value) Then descurento = Elgrid.Item(16, r).Value
                 ' Column 16 is a percentage. Price 100 with 10 gives 90, and a quantity of 3 gives
                 ' a line total of 270.
