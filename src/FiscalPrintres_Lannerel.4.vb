@@ -51,6 +51,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'Cerrar Archivo
                 FileClose(1)
             Catch exx As Exception
+                Throw
             Finally
                 FileClose(1)
             End Try
@@ -213,15 +214,15 @@ Partial Public Class FiscalPrintres_Lannerel
                     Next x
                     If body <> "" Then
                         SendCmdToLast("800" & Left(body, isizes), 50)
-                        ' Each continuation send is Mid(body, isizes + 1, isizes), a send happens
-                        ' when cTmp reaches isizes or icx reaches the end of body, and cTmp keeps
-                        ' its count across payment entries. With isizes 40 and a 50-character
+                        ' The rest of body is sent in chunks of up to isizes characters, and cTmp
+                        ' starts again for every payment entry. With isizes 40 and a 50-character
                         ' body, characters 41 to 50 are sent once.
                         If body.Length > isizes Then
                             Dim ix = isizes + 1
+                            cTmp = 0
 
                             For icx = ix To body.Length
-                                If cTmp = isizes Or icx = body.Length Then
+                                If cTmp = isizes - 1 Or icx = body.Length Then
                                     vTmp = 1
                                     cTmp = 0
                                 Else
@@ -229,7 +230,8 @@ Partial Public Class FiscalPrintres_Lannerel
                                 End If
 
                                 If vTmp = 1 Then
-                                    SendCmdToLast("800" & Mid(body, isizes + 1, isizes), 50)
+                                    SendCmdToLast("800" & Mid(body, ix, icx - ix + 1), 50)
+                                    ix = icx + 1
                                     vTmp = 0
                                 End If
                             Next icx
@@ -326,9 +328,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     tmonP = "(E)"
                 End If
-                ' prdesc lives outside the loop and is set only when column 16 is numeric, so a
-                ' non-numeric cell keeps the previous row's percentage.
-                If IsNumeric(mDatosGrid.Item(16, i).Value) Then prdesc = mDatosGrid.Item(16, i).Value
+                ' prdesc lives outside the loop and is taken from column 16 when it is numeric, so a
+                ' non-numeric cell means no discount for the row.
+                If IsNumeric(mDatosGrid.Item(16, i).Value) Then prdesc = mDatosGrid.Item(16, i).Value Else prdesc = 0
                 ' Column 16 is a percentage taken off column 3, and column 0 multiplies the
                 ' result. Price 100, 10% and quantity 3 give Gconti 90 and Grabai 270.
                 Gconti = mDatosGrid.Item(3, i).Value - (mDatosGrid.Item(3, i).Value * prdesc / 100)
