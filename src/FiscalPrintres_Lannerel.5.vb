@@ -59,9 +59,9 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 ' The first customer line holds 47 characters after the 9-character "CLIENTE: "
                 ' prefix, so Mid resumes at character 48 (Mid is 1-based). The remainder is sent
-                ' only when the name is longer than 48 characters. For example, a 60-character
+                ' only when the name is longer than 47 characters. For example, a 60-character
                 ' name prints characters 1-47, then characters 48-60.
-                If clinti.Length > MaxCaract - 9 + 1 Then
+                If clinti.Length > MaxCaract - 9 Then
                     LineComment += 1
                     cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Mid(UCase(clinti), MaxCaract - 9 + 1, MaxCaract), 50)
                 End If
@@ -72,7 +72,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Left(diri, MaxCaract), 50)
                     ' The continuation starts at character 57, right after the first 56
                     ' characters.
-                    If diri.Length > MaxCaract + 1 Then
+                    If diri.Length > MaxCaract Then
                         LineComment += 1
                         cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Mid(diri, MaxCaract + 1, MaxCaract), 50)
                     End If
@@ -139,7 +139,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Simbtax = " "
                 End If
-                Dim MontPer2 As Double
+                Dim MontPer2 As Double = 0
                 If IsNumeric(GGrid1.Item(16, Rowsi).Value) Then
                     MontPer2 = GGrid1.Item(16, Rowsi).Value
                 Else
@@ -283,7 +283,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 cantCorrecto = SendCmdToLast("i" & Format(Lineasmsg, "00") & Left(FisMsgDynamic.ToString, MaxCaract), 50)
 
-                If FisMsgDynamic.Length > MaxCaract + 1 Then
+                If FisMsgDynamic.Length > MaxCaract Then
                     Lineasmsg += 1
                     cantCorrecto = SendCmdToLast("i" & Format(Lineasmsg, "00") & Mid(FisMsgDynamic.ToString, MaxCaract + 1, MaxCaract), 50)
                 End If
@@ -366,7 +366,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                If clinti.Length > MaxCaract - 9 + 1 Then
+                If clinti.Length > MaxCaract - 9 Then
                     LineComment += 1
                     cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Mid(UCase(clinti), MaxCaract - 9 + 1, MaxCaract), 50)
                 End If
@@ -375,7 +375,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     LineComment += 1
                     cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Left(diri, MaxCaract), 50)
-                    If diri.Length > MaxCaract + 1 Then
+                    If diri.Length > MaxCaract Then
                         LineComment += 1
                         cantCorrecto = SendCmdToLast("i" & Format(LineComment, "00") & Mid(diri, MaxCaract + 1, MaxCaract), 50)
                     End If
@@ -399,7 +399,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
             Dim Rowsi As Integer
             For Rowsi = 0 To GGrid1.Rows.Count - 1 Step 1
-                ' Index 4 has no case here, so it falls through to "0" like any unmatched name.
+                ' Indexes 3, 4 and 5 share "3". An unmatched name falls through to "0".
                 If GGrid1.Item(5, Rowsi).Value = DevTaxNameSTR(0) Then
                     Simbtax = "0"
                 ElseIf GGrid1.Item(5, Rowsi).Value = DevTaxNameSTR(1) Then
@@ -408,13 +408,15 @@ Partial Public Class FiscalPrintres_Lannerel
                     Simbtax = "2"
                 ElseIf GGrid1.Item(5, Rowsi).Value = DevTaxNameSTR(3) Then
                     Simbtax = "3"
+                ElseIf GGrid1.Item(5, Rowsi).Value = DevTaxNameSTR(4) Then
+                    Simbtax = "3"
                 ElseIf GGrid1.Item(5, Rowsi).Value = DevTaxNameSTR(5) Then
                     Simbtax = "3"
                 Else
                     Simbtax = "0"
                 End If
 
-                Dim MontPer2 As Double
+                Dim MontPer2 As Double = 0
                 If IsNumeric(GGrid1.Item(16, Rowsi).Value) Then
                     MontPer2 = GGrid1.Item(16, Rowsi).Value
                 Else
