@@ -54,7 +54,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     BIO_CancelTR()
                     Return False
                 End If
-                If clinti.Length > tamDet - 9 + 1 Then
+                If clinti.Length > tamDet - 9 Then
                     clngCount += 1
                     Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Mid(UCase(clinti), tamDet - 9 + 1, tamDet), 50)
                 End If
@@ -63,9 +63,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     clngCount += 1
                     Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Left(diri, tamDet), 50)
-                    ' An address longer than 57 characters continues on a second line from
+                    ' An address longer than 56 characters continues on a second line from
                     ' position 57.
-                    If diri.Length > tamDet + 1 Then
+                    If diri.Length > tamDet Then
                         clngCount += 1
                         Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Mid(diri, tamDet + 1, tamDet), 50)
                     End If
@@ -152,6 +152,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' The surcharge is read from column 16 only when that value is numeric.
                 If IsNumeric(objDescrAfecta.Item(16, clngLNG).Value) Then
                     MontoRecargo = CDbl(objDescrAfecta.Item(16, clngLNG).Value)
+                Else
+                    MontoRecargo = 0
                 End If
 
                 MontoItemprodUnitario = CDbl(objDescrAfecta.Item(3, clngLNG).Value)
@@ -273,10 +275,10 @@ Partial Public Class FiscalPrintres_Lannerel
 
             'Imprime el descuento
             If prdes > 0 Then
-                ' The global discount goes as "p-" in the same comma-stripped "00.00" form. A
-                ' failure cancels the receipt.
+                ' The global discount goes as "p-" in the "00.00" form with both separators
+                ' stripped. A failure cancels the receipt.
                 Dim TOTDescBsLarg As String = Format(CDbl(prdes), "00.00")
-                Exit_Func = SendCmdToLast("p-" & Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                Exit_Func = SendCmdToLast("p-" & Replace(Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
                     BIO_CancelTR()
@@ -306,9 +308,9 @@ Partial Public Class FiscalPrintres_Lannerel
             If FisMsgDynamic.Length > 2 Then
                 clngCOUNTMENSAJE += 1
                 Exit_Func = SendCmdToLast("i" + Format(clngCOUNTMENSAJE, "00") + Strings.Left(FisMsgDynamic.ToString, tamDet), 50)
-                ' Text longer than 57 characters gets a second footer line of up to 56 characters
+                ' Text longer than 56 characters gets a second footer line of up to 56 characters
                 ' starting at position 57.
-                If FisMsgDynamic.Length > tamDet + 1 Then
+                If FisMsgDynamic.Length > tamDet Then
                     clngCOUNTMENSAJE += 1
                     Exit_Func = SendCmdToLast("i" + Format(clngCOUNTMENSAJE, "00") + Strings.Mid(FisMsgDynamic.ToString, tamDet + 1, tamDet), 50)
                 End If
@@ -398,7 +400,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     BIO_CancelTR()
                     Return False
                 End If
-                If clinti.Length > tamDet - 9 + 1 Then
+                If clinti.Length > tamDet - 9 Then
                     clngCount += 1
                     Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Mid(UCase(clinti), tamDet - 9 + 1, tamDet), 50)
                 End If
@@ -407,7 +409,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     clngCount += 1
                     Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Left(diri, tamDet), 50)
-                    If diri.Length > tamDet + 1 Then
+                    If diri.Length > tamDet Then
                         clngCount += 1
                         Exit_Func = SendCmdToLast("i" + Format(clngCount, "00") + Strings.Mid(diri, tamDet + 1, tamDet), 50)
                     End If
@@ -459,6 +461,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If IsNumeric(objDescrAfecta.Item(16, clngLNG).Value) Then
                     MontoRecargo = CDbl(objDescrAfecta.Item(16, clngLNG).Value)
+                Else
+                    MontoRecargo = 0
                 End If
                 MontoItemprodUnitario = CDbl(objDescrAfecta.Item(3, clngLNG).Value)
                 MontoItemtotal = MontoItemprodUnitario * CDbl(objDescrAfecta.Item(0, clngLNG).Value)
