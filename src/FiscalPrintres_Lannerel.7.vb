@@ -52,7 +52,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                If clinti.Length > Limit_Desc - 9 + 1 Then
+                If clinti.Length > Limit_Desc - 9 Then
                     ContUnVe = ContUnVe + 1
                     ' The name continues from character 42 for up to 50 characters on its own
                     ' header line.
@@ -62,9 +62,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Microsoft.VisualBasic.Left(diri, Limit_Desc), Limit_Desc)
-                    ' The address continues from character 51 only when it is longer than 51
+                    ' The address continues from character 51 only when it is longer than 50
                     ' characters.
-                    If diri.Length() > Limit_Desc + 1 Then
+                    If diri.Length() > Limit_Desc Then
                         ContUnVe = ContUnVe + 1
                         End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(diri, Limit_Desc + 1, Limit_Desc), Limit_Desc)
                     End If
@@ -139,9 +139,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     ImpuestoLetra = " "c
                 End If
 
-                ' PorDesc is not reset for each row. When column 16 is not numeric, the previous
-                ' row's percentage stays and is sent again as "p-" for this row.
-                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value
+                ' PorDesc is set for each row. When column 16 is not numeric, it is zero and no
+                ' "p-" is sent for this row.
+                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value Else PorDesc = 0
 
                 PrecioItemTEORE = DGV.Item(3, k).Value
                 TrueX = CDbl(PrecioItemTEORE * CDbl(DGV.Item(0, k).Value))
@@ -233,7 +233,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' CuponDesc must have at least three "|" fields. With fewer, NumCupon(2) throws,
                 ' and the Catch cancels the document.
                 Dim NumCupon = Split(CuponDesc, "|")
-                End_impDocItem = SendCmdToLast("@" & Mid("*** DCTO " & NumCupon(1) & " - " & NumCupon(2) & " ***", Limit_x + 1, Limit_x), 50)
+                End_impDocItem = SendCmdToLast("@" & Mid("*** DCTO " & NumCupon(1) & " - " & NumCupon(2) & " ***", 1, Limit_x), 50)
             End If
 
             ' "3" is sent only after every item and its extra lines. The barcode, global discount
@@ -298,7 +298,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If FisMsgDynamic.Length > 2 Then
                 Cm2 = Cm2 + 1
                 End_impDoc = SendCmdToLast("i" & Format(Cm2, "00") & Microsoft.VisualBasic.Left(FisMsgDynamic.ToString(), Limit_Desc), Limit_Desc)
-                If FisMsgDynamic.Length > Limit_Desc + 1 Then
+                If FisMsgDynamic.Length > Limit_Desc Then
                     Cm2 = Cm2 + 1
                     End_impDoc = SendCmdToLast("i" & Format(Cm2, "00") & Mid(FisMsgDynamic.ToString(), Limit_Desc + 1, Limit_Desc), Limit_Desc)
                 End If
@@ -444,9 +444,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     ImpuestoLetra = "0"c
                 End If
 
-                ' PorDesc keeps the previous row's value when column 16 is not numeric, so that
-                ' discount is applied to this row too.
-                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value
+                ' PorDesc is zero when column 16 is not numeric, so no discount is applied to
+                ' this row.
+                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value Else PorDesc = 0
 
                 PrecioItemTEORE = DGV.Item(3, k).Value
                 TrueX = CDbl(PrecioItemTEORE * CDbl(DGV.Item(0, k).Value))
