@@ -154,8 +154,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 End If
 
-                ' cep is assigned only when column 16 is numeric; otherwise it keeps the value it
-                ' already had.
+                ' cep starts at zero for each row and is assigned only when column 16 is numeric.
+                cep = 0
                 If IsNumeric(Registros.Item(16, fila).Value) = True Then cep = Registros.Item(16, fila).Value
                 'Descuento por item, cep
 
@@ -211,10 +211,10 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' The item discount is sent right after its item command and before the extra text
                 ' lines for that row.
                 If cep > 0 Then
-                    ' Only commas are removed. With a comma decimal separator, 5 becomes "05,00"
-                    ' and then "0500"; with a dot separator the dot stays in the command.
+                    ' Both separators are removed, so 5 becomes "05,00" or "05.00" and then
+                    ' "0500".
                     Str_Recargo = Format(CDbl(cep), "00.00")
-                    p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), 50)
+                    p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), ".", ""), 50)
                     System.Threading.Thread.Sleep(50)
                     If p = False Then BIO_CancelTR() : Return False
                 End If
@@ -484,6 +484,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 End If
 
+                cep = 0
                 If IsNumeric(Registros.Item(16, fila).Value) = True Then cep = Registros.Item(16, fila).Value
                 'Descuento por item, cep
 
