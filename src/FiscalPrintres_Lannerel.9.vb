@@ -57,8 +57,8 @@ Partial Public Class FiscalPrintres_Lannerel
                         Indice += 1
                         Ret = SendCmdToLast("i" & Format(Indice, "00") & Microsoft.VisualBasic.Left(diri, tl), 50)
                         ' A second address line holding characters 41 to 80 is sent only when the
-                        ' address is longer than 41 characters.
-                        If diri.Length > tl + 1 Then
+                        ' address is longer than 40 characters.
+                        If diri.Length > tl Then
                             Indice += 1
                             Ret = SendCmdToLast("i" & Format(Indice, "00") & Mid(diri, tl + 1, tl), 50)
                         End If
@@ -133,6 +133,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(DGV.Item(16, i1).Value) Then
                         LoSubt = CDbl(DGV.Item(16, i1).Value)
+                    Else
+                        LoSubt = 0
                     End If
 
                     tRate = CDbl(DGV.Item(3, i1).Value)
@@ -273,8 +275,8 @@ Partial Public Class FiscalPrintres_Lannerel
                     Indie += 1
                     Ret = SendCmdToLast("i" & Format(Indie, "00") & Microsoft.VisualBasic.Left(FisMsgDynamic.ToString, tl), 50)
                     ' Characters 41 to 80 of the dynamic message are sent only when it is longer
-                    ' than 41 characters.
-                    If FisMsgDynamic.Length > tl + 1 Then
+                    ' than 40 characters.
+                    If FisMsgDynamic.Length > tl Then
 
                         Indie += 1
                         Ret = SendCmdToLast("i" & Format(Indie, "00") & Mid(FisMsgDynamic.ToString, tl + 1, tl), 50)
@@ -433,6 +435,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(DGV.Item(16, i1).Value) Then
                         LoSubt = CDbl(DGV.Item(16, i1).Value)
+                    Else
+                        LoSubt = 0
                     End If
 
                     tRate = CDbl(DGV.Item(3, i1).Value)
