@@ -163,12 +163,13 @@ Partial Public Class FiscalPrintres_Lannerel
             vRu = SendCmdToLast(cmd1)
             Threading.Thread.Sleep(50)
             ' The second line is sent only if the first was accepted.
-            If vRu Then
+            If vRu AndAlso cmd2 <> "" Then
                 vRu = SendCmdToLast(cmd2)
             End If
             BIO_Closeport()
             Return vRu
         Catch ex As Exception
+            BIO_Closeport()
             Return False
         End Try
 
@@ -190,7 +191,7 @@ Partial Public Class FiscalPrintres_Lannerel
             ' "dd/MM/yyyy" becomes "ddMMyyyy".
             Pfdate.Append(Replace(Microsoft.VisualBasic.Left(PrintS1.CurrentPrinterDateTime.Date, 10), "/", ""))
             pftime.Length = 0     'hora de fiscal
-            pftime.Append(PrintS1.CurrentPrinterDateTime.Date.TimeOfDay)
+            pftime.Append(PrintS1.CurrentPrinterDateTime.TimeOfDay)
             SerialMaquinaN.Length = 0
             SerialMaquinaN.Append(PrintS1.RegisteredMachineNumber)
             FraudeRif.Length = 0
@@ -278,6 +279,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Return True
             Catch ex As Exception
                 BIO_GetReadStatus()
+                BIO_Closeport()
                 Return False
             End Try
         Else
@@ -296,7 +298,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
             Catch ex As Exception
-
+                BIO_GetReadStatus()
+                BIO_Closeport()
+                Return False
             End Try
         End If
     End Function
@@ -344,7 +348,8 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
             Catch ex As Exception
-
+                BIO_GetReadStatus()
+                BIO_Closeport()
             End Try
         End If
         Return False
@@ -367,6 +372,7 @@ Partial Public Class FiscalPrintres_Lannerel
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical, "Impresora Fiscal")
             BIO_GetReadStatus()
+            BIO_Closeport()
         End Try
     End Function
 
@@ -590,7 +596,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
     Friend Function BIO_RepMemAuditoriaNro(ByVal desde As String, ByVal hasta As String, ByVal tipa As String) As Boolean
         BIO_Iniciopts()
-        If desde <= hasta Then
+        If Val(desde) <= Val(hasta) Then
             Dim ledio As Boolean
             ' Both bounds are padded to 7 digits. From 15 to 20 this gives "R" + tipa + "0000015"
             ' + "0000020".
