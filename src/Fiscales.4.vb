@@ -145,13 +145,12 @@ Partial Public Class Fiscales
         ElseIf ModelodeImpresionDoc = "Impresora Fiscal Bematech MP-2100" Or ModelodeImpresionDoc = "Impresora Fiscal Bematech MP-4000" Or ModelodeImpresionDoc = "Impresora Fiscal Solux SX-MP-4200" Then
             Dim BM As New FiscalPrinters_Bematech
             If cmdorden = 0 Then
-                ' The driver result is not assigned in this branch, and cmdorden does not change
-                ' the call.
-                BM.BM_ReportFechas(zeta1, zeta2)
+                ' cmdorden does not change the call.
+                Get_ReporteZporFechasMF = BM.BM_ReportFechas(zeta1, zeta2)
             ElseIf cmdorden = 1 Then
-                BM.BM_ReportFechas(zeta1, zeta2)
+                Get_ReporteZporFechasMF = BM.BM_ReportFechas(zeta1, zeta2)
             Else
-                BM.BM_ReportFechas(zeta1, zeta2)
+                Get_ReporteZporFechasMF = BM.BM_ReportFechas(zeta1, zeta2)
             End If
         ElseIf ModelodeImpresionDoc = "Impresora Fiscal Vmax 280" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 223/224" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 580" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax ISC-880" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax Toshiba 6145" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 801" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 300" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 223/224" Or ModelodeImpresionDoc = "Impresora Fiscal Vmax 223/224 OLD" Then
             Dim VM As New FiscalPrinters_Vmax
@@ -334,6 +333,7 @@ Partial Public Class Fiscales
                 Get_DOC_FromMemoriaAuditoria = False
                 Exit Function
             End If
+            Get_DOC_FromMemoriaAuditoria = True
         ElseIf ModelodeImpresionDoc = "Impresora Fiscal Sewoo SLK-TS400FP" Or ModelodeImpresionDoc = "Impresora Fiscal Sewoo SLK-T212FP" Then
             Dim CR As New FiscalPrinters_CorpEcrs
             If ntipoFechaoNum = 1 Then
