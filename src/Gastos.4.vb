@@ -233,9 +233,10 @@ Partial Public Class Gastos
                         pb1.Value = ContaRegistros
                     Next
                     pb1.Value = 0
-                    CN_Close(CoN)
                 End If
+                CN_Close(CoN)
                 Historico_Suma()
+                Return True
             Catch explod As Exception
                 CN_Close(CoN)
                 ' A MySQL "Unknown column ..." error is singled out; Mid from position 16 skips
@@ -320,7 +321,7 @@ Partial Public Class Gastos
         LblTotalMoneda2.Text = My_Formati(Esdos, decTot, 1)
         ' The Tag keeps the plain average of the rates over the rows that were counted. For
         ' example, rates 10 and 20 give 15.
-        LblTotalMoneda2.Tag = My_Formati(EsTres / Contador, decTot, 1)
+        LblTotalMoneda2.Tag = My_Formati(If(Contador > 0, EsTres / Contador, 0), decTot, 1)
         lblitemsall.Text = CStr(Dbcompra.RowCount)
     End Sub
     Private Sub HistoricoB_Suma()
