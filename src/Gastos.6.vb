@@ -154,6 +154,7 @@ Partial Public Class Gastos
         CN_Close(CoN)
         Return False
       Else
+        CN_Close(CoN)
         Return True
       End If
     Catch ex As Exception
