@@ -320,9 +320,15 @@ Partial Public Class Gastos
                     pb1.Value = ultiCount
                     If Jarra(ultiCount) <> "" Then
                         ' References get the next "f" sequence number in the order read, newest
-                        ' date first, and an update counts only when CrearVarios reports success.
-                        If CrearVarios("Update LISTA_GASTOS Set gref ='" & AumentarNumbers("f"c) & "' WHERE GREF='" & Jarra(ultiCount) & "';", 1) = True Then
+                        ' date first, skipping numbers still held by rows not yet adjusted, and an
+                        ' update counts only when CrearVarios reports success.
+                        Dim NuevaRef As String = AumentarNumbers("f"c).ToString
+                        Do While RefPendiente(Jarra, ultiCount + 1, NuevaRef)
+                            NuevaRef = AumentarNumbers("f"c).ToString
+                        Loop
+                        If CrearVarios("Update LISTA_GASTOS Set gref ='" & NuevaRef & "' WHERE GREF='" & Jarra(ultiCount) & "';", 1) = True Then
 
+                            Call CrearVarios("Update lbcompras Set lbref='" & NuevaRef & "' WHERE lbref='" & Jarra(ultiCount) & "';", 1)
                             TotalCount = TotalCount + 1
 
                         End If
@@ -346,6 +352,13 @@ Partial Public Class Gastos
         End Try
 
     End Sub
+
+    Private Function RefPendiente(ByVal Jarra() As String, ByVal desde As Integer, ByVal nuevaRef As String) As Boolean
+        For i As Integer = desde To UBound(Jarra)
+            If Jarra(i) <> "" AndAlso Val(Jarra(i)) = Val(nuevaRef) Then Return True
+        Next i
+        Return False
+    End Function
 
     Private Sub PictureBox2_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseHover
         Dim strMensaje1 As String = "Indica la fecha de aplicación del Documento en el libro de Compras"
