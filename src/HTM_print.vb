@@ -69,9 +69,9 @@ Public Class HTM_print
     Friend Function EndtHTM() As Boolean
 
         Try
-            imain.Append("</body></html>")
+            Dim ipage As String = imain.ToString() & "</body></html>"
             FileOpen(1, idatefile.ToString(), OpenMode.Output)
-            PrintLine(1, imain.ToString())
+            PrintLine(1, ipage)
             FileClose(1)
             ' The buffers reset only when the file is found, so a failed save keeps the page.
             If My.Computer.FileSystem.FileExists(idatefile.ToString) Then
