@@ -353,6 +353,8 @@ Partial Public Class Main
         End If
     End Sub
     Private Sub BuscarPacientesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnubuscapacientes.Click
+        If ListaClientes.Visible Then ListaClientes.Close()
+        ListaClientes.MdiParent = Nothing
         ListaClientes.Text = "Listado de Pacientes"
         ListaClientes.chkopcion.Text = "Listado de Pacientes"
         ListaClientes.TextBox1.Focus()
@@ -396,7 +398,7 @@ Partial Public Class Main
         Try
             ' CInt is needed because Tag is an Object, and the Font constructor takes a numeric
             ' size.
-            Dim mynfont As New Font(lblconfiguration.Font.ToString, CInt(TMRENVOCA.Tag), FontStyle.Bold)
+            Dim mynfont As New Font(lblconfiguration.Font.FontFamily, CInt(TMRENVOCA.Tag), FontStyle.Bold)
             lblconfiguration.Font = mynfont
             If lblconfiguration.Visible = False Then lblconfiguration.Visible = True
         Catch ex As Exception
