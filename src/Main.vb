@@ -246,7 +246,7 @@ Partial Public Class Main
         lblhora.Text = Format(TimeOfDay, "hh:mm tt")
         Lblfecat.Text = Today.Date
         Actuakli += 1
-        If Actuakli = 9 Then
+        If Actuakli >= 9 Then
             ' The clock label uses a 12-hour format, so "01:01" matches both 1:01 AM and 1:01 PM.
             ' The counter goes back to 0 only after a refresh.
             If Strings.Left(lblhora.Text, 5) = "09:27" Or Strings.Left(lblhora.Text, 5) = "12:01" Or Strings.Left(lblhora.Text, 5) = "12:02" Or Strings.Left(lblhora.Text, 5) = "12:05" Or Strings.Left(lblhora.Text, 5) = "01:01" Or Strings.Left(lblhora.Text, 5) = "04:01" Then
