@@ -47,9 +47,9 @@ Public Class MedicosAdd
         If Me.Tag = "p1" Then
             ' Single quotes are stripped from the description; the line always has quantity 1 and
             ' unit "UNI".
-            Presupuestos.Add_EServicio(Replace(lblAddtText.Text, "'", ""), 1, ctd, Me.CmbTax.Text, "UNI", "", 0, 0)
+            Presupuestos.Add_EServicio(Replace(lblAddtText.Text, "'", ""), 1, ctd, namex, "UNI", "", 0, 0)
         Else
-            ventas.Add_EServicio(Replace(lblAddtText.Text, "'", ""), 1, ctd, Me.CmbTax.Text, "UNI", "", 0, 0)
+            ventas.Add_EServicio(Replace(lblAddtText.Text, "'", ""), 1, ctd, namex, "UNI", "", 0, 0)
         End If
 
         Me.Lclear()
@@ -146,6 +146,7 @@ Public Class MedicosAdd
             CN_Close(CoN)
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox("¡No se pudieron cargar las especialidades! " & ex.Message, vbExclamation, "Especialidades")
         End Try
     End Sub
 
