@@ -286,7 +286,6 @@ Public Class Merchan_coincoinx
         Dim lastatus As Boolean = False
         If Left(PinpLocalStatus, 2) = "[]" Then lastatus = True
 
-        lastatus = True
         Return lastatus
     End Function
 
@@ -333,13 +332,14 @@ Public Class Merchan_coincoinx
             Dim aaddres As String = laadressStr & paramSTR
             Dim Request As WebRequest = WebRequest.Create(aaddres)
             Request.ContentType = "application/x-www-form-urlencoded"
-            Dim returnED As WebResponse = Request.GetResponse()
-            Dim stream As Stream = returnED.GetResponseStream()
-            Dim sr As New StreamReader(stream)
-            ' Only the text before the first space is returned, so a body containing spaces is cut
-            ' there.
-            Dim Dev = Split(sr.ReadToEnd(), " ")
-            GetCommVpos = Dev(0)
+            Using returnED As WebResponse = Request.GetResponse()
+                Using stream As Stream = returnED.GetResponseStream()
+                    Using sr As New StreamReader(stream)
+                        ' The whole body is returned.
+                        GetCommVpos = sr.ReadToEnd()
+                    End Using
+                End Using
+            End Using
         Catch ex As Exception
             Return PreparaErrorJasonA(1, " // Get PR-" & Err.Number & " " & ex.Message)
         End Try
@@ -378,6 +378,7 @@ Public Class Merchan_coincoinx
             ElseIf Code = 403 Then
                 Dim raw = PreparaErrorJasonA(1, " // Post " & Code & " " & "Datos Invalidos")
             End If
+            Response.Close()
             Return ResponseData
         Catch ex As Exception
             Return PreparaErrorJasonA(Err.Number, Err.Description)
@@ -413,6 +414,7 @@ Public Class Merchan_coincoinx
             ElseIf Code = 403 Then
                 Dim raw = PreparaErrorJasonA(1, " // Post " & Code & " " & "Datos Invalidos")
             End If
+            Response.Close()
             Return ResponseData
         Catch ex As Exception
             Return PreparaErrorJasonA(Err.Number, Err.Description)
@@ -581,7 +583,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(ListaPagos)
+                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
                 Return False
             Else
                 Return False
@@ -850,6 +852,9 @@ Public Class Merchan_coincoinx
         Dim estavez As Integer = 0
         For I As Integer = 0 To largolis - 1
             Dim enumItem() As String = Split(litemes(I), "*")
+            ' An item written back by an earlier pass has five fields: number, amount, reference,
+            ' status and extra data. They are placed at the positions read below.
+            If UBound(enumItem) = 4 Then enumItem = {"", enumItem(2), "", "", enumItem(1), enumItem(0), "", "", "", "", enumItem(3), enumItem(4)}
             Dim nrepartoynro As String = enumItem(5), nrefact As String = enumItem(1), ITemQueEstatus = enumItem(10)
             Dim nrefact2 As String = enumItem(11)
             ' Assigned from a string, so the amount is parsed with the current culture's decimal
