@@ -169,9 +169,9 @@ Partial Public Class MerchantOtp
             If IsNumeric(txtmontovalor1.Text) = False Then
                 ' The amount must be numeric and above zero. A reference in the form V12345678
                 ' must also be typed before the change is requested in Mone.
-                MsgBox("Valor en " & Monex2.ToString & " incorrecto", MsgBoxStyle.Exclamation, "Valor incorrecto")
+                MsgBox("Valor en " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation, "Valor incorrecto")
             ElseIf txtmontovalor1.Text <= 0 Then
-                MsgBox("Valor en  " & Monex2.ToString & " incorrecto", MsgBoxStyle.Exclamation, "Valor incorrecto")
+                MsgBox("Valor en  " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation, "Valor incorrecto")
             ElseIf txtotroparametro.Text = "" Then
                 MsgBox("¡Debe incluir el Número de Cédula (V12345678)!", MsgBoxStyle.Exclamation, "Falta el numero de Cédula")
             Else
