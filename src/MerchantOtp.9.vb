@@ -42,9 +42,9 @@ Partial Public Class MerchantOtp
 
 
             ' The transaction id is "Cons", then the time with colons removed, then the cash date
-            ' with slashes removed. "hh" is the 12-hour clock, so at 14:05:09 the time part is
-            ' "020509".
-            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "hh:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
+            ' with slashes removed. "HH" is the 24-hour clock, so at 14:05:09 the time part is
+            ' "140509".
+            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "HH:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
 
             If IsNumeric(txtmontovalor1.Text) = False Then
                 MsgBox("Valor en " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Valor incorrecto")
