@@ -21,9 +21,15 @@ Partial Module ModMain
                 Dim myimage As System.Drawing.Image
                 Dim fs As FileStream
                 fs = New FileStream(rutaca + icode + eformat, FileMode.Open, FileAccess.Read)
-                myimage = System.Drawing.Image.FromStream(fs)
-                fs.Close()
-                fs.Dispose()
+                Try
+                    Dim ms As New MemoryStream()
+                    fs.CopyTo(ms)
+                    ms.Position = 0
+                    myimage = System.Drawing.Image.FromStream(ms)
+                Finally
+                    fs.Close()
+                    fs.Dispose()
+                End Try
 
                 Return myimage
             Else
@@ -285,10 +291,10 @@ Partial Module ModMain
         MyCommand.Parameters.Clear()
 
         If GI = 0 Then
-            ' Dashes and dots are removed from the stored tax id. Only dashes are removed from the
+            ' Dashes and dots are removed from the stored tax id and from the
             ' argument.
             MyCommand.CommandText = "select cdeuda FROM clientes where replace(replace(crif,'-',''),'.','') =@cbusqueda;"
-            MyCommand.Parameters.AddWithValue("@cbusqueda", Replace(bfind, "-", ""))
+            MyCommand.Parameters.AddWithValue("@cbusqueda", Replace(Replace(bfind, "-", ""), ".", ""))
         Else
             MyCommand.CommandText = "select cdeuda FROM clientes where cid =@cbusqueda;"
             MyCommand.Parameters.AddWithValue("@cbusqueda", bfind)
