@@ -220,6 +220,7 @@ Partial Module ModMain
                 CN_Close(CoN)
                 Return eldata
             Catch ex As Exception
+                CN_Close(CoN)
                 Return 0
             End Try
         End If
