@@ -165,9 +165,8 @@ Partial Module ModMain
         PagoCtrlNew.lblafavorC.Text = My_Formati(itafavorC, decTot, 1)
 
         Dim tSaldoFlotante = itafavorA + itafavorB + itafavorC
-        ' Written only when the sum is positive. Otherwise the label keeps whatever text it
-        ' already had.
-        If tSaldoFlotante > 0 Then PagoCtrlNew.LblTotSaldoAFavor.Text = tSaldoFlotante
+        ' The sum is written when positive. Otherwise the label is set to 0.
+        PagoCtrlNew.LblTotSaldoAFavor.Text = If(tSaldoFlotante > 0, tSaldoFlotante, 0)
 
         PagoCtrlNew.lbllocalid.Text = idcustomer
 
@@ -253,8 +252,8 @@ Partial Module ModMain
         PagoCtrlNew.lblafavorC.Text = My_Formati(itafavorC, decTot, 1)
 
         Dim tSaldoFlotante = itafavorA + itafavorB + itafavorC
-        ' Written only when the sum is positive. Otherwise the label keeps its previous text.
-        If tSaldoFlotante > 0 Then PagoCtrlNew.LblTotSaldoAFavor.Text = tSaldoFlotante
+        ' The sum is written when positive. Otherwise the label is set to 0.
+        PagoCtrlNew.LblTotSaldoAFavor.Text = If(tSaldoFlotante > 0, tSaldoFlotante, 0)
 
         PagoCtrlNew.lbllocalid.Text = idcustomer
 
@@ -404,7 +403,7 @@ Partial Module ModMain
 
         ' jmultisellers is written into the SQL without quotes, so any non-numeric value is
         ' replaced by "0" to keep the statement valid.
-        If Not IsNumeric(jmultisellers) Then jmultisellers = "0"
+        If Not Decimal.TryParse(jmultisellers, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, Nothing) Then jmultisellers = "0"
 
         ' A Nothing string is passed through unchanged; every other string goes through
         ' MySqlHelper.EscapeString.
