@@ -229,7 +229,7 @@ Partial Module ModMain
 
         Catch ex As Exception
             CN_Close(CoN)
-
+            Throw
         End Try
     End Function
     Friend Function RevisarInProduce(bfind As String) As Boolean
@@ -259,7 +259,7 @@ Partial Module ModMain
             Return True
         Catch ex As Exception
             CN_Close(CoN)
-
+            Throw
         End Try
     End Function
     Private Function RevisarInReceta(bfind As String) As Boolean
@@ -291,7 +291,7 @@ Partial Module ModMain
 
         Catch ex As Exception
             CN_Close(CoN)
-
+            Throw
         End Try
     End Function
 
