@@ -101,7 +101,8 @@ Partial Module ModMain
             Return checp
         Catch ex As Exception
             ' Any failure, including a bad number in one line item, returns False; rows added
-            ' before the failure stay in the grid.
+            ' before the failure are removed from the grid.
+            If TypeOf enquelugar Is DataGridView AndAlso DirectCast(enquelugar, DataGridView).DataSource Is Nothing Then DirectCast(enquelugar, DataGridView).Rows.Clear()
             CN_Close(CoN)
             Return False
         End Try
