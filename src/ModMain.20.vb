@@ -33,10 +33,10 @@ Partial Module ModMain
                                 "ptotalajustado, pinventarioinicial, pcosto, pinproduce, ptotinproduce, " +
                                 "pproducido, ptotalproducido, pmoneydif, piva FROM productos WHERE pden <> 1 order By pdescribe ASC;"
 
-        MyAdapter.SelectCommand = MyCommand
-        MyAdapter.Fill(MyData)
-
         Try
+            MyAdapter.SelectCommand = MyCommand
+            MyAdapter.Fill(MyData)
+
             ' File number 1 is fixed here and in every PrintLine and FileClose below, so all of
             ' them must change together. Output mode creates the file or empties an existing one.
             ' Each PrintLine writes one whole section: the vbNewLine breaks inside sb split it
@@ -82,7 +82,9 @@ Partial Module ModMain
                     Dim Cantidad_InS_Comprometido As Double = Reemplazardecimales(MyData.Rows(j).Item("pcomprometido").ToString)
                     Dim Cantidad_InS_Produce As Double = Reemplazardecimales(MyData.Rows(j).Item("pproduce").ToString)
                     Dim Cantidad_InS_Local_Total As Double = Cantidad_InS_Deposito00 + Cantidad_InS_Deposito01 + Cantidad_InS_Deposito02 +
-                                                    Cantidad_InS_Deposito03 + Cantidad_InS_Apartado +
+                                                    Cantidad_InS_Deposito03 + Cantidad_InS_Deposito04 + Cantidad_InS_Deposito05 +
+                                                    Cantidad_InS_Deposito06 + Cantidad_InS_Deposito07 + Cantidad_InS_Deposito08 +
+                                                    Cantidad_InS_Deposito09 + Cantidad_InS_Deposito10 + Cantidad_InS_Apartado +
                                                     Cantidad_InS_Comprometido + Cantidad_InS_Produce
 
                     Dim CAjx_InE_Ingresos As Double = Reemplazardecimales(MyData.Rows(j).Item("pentradasx").ToString)
@@ -422,7 +424,7 @@ Partial Module ModMain
                 Dim Mov50 As Double = (salidasAron(20) + productionAron(20) + entradasAron(20) + ajustesAron(20))
                 Dim Mov51 As Double = (salidasAron(7) + productionAron(7) + entradasAron(7) + ajustesAron(7))
                 sb.Append("TODAS|" & My_Formati(Mov45, 3, 1) & "|" & My_Formati(Mov46, 3, 1) & "|" & My_Formati(Mov47, 3, 1) & "|" & My_Formati(Mov48, 3, 1) & "|" &
-                           My_Formati(Mov49, 3, 1) & "|" & My_Formati(Mov50, 3, 1) & "|" & My_Formati(Mov51, decTot, 3))
+                           My_Formati(Mov49, 3, 1) & "|" & My_Formati(Mov50, 3, 1) & "|" & My_Formati(Mov51, 3, 1))
                 PrintLine(1, sb.ToString)
                 sb.Length = 0
                 sb.Append("*** Costos de Movimiento de Inventario" + vbNewLine + "")
