@@ -23,7 +23,6 @@ Partial Module ModMain
             ' One voucher file per month: fvcce10_ then a two-digit month, a dash and the year.
             Dim rutavouc As String = RutaMain.ToString & EmpFolder & "Servicios\fvcce10_" & Format(fechamainBk.Month, "00") & "-" & CStr(fechamainBk.Year) & ".hab"
             Dim currType As Byte = ingresoEgreso
-            currType = 1
             ' Zero amounts still went through the update unchanged, but only positive amounts get
             ' a voucher line.
             If nfondo1 > 0 Then GuardarCualquierDato_Append(rutavouc, "Ü" & simbolo & "|" & Main.LblFecaja.Text & "|" & DescribeDatos & "|" & Mone.ToString & "|" & nfondo1 & "|" & currType & "|")
@@ -204,6 +203,7 @@ Partial Module ModMain
             ' Drops the time so the cutoff falls at midnight.
             Dim newfecha As New DateTime(fechastr.Year, fechastr.Month, fechastr.Day, 0, 0, 0)
             CrearVarios("delete from sesions where sfin<'" & FechaFormatedYMD(CStr(newfecha)) & "' and sstatus=0 and sfondo1=0 and sfondo2=0 and sfondo3=0", 1)
+            Return True
         End If
     End Function
     ''' <summary>
