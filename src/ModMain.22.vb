@@ -410,6 +410,7 @@ Partial Module ModMain
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then Exit Function
         ' Single-unit packs always give False here.
         If NmaxEmpaque = 1 Then
+            CN_Close(CoN)
             Return False
         End If
         Dim Totalemxa As Double = 0
