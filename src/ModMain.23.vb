@@ -171,7 +171,7 @@ Partial Module ModMain
             ' because only exactly "000" is stripped.
             Dim Fstar() As String = Split(Anmonto + Prefix, Prefix)
             Dim fendNh As String = Fstar(1)
-            If fendNh = "000" Then
+            If fendNh = "000" OrElse fendNh = "" Then
                 FinalStr = Fstar(0)
             Else
                 FinalStr = Fstar(0) & Prefix & fendNh
@@ -356,9 +356,13 @@ Partial Module ModMain
         End Try
     End Function
 
+    Private LastToolt As ToolTip
+
     Friend Sub MensajeEmergenteTopText(Lmsg As String, Nobjet As Object, Ntime As Integer)
         Dim Objecto As Object = Nobjet
+        If LastToolt IsNot Nothing Then LastToolt.Dispose()
         Dim toolt As New ToolTip
+        LastToolt = toolt
 
         Try
             toolt.IsBalloon = True
