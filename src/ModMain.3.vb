@@ -361,12 +361,11 @@ Partial Module ModMain
                     ValidarPrivilegios = False
             End Select
         ElseIf tipo_usr = 19 Then
-            ' Type 19 denies anything not listed. Its key positions run from 1 to 42; position 0
-            ' is not read in this table.
+            ' Type 19 denies anything not listed. Its key positions run from 0 to 42.
             ValidarPrivilegios = False
             Select Case ubica
                 Case 78 'Dar fichas de baja
-                    If CalcPrivilegios(strClave, 4) Then
+                    If CalcPrivilegios(strClave, 0) Then
                         ValidarPrivilegios = True
                     End If
                 Case 42 'Generar Proforma
