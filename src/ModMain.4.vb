@@ -65,16 +65,16 @@ Partial Module ModMain
                 MsgBox("Acceso denegado a este usuario", MsgBoxStyle.Information + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, "Usuario no Autorizado")
                 Exit Function
             End If
-            ' The label is changed before the database write and is not put back if CrearVarios
-            ' fails. On failure the screen shows today's date while dailydat keeps its old values.
-            ' Assigning a Date to Text converts it with the current culture's short date format.
-            ' The log file name at the bottom is built from this same label, so this attempt is
-            ' filed under the new date.
-            Main.LblFecaja.Text = Today.Date
+            ' The label is changed only after the database write succeeds. On failure the screen
+            ' keeps the date that dailydat still holds.
+            ' The log file name at the bottom is built from this same label, so a failed attempt
+            ' is filed under the current working date.
             ' The UPDATE has no WHERE clause, so every row of dailydat gets destadodia=0 and the
             ' new dfecha1. The date goes into the SQL text in whatever form FechaFormatedYMD
             ' returns.
             If CrearVarios("UPDATE dailydat SET destadodia=0, dfecha1='" & FechaFormatedYMD(Today.Date) & "';", 0) = True Then
+                ' Assigning a Date to Text converts it with the current culture's short date format.
+                Main.LblFecaja.Text = Today.Date
                 ' UpdateHeres runs only after the database write reports success, so Main is
                 ' refreshed against the new row values.
                 Main.UpdateHeres()
@@ -83,6 +83,8 @@ Partial Module ModMain
                 ' it.
                 MsgBox("¡Día Iniciado Satisfactoriamente!" & vbNewLine & "¡El programa se cerrará!", MsgBoxStyle.Information + MsgBoxStyle.ApplicationModal, "Problema corregido")
                 End
+            Else
+                MsgBox("No se pudo reiniciar la fecha del programa", MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, "Reiniciar fecha de programa")
             End If
 
         ElseIf CodEA = 5 Then 'Modificar datos del Cliente
