@@ -373,7 +373,7 @@ Partial Module ModMain
                         If partesMensaje(1).Length > 2 Then Emisiones.lblfechacarta.Text = partesMensaje(1)
                         If partesMensaje(2).Length > 2 Then Emisiones.lblnpaciente.Text = partesMensaje(2)
                         If partesMensaje(3).Length > 2 Then Emisiones.lblhistoria.Text = partesMensaje(3)
-                        If partesMensaje(4).Length > 2 Then Emisiones.lblinterv.Text = partesMensaje(4)
+                        If UBound(partesMensaje) > 3 AndAlso partesMensaje(4).Length > 2 Then Emisiones.lblinterv.Text = partesMensaje(4)
                     End If
                 End If
 
