@@ -101,6 +101,7 @@ Module ModMain
         End If
         FileOpen(1, localfilenameinv, OpenMode.Output)
         If ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = False Then
+            FileClose(1)
             ReportePorDepartamento = False
             Exit Function
         End If
@@ -134,6 +135,8 @@ Module ModMain
                             End If
                             If IsNumeric(MyData.Rows(reg).Item("ptotalsalidas").ToString) Then
                                 tmarcada = Reemplazardecimales(MyData.Rows(reg).Item("ptotalsalidas").ToString)
+                            Else
+                                tmarcada = 0
                             End If
                             If IsNumeric(MyData.Rows(reg).Item("pcosto").ToString) Then
                                 ' Cost is quantity times unit cost, rounded per row. For example,
@@ -164,7 +167,11 @@ Module ModMain
                         totalinv = 0
                     End If
                 Catch ex As Exception
-
+                    MyData.Rows.Clear()
+                    nrotcmarcada = 0
+                    totalrecargof = 0
+                    decimporte = 0
+                    totalinv = 0
                 End Try
 
             Next
