@@ -55,8 +55,8 @@ Partial Module ModMain
                     If IsNumeric(MyData.Rows(idr).Item("pcostoinventi").ToString) Then costoteinventari_dbl = CDbl(MyData.Rows(idr).Item("pcostoinventi").ToString)
                     saldoCOSTOunit = 0.0
                     ' Unit cost of the initial inventory, for example 150 / 10 = 15. It stays 0
-                    ' when there is no initial cost, and it is written without formatting.
-                    If costoteinventari_dbl > 0 Then saldoCOSTOunit = costoteinventari_dbl / costoteinventario
+                    ' when there is no initial cost or quantity, and it is written without formatting.
+                    If costoteinventari_dbl > 0 AndAlso costoteinventario <> 0 Then saldoCOSTOunit = costoteinventari_dbl / costoteinventario
                     ' Quantities use the decimals of the product's unit (DevFormatoUnidadINT on
                     ' pmedida), while money amounts use decTot.
                     MySTR.Append(My_Formati(costoteinventario, CShort(DevFormatoUnidadINT(ubica)), 1) & vbTab & My_Formati(costoteinventari_dbl, decTot, 1) & vbTab & saldoCOSTOunit & vbTab) 'pinventarioinicial,pcostoinventi
