@@ -23,9 +23,9 @@ Partial Module ModMain
                                 "pproveedor, pcosto, pexiste, pdeposito1, pdeposito2, pdeposito3,pdeposito4,pdeposito5,pdeposito6,pdeposito7," & _
                                 "pdeposito8,pdeposito9,pdeposito10, phoy, piva, ptotalhoy, pden, pcomision,pmedida,pmoneydif,ptasac FROM productos " & _
                                 "where phoy > 0 order by pdescribe ASC"
-        MyAdapter.SelectCommand = MyCommand
-        MyAdapter.Fill(MyData)
         Try
+            MyAdapter.SelectCommand = MyCommand
+            MyAdapter.Fill(MyData)
             Dim grabo As Boolean = False
             If MyData.Rows.Count > 0 Then
                 FileOpen(1, filename, OpenMode.Output, OpenAccess.Write)
@@ -122,9 +122,9 @@ Partial Module ModMain
         MyCommand.CommandText = "select pcode, preferencia, pdescribe, pdepaid, pdepartamento, plinid, psublinea, pmarid, pmarca, pproid, " & _
                                 "pproveedor, pcosto, pexiste, pdeposito1, pdeposito2, pdeposito3, pcomprometido, pehoy, piva, petotalhoy, pden, pcomision " & _
                                 "FROM productos where pehoy > 0 order by pdescribe ASC"
-        MyAdapter.SelectCommand = MyCommand
-        MyAdapter.Fill(MyData)
         Try
+            MyAdapter.SelectCommand = MyCommand
+            MyAdapter.Fill(MyData)
             If MyData.Rows.Count > 0 Then
                 FileOpen(1, filename, OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
                 For i As Integer = 0 To MyData.Rows.Count - 1
@@ -169,9 +169,9 @@ Partial Module ModMain
         MyCommand.CommandText = "select scode, sdescribe, sdepartamento, sextras, " & _
             "scosto, setotalhoy, sehoy, scomision, siva " & _
                                 "FROM servicios where sehoy > 0 order by sdescribe ASC"
-        MyAdapter.SelectCommand = MyCommand
-        MyAdapter.Fill(MyData)
         Try
+            MyAdapter.SelectCommand = MyCommand
+            MyAdapter.Fill(MyData)
             If MyData.Rows.Count > 0 Then
                 FileOpen(1, filename, OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
                 For i As Integer = 0 To MyData.Rows.Count - 1
