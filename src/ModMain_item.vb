@@ -129,8 +129,8 @@ Partial Module ModMain
                                  " FROM servicios order by sdescribe ASC"
         MyAdapter.SelectCommand = MyCommand
 
-        MyAdapter.Fill(MyData)
         Try
+            MyAdapter.Fill(MyData)
 
             FileOpen(1, RFile, OpenMode.Output)
             If MyData.Rows.Count > 0 Then
@@ -255,6 +255,7 @@ Partial Module ModMain
 
         FileOpen(1, RFile, OpenMode.Output)
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = True Then
+            FileClose(1)
             Return (False)
         End If
         MyData = New DataTable
@@ -319,7 +320,12 @@ Partial Module ModMain
                         totMonImp = 0
                     End If
                 Catch ex As Exception
-
+                    MyData.Rows.Clear()
+                    unid = 0
+                    totSalidasPen = 0
+                    totMon = 0
+                    totMonImp = 0
+                    Errores_locales(Err.Number, ex.Message, "Generando reporte por departamentos diarios")
                 End Try
             Next r_txt
             ' Parameters are cleared so the services query below does not carry a stale @codigo.
@@ -362,6 +368,7 @@ Partial Module ModMain
                         CN_Close(CoN)
                     Catch ex As Exception
                         CN_Close(CoN)
+                        Throw
                     End Try
                 End If
                 Dim xMyAUS As String = ""
