@@ -89,13 +89,13 @@ Partial Public Class OrdenC
         MyData = New DataTable
         MyCommand.Connection = CoN
 
-        ' Hyphens are removed from the stored tax ID only, so bfind must be given without hyphens.
-        ' For example, a stored "A-12-3" matches "A123" but not "A-12-3".
+        ' Hyphens are removed from both the stored tax ID and bfind before they are compared.
+        ' For example, a stored "A-12-3" matches both "A123" and "A-12-3".
         MyCommand.CommandText = "select sproid, snombre, srif, stelefono, sdireccion, scorreo from proveedores where replace(srif,'-','') = @bfind;"
         ' MyCommand is shared, so old parameters are cleared first; otherwise @bfind would be
         ' added twice.
         MyCommand.Parameters.Clear()
-        MyCommand.Parameters.AddWithValue("@bfind", bfind)
+        MyCommand.Parameters.AddWithValue("@bfind", Replace(bfind, "-", ""))
 
         MyAdapter.SelectCommand = MyCommand
         Try
@@ -438,6 +438,7 @@ Partial Public Class OrdenC
         clear1()
         txtsearch.Clear()
         txtsearch.Focus()
+        Return True
     End Function
     Private Sub Txtsearch_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtsearch.KeyPress
         If e.KeyChar = Chr(13) Then ' Si presionó Enter
