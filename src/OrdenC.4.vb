@@ -173,9 +173,9 @@ Partial Public Class OrdenC
     End Sub
 
     Private Sub Tlcancel_Click(sender As Object, e As EventArgs) Handles tlcancel.Click
-        ' The current number is remembered as the navigation limit before the form is reset to an
+        ' A current number above the navigation limit raises it before the form is reset to an
         ' unsaved order.
-        imaxlejos = Val(lblordennro.Text)
+        If Val(lblordennro.Text) > imaxlejos Then imaxlejos = Val(lblordennro.Text)
         lblordennro.Text = 0
         Txtordensita.Text = 0
         Lockpanel(True)
@@ -204,7 +204,7 @@ Partial Public Class OrdenC
         Else
             ' Single quotes are removed from text placed in the statement, and the supplier name
             ' is cut to 70 characters.
-            CrearVarios("update ordencyr Set odate='" & FechaFormatedYMD(lbldate.Text) & "',oidprov=" & Val(txtidprov.Text) & ",orifprov='" & Replace(txtrifprov.Text, "'", "") & "',onombreprov='" & Microsoft.VisualBasic.Strings.Left(Replace(txtprov.Text, "'", ""), 70) & "',omoneda=" & DevMonedaID(cmbtipomenda.Text) & ",ostatus=1,oidea=0 where otipo=0 and oidlist=" & Val(lblordennro.Text) & ";", 0)
+            CrearVarios("update ordencyr Set odate='" & FechaFormatedYMD(lbldate.Text) & "',oidprov=" & Val(txtidprov.Text) & ",orifprov='" & Replace(Replace(txtrifprov.Text, "'", ""), "\", "\\") & "',onombreprov='" & Replace(Microsoft.VisualBasic.Strings.Left(Replace(txtprov.Text, "'", ""), 70), "\", "\\") & "',omoneda=" & DevMonedaID(cmbtipomenda.Text) & ",ostatus=1,oidea=0 where otipo=0 and oidlist=" & Val(lblordennro.Text) & ";", 0)
         End If
         ' Field order must match what AbrirOrdensitas reads from the "*" line. Status is always
         ' written as 1, and the two trailing empty fields are the document number and date slots.
