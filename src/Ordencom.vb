@@ -43,6 +43,7 @@ Partial Public Class OrdenC
             If suc Then MsgBox("Archivo Exportado Satisfactoriamente", MsgBoxStyle.Information, "Proceso Satisfactorio")
 
         Catch ex As Exception
+            MsgBox("No se pudo exportar el archivo: " & ex.Message, MsgBoxStyle.Critical, "Error al exportar")
         End Try
     End Sub
 
@@ -262,6 +263,7 @@ Partial Public Class OrdenC
             db1.Rows.RemoveAt(slrow)
             SumaOrden()
         Catch ex As Exception
+            MsgBox("No se pudo editar la línea seleccionada: " & ex.Message, MsgBoxStyle.Critical, "Error al editar")
         End Try
     End Sub
 End Class
