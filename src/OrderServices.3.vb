@@ -103,8 +103,9 @@ Partial Class OrderServices
         If GuardaOrdenCompraAqui() Then
             lbldate.Text = Main.LblFecaja.Text
             Txtordensita.Text = lblordennro.Text
-            ' imaxlejos becomes the upper bound for the next button in SearchOrderByNumber.
-            imaxlejos = Val(lblordennro.Text)
+            ' imaxlejos is raised to this number when higher, as the upper bound for the next button
+            ' in SearchOrderByNumber.
+            If Val(lblordennro.Text) > imaxlejos Then imaxlejos = Val(lblordennro.Text)
             ' Reloading from the file just written makes the screen show exactly what was stored.
             MostrarOrdensitas(Val(lblordennro.Text))
             lockpanel(True)
@@ -356,7 +357,7 @@ Partial Class OrderServices
             Else
                 SaveFileDialog1.Filter = "Página WEB (*.htm) |*.htm"
             End If
-            ' An exception during export ends without a message. The success message appears only
+            ' An exception during export shows its message. The success message appears only
             ' when the exporter returned True.
             Try
                 Dim fcprocese As Boolean = False
@@ -383,6 +384,7 @@ Partial Class OrderServices
                     MsgBox("Archivo Exportado Satisfactoriamente", MsgBoxStyle.Information, "Proceso Satisfactorio")
                 End If
             Catch GS As Exception
+                MsgBox(GS.Message, MsgBoxStyle.Exclamation, "Exportar Orden")
             End Try
         End If
 
@@ -429,7 +431,7 @@ Partial Class OrderServices
             Dim algo As New StringBuilder
             FileOpen(1, enfile, OpenMode.Input)
             While Not EOF(1)
-                algo.Length = 0
+                If algo.Length > 0 Then algo.Append(vbCrLf)
                 algo.Append(LineInput(1))
             End While
             FileClose(1)
