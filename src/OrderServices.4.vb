@@ -218,7 +218,7 @@ Partial Public Class OrderServices
                 Exit For
             End If
         Next
-        GuardarPlantillaX()
+        If GuardarPlantillaX() = False Then Exit Sub
         MsgBox("¡Cambios Satisfactorios!", MsgBoxStyle.Information, "Cambios procesados")
         LockOtres(True)
         ' Reloading refills both combos from the file just written, so they list only the
@@ -269,6 +269,11 @@ Partial Public Class OrderServices
             MsgBox("¡Debe definir al menos un campo de la plantilla!", MsgBoxStyle.Exclamation, "Datos imcompletos")
             Exit Sub
         End If
+        ' "^" separates the cells in the file, so it cannot appear in the name or the fields.
+        If (tlcmbbox.Text & txtrp1.Text & txtrp2.Text & txtrp3.Text & txtrp4.Text & txtrp5.Text & txtrp6.Text & txtrp7.Text & txtrp8.Text).Contains("^") Then
+            MsgBox("¡El nombre y los campos no pueden contener el carácter ^!", MsgBoxStyle.Exclamation, "Datos inválidos")
+            Exit Sub
+        End If
         ' New templates must have a name that no existing row uses, ignoring case. Edits skip this
         ' check because the name box is disabled during editing.
         If siotronuevo = 0 Then
@@ -286,9 +291,10 @@ Partial Public Class OrderServices
             ' The two trailing columns are stored empty so every row keeps eleven cells.
             dbplant.Rows.Add(tlcmbbox.Text, txtrp1.Text, txtrp2.Text, txtrp3.Text, txtrp4.Text, txtrp5.Text, txtrp6.Text, txtrp7.Text, txtrp8.Text, "", "")
         Else
+            Dim siencontrado As Boolean = False
             For I = 0 To dbplant.Rows.Count - 1
                 ' Updates the first row whose name matches, ignoring case. If none matches, the
-                ' grid is unchanged but the file is still rewritten.
+                ' user is told and nothing is saved.
                 If tlcmbbox.Text.ToUpper = UCase(dbplant.Item(CInt(0), CInt(I)).Value) Then
                     dbplant.Item(CInt(1), CInt(I)).Value = txtrp1.Text
                     dbplant.Item(CInt(2), CInt(I)).Value = txtrp2.Text
@@ -300,11 +306,16 @@ Partial Public Class OrderServices
                     dbplant.Item(CInt(8), CInt(I)).Value = txtrp8.Text
                     dbplant.Item(CInt(9), CInt(I)).Value = ""
                     dbplant.Item(CInt(10), CInt(I)).Value = ""
+                    siencontrado = True
                     Exit For
                 End If
             Next
+            If siencontrado = False Then
+                MsgBox("¡No existe una plantilla con ese nombre!", MsgBoxStyle.Exclamation, "Plantilla no encontrada")
+                Exit Sub
+            End If
         End If
-        GuardarPlantillaX()
+        If GuardarPlantillaX() = False Then Exit Sub
         MsgBox("¡Cambios Satisfactorios!", MsgBoxStyle.Information, "Cambios procesados")
         LockOtres(True)
         ' The boxes are filled from the in-memory grid before it is reloaded from the file.
