@@ -12,6 +12,7 @@ Partial Public Class PagoCtrlNew
         Dim ImgID As New DataGridViewImageColumn
         ImgID.Name = "0"
         ImgID.HeaderText = ""
+        LiberaIconos()
         Me.DbPagos.Columns.Clear()
         Me.DbPagos.Columns.Add(ImgID)
         Me.DbPagos.Columns.Add(1, "Medio")
@@ -88,6 +89,7 @@ Partial Public Class PagoCtrlNew
             MyAdapter.Fill(MyData)
             ' The grid is cleared only after Fill succeeds, so if the query fails the grid keeps
             ' whatever it already showed.
+            LiberaIconos()
             Me.DbPagos.Rows.Clear()
             If MyData.Rows.Count > 0 Then
                 For I As Integer = 0 To MyData.Rows.Count - 1
@@ -150,8 +152,10 @@ Partial Public Class PagoCtrlNew
                     Dim xIco As String = RutaLocal.ToString & "Others\xidefault.png"
                     Try
                         If Not My.Computer.FileSystem.FileExists(Ico) Then Ico = xIco
-                        ' Image.FromFile keeps the file locked for as long as the image exists.
-                        Me.DbPagos.Rows(Me.DbPagos.RowCount - 1).Cells(0).Value = Image.FromFile(Ico)
+                        ' The loaded image is copied, so the file is released right after loading.
+                        Using Src As Image = Image.FromFile(Ico)
+                            Me.DbPagos.Rows(Me.DbPagos.RowCount - 1).Cells(0).Value = New Bitmap(Src)
+                        End Using
                     Catch ex As Exception
                         ' If the image cannot be loaded, the icon cell is left empty and the row
                         ' is still shown.
@@ -163,7 +167,18 @@ Partial Public Class PagoCtrlNew
             CN_Close(CoN)
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox("No se pudieron cargar todos los pagos: " & ex.Message, MsgBoxStyle.Critical)
         End Try
+    End Sub
+    Private Sub LiberaIconos()
+        If Me.DbPagos.Columns.Count = 0 Then Exit Sub
+        For Each Fila As DataGridViewRow In Me.DbPagos.Rows
+            Dim Img As Image = TryCast(Fila.Cells(0).Value, Image)
+            If Img IsNot Nothing Then
+                Fila.Cells(0).Value = Nothing
+                Img.Dispose()
+            End If
+        Next
     End Sub
     Private Sub PagoCtrlNew_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Tbltop.BackColor = MyColorD3xD
