@@ -183,10 +183,10 @@ Partial Public Class PagoCtrlNew
                         Dim NxDocPagado As Double = derunDoc(7)
                         Dim PorcentDesc As Object = Val(derunDoc(8))
 
-                        ' This takes field 5 of every non-empty entry, so it ends up holding the
+                        ' This takes field 6 of every non-empty entry, so it ends up holding the
                         ' last entry's value. It is reset to "0" when more than one document was
                         ' paid.
-                        SoloUnNumeroDeFactura = NombreLocalOProveedor
+                        SoloUnNumeroDeFactura = NumeroFacturaDoc
                         ' A paid field of 0 means the document is paid in full. When the field is
                         ' set and the remainder covers the debt, the field's value is used as it
                         ' stands.
