@@ -119,6 +119,7 @@ Partial Public Class PagoCtrlNew
                 ' Document numbers are cut to 20 characters.
                 If ReportarDocumentoIngreso(CtrlInterno, TipoDoc, Strings.Left(CtrlDoC, 20), Val(lbllocalid.Text), Clientes.txtnombre.Text, Clientes.txtrif.Text, Clientes.txtdir.Text, Clientes.txttel.Text, Doc) = True Then
                     MsgBox("¡Pago Registrado correctamente!", MsgBoxStyle.Information, "Pagos realizados")
+                    Grabado = (cartn > 0)
                     Dim accion As String = " Cobro Documento (" & CtrlDoC & ") Cliente: " & Clientes.txtrif.Text & "-" & Strings.Left(Clientes.txtnombre.Text, 7) & "..."
                     If chkrecibo.CheckState = CheckState.Checked Then
                         Dim tasacambioint As Double = LocalTasaCambio
@@ -152,7 +153,6 @@ Partial Public Class PagoCtrlNew
                     End If
                 End If
                 Clientes.FindCliente(lbllocalid.Text, 0)
-                Grabado = True
             Case 2  'pagos adelantados
                 ' The paid amount is converted at the collection rate of the chosen currency
                 ' before it is credited. Grabado is set only when both the credit and the report
@@ -278,10 +278,10 @@ Partial Public Class PagoCtrlNew
                     Grabado = True
                 End If
         End Select
-        ' Runs for every case that reaches the end, including when nothing was saved.
-        Inst_Marcar_PagosPorPedidos(CtrlInterno, Main.LblFecaja.Text, True, DevTipoDocumentoSoloPagosByte(LblTipoDoc.Text))
-        GavetaOpenIt(0)
+        ' Runs only for a case that saved.
         If Grabado = True Then
+            Inst_Marcar_PagosPorPedidos(CtrlInterno, Main.LblFecaja.Text, True, DevTipoDocumentoSoloPagosByte(LblTipoDoc.Text))
+            GavetaOpenIt(0)
             ' Rows are cleared only when the operation saved. FormClosing refuses to close while
             ' rows remain, so after a failed save the Close calls below are cancelled and the form
             ' stays open.
@@ -303,7 +303,7 @@ Partial Public Class PagoCtrlNew
 
             End If
         End If
-        Close() : Dispose()
+        Close() : If IsDisposed = False AndAlso DbPagos.RowCount = 0 Then Dispose()
     End Sub
 
     Private Sub PagoCtrlNew_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
