@@ -113,6 +113,11 @@ Partial Public Class PagoNew
         Try
             MyAdapter.Fill(MyData)
             ' Clearing happens after Fill, so a failed query keeps the previous rows in the grid.
+            For Each oldRow As DataGridViewRow In DbPagos.Rows
+                Dim oldImg As Image = TryCast(oldRow.Cells(0).Value, Image)
+                oldRow.Cells(0).Value = Nothing
+                If oldImg IsNot Nothing Then oldImg.Dispose()
+            Next
             DbPagos.Rows.Clear()
 
             Dim i As Integer
@@ -177,6 +182,7 @@ Partial Public Class PagoNew
         Catch ex As Exception
 
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 End Class
