@@ -126,13 +126,6 @@ Partial Public Class PagoNew
     End Sub
 
     Private Sub Pagos_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' The IGTF shown here is taken back off the sale and its total recomputed, so it is not
-        ' kept once the user leaves this screen.
-        If lbltotigtf.Text <> 0 Then
-            ventas.lbligtf.Text = 0
-            ventas.AutosumaFac()
-        End If
-
         ' A payment equal to or above the total (e.g. 100.00 paid on 100.00) counts as complete;
         ' leaving then needs a warning, a Yes answer and an allowed HrespA, otherwise the close is
         ' cancelled.
@@ -157,6 +150,13 @@ Partial Public Class PagoNew
             PlugDoneExit = True
             e.Cancel = False
 
+        End If
+
+        ' The IGTF shown here is taken back off the sale and its total recomputed, so it is not
+        ' kept once the user leaves this screen.
+        If lbltotigtf.Text <> 0 Then
+            ventas.lbligtf.Text = 0
+            ventas.AutosumaFac()
         End If
 
         'Cleaning
