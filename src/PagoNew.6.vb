@@ -423,6 +423,7 @@ Partial Public Class PagoNew
         LblIdentifica.Text = 0
         LblJuridico.Text = 0
         LblContribuyente.Text = 0
+        TxtRif.Text = ""
         TxtRif.Tag = ""
         lblultimafecha.Text = ""
         lblagente.Text = 0
