@@ -66,6 +66,7 @@ Partial Public Class PagoNew
 
 
                 lblSeguro.Text = MyData.Rows(0).Item("aseguro").ToString
+                retval = True
 
 
             End If
