@@ -33,11 +33,11 @@ Partial Friend Class Pagos
                 LimpiarClientes()
                 LockClientesAqui(False)
             Else
-                lblinforma.Text = "¡Encontrado (" & Microsoft.VisualBasic.Left(txtrifcaja.Text, 10) & " ...!)"
                 Dim Datos() As String = Split(Linea, "|")
                 lblidcl.Text = Val(Datos(0))
                 txtnombrecaja.Text = Datos(1)
                 txtrifcaja.Text = Datos(2)
+                lblinforma.Text = "¡Encontrado (" & Microsoft.VisualBasic.Left(txtrifcaja.Text, 10) & " ...!)"
                 txtdircaja.Text = Datos(3)
                 txttelcaja.Text = Datos(4)
                 txtemail.Text = Datos(5)
