@@ -182,9 +182,9 @@ Partial Friend Class Pagos
             ' characters, Persona Natural).
             Dim resultRifCi As String = Replace(Replace(Me.txtrifcaja.Text, "-", ""), ".", "")
             If Len(resultRifCi) > 9 Then
-                Me.cmbcontribuye.Text = "Persona Jurídica"
+                Me.cmbjuridica.Text = "Persona Jurídica"
             Else
-                Me.cmbcontribuye.Text = "Persona Natural"
+                Me.cmbjuridica.Text = "Persona Natural"
             End If
         End If
     End Sub
