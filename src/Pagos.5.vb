@@ -41,7 +41,7 @@ Partial Class Pagos
             ' checks let them through, otherwise they become Chr(0) and are dropped.
             Case "0"c To "9"c, ChrW(8), ChrW(13), "-"c
             Case Else
-                If (e.KeyChar < "c"c) OrElse (e.KeyChar > "z"c) Then
+                If (e.KeyChar < "a"c) OrElse (e.KeyChar > "z"c) Then
                     If e.KeyChar < "A"c OrElse e.KeyChar > "Z"c Then
                         e.KeyChar = Chr(0)
                     End If
