@@ -43,22 +43,22 @@ Partial Friend Class Pagos
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If Max_ReC Then
             FrmDesc.Text = "Recargos"
-            ' The dialog is prefilled only when a surcharge percentage already exists. Otherwise
-            ' it opens without these values.
+            ' Entered payments are cleared and the base is set every time. The percentage and
+            ' amount are prefilled only when a surcharge percentage already exists.
+            ClearPagos()
+            ClearParametros()
+            Call SumaPagos()
             If CDbl(lblrper.Text) > 0 Then
-                ClearPagos()
-                ClearParametros()
-                Call SumaPagos()
                 FrmDesc.txtporcent.Text = Format(CDbl(lblrper.Text), "0.00")
                 FrmDesc.txtbsespecific.Text = lblrecar.Text
-                ' The surcharge base is the subtotal less the discount and less the surcharge
-                ' already shown in ventas. For example, a subtotal of 100.00 with a discount of
-                ' 10.00 and a surcharge of 5.00 gives a base of 85.00, formatted to decTot
-                ' decimals.
-                If IsNumeric(ventas.LBLSUBtotal.Text) Then
-                    'CAlculo Real Del valor Base
-                    FrmDesc.lblbasecalculo.Text = My_Formati(CDbl(ventas.LBLSUBtotal.Text) - CDbl(ventas.lbldesc.Text) - CDbl(ventas.lblrecarga.Text), decTot, 0)
-                End If
+            End If
+            ' The surcharge base is the subtotal less the discount and less the surcharge
+            ' already shown in ventas. For example, a subtotal of 100.00 with a discount of
+            ' 10.00 and a surcharge of 5.00 gives a base of 85.00, formatted to decTot
+            ' decimals.
+            If IsNumeric(ventas.LBLSUBtotal.Text) Then
+                'CAlculo Real Del valor Base
+                FrmDesc.lblbasecalculo.Text = My_Formati(CDbl(ventas.LBLSUBtotal.Text) - CDbl(ventas.lbldesc.Text) - CDbl(ventas.lblrecarga.Text), decTot, 0)
             End If
             FrmDesc.ShowDialog()
         End If
@@ -562,6 +562,10 @@ Partial Friend Class Pagos
     End Sub
 
     Private Sub AlternarPagoExactoPagoMultipleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AlternarPagoExactoPagoMultipleToolStripMenuItem.Click
+        If AlertadePagoPrevio = 1 Then
+            MsgBox("¡Existe un pago previo aprovado no se pueden cambiar las formas de pago!", MsgBoxStyle.Exclamation, "Medios de pagos aprobados parcialmente")
+            Exit Sub
+        End If
         If rbexacto.Checked Then
             rbmultiple.Checked = True
         Else
