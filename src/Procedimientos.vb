@@ -81,6 +81,7 @@ Public Class Procedimientos
             LimpiarDatos()
             If MyData.Rows.Count > 0 Then
                 lblCartaAvalOriginal.Text = MyData.Rows(0).Item("aval").ToString
+                ncarta = True
                 ' These are emptied so LocalPaciente refills them from pacientes. They stay empty
                 ' if the row's patient id is 0.
                 Txtci.Text = ""
@@ -185,7 +186,7 @@ Public Class Procedimientos
         If TxtCartaAval.Text = "" Then Exit Sub
         If TxtCliente.Text = "" Then Exit Sub
         If TxtIntervencion.Text = "" Then Exit Sub
-        If Val(lblIdPaciente.Text) = 0 Then MsgBox("¡No se puede almacenar una Carta Aval sin un ID de paciente!", vbExclamation, "Debe existir un paciente registrado")
+        If Val(lblIdPaciente.Text) = 0 Then MsgBox("¡No se puede almacenar una Carta Aval sin un ID de paciente!", vbExclamation, "Debe existir un paciente registrado") : Exit Sub
         ' PagoNew is updated before the save, so it gets these values even if
         ' Inst_CreaEditaCartaAval fails.
         If Donderesondo = 1 Then
