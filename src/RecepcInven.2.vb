@@ -138,7 +138,7 @@ Partial Public Class RecepcInven
     End Sub
 
     Private Sub db1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles db1.KeyPress
-        If dbhistoric.Rows.Count = 0 Then Exit Sub
+        If db1.Rows.Count = 0 Then Exit Sub
         If e.KeyChar = Chr(Keys.Enter) Then Subhacer()
     End Sub
 
@@ -302,7 +302,7 @@ Partial Public Class RecepcInven
                     ' reset below is skipped.
                     Exit Sub
                 End If
-                If GuardaRecepcCompraAqui(0) Then MsgBox("¡Recepción Guardada Satisfactoriamente!", MsgBoxStyle.Information, "Recepción en Proceso almacenada")
+                If GuardaRecepcCompraAqui(0) Then MsgBox("¡Recepción Guardada Satisfactoriamente!", MsgBoxStyle.Information, "Recepción en Proceso almacenada") Else Exit Sub
             End If
         End If
 
@@ -466,11 +466,10 @@ Partial Public Class RecepcInven
         If Not ConectaLe(Ser_localHost, UserDordaBexRoot, PassDordaBexRoot, DBGlobal) Then Return False
         MyData = New DataTable
         MyCommand.Connection = CoN
-        ' Only the stored RIF has its hyphens removed, so a search value that still contains
-        ' hyphens never matches.
+        ' Both the stored RIF and the search value have their hyphens removed before comparing.
         MyCommand.CommandText = "select sproid, snombre, srif from proveedores where replace(srif,'-','') = @rif;"
         MyCommand.Parameters.Clear()
-        MyCommand.Parameters.AddWithValue("@rif", bfind)
+        MyCommand.Parameters.AddWithValue("@rif", bfind.Replace("-", ""))
         MyAdapter.SelectCommand = MyCommand
         Dim res As Boolean
 
