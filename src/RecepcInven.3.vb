@@ -344,6 +344,7 @@ Partial Public Class RecepcInven
                 End If
                 If Nreproes = True Then MsgBox("Archivo Exportado Satisfactoriamente", MsgBoxStyle.Information, "Proceso Satisfactorio")
             Catch ex As Exception
+                MsgBox("No se pudo exportar el archivo: " & ex.Message, MsgBoxStyle.Critical, "Error al Exportar")
             End Try
         End If
     End Sub
