@@ -386,8 +386,8 @@ Partial Public Class RecepcInven
                     EnVenta = PriceInDifMoneyUPS(EnVenta, Valorcambio)
                 End If
                 ' The cost is the price, converted to the local currency when needed, times the
-                ' column 0 quantity. For example, 2.5 × 4 = 10.
-                Dim Totalgasto As Double = EnPrice * CDbl(db1.Item(0, conx).Value)
+                ' column 14 quantity. For example, 2.5 × 4 = 10.
+                Dim Totalgasto As Double = EnPrice * CDbl(db1.Item(14, conx).Value)
 
                 Dim desde As String = db1.Item(15, conx).Value
                 Dim Elarray(0 To 11) As Double
@@ -405,18 +405,18 @@ Partial Public Class RecepcInven
                 End If
 
                 ' Only slots 0 to 10 are passed on. The stock quantity comes from column 14, while
-                ' the log below uses column 0 times column 9.
+                ' the log below uses column 14 times column 9.
                 If IngresarInv.Set_IncluirExcluirExistProducts(db1.Item(1, conx).Value, Cantidaditems, FactorUnids, EnPrice, Elarray(0), Elarray(1), Elarray(2), Elarray(3), Elarray(4), Elarray(5), Elarray(6), Elarray(7), Elarray(8), Elarray(9), Elarray(10), "Recepción a: " & Microsoft.VisualBasic.Left(txtprov.Text, 40), txtnumfac.Text, 0, Val(lblrecepnro.Text)) = True Then
                     CuantasOK += 1
-                    ' The logged quantity is in base units: column 0 times the factor in column 9.
+                    ' The logged quantity is in base units: column 14 times the factor in column 9.
                     ' For example, 3 received at factor 12 logs 36.
-                    InformaAlModificarInventario(Main.LblFecaja.Text, 0, db1.Item(1, conx).Value, db1.Item(2, conx).Value, CDbl(db1.Item(0, conx).Value) * CDbl(db1.Item(9, conx).Value), Totalgasto, Totalgasto, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Recepción de Factura " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, YoSoy, False, 0)
+                    InformaAlModificarInventario(Main.LblFecaja.Text, 0, db1.Item(1, conx).Value, db1.Item(2, conx).Value, Cantidaditems * FactorUnids, Totalgasto, Totalgasto, Main.LblFecaja.Text, PrepararFormatoTimeFree(Main.lblhora.Text), "Recepción de Factura " & txtnumfac.Text & " " & Microsoft.VisualBasic.Left(txtprov.Text, 20), UsuarioEnMemoriaTemporal, YoSoy, False, 0)
                 End If
             Next
 
-            ' True if at least one row posted. Rows whose posting returned False are not reported
-            ' to the caller.
-            If CuantasOK > 0 Then Return True Else Return False
+            ' True only if every row posted. Any row whose posting returned False makes the
+            ' result False.
+            If CuantasOK > 0 AndAlso CuantasOK = db1.Rows.Count Then Return True Else Return False
 
 
         Catch ex As Exception
