@@ -49,6 +49,8 @@ WHERE " & MyWhere1 & " GROUP BY
         Try
             MyAdapter.Fill(MyData)
             MyCommand.Parameters.Clear()
+            Lreports.dbh.Columns.Clear()
+            Lreports.dbh.Rows.Clear()
             If MyData.Rows.Count > 0 Then
                 With Lreports.dbh
                     .Columns.Clear()
