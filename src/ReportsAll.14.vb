@@ -23,6 +23,7 @@ Partial Public Class ReportsAll
             ' An off-screen grid holds the rows so the codes can be swapped for names in place
             ' before the text is built.
             Dim dbh As New DataGridView
+            dbh.AllowUserToAddRows = False
             dbh.Columns.Clear()
             dbh.Rows.Clear()
             dbh.Columns.Add(0, "Talla")
@@ -39,8 +40,8 @@ Partial Public Class ReportsAll
                     xif = Reemplazardecimales(MyData.Rows(i).Item("tfexiste").ToString)
                     dbh.Rows.Add(MyData.Rows(i).Item("tcftalla").ToString, MyData.Rows(i).Item("tfccolor").ToString, xif)
                 Next
-                CN_Close(CoN)
             End If
+            CN_Close(CoN)
             For i = 0 To dbh.Rows.Count - 1
                 dbh(0, i).Value = DevTallaName(dbh(0, i).Value)
                 ' The colour code goes through Val first, so non-numeric text is looked up as 0.
