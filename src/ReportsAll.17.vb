@@ -59,7 +59,7 @@ Partial Public Class ReportsAll
                             Dim ffbase4 = CDbl(MyData.Rows(r)("fbase4").ToString)
                             Dim ffbasemoney0 = CDbl(0)
                             Dim ffvuelto = CDbl(MyData.Rows(r)("fameri").ToString)
-                            Dim total As Double = ffbase1 + ffbase2 + ffbase3 + ffbase4 + ffbasemoney0
+                            Dim total As Double = fftax + ffbase1 + ffbase2 + ffbase3 + ffbase4 + ffbasemoney0
                             ' Any condition other than "CONTADO", including an empty one, is
                             ' counted as credit.
                             If MyData.Rows(r)("fcondicion").ToString = "CONTADO" Then
@@ -85,6 +85,7 @@ Partial Public Class ReportsAll
                 CN_Close(CoN)
             Catch ex As Exception
                 CN_Close(CoN)
+                Lreports.dbh.Rows.Add("Error al leer las ventas: " & ex.Message, "", "")
             End Try
         End If
 
@@ -131,35 +132,36 @@ Partial Public Class ReportsAll
                 MyAdapter.Fill(MyData)
                 If MyData.Rows.Count > 0 Then
                     Dim r As Integer = 0
-                    ' Each row overwrites these values instead of adding to them. Rows come newest
-                    ' first, so the figures left after the loop are from the last row read, the
-                    ' earliest date in the range. That row's exchange rate also replaces the
-                    ' default rate.
+                    ' Rows come newest first. The initial inventory is overwritten on each row, so
+                    ' it is left from the last row read, the earliest date in the range. Each row
+                    ' holds the movements of the month so far, so the final inventory and the
+                    ' movements come from the first row, the newest date. The earliest row's
+                    ' exchange rate replaces the default rate.
                     For r = 0 To MyData.Rows.Count - 1
                         itasacambio = CDbl(MyData.Rows(r)("itasacambio").ToString)
                         itarinv = CDbl(MyData.Rows(r)("istarinv").ToString)
                         itarinv_qty = CDbl(MyData.Rows(r)("istarinv_qty").ToString)
 
-                        ifinalinv = CDbl(MyData.Rows(r)("ifinalinv").ToString)
-                        ifinalinv_qty = CDbl(MyData.Rows(r)("ifinalinv_qty").ToString)
+                        If r = 0 Then ifinalinv = CDbl(MyData.Rows(r)("ifinalinv").ToString)
+                        If r = 0 Then ifinalinv_qty = CDbl(MyData.Rows(r)("ifinalinv_qty").ToString)
 
-                        iininv = CDbl(MyData.Rows(r)("iininv").ToString)
-                        iininv_qty = CDbl(MyData.Rows(r)("iininv_qty").ToString)
+                        If r = 0 Then iininv = CDbl(MyData.Rows(r)("iininv").ToString)
+                        If r = 0 Then iininv_qty = CDbl(MyData.Rows(r)("iininv_qty").ToString)
 
-                        ioutvinv = CDbl(MyData.Rows(r)("ioutvinv").ToString)
-                        ioutvinv_qty = CDbl(MyData.Rows(r)("ioutvinv_qty").ToString)
+                        If r = 0 Then ioutvinv = CDbl(MyData.Rows(r)("ioutvinv").ToString)
+                        If r = 0 Then ioutvinv_qty = CDbl(MyData.Rows(r)("ioutvinv_qty").ToString)
 
-                        ioutajinv = CDbl(MyData.Rows(r)("ioutajinv").ToString)
-                        ioutajinv_qty = CDbl(MyData.Rows(r)("ioutajinv_qty").ToString)
+                        If r = 0 Then ioutajinv = CDbl(MyData.Rows(r)("ioutajinv").ToString)
+                        If r = 0 Then ioutajinv_qty = CDbl(MyData.Rows(r)("ioutajinv_qty").ToString)
 
-                        iinprodinv = CDbl(MyData.Rows(r)("iinprodinv").ToString)
-                        iinprodinv_qty = CDbl(MyData.Rows(r)("iinprodinv_qty").ToString)
+                        If r = 0 Then iinprodinv = CDbl(MyData.Rows(r)("iinprodinv").ToString)
+                        If r = 0 Then iinprodinv_qty = CDbl(MyData.Rows(r)("iinprodinv_qty").ToString)
 
-                        ioutprodinv = CDbl(MyData.Rows(r)("ioutprodinv").ToString)
-                        ioutprodinv_qty = CDbl(MyData.Rows(r)("ioutprodinv_qty").ToString)
+                        If r = 0 Then ioutprodinv = CDbl(MyData.Rows(r)("ioutprodinv").ToString)
+                        If r = 0 Then ioutprodinv_qty = CDbl(MyData.Rows(r)("ioutprodinv_qty").ToString)
 
-                        isendsuc = CDbl(MyData.Rows(r)("isendsuc").ToString)
-                        isendsuc_qty = CDbl(MyData.Rows(r)("isendsuc_qty").ToString)
+                        If r = 0 Then isendsuc = CDbl(MyData.Rows(r)("isendsuc").ToString)
+                        If r = 0 Then isendsuc_qty = CDbl(MyData.Rows(r)("isendsuc_qty").ToString)
                     Next
                     finventary = True
                 End If
@@ -258,7 +260,7 @@ Partial Public Class ReportsAll
             If sValue > 0 Then
                 sValuemon1 = PriceInDifMoneyDownS(sValue, itasacambio)
                 If ntipo = 0 Then
-                    Lreports.dbh.Rows.Add("Costo de Salidas por Producción", My_Formati(sValue, decTot, 1), My_Formati(sValuemon1, decTot, 1))
+                    Lreports.dbh.Rows.Add("Costo de Salidas por Envíos a Sucursales", My_Formati(sValue, decTot, 1), My_Formati(sValuemon1, decTot, 1))
                 End If
             End If
 
@@ -305,6 +307,8 @@ Partial Public Class ReportsAll
                 CN_Close(CoN)
             Catch ex As Exception
                 CN_Close(CoN)
+                Lreports.dbh.Rows.Add("Error al leer los gastos: " & ex.Message, "", "")
+                fgastos = True
             End Try
         End If
         If fgastos = False Then
