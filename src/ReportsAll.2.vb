@@ -92,12 +92,12 @@ Partial Public Class ReportsAll
                 If vfi Then
                     If yesIva Then
                         Dim ivaSDbl As Double = DevTaxNowValorDbl(renglon(6))
-                        ' Column 15 is reduced by rate percent of itself. At 16%, 116 becomes 116
-                        ' - 18.56 = 97.44.
-                        renglon(15) = My_Formati(CDbl(renglon(15)) - (CDbl(renglon(15)) * CDbl(Format(ivaSDbl, "00.00"))) / 100, decTot, 0)
+                        ' Column 15 is divided by one plus the rate. At 16%, 116 becomes 116
+                        ' / 1.16 = 100.
+                        renglon(15) = My_Formati(CDbl(renglon(15)) / (1 + CDbl(Format(ivaSDbl, "00.00")) / 100), decTot, 0)
                         ' Column 22 is computed from the already reduced column 15, so these two
-                        ' lines must stay in this order. Continuing the example, 97.44 * 16 / 100
-                        ' = 15.59.
+                        ' lines must stay in this order. Continuing the example, 100 * 16 / 100
+                        ' = 16.
                         renglon(22) = My_Formati(CDbl(renglon(15)) * CDbl(Format(ivaSDbl, "00.00")) / 100, decTot, 0)
                     End If
                 End If
