@@ -102,7 +102,7 @@ Partial Public Class ReportsAll
         MyData = New DataTable
         MyCommand.Connection = CoN
 
-        MyCommand.CommandText = "select Fpedid, fnumero, fdate, ftipo, fclienten, fclienterif, fbase1, fbase2, fbase3, fbase4, fexento,fbase4t,fameri,fncd,fidvende, fvende, fcondicion, fpdesc from ventas where" + cadena + " Order By fdate ASC;"
+        MyCommand.CommandText = "select Fpedid, fnumero, fdate, ftipo, fclienten, fclienterif, fbase1, fbase2, fbase3, fbase4, fexento,fbase4t,fameri,fempty2,fncd,fidvende, fvende, fcondicion, fpdesc from ventas where" + cadena + " Order By fdate ASC;"
         MyCommand.Parameters.Clear()
         MyCommand.Parameters.AddWithValue("@fecha1", desde)
         MyCommand.Parameters.AddWithValue("@fecha2", hasta)
@@ -133,7 +133,7 @@ Partial Public Class ReportsAll
                     If cc Then
                         ' Column 7 takes the document's stored rate fameri, the divisor for the
                         ' Monex1 columns later on.
-                        VirtualGrid.Rows.Add(FechaFormatedCustomFromYMD(MyData.Rows(i).Item("fdate").ToString()), MyData.Rows(i).Item("fpedid").ToString(), MyData.Rows(i).Item("fnumero").ToString(), MyData.Rows(i).Item("ftipo").ToString(), MyData.Rows(i).Item("fclienten").ToString(), MyData.Rows(i).Item("fclienterif").ToString(), My_Formati(V1, decTot, 1), My_Formati(Reemplazardecimales(MyData.Rows(i).Item("fameri").ToString()), decTot, 1), My_Formati(0, decTot, 1))
+                        VirtualGrid.Rows.Add(FechaFormatedCustomFromYMD(MyData.Rows(i).Item("fdate").ToString()), MyData.Rows(i).Item("fpedid").ToString(), MyData.Rows(i).Item("fnumero").ToString(), MyData.Rows(i).Item("ftipo").ToString(), MyData.Rows(i).Item("fclienten").ToString(), MyData.Rows(i).Item("fclienterif").ToString(), My_Formati(V1, decTot, 1), My_Formati(Reemplazardecimales(MyData.Rows(i).Item("fameri").ToString()), decTot, 1), My_Formati(Reemplazardecimales(MyData.Rows(i).Item("fempty2").ToString()), decTot, 1))
                     End If
                     cont += 1
                 Next
@@ -195,6 +195,8 @@ Partial Public Class ReportsAll
                 Dim DMone As Double = VirtualGrid.Item(7, xx).Value
 
                 Dim TasaA As Double = VirtualGrid.Item(8, xx).Value
+                ' A document saved without its second rate uses the current rate of Monex2.
+                If TasaA = 0 Then TasaA = DevMonedaValorcambioInternaDBL(Monex2.ToString)
                 ' The third argument is the document's date, which its item lines carry.
                 Dim monto As Double = MontoGlobalDctComixProd(VirtualGrid.Item(1, xx).Value, VirtualGrid.Item(3, xx).Value, CStr(CDate(VirtualGrid.Item(0, xx).Value)), ndesoorec)
                 ' Documents whose lines add up to no discount or commission are left out of the
@@ -204,7 +206,7 @@ Partial Public Class ReportsAll
                     ' are swapped here to fall under "Documento" and "Nro. Doc.". Columns 10 to 13
                     ' divide by the rates; e.g. a total of 3600 and a monto of 72 at a rate of 36
                     ' give 100 and 2.
-                    Lreports.dbh.Rows.Add(VirtualGrid.Item(0, xx).Value, VirtualGrid.Item(1, xx).Value, VirtualGrid.Item(3, xx).Value, VirtualGrid.Item(2, xx).Value, VirtualGrid.Item(4, xx).Value, VirtualGrid.Item(5, xx).Value, My_Formati(CDbl(VirtualGrid.Item(6, xx).Value), decTot, 1), My_Formati(monto, decTot, 1), My_Formati(CDbl(VirtualGrid.Item(7, xx).Value), decTot, 1), My_Formati(CDbl(VirtualGrid.Item(8, xx).Value), decTot, 1), My_Formati(CDbl(VirtualGrid.Item(6, xx).Value) / DMone, decTot, 1), My_Formati(monto / DMone, decTot, 1), My_Formati(CDbl(VirtualGrid.Item(6, xx).Value) / TasaA, decTot, 1), My_Formati(monto / TasaA, decTot, 1))
+                    Lreports.dbh.Rows.Add(VirtualGrid.Item(0, xx).Value, VirtualGrid.Item(1, xx).Value, VirtualGrid.Item(3, xx).Value, VirtualGrid.Item(2, xx).Value, VirtualGrid.Item(4, xx).Value, VirtualGrid.Item(5, xx).Value, My_Formati(CDbl(VirtualGrid.Item(6, xx).Value), decTot, 1), My_Formati(monto, decTot, 1), My_Formati(CDbl(VirtualGrid.Item(7, xx).Value), decTot, 1), My_Formati(TasaA, decTot, 1), My_Formati(CDbl(VirtualGrid.Item(6, xx).Value) / DMone, decTot, 1), My_Formati(monto / DMone, decTot, 1), My_Formati(CDbl(VirtualGrid.Item(6, xx).Value) / TasaA, decTot, 1), My_Formati(monto / TasaA, decTot, 1))
                     cc = cc + 1
                 End If
             Next
