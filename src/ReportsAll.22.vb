@@ -369,7 +369,7 @@ Partial Public Class ReportsAll
                     ' These lines are split on "ø" and passed on tagged "x21", with their fields
                     ' joined by "|".
                     recarry = Split(Mid(linentrada, 2), "ø")
-                    If UBound(recarry) > 10 Then
+                    If UBound(recarry) > 14 Then
                         nrec = nrec & "x21|" & recarry(0) & "|" & recarry(1) & "|" & recarry(2) & "|" & recarry(3) & "|" & recarry(4) & "|" & recarry(5) & "|" & recarry(6) & "|" & recarry(7) & "|" & recarry(8) & "|" & recarry(9) & "|" & recarry(10) & "|" & recarry(11) & "|" & recarry(12) & "|" & recarry(13) & "|" & recarry(14) & "|" & recarry(15) & vbCrLf
                     End If
                 Else
