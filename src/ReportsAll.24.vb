@@ -119,19 +119,19 @@ Partial Public Class ReportsAll
         Lreports.lblp3.Text = My_Formati(suma(1), decTot, 1)
         ' The average rate is the converted total over the currency total. For example, 36000 over
         ' 1000 gives 36.
-        Dim cambio As Double = suma(1) / suma(0)
+        Dim cambio As Double = If(suma(0) = 0, 0, suma(1) / suma(0))
         Lreports.lblp4.Text = My_Formati(cambio, decTot, 1)
         Lreports.lblp6.Text = suma(5)
         Lreports.lblp7.Text = My_Formati(suma(3), decTot, 1)
         Lreports.lblp8.Text = My_Formati(suma(4), decTot, 1)
-        cambio = suma(4) / suma(3)
+        cambio = If(suma(3) = 0, 0, suma(4) / suma(3))
         Lreports.lblp9.Text = My_Formati(cambio, decTot, 1)
         ' Total operations are inflow rows plus outflow rows.
         Lreports.lblp10.Text = suma(2) + suma(5)
         ' The net currency amount is inflows minus outflows.
         Lreports.lblp11.Text = My_Formati(suma(0) - suma(3), decTot, 1)
         Lreports.lblp12.Text = My_Formati(suma(1) - suma(4), decTot, 1)
-        cambio = (suma(1) + suma(4)) / (suma(0) - suma(3))
+        cambio = (suma(1) + suma(4)) / (suma(0) + suma(3))
         Lreports.lblp13.Text = My_Formati(cambio, decTot, 1)
 
     End Sub
