@@ -235,9 +235,9 @@ Partial Public Class ReportsAll
             If IsNumeric(Lreports.dbh.Item(3, i).Value) = True Then
                 a(0) = a(0) + Lreports.dbh.Item(3, i).Value
             End If
-            If IsNumeric(Lreports.dbh.Item(4, i).Value) = True Then
+            If IsNumeric(Lreports.dbh.Item(4, i).Value) = True AndAlso IsNumeric(Lreports.dbh.Item(3, i).Value) = True Then
                 ' Cost is the unit value in column 4 times the quantity in column 3. For example,
-                ' 5 units at 2.50 add 12.50. Only column 4 is checked as numeric here.
+                ' 5 units at 2.50 add 12.50. Columns 3 and 4 are both checked as numeric here.
                 a(1) = a(1) + Lreports.dbh.Item(4, i).Value * Lreports.dbh.Item(3, i).Value
             End If
         Next
