@@ -11,9 +11,10 @@ Partial Public Class ReportsAll
     ''' suma(6), which map to lblp1 through lblp6.
     ''' </summary>
     Private Sub SumaAuditoriaExis()
-        ' An empty grid returns before BorrarAqui and before any label is set, so labels keep
-        ' whatever the previous run left in them.
+        ' An empty grid calls BorrarAqui and returns before any label is set, so no totals
+        ' from the previous run remain.
         If Lreports.dbh.RowCount = 0 Then
+            Lreports.BorrarAqui()
             Return
         End If
         Dim a As Integer
@@ -71,7 +72,7 @@ Partial Public Class ReportsAll
     ''' Sumatoria y columnas a transformar precio para Reporte Transacciones
     ''' </summary>
     Private Sub SumaRepTrMoney()
-        ' An empty grid leaves the previous labels untouched, as in SumaAuditoriaExis.
+        ' An empty grid leaves the previous labels untouched.
         If Lreports.dbh.RowCount = 0 Then
             Return
         End If
