@@ -229,7 +229,10 @@ Partial Public Class ReportsAll
             Dim tqx As Boolean = False
             ' When no sales are found, this returns before the grid is cleared, so the previous
             ' report stays on screen.
-            If MyData.Rows.Count = 0 Then Return False
+            If MyData.Rows.Count = 0 Then
+                CN_Close(CoN)
+                Return False
+            End If
 
             Lreports.dbh.Columns.Clear()
             Lreports.dbh.Rows.Clear()
