@@ -52,9 +52,9 @@ Partial Public Class ReportsAll
                 ReDim lineaReport(22)
                 x.Length = 0
                 x.Append(LineInput(1))
-                ' Nine appended tabs add ten fields, but index 16 is read below. A line with fewer
-                ' than eight fields throws, and the catch returns False for the whole report.
-                lineaReport = Split(x.ToString + Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9), Chr(9))
+                ' Sixteen appended tabs guarantee at least seventeen fields, so indexes 0 to 16
+                ' exist even on an empty line.
+                lineaReport = Split(x.ToString + Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9) & Chr(9), Chr(9))
                 ' Only lines whose Salidas field (index 11) is numeric are kept, so headers and
                 ' blank lines are skipped.
                 If IsNumeric(lineaReport(11)) Then
@@ -112,7 +112,7 @@ Partial Public Class ReportsAll
             Else
                 CostoTot2 = "Total Salidas S/" & IVApais.ToString & " " & Mone.ToString
             End If
-            Lreports.dbh.Columns.Add(9, CostoTot2 & Mone.ToString)
+            Lreports.dbh.Columns.Add(9, CostoTot2)
             Lreports.dbh.Columns.Add(10, "Costo Salidas" & Mone.ToString)
             Lreports.dbh.Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lreports.dbh.Columns(9).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -224,7 +224,7 @@ Partial Public Class ReportsAll
             Else
                 CostoTot2 = "Total Salidas S/" & IVApais.ToString & " " & Mone.ToString
             End If
-            Lreports.dbh.Columns.Add(9, CostoTot2 & Mone.ToString)
+            Lreports.dbh.Columns.Add(9, CostoTot2)
             Lreports.dbh.Columns.Add(10, "Costo Salidas" & Mone.ToString)
             Lreports.dbh.Columns(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lreports.dbh.Columns(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -234,12 +234,11 @@ Partial Public Class ReportsAll
             n = Lreports.dbhResult.RowCount - 1
             If n > 80 Then n = 80
             For nn = 0 To n
-                ' If column 9 is not numeric, losalidas keeps the previous row's value, or 0 on
-                ' the first row.
-                If IsNumeric(Lreports.dbhResult(9, nn).Value) Then
+                ' If column 9 is not numeric or Salidas is 0, losalidas is 0 for this row.
+                losalidas = 0
+                If IsNumeric(Lreports.dbhResult(9, nn).Value) AndAlso CDbl(Lreports.dbhResult(7, nn).Value) <> 0 Then
                     ' Average cost is total cost divided by quantity, so 150 over 3 gives 50. With
-                    ' condiciona False every Salidas is 0, and this Double division gives Infinity
-                    ' or NaN instead of throwing.
+                    ' condiciona False every Salidas is 0, so the division is skipped.
                     losalidas = CDbl(Lreports.dbhResult(9, nn).Value) / CDbl(Lreports.dbhResult(7, nn).Value)
                 End If
 
@@ -294,9 +293,10 @@ Partial Public Class ReportsAll
                 ReDim lineaReport(15)
                 x.Length = 0
                 x.Append(LineInput(1))
-                ' Four appended tabs add five fields, but index 13 is read. A line with fewer than
-                ' ten fields throws into the catch.
+                ' Four appended tabs add five fields, and index 13 is read. A line with fewer than
+                ' ten fields is skipped.
                 lineaReport = Split(x.ToString + Chr(9) & Chr(9) & Chr(9) & Chr(9), Chr(9))
+                If UBound(lineaReport) < 13 Then Continue Do
                 Dim nfile2 As String = Replace(nfile, "-", "/")
                 Dim sigue As Boolean = False
                 ' The first character of field 0 is dropped. This trimmed value is both compared
