@@ -107,11 +107,11 @@ Partial Public Class ReportsAll
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito2").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito3").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito4").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
-                    CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito5").ToString), 5, 0))) +
+                    CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito5").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito6").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito7").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito8").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
-                    CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito9").ToString), 5, 0))) +
+                    CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito9").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(CDbl(MyData.Rows(i).Item("pdeposito10").ToString), CShort(DevFormatoUnidadINT(MyData.Rows(i).Item("pmedida").ToString)), 0)))
                 ' The recorded total is pexiste plus pcomprometido plus pproduce plus the sum of
                 ' the ten deposit columns.
