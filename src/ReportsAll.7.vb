@@ -68,11 +68,11 @@ Partial Public Class ReportsAll
                     Dim dep2 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito2").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep3 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito3").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep4 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito4").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
-                    Dim dep5 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito5").ToString, 5, 0)))
+                    Dim dep5 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito5").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep6 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito6").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep7 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito7").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep8 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito8").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
-                    Dim dep9 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito9").ToString, 5, 0)))
+                    Dim dep9 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito9").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
                     Dim dep10 As Double = CDbl(Reemplazardecimales(My_Formati(MyData.Rows(d)("pdeposito10").ToString, DevFormatoUnidadINT(MyData.Rows(d)("pmedida").ToString), 0)))
 
                     ' Total stock is the local stock plus all ten depots.
