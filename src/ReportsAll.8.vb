@@ -166,7 +166,7 @@ Partial Public Class ReportsAll
                     ElseIf comitem = 1 Then
                         tmpcodx = _EncuentraResultadoNew(gq(1, n).Value, 1, 1, gq(3, n).Value, 3)
                     ElseIf comitem = 2 Then
-                        tmpcodx = _EncuentraResultadoNew(gq(1, n).Value, 1, 1, gq(24, n).Value, 24)
+                        tmpcodx = _EncuentraResultadoNew(gq(1, n).Value, 1, 1, gq(24, n).Value, 10)
                     End If
 
                     ' Column 4 is the line total, not the unit price. The order discount percent
@@ -190,7 +190,7 @@ Partial Public Class ReportsAll
                             VirtualGrid.Rows.Add((CDbl(gq(0, n).Value) * AnulaPedidoAtributo), gq(1, n).Value, gq(2, n).Value, gq(3, n).Value,
                                                  My_Formati(pricev, decTot, 1),
                                                  gq(5, n).Value, gq(6, n).Value, gq(7, n).Value,
-                                                 gq(8, n).Value, gq(11, n).Value)
+                                                 gq(8, n).Value, gq(11, n).Value, gq(24, n).Value, "", "", gq(13, n).Value)
                             tmp_row = tmp_row + 1
                         Catch ex As Exception
 
@@ -248,7 +248,7 @@ Partial Public Class ReportsAll
                                       VirtualGrid(5, n).Value, VirtualGrid(0, n).Value,
                                       My_Formati(VirtualGrid(4, n).Value, decTot, 1),
                                       My_Formati(VirtualGrid(9, n).Value, decTot, 1),
-                                      TaxvalCalc, VirtualGrid(6, n).Value, DevTipoProdSTR(Val(VirtualGrid(13, n).Value)))
+                                      TaxvalCalc, VirtualGrid(6, n).Value, DevTipoProdVendidoSTR(Val(VirtualGrid(13, n).Value)))
             Next
 
             ' Sorted by product name.
@@ -358,7 +358,7 @@ Partial Public Class ReportsAll
                     ' values: "-" and "12.5" become -12.5. Quantity, line total and cost get the
                     ' same prefix, so NCD lines subtract from the sums.
                     Dim nprice As Double = multipliT + Reemplazardecimales(MyData.Rows(n)("dv_priceunit").ToString())
-                    Dim ntextotal As Double = multipliT + My_Formati(nprice * cantoriginal, decTot, 0)
+                    Dim ntextotal As Double = My_Formati(nprice * cantoriginal, decTot, 0)
                     wH(3) = My_Formati(nprice, decTot, 1)
                     wH(4) = My_Formati(ntextotal, decTot, 1)
                     Dim pestd As Integer = Val(MyData.Rows(n)("dv_taxid").ToString())
