@@ -125,11 +125,11 @@ Partial Public Class ReportsAll
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito2").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito3").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito4").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
-                    CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito5").ToString, 5, 0))) +
+                    CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito5").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito6").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito7").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito8").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
-                    CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito9").ToString, 5, 0))) +
+                    CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito9").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0))) +
                     CDbl(Reemplazardecimales(My_Formati(MyData.Rows(i)("pdeposito10").ToString, DevFormatoUnidadINT(MyData.Rows(i)("pmedida").ToString), 0)))
 
                 If todos = 1 Then
