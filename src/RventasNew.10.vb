@@ -259,8 +259,8 @@ Partial Public Class RventasNew
                 TotalGjle += lxxproducto.NTotalSalidas
                 MonVentaTotal += lxxproducto.NPrecioVenta
                 MonTotExisten += Existencia
-                ' This adds the unit cost PCosto, not TotalCostoProducto.
-                MonTotCosto += PCosto
+                ' This adds the stock cost TotalCostoProducto, matching column 7.
+                MonTotCosto += TotalCostoProducto
                 MontodepartamentoPromedio += PCostox100
                 ' Items with an empty code are listed but not counted in Total Items.
                 If Codigoproducto <> "" Then Yxi += 1
