@@ -274,7 +274,8 @@ Partial Public Class RventasNew
 
                     ' The average price is the accumulated sale amount divided by the absolute net
                     ' quantity. Example: 255 over 3 units gives 85.
-                    Dim preciovent As Double = i3.NPrecioVenta / Cantidadreg
+                    Dim preciovent As Double = 0
+                    If Cantidadreg > 0 Then preciovent = i3.NPrecioVenta / Cantidadreg
 
                     Lreports.dbh.Rows.Add({ProdId, i3.NDescripcion, IdMarca, My_Formati(TotalSalida1, DevFormatoUnidadINT(i3.Nmedida), 1),
                                           My_Formati(preciovent, decTot, 1),
@@ -286,7 +287,7 @@ Partial Public Class RventasNew
                     TotalVtaUni += i3.NPrecioVenta
 
                     totalExistenciaTot += ExistenciaActual
-                    totalCostosTot += pcostoActual
+                    totalCostosTot += TotExistenciasCosto
                     totalCostosGeneral += PrecioCosto1
                     ' Only products with a non-empty code are counted as items.
                     If ProdId <> "" Then CuentaItems += 1
