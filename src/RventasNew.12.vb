@@ -8,7 +8,7 @@ Partial Public Class RventasNew
     ''' <summary>
     ''' Walks every row of Db1 and picks the totals by the document type in column 1. It fills the
     ''' lt/lte panel with tax bases and taxes, and the LblTit/LblCampo panel with money totals. Any
-    ''' exception ends the pass silently inside the empty Catch.
+    ''' exception ends the pass inside the Catch, which shows its message to the user.
     ''' </summary>
     Public Sub Sumar_R1()
         Try
@@ -278,7 +278,7 @@ Partial Public Class RventasNew
             ' Style 48 is the exclamation icon with an OK button.
             If RegA1 > 0 Then MsgBox("¡Existen " & RegA1 & " Registros alterados por intrusión en la Base de Datos!", 48, "Intrusión reconocida en la Base de Datos")
         Catch ex As Exception
-
+            MsgBox("Error al calcular los totales: " & ex.Message, 16, "Totales")
         End Try
     End Sub
     ''' <summary>
