@@ -31,6 +31,7 @@ Partial Public Class RventasNew
                 End Using
             End Using
         Catch ex As Exception
+            MsgBox("¡Imposible cargar la lista de usuarios!" + vbNewLine + ex.Message, vbExclamation + vbOKOnly, "Error de Datos")
         End Try
 
     End Sub
@@ -92,7 +93,7 @@ Partial Public Class RventasNew
             End If
 
         Catch ex As Exception
-
+            MsgBox("¡Imposible exportar información!" + vbNewLine + ex.Message, vbExclamation + vbOKOnly, "Exportar")
         End Try
 
     End Sub
@@ -122,7 +123,7 @@ Partial Public Class RventasNew
             End If
 
         Catch ex As Exception
-
+            MsgBox("¡Imposible exportar información!" + vbNewLine + ex.Message, vbExclamation + vbOKOnly, "Exportar")
         End Try
 
     End Sub
@@ -598,6 +599,8 @@ Partial Public Class RventasNew
     End Sub
 
     Private Sub ClasificaciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClasificaciónToolStripMenuItem.Click
+        VerificarConten()
+
         If Otr_ReportedeMovtoProdMarcasClasffi(Lblmoneda.Text, tpClasificacion) Then
             Seleccionar(True)
             Lreports.lbltitulor.Text = "Reporte de Movimiento de Productos y Servicios por Clasificación " + lblOpcione.Text.ToUpper
