@@ -288,6 +288,7 @@ Partial Public Class RventasNew
 
 
                     Else
+                        c = 0
                         If Not DBJ(7, i).Value = "CONTADO" Then
                             Dim montoc As Double = DBJ(8, i).Value
                             Dim cadd As String = "" & Separador & Separador & "Medio de Pago " & c + 1 & Separador & "CREDITO" & Separador & My_Formati(montoc, decTot, 1) & Separador
