@@ -133,7 +133,7 @@ Partial Public Class RventasNew
                 ' Non-numeric text leaves the threshold at 0, which keeps every total of zero or
                 ' more.
                 If IsNumeric(TxtCriterio.Text) Then MyMontoDeterminador = TxtCriterio.Text
-                CriterioQUERY = " and ftotal>=" & MyMontoDeterminador
+                CriterioQUERY = " and ftotal>=" & MyMontoDeterminador.ToString(System.Globalization.CultureInfo.InvariantCulture)
             ' An unknown criterion adds no filter.
             Case Else
                 CriterioQUERY = ""
