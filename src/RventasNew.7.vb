@@ -50,7 +50,7 @@ Partial Public Class RventasNew
         Dim CadenasSql As New System.Text.StringBuilder
         CadenasSql.Length = 0
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then
-            Return False
+            Return ""
         End If
 
         Dim Ntyse As Byte
