@@ -240,6 +240,7 @@ Partial Public Class RventasNew
                     ' is used here instead of the per-row rates.
                     Dim conversion As Double = DevMonedaValorcambioInternaDBL(Nmoneda)
                     xprecioCostoreal = My_Formati(xprecioCostoreal / conversion, decTot, 0)
+                    xTcosto = xprecioCostoreal * xexistenciasInventario
 
 
                 End If
@@ -269,7 +270,7 @@ Partial Public Class RventasNew
                 tventa += objProduct.NTotalSalidas
                 totalventas += objProduct.NPrecioVenta
                 Txferencia += xexistenciasInventario
-                tcosto += xprecioCostoreal
+                tcosto += xTcosto
                 tcosteopromedio += xpreciocosto
                 ' Entries with an empty code are shown in the grid but not counted in Total Items.
                 If Not xcodprodigo = "" Then
