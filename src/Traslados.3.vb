@@ -6,7 +6,7 @@ Partial Public Class Traslados
     Private Sub SalirToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles SalirToolStripMenuItem.Click
         ' Close raises FormClosing, where an open transfer cancels it.
         Me.Close()
-        Me.Dispose()
+        If Not Me.Visible Then Me.Dispose()
     End Sub
     Private Sub Traslados_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only the value 1 blocks closing. Any other value, including the default 0, lets the form
