@@ -140,8 +140,9 @@ Partial Public Class Traslados
             End If
             CN_Close(CoN)
         Catch ex As Exception
-            ' The error is swallowed, so the grid may hold only the rows added before the failure.
+            ' The error is shown, and the grid may hold only the rows added before the failure.
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
         End Try
     End Function
     ''' <summary>
@@ -187,7 +188,7 @@ Partial Public Class Traslados
     End Function
     ''' <summary>
     ''' Applies each row as send from the origin and then receive at the destination. Returns the
-    ''' number of rows whose send succeeded, or 0 if an exception stops the loop. Rows already
+    ''' number of rows whose send succeeded, also when an exception stops the loop. Rows already
     ''' applied before that point are not undone here.
     ''' </summary>
     Function AplicarTrasladosLocalX(ByVal ElNdoc As String) As Integer
@@ -281,6 +282,10 @@ Partial Public Class Traslados
             AplicarTrasladosLocalX = ctdok
         Catch ex As Exception
             ReportPreparing.Terminar()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
+            Suma_trasladoOK()
+            RecalcularLosItemsBuenos()
+            AplicarTrasladosLocalX = ctdok
         End Try
     End Function
     ''' <summary>
