@@ -56,7 +56,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' phone lines are numbered "01", "02" and so on.
                         Clicod += 1 'no obvio si se usa para algo lo aumento
                         Resultado = SendCmdToLast("i" & Format(Clicod, "00") & Left(diri, CantLineasDir), 50)
-                        If diri.Length > CantLineasDir + 1 Then
+                        If diri.Length > CantLineasDir Then
                             Clicod += 1
                             Resultado = SendCmdToLast("i" & Format(Clicod, "00") & Mid(diri, CantLineasDir + 1, CantLineasDir), 50)
                         End If
@@ -255,7 +255,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If Not FisMsgDynamic.Length <= 2 Then
                     Cli += 1
                     Resultado = SendCmdToLast("i" & Format(Cli, "00") & Left(FisMsgDynamic.ToString(), CantLineasDir), 50)
-                    If FisMsgDynamic.Length > CantLineasDir + 1 Then
+                    If FisMsgDynamic.Length > CantLineasDir Then
                         Cli += 1
                         Resultado = SendCmdToLast("i" & Format(Cli, "00") & Mid(FisMsgDynamic.ToString(), CantLineasDir + 1, CantLineasDir), 50)
                     End If
@@ -268,12 +268,11 @@ Partial Public Class FiscalPrintres_Lannerel
                     Resultado = SendCmdToLast("109", 50)
                     Thread.Sleep(50)
                 Else
-                    ' The payment result is not checked here; only PFNerror decides whether
-                    ' the receipt is closed.
                     Resultado = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                     Thread.Sleep(50)
 
                 End If
+                If Not Resultado Then PFNerror = True
 
                 ' When PFNerror is set and the status read reports nothing, neither branch
                 ' returns, and the function ends with its default value False.
@@ -337,14 +336,14 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 ' The name is cut to 25 characters (38 - 13). A continuation line is sent only
-                ' when the name is longer than 26 characters, and it starts at character 26.
+                ' when the name is longer than 25 characters, and it starts at character 26.
                 Resultado = SendCmdToLast("iS*" & Left(clinti, CantLineasDir - 13), 50)
                 If Resultado = False Then
                     BIO_CancelTR()
                     Return False
                 End If
 
-                If clinti.Length > CantLineasDir - 13 + 1 Then
+                If clinti.Length > CantLineasDir - 13 Then
                     Resultado = SendCmdToLast("i00" & Mid(UCase(clinti), CantLineasDir - 13 + 1, CantLineasDir), 50)
                 End If
 
