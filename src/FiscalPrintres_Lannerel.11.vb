@@ -73,9 +73,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     BIO_CancelTR()
                     Return False
                 End If
-                ' A name longer than 35 characters gets an extra header line "i00" with the
+                ' A name longer than 34 characters gets an extra header line "i00" with the
                 ' uppercased text from character 35 on, up to 48 characters.
-                If Len(clinti) > 35 Then
+                If Len(clinti) > 34 Then
                     flag = SendCmdToLast("i00" & Mid(UCase(clinti), 35, Acumcli), 50)
                 End If
                 ' autori1 numbers the header lines "i01", "i02" and so on. The address uses 48
@@ -314,7 +314,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 autori2 = autori2 + 1
                 flag = SendCmdToLast("i" & Format(autori2, "00") & Left(FisMsgDynamic.ToString(), Acumcli), 50)
 
-                If FisMsgDynamic.Length > Acumcli + 1 Then
+                If FisMsgDynamic.Length > Acumcli Then
                     autori2 = autori2 + 1
                     flag = SendCmdToLast("i" & Format(autori2, "00") & Mid(FisMsgDynamic.ToString(), Acumcli + 1, Acumcli), 50)
                 End If
@@ -340,6 +340,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     System.Threading.Thread.Sleep(50)
                 End If
             End If
+            If Not flag Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 flag = SendCmdToLast("199", 50)
@@ -468,7 +469,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If diri <> Nothing Then
                 autori1 = autori1 + 1
                 flag = SendCmdToLast("i" & Format(autori1, "00") & Left(diri, Acumcli), 50)
-                If Len(diri) > Acumcli + 1 Then
+                If Len(diri) > Acumcli Then
                     autori1 = autori1 + 1
                     flag = SendCmdToLast("i" & Format(autori1, "00") & Mid(diri, Acumcli + 1, Acumcli), 50)
                 End If
@@ -622,6 +623,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     System.Threading.Thread.Sleep(50)
                 End If
             End If
+            If Not flag Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 flag = SendCmdToLast("199", 50)
