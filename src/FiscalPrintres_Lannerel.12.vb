@@ -266,6 +266,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 res_BIO = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not res_BIO Then PFNerror = True
 
 
             If VlFlag50 = 1 Then
@@ -359,9 +360,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     numcor += 1
                     res_BIO = SendCmdToLast("i" + Format(numcor, "00") + Left(diri, long_imprt), 50)
-                    ' An address longer than 41 characters continues on the next numbered line
+                    ' An address longer than 40 characters continues on the next numbered line
                     ' with characters 41–80.
-                    If diri.Length > long_imprt + 1 Then
+                    If diri.Length > long_imprt Then
                         numcor = numcor + 1
                         res_BIO = SendCmdToLast("i" + Format(numcor, "00") + Mid(diri, long_imprt + 1, long_imprt), 50)
                     End If
@@ -619,8 +620,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 numcor2 += 1
                 res_BIO = SendCmdToLast("i" + Format(numcor2, "00") + Left(FisMsgDynamic.ToString(), long_imprt), 50)
 
-                ' A message longer than 41 characters takes a second line with characters 41–80.
-                If FisMsgDynamic.Length > long_imprt + 1 Then
+                ' A message longer than 40 characters takes a second line with characters 41–80.
+                If FisMsgDynamic.Length > long_imprt Then
                     numcor2 = numcor2 + 1
                     res_BIO = SendCmdToLast("i" + Format(numcor2, "00") + Mid(FisMsgDynamic.ToString(), long_imprt + 1, long_imprt), 50)
                 End If
@@ -648,6 +649,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 res_BIO = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(100)
             End If
+            If Not res_BIO Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 res_BIO = SendCmdToLast("199", 50)
