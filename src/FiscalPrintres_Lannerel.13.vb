@@ -282,6 +282,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 RespCmd = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not RespCmd Then PFNerror = True
 
             ' VlFlag50 is a class field, so its value comes from outside this call.
             If VlFlag50 = 1 Then
@@ -550,6 +551,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 RespCmd = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not RespCmd Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 RespCmd = SendCmdToLast("199", 50)
