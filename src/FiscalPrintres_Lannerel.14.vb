@@ -60,7 +60,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         BIO_CancelTR()
                         Return False
                     End If
-                    If clinti.Length > maxcar + 1 Then
+                    If clinti.Length > maxcar Then
                         limpr = SendCmdToLast("i00" & Mid(UCase(clinti), maxcar + 1, maxcar), 50) 'nombre
                     End If
                     If diri <> Nothing Then
@@ -296,7 +296,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     idxc = idxc + 1
                     limpr = SendCmdToLast("i" & Format(idxc, "00") & Microsoft.VisualBasic.Left$(FisMsgDynamic.ToString(), maxcar), 50)
                     ' A second footer line carries characters 41-80 of the dynamic message.
-                    If FisMsgDynamic.Length > maxcar + 1 Then
+                    If FisMsgDynamic.Length > maxcar Then
                         idxc = idxc + 1
                         limpr = SendCmdToLast("i" & Format(idxc, "00") & Microsoft.VisualBasic.Mid$(FisMsgDynamic.ToString(), maxcar + 1, maxcar), 50)
                     End If
@@ -323,7 +323,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 limpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(100)
-60:             If VlFlag50 = 1 Then
+60:             If Not limpr Then PFNerror = True
+                If VlFlag50 = 1 Then
                     limpr = SendCmdToLast("199", 50)
                 End If
 
@@ -415,7 +416,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     idx1 += 1
                     limpr = SendCmdToLast("i" & Format(idx1, "00") & Microsoft.VisualBasic.Left$(diri, maxcar), 50)
-                    If diri.Length > maxcar + 1 Then
+                    If diri.Length > maxcar Then
                         idx1 += 1
                         limpr = SendCmdToLast("i" & Format(idx1, "00") & Microsoft.VisualBasic.Mid$(diri, maxcar + 1, maxcar), 50)
                     End If
@@ -563,7 +564,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 limpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
 
-60:             If VlFlag50 = 1 Then
+60:             If Not limpr Then PFNerror = True
+                If VlFlag50 = 1 Then
                     limpr = SendCmdToLast("199", 50) 'exact devoluciones
                 End If
                 If PFNerror = False Then 'solo imprimo y cancelo factura si no hay error.
