@@ -329,7 +329,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     CorrAdiccional = CorrAdiccional + 1
                     Respok = SendCmdToLast("i" & Format(CorrAdiccional, "00") & Left(diri, Ld), 50)
-                    If diri.Length > Ld + 1 Then
+                    If diri.Length > Ld Then
                         CorrAdiccional = CorrAdiccional + 1
                         Respok = SendCmdToLast("i" & Format(CorrAdiccional, "00") & Mid(diri, Ld + 1, Ld), 50)
                     End If
