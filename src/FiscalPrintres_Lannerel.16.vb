@@ -443,7 +443,7 @@ Mandalinea:
                 Return False
             End If
 
-            If clinti.Length > MaximoCaracteresporRenglon - 13 + 1 Then
+            If clinti.Length > MaximoCaracteresporRenglon - 13 Then
                 vltm1 = SendCmdToLast("i00" & Mid(UCase(clinti), MaximoCaracteresporRenglon - 13 + 1, MaximoCaracteresporRenglon), 50)
             End If
             If serialprt1 = "" Then serialprt1 = "N/A"
@@ -496,7 +496,7 @@ Mandalinea:
                     vicodtax = "0"
                 End If
 
-                If IsNumeric(Detal.Item(16, lpas).Value) Then mpr = Detal.Item(16, lpas).Value
+                If IsNumeric(Detal.Item(16, lpas).Value) Then mpr = Detal.Item(16, lpas).Value Else mpr = 0
 
                 PrecioOper = Detal.Item(3, lpas).Value
                 TotaldOperac = PrecioOper * Detal.Item(0, lpas).Value
@@ -656,6 +656,11 @@ Mandalinea:
             Else
                 vltm1 = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
+            End If
+
+            If vltm1 = False Then
+                BIO_CancelTR()
+                Return False
             End If
 
             If VlFlag50 = 1 Then
