@@ -82,8 +82,8 @@ ByVal MontosPagados() As Double, MontosPagadosDet() As String, ByVal Mipago1 As 
                     Exit Function
                 End If
 
-                If clinti.Length > LargStrCli + 1 Then
-                    ' This is the continuation of a name over 41 characters, upper-cased, with
+                If clinti.Length > LargStrCli Then
+                    ' This is the continuation of a name over 40 characters, upper-cased, with
                     ' index "00" because itiFis is still 0 here. A 60-character name sends
                     ' characters 1-40 with "iS*" and 41-60 here.
                     flg = SendCmdToLast("i00" & Mid(UCase(clinti), LargStrCli + 1, LargStrCli), 50)
@@ -94,7 +94,7 @@ ByVal MontosPagados() As Double, MontosPagadosDet() As String, ByVal Mipago1 As 
                     ' "03".
                     itiFis = itiFis + 1
                     flg = SendCmdToLast("i" & Format(itiFis, "00") & Left(diri, LargStrCli), 50)
-                    If diri.Length > LargStrCli + 1 Then
+                    If diri.Length > LargStrCli Then
                         itiFis = itiFis + 1
                         flg = SendCmdToLast("i" & Format(itiFis, "00") & Mid(diri, LargStrCli + 1, LargStrCli), 50)
                     End If
@@ -380,8 +380,8 @@ lasp:
             If FisMsgDynamic.Length > 2 Then
                 cc += 1
                 flg = SendCmdToLast("i" & Format(cc, "00") & Left(FisMsgDynamic.ToString, LargStrCli), 50)
-                ' A dynamic message over 41 characters gets a second line with the next 40.
-                If FisMsgDynamic.Length > LargStrCli + 1 Then
+                ' A dynamic message over 40 characters gets a second line with the next 40.
+                If FisMsgDynamic.Length > LargStrCli Then
                     cc += 1 : flg = SendCmdToLast("i" & Format(cc, "00") & Mid(FisMsgDynamic.ToString, LargStrCli + 1, LargStrCli), 50)
                 End If
             End If
@@ -414,8 +414,9 @@ lasp:
                 System.Threading.Thread.Sleep(50)
             End If
 
+            If Not flg Then PFNerror = True
             If VlFlag50 = 1 Then flg = SendCmdToLast("199", 50)
-            ' The result depends on PFNerror only, not on flg from the payment step. The port
+            ' The result depends on PFNerror only, which a failed payment step sets. The port
             ' is closed only on success. On failure, the receipt is cancelled only if the
             ' status read reports an error.
             If PFNerror = False Then
@@ -533,7 +534,7 @@ ByVal MontosPagados() As Double, MontosPagadosDet() As String, ByVal Mipago1 As 
                 itiFis = itiFis + 1
                 flg = SendCmdToLast("i" & Format(itiFis, "00") & Left(diri, LargStrCli), 50)
 
-                If diri.Length > LargStrCli + 1 Then
+                If diri.Length > LargStrCli Then
                     itiFis = itiFis + 1
                     flg = SendCmdToLast("i" & Format(itiFis, "00") & Mid(diri, LargStrCli + 1, LargStrCli), 50)
                 End If
@@ -746,6 +747,7 @@ lasp:
                 System.Threading.Thread.Sleep(50)
             End If
 
+            If Not flg Then PFNerror = True
             If VlFlag50 = 1 Then flg = SendCmdToLast("199", 50)
             If PFNerror = False Then
                 BIO_Closeport()
