@@ -257,6 +257,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 respuesta = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not respuesta Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 respuesta = SendCmdToLast("199", 50)
@@ -529,6 +530,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 respuesta = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                 System.Threading.Thread.Sleep(50)
             End If
+            If Not respuesta Then PFNerror = True
 
 
             ' When PFNerror is set and the status read shows no error, no Return runs and the
