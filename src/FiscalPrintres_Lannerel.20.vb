@@ -81,7 +81,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     ' tx numbers the header lines i01, i02 and so on, always as two digits.
                     tx = tx + 1
                     retInt = SendCmdToLast("i" & tx.ToString("00") & Microsoft.VisualBasic.Left(diri, canttres), 50)
-                    If diri.Length > (canttres + 1) Then
+                    If diri.Length > canttres Then
                         tx = tx + 1
                         retInt = SendCmdToLast("i" & tx.ToString("00") & Mid(diri, canttres + 1, canttres), 50)
                     End If
@@ -456,7 +456,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If diri <> Nothing Then
                 tx = tx + 1
                 retInt = SendCmdToLast("i" & tx.ToString("00") & Microsoft.VisualBasic.Left(diri, canttres), 50)
-                If diri.Length > (canttres + 1) Then
+                If diri.Length > canttres Then
                     tx = tx + 1
                     retInt = SendCmdToLast("i" & tx.ToString("00") & Mid(diri, canttres + 1, canttres), 50)
                 End If
