@@ -1843,7 +1843,7 @@ Public Class FiscalPrinters_Bematech
                 _str = Left("CLIENTE: " & Left(clinti, 33), 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
-            If clinti <> Nothing And clinti.Length > 33 Then
+            If clinti <> Nothing AndAlso clinti.Length > 33 Then
                 _str = Mid(UCase(clinti), 34, 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
@@ -1856,7 +1856,7 @@ Public Class FiscalPrinters_Bematech
                 Bematech_FI_InformeGerencial(_str)
             End If
             ' Addresses longer than 38 characters continue on a second line, characters 39 to 76.
-            If diri <> Nothing And diri.Length > 38 Then
+            If diri <> Nothing AndAlso diri.Length > 38 Then
                 _str = Mid(diri, 39, 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
@@ -2023,7 +2023,7 @@ Public Class FiscalPrinters_Bematech
                 _str = Left("CLIENTE: " & Left(clinti, 33), 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
-            If clinti <> Nothing And clinti.Length > 33 Then
+            If clinti <> Nothing AndAlso clinti.Length > 33 Then
                 _str = Mid(UCase(clinti), 34, 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
@@ -2035,7 +2035,7 @@ Public Class FiscalPrinters_Bematech
                 _str = Left(diri, 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
-            If diri <> Nothing And diri.Length > 38 Then
+            If diri <> Nothing AndAlso diri.Length > 38 Then
                 _str = Mid(diri, 39, 38) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
