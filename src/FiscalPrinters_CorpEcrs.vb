@@ -1944,7 +1944,7 @@ Public Class FiscalPrinters_CorpEcrs
                 Else
                     lper = "(E)"
                 End If
-                Dim Ltotafi As Double
+                Dim Ltotafi As Double = 0
                 If IsNumeric(LineabyLineaDGV.Item(16, lcont).Value) = True Then Ltotafi = LineabyLineaDGV.Item(16, lcont).Value
                 precioUNI = CDbl(LineabyLineaDGV.Item(3, lcont).Value) - (CDbl(LineabyLineaDGV.Item(3, lcont).Value) * Ltotafi / 100)
                 Artcant = precioUNI * CDbl(LineabyLineaDGV.Item(0, lcont).Value)
