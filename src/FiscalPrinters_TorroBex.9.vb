@@ -127,8 +127,8 @@ Partial Public Class FiscalPrinters_TorroBex
         ' An empty string also equals Nothing here. Nothing in a Boolean function returns False.
         If Detmon = Nothing Then Return Nothing
         ' Fields: 0 invoice, 1 amount, 2 client, 3 ID, 4 address, 5 phone, 6 date, 7 printer
-        ' serial. With fewer than eight fields, indexing throws inside the Try and the method
-        ' returns False.
+        ' serial. With fewer than eight fields, indexing throws inside the Try, the open document
+        ' is cancelled and the method returns False.
         Dim SL$() = Split(Detmon, "|")
         Dim rta As Boolean = RIGAbrirDNF()
         If rta = False Then Return False
@@ -146,6 +146,7 @@ Partial Public Class FiscalPrinters_TorroBex
             If rta = False Then Return False
             Return True
         Catch ex As Exception
+            RIGCancelDoc()
             Return False
         End Try
     End Function
