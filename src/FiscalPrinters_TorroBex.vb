@@ -45,7 +45,10 @@ Partial Public Class FiscalPrinters_TorroBex
                 ElseIf PtrFis = "NP" Then
                     ' An "NP" answer gets exactly one more open attempt.
                     PtrFis = OpenPort(ModMain.PFpuerto.ToString)
-                    If PtrFis = "OK" Then Return True
+                    If PtrFis = "OK" Then
+                        Yesisopne = True
+                        Return True
+                    End If
 
                 ElseIf PtrFis = "TO" Then
 
@@ -417,29 +420,30 @@ Partial Public Class FiscalPrinters_TorroBex
 
         Try
 
-            RIGTextoNF("HOJA DE SERIALES SEGUN FACTURA N. " & ModMain.NFacturaGeneral)
-            RIGTextoNF(" ")
-            RIGTextoNF(Left(ModMain.NombreEmpresa.ToString, 40))
-            RIGTextoNF(ModMain.RifEmpresa.ToString)
-            RIGTextoNF(Left(ModMain.DirEmpresa.ToString, 40))
-            RIGTextoNF(" ")
+            Dim hojaOk As Boolean = True
+            hojaOk = RIGTextoNF("HOJA DE SERIALES SEGUN FACTURA N. " & ModMain.NFacturaGeneral) And hojaOk
+            hojaOk = RIGTextoNF(" ") And hojaOk
+            hojaOk = RIGTextoNF(Left(ModMain.NombreEmpresa.ToString, 40)) And hojaOk
+            hojaOk = RIGTextoNF(ModMain.RifEmpresa.ToString) And hojaOk
+            hojaOk = RIGTextoNF(Left(ModMain.DirEmpresa.ToString, 40)) And hojaOk
+            hojaOk = RIGTextoNF(" ") And hojaOk
 
             ' In VB, comparing a string with Nothing treats Nothing as "", so an empty client name
             ' is skipped too.
             If clinti <> Nothing Then
                 ' "CLIENTE: " is 9 characters, so 31 name characters fill the 40-column line.
-                RIGTextoNF(Left("CLIENTE: " & Left(clinti, 31), 40))
+                hojaOk = RIGTextoNF(Left("CLIENTE: " & Left(clinti, 31), 40)) And hojaOk
             End If
 
-            If clinti <> Nothing AndAlso clinti.Length > 32 Then
-                RIGTextoNF(Mid(UCase(clinti), 34, 40))
+            If clinti <> Nothing AndAlso clinti.Length > 31 Then
+                hojaOk = RIGTextoNF(Mid(UCase(clinti), 32, 40)) And hojaOk
             End If
 
             If cii <> Nothing Then
-                RIGTextoNF(Left(ModMain.IVApais.ToString & " " & cii, 30) & "")
+                hojaOk = RIGTextoNF(Left(ModMain.IVApais.ToString & " " & cii, 30) & "") And hojaOk
             End If
 
-            RIGTextoNF("----------------------------------------")
+            hojaOk = RIGTextoNF("----------------------------------------") And hojaOk
 
             Dim iY As Integer
             For iY = 0 To dblinea.Rows.Count - 1
@@ -447,26 +451,26 @@ Partial Public Class FiscalPrinters_TorroBex
                 ' Column 10 holds the serials, each ending with "#". Rows without serials are not
                 ' printed.
                 If Trim(dblinea.Item(10, iY).Value) <> Nothing Then
-                    RIGTextoNF(CDbl(dblinea.Item(0, iY).Value) & "  " & ModMain.ReemP(Left(dblinea.Item(2, iY).Value, 30)))
+                    hojaOk = RIGTextoNF(CDbl(dblinea.Item(0, iY).Value) & "  " & ModMain.ReemP(Left(dblinea.Item(2, iY).Value, 30))) And hojaOk
                     Dim seriales() As String = Split(dblinea.Item(10, iY).Value, "#")
                     ' The loop stops one short of UBound because the text after the last "#" is
                     ' empty. For example, "A1#B2#" prints A1 and B2.
                     For iseriales As Integer = LBound(seriales) To UBound(seriales) - 1
-                        RIGTextoNF(ModMain.ReemP(Left(" S/N: " & seriales(iseriales) & " Gtia: " & dblinea.Item(7, iY).Value, 40)))
+                        hojaOk = RIGTextoNF(ModMain.ReemP(Left(" S/N: " & seriales(iseriales) & " Gtia: " & dblinea.Item(7, iY).Value, 40))) And hojaOk
                     Next
                 End If
 
             Next
 
-            RIGTextoNF("----------------------------------------")
-            RIGTextoNF("  Fin de Hoja de Seriales ")
+            hojaOk = RIGTextoNF("----------------------------------------") And hojaOk
+            hojaOk = RIGTextoNF("  Fin de Hoja de Seriales ") And hojaOk
 
-            RIGCerrarDNF()
+            hojaOk = RIGCerrarDNF() And hojaOk
 
             ' SerialesAdd is emptied after each sheet.
             SerialesAdd.Length = 0
 
-            Return True
+            Return hojaOk
 
         Catch EXCE As Exception
             MsgBox("Ocurrió un Error al copiar la factura", MsgBoxStyle.Critical + vbOKOnly, "Error al imprimir")
