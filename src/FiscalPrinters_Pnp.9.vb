@@ -47,10 +47,10 @@ Partial Public Class FiscalPrinters_Pnp
             ' document.
             PNPTextoNF(Space((isizes - "SENIAT".Length) / 2) + "SENIAT")
             PNPTextoNF(Space((isizes - RifEmpresa.ToString.Length) / 2) + RifEmpresa.ToString)
-            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(NombreEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(NombreEmpresa.ToString, 78))
-            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(DirEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(DirEmpresa.ToString, 78))
+            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(NombreEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(NombreEmpresa.ToString, isizes))
+            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(DirEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(DirEmpresa.ToString, isizes))
 
-            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(TelEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(TelEmpresa.ToString, 78))
+            PNPTextoNF(Space((isizes - Microsoft.VisualBasic.Left(TelEmpresa.ToString, isizes).Length) / 2) + Microsoft.VisualBasic.Left(TelEmpresa.ToString, isizes))
             PNPTextoNF(" ")
 
             If itipo = 0 Then
