@@ -390,7 +390,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                If clinti.Length > Limit_Desc - 9 + 1 Then
+                If clinti.Length > Limit_Desc - 9 Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(UCase(clinti), Limit_Desc - 9 + 1, Limit_Desc), Limit_Desc)
                 End If
@@ -398,7 +398,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Microsoft.VisualBasic.Left(diri, Limit_Desc), Limit_Desc)
-                    If diri.Length() > Limit_Desc + 1 Then
+                    If diri.Length() > Limit_Desc Then
                         ContUnVe = ContUnVe + 1
                         End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(diri, Limit_Desc + 1, Limit_Desc), Limit_Desc)
                     End If

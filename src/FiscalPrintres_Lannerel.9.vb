@@ -397,7 +397,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     Indice += 1
                     Ret = SendCmdToLast("i" & Format(Indice, "00") & Microsoft.VisualBasic.Left(diri, tl), 50)
-                    If diri.Length > tl + 1 Then
+                    If diri.Length > tl Then
                         Indice += 1
                         Ret = SendCmdToLast("i" & Format(Indice, "00") & Mid(diri, tl + 1, tl), 50)
                     End If
