@@ -183,10 +183,10 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 ' This percentage applies to the item just sent, so it must follow that item line.
-                ' For example, 5 is formatted "05.00", and only a comma separator is stripped.
+                ' For example, 5 is formatted "05.00", and either separator is stripped.
                 If MontPer2 > 0 Then
                     Dim MontoPer As String = Format(MontPer2, "00.00")
-                    cantCorrecto = SendCmdToLast("p-" & MontoPer.Replace(",", ""), 50)
+                    cantCorrecto = SendCmdToLast("p-" & MontoPer.Replace(",", "").Replace(".", ""), 50)
                     Thread.Sleep(50)
                     If Not cantCorrecto Then
                         BIO_CancelTR()
@@ -255,7 +255,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
             If prdes > 0 Then
                 Dim MontoDes As String = Format(prdes, "00.00")
-                cantCorrecto = SendCmdToLast("p-" & MontoDes.Replace(",", ""), 50)
+                cantCorrecto = SendCmdToLast("p-" & MontoDes.Replace(",", "").Replace(".", ""), 50)
                 Thread.Sleep(50)
                 If Not cantCorrecto Then
                     BIO_CancelTR()
@@ -264,7 +264,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
             If prRec > 0 Then '--Recargo:
                 Dim MontoRec As String = Format(prRec, "00.00")
-                cantCorrecto = SendCmdToLast("p+" & MontoRec.Replace(",", ""), 50)
+                cantCorrecto = SendCmdToLast("p+" & MontoRec.Replace(",", "").Replace(".", ""), 50)
                 Thread.Sleep(50)
                 If Not cantCorrecto Then
                     BIO_CancelTR()
@@ -450,7 +450,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If MontPer2 > 0 Then
                     Dim MontoPer As String = Format(MontPer2, "00.00")
-                    cantCorrecto = SendCmdToLast("p-" & MontoPer.Replace(",", ""), 50)
+                    cantCorrecto = SendCmdToLast("p-" & MontoPer.Replace(",", "").Replace(".", ""), 50)
                     Thread.Sleep(50)
                     If Not cantCorrecto Then
                         BIO_CancelTR()
@@ -496,7 +496,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
             If prdes > 0 Then
                 Dim MontoDes As String = Format(prdes, "00.00")
-                cantCorrecto = SendCmdToLast("p-" & MontoDes.Replace(",", ""), 50)
+                cantCorrecto = SendCmdToLast("p-" & MontoDes.Replace(",", "").Replace(".", ""), 50)
                 Thread.Sleep(50)
                 If Not cantCorrecto Then
                     BIO_CancelTR()
@@ -505,7 +505,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
             If prRec > 0 Then '--Recargo:
                 Dim MontoRec As String = Format(prRec, "00.00")
-                cantCorrecto = SendCmdToLast("p+" & MontoRec.Replace(",", ""), 50)
+                cantCorrecto = SendCmdToLast("p+" & MontoRec.Replace(",", "").Replace(".", ""), 50)
                 Thread.Sleep(50)
                 If Not cantCorrecto Then
                     BIO_CancelTR()

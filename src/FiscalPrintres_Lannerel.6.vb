@@ -199,10 +199,10 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 If MontoRecargo > 0 Then
-                    ' Only the comma is removed here, so the digits sent depend on the decimal
-                    ' separator. With a comma separator, 5 becomes "05,00" and then "0500".
+                    ' Both separators are removed, so 5 becomes "05,00" or "05.00" and then
+                    ' "0500".
                     Dim recargoBsLarg As String = Format(CDbl(MontoRecargo), "00.00")
-                    Exit_Func = SendCmdToLast("p-" & Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                    Exit_Func = SendCmdToLast("p-" & Replace(Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                     Thread.Sleep(50)
                     If Exit_Func = False Then
                         BIO_CancelTR()
@@ -291,7 +291,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' The global surcharge goes as "p+": with a comma separator, 2.5 becomes "02,50"
                 ' and then "0250".
                 Dim TOTRecargoLarg As String = Format(CDbl(prRec), "00.00")
-                Exit_Func = SendCmdToLast("p+" & Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                Exit_Func = SendCmdToLast("p+" & Replace(Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
                     BIO_CancelTR()
@@ -501,7 +501,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If MontoRecargo > 0 Then
                     Dim recargoBsLarg As String = Format(CDbl(MontoRecargo), "00.00")
-                    Exit_Func = SendCmdToLast("p-" & Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                    Exit_Func = SendCmdToLast("p-" & Replace(Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                     Thread.Sleep(50)
                     If Exit_Func = False Then
                         BIO_CancelTR()
@@ -557,7 +557,7 @@ Partial Public Class FiscalPrintres_Lannerel
             'Imprime el descuento
             If prdes > 0 Then
                 Dim TOTDescBsLarg As String = Format(CDbl(prdes), "00.00")
-                Exit_Func = SendCmdToLast("p-" & Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                Exit_Func = SendCmdToLast("p-" & Replace(Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
                     BIO_CancelTR()
@@ -568,7 +568,7 @@ Partial Public Class FiscalPrintres_Lannerel
             'Imprime el Recargo
             If prRec > 0 Then
                 Dim TOTRecargoLarg As String = Format(CDbl(prRec), "00.00")
-                Exit_Func = SendCmdToLast("p+" & Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), 50)
+                Exit_Func = SendCmdToLast("p+" & Replace(Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
                     BIO_CancelTR()

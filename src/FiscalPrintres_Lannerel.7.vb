@@ -188,11 +188,11 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If PorDesc > 0 Then
                     Nvamax = PorDesc
-                    ' The percentage is formatted as "00.00" and only commas are removed. For
-                    ' example, 5.5 gives "05.50" when the decimal separator is a point. Values of
+                    ' The percentage is formatted as "00.00" and both separators are removed. For
+                    ' example, 5.5 gives "0550". Values of
                     ' 100 or more produce three integer digits.
                     Null1 = Format(CDbl(Nvamax), "00.00")
-                    Null1 = Replace(Null1, ",", "")
+                    Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(150)
                     If SHitem = False Then
@@ -268,7 +268,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Null1 = "00.00"
                 Nvamax = prdes
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -280,7 +280,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prRec > 0 Then
                 Nvamax = prRec
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -483,7 +483,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If PorDesc > 0 Then
                     Nvamax = PorDesc
                     Null1 = Format(CDbl(Nvamax), "00.00")
-                    Null1 = Replace(Null1, ",", "")
+                    Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(50)
                     If SHitem = False Then
@@ -544,7 +544,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Null1 = "00.00"
                 Nvamax = prdes
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -556,7 +556,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prRec > 0 Then
                 Nvamax = prRec
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then

@@ -263,7 +263,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If z > 0 Then
 
                 Dim d As String = Format(CDbl(z), "00.00")
-                p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(d, ",", ""), 50)
+                p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False
 
@@ -274,7 +274,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If z > 0 Then
 
                 Dim d As String = Format(CDbl(z), "00.00")
-                p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(d, ",", ""), 50)
+                p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
 
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False
@@ -531,7 +531,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If cep > 0 Then
                     Str_Recargo = Format(CDbl(cep), "00.00")
-                    p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), 50)
+                    p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), ".", ""), 50)
                     System.Threading.Thread.Sleep(50)
                     If p = False Then BIO_CancelTR() : Return False
                 End If
@@ -558,7 +558,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If z > 0 Then
 
                 Dim d As String = Format(CDbl(z), "00.00")
-                p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(d, ",", ""), 50)
+                p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False
 
@@ -569,7 +569,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If z > 0 Then
 
                 Dim d As String = Format(CDbl(z), "00.00")
-                p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(d, ",", ""), 50)
+                p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
 
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False

@@ -175,9 +175,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                     If LoSubt > 0 Then
                         ' The line amount gets at least two integer digits and two decimals (5
-                        ' becomes "05.00"). Only commas are removed afterwards.
+                        ' becomes "05.00"). Both separators are removed afterwards.
                         Dim MontoLinea As String = Format(CDbl(LoSubt), "00.00")
-                        Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                        Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                         Threading.Thread.Sleep(50)
                         If Not Ret Then
                             BIO_CancelTR()
@@ -242,7 +242,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prdes > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
-                    Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -252,7 +252,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prRec > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
-                    Ret = SendCmdToLast("p+" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -475,7 +475,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                     If LoSubt > 0 Then
                         Dim MontoLinea As String = Format(CDbl(LoSubt), "00.00")
-                        Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                        Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                         Threading.Thread.Sleep(50)
                         If Not Ret Then
                             BIO_CancelTR()
@@ -524,7 +524,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prdes > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
-                    Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -534,7 +534,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prRec > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
-                    Ret = SendCmdToLast("p+" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
