@@ -53,11 +53,12 @@ Partial Public Class FiscalPrinters_TheFactory
                 FileClose(1)
             Catch ex As Exception
                 ''Falla de Apertura
+                Throw
             Finally
                 FileClose(1)
             End Try
-            ' An empty or unopenable file leaves the buffer empty. Comparing with Nothing treats
-            ' "" as equal, so the function returns False without printing lines.
+            ' An empty file leaves the buffer empty (a read error goes to the outer Catch). Comparing
+            ' with Nothing treats "" as equal, so the function returns False without printing lines.
             If sDataDevice.ToString() = Nothing Then
                 Exit Function
             End If
