@@ -152,6 +152,7 @@ Repit:
             BIO_Closeport()
             llast1 = ok
         Catch ex As Exception
+            BIO_Closeport()
             llast1 = False
         End Try
         Return llast1
