@@ -392,6 +392,7 @@ Partial Public Class FiscalPrintres_Lannerel
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre X ", MsgBoxStyle.Critical, "Impresora Fiscal")
             BIO_GetReadStatus()
+            BIO_Closeport()
 
         End Try
     End Function
