@@ -29,11 +29,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
     Friend Function BIO_CambiarTasasIva(ByVal t1 As Double, ByVal t2 As Double, ByVal t3 As Double) As Boolean
-        ' Only commas are stripped, so the four-digit form (16 gives "16,00", then "1600") depends
-        ' on a comma decimal separator. Rates of 100 or more give five digits.
-        Dim Ltasa1 As String = Replace(Format(t1, "00.00"), ",", "")
-        Dim Ltasa2 As String = Replace(Format(t2, "00.00"), ",", "")
-        Dim Ltasa3 As String = Replace(Format(t3, "00.00"), ",", "")
+        ' Both separators are stripped, so 16 gives "16,00" or "16.00", then "1600". Rates of
+        ' 100 or more give five digits.
+        Dim Ltasa1 As String = Replace(Replace(Format(t1, "00.00"), ",", ""), ".", "")
+        Dim Ltasa2 As String = Replace(Replace(Format(t2, "00.00"), ",", ""), ".", "")
+        Dim Ltasa3 As String = Replace(Replace(Format(t3, "00.00"), ",", ""), ".", "")
         Dim Respuesta As Boolean
         BIO_Iniciopts()
 
