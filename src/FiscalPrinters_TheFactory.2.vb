@@ -676,9 +676,9 @@ Partial Public Class FiscalPrinters_TheFactory
                 Return False
             End If
             Dim eamontocheque As String = Format(etotalcheque, IdBsFormat)
-            ' Payee and date are padded or cut to exactly 50 characters each; only commas are
+            ' Payee and date are padded or cut to exactly 50 characters each; both separators are
             ' stripped from the amount.
-            repflag = SendCmdToLast("<" & CStr(0) & CStr(2) & CStr(1) & CStr(1) & CStr(3) & Replace(eamontocheque, ",", "") & Left(ecliente & Space(50), 50) & Left(lafecha & Space(50), 50), 50)
+            repflag = SendCmdToLast("<" & CStr(0) & CStr(2) & CStr(1) & CStr(1) & CStr(3) & Replace(Replace(eamontocheque, ",", ""), ".", "") & Left(ecliente & Space(50), 50) & Left(lafecha & Space(50), 50), 50)
             Threading.Thread.Sleep(50)
 
             ' Sent after the cheque command whatever its result.

@@ -643,10 +643,10 @@ Partial Public Class FiscalPrintres_Lannerel
             'envio el comando 
             Dim CtxEtotalcheque As String
             CtxEtotalcheque = Format(etotalcheque, IdBsFormat)
-            ' The data is "<02113", then the amount with commas removed, then the customer and the
+            ' The data is "<02113", then the amount with separators removed, then the customer and the
             ' date. The customer and the date are each cut or space-padded to exactly 50
             ' characters; for example, "Ana" is followed by 47 spaces.
-            RetSts = SendCmdToLast("<" & 0 & 2 & 1 & 1 & 3 & Replace(CtxEtotalcheque, ",", "") + Left(ecliente + Space(50), 50) + Left(lafecha + Space(50), 50), 50)
+            RetSts = SendCmdToLast("<" & 0 & 2 & 1 & 1 & 3 & Replace(Replace(CtxEtotalcheque, ",", ""), ".", "") + Left(ecliente + Space(50), 50) + Left(lafecha + Space(50), 50), 50)
 
             System.Threading.Thread.Sleep(50)
 
