@@ -151,7 +151,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' Only commas are removed from the "00.00" text, so the result depends
                         ' on the culture's decimal separator: with a comma separator a
                         ' discount of 5 is sent as "0500".
-                        Resultado = SendCmdToLast("p-" & Replace(dsc1, ",", ""), 50)
+                        Resultado = SendCmdToLast("p-" & Replace(Replace(dsc1, ",", ""), ".", ""), 50)
                         Thread.Sleep(50)
                         If Resultado = False Then
                             BIO_CancelTR()
@@ -215,7 +215,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
                     Dim ddes As String = Format(CDbl(prdes), "00.00")
-                    Resultado = SendCmdToLast("p-" & Replace(ddes, ",", ""), 50)
+                    Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -227,7 +227,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
                     Dim rrec As String = Format(CDbl(prRec), "00.00")
-                    Resultado = SendCmdToLast("p+" & Replace(rrec, ",", ""), 50)
+                    Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -437,7 +437,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If mon_Desc > 0 Then
                         Dim dsc1 As String = Format(CDbl(mon_Desc), "00.00")
-                        Resultado = SendCmdToLast("p-" & Replace(dsc1, ",", ""), 50)
+                        Resultado = SendCmdToLast("p-" & Replace(Replace(dsc1, ",", ""), ".", ""), 50)
                         Thread.Sleep(50)
                         If Resultado = False Then
                             BIO_CancelTR()
@@ -488,7 +488,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
                     Dim ddes As String = Format(CDbl(prdes), "00.00")
-                    Resultado = SendCmdToLast("p-" & Replace(ddes, ",", ""), 50)
+                    Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -500,7 +500,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
                     Dim rrec As String = Format(CDbl(prRec), "00.00")
-                    Resultado = SendCmdToLast("p+" & Replace(rrec, ",", ""), 50)
+                    Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
