@@ -170,6 +170,13 @@ Public Class GastosTests
         Assert.Equal(1, CInt(Gasto("gtipo", "F-1")))
         Assert.Equal(116.0, CDbl(TestDb.Scalar("SELECT ltotaldeuda FROM deudasupplierlist WHERE lidreferencia=" & ref)))
         Assert.Equal(2, CInt(TestDb.Scalar("SELECT ltipodoc FROM deudasupplierlist WHERE lidreferencia=" & ref)))
+        ' A description that ends in a backslash is kept as typed, in the expense and its debt.
+        Escribir(f, "F-2", "100", "0")
+        f.txtdescribo.Text = "Alquiler oficina\"
+        f.cmbcondicion.Text = "Crédito"
+        Guardar(f)
+        ref = CInt(Gasto("gref", "F-2"))
+        Assert.Equal("Alquiler oficina\", TestDb.Scalar("SELECT lobservaciones FROM deudasupplierlist WHERE lidreferencia=" & ref))
         f.Close()
     End Sub
 
