@@ -262,6 +262,18 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_InformeGerencialDeCostoSumaTodosLosDepositos()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida,pexiste,pdeposito4,pcosto,pventa1) VALUES ('A1','GASA','UNI',8,5,2,3)")
+        AbrirReporte("Día", 5, 76, Hoy)
+        Dim lineas = File.ReadAllLines(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Data/rgiAllItempo.Res")
+        ' 8 here and 5 in deposit 4: 13 units in all, at a cost of 2 each.
+        Assert.Contains("UNIDAD|8|5|0|0|0|0|0|13", lineas)
+        Assert.Contains(lineas, Function(l) l.StartsWith("UNIDAD|" & ModMain.My_Formati(26, 2, 1) & "|"))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_ReporteDeOtroDiaQueNoExisteAvisa()
         Preparar()
         Using d As New Dialogos
