@@ -257,11 +257,11 @@ Partial Public Class ReportsAll
                         End If
                     End If
                     Dim totalcom As Double = 0
-                    ' Commission is field 17 times the total and stays 0 unless both are numeric
-                    ' and above zero. When tax was removed above, it is taken from the tax-free
-                    ' amount.
+                    ' Commission is field 17 percent of the total and stays 0 unless both are
+                    ' numeric and above zero. When tax was removed above, it is taken from the
+                    ' tax-free amount.
                     If IsNumeric(dato(17)) And IsNumeric(dato(8)) Then
-                        If dato(17) > 0 And dato(8) > 0 Then totalcom = My_Formati(dato(17) * dato(8), decTot, 0)
+                        If dato(17) > 0 And dato(8) > 0 Then totalcom = My_Formati(dato(17) * dato(8) / 100, decTot, 0)
                     End If
 
                     Lreports.dbh.Rows.Add(dato(0), dato(1), dato(2), dato(3), dato(4), dato(5), dato(6), dato(7),
@@ -376,7 +376,7 @@ Partial Public Class ReportsAll
                 End If
                 Dim totalcom As Double = 0
                 If IsNumeric(dato(17)) And IsNumeric(dato(8)) Then
-                    If dato(17) > 0 And dato(8) > 0 Then totalcom = My_Formati(dato(17) * dato(8), decTot, 0)
+                    If dato(17) > 0 And dato(8) > 0 Then totalcom = My_Formati(dato(17) * dato(8) / 100, decTot, 0)
                 End If
 
                 Lreports.dbh.Rows.Add(dato(0), dato(1), dato(2), dato(3), dato(4), dato(5), dato(6), dato(7),
