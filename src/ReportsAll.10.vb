@@ -92,10 +92,9 @@ Partial Public Class ReportsAll
                         Else
                             dIva = 0
                         End If
-                        TextLine(15) = My_Formati((TextLine(15) - (TextLine(15) * Format(dIva, "00.00")) / 100), decTot, 0)
-                        ' This runs after the line above, so the tax is taken on the already
-                        ' reduced amount. For example, 100 at a rate of 16 becomes 84, and field
-                        ' 28 becomes 13.44.
+                        TextLine(15) = My_Formati(TextLine(15) / (1 + Format(dIva, "00.00") / 100), decTot, 0)
+                        ' This runs after the line above, so the tax is taken on the net amount.
+                        ' For example, 116 at a rate of 16 becomes 100, and field 28 becomes 16.
                         TextLine(28) = My_Formati((TextLine(15) * Format(dIva, "00.00")) / 100, decTot, 0)
                     End If
                 End If
@@ -103,7 +102,7 @@ Partial Public Class ReportsAll
                 ' Commission stays 0 unless both the rate and the sale total are numeric and above
                 ' zero.
                 If IsNumeric(TextLine(27)) And IsNumeric(TextLine(15)) Then
-                    If TextLine(27) > 0 And TextLine(15) > 0 Then comision = My_Formati(TextLine(27) * TextLine(15), decTot, 0)
+                    If TextLine(27) > 0 And TextLine(15) > 0 Then comision = My_Formati(TextLine(27) * TextLine(15) / 100, decTot, 0)
                 End If
                 Dim dProdEx As Double = 0
                 Dim dProdCost As Double = 0
