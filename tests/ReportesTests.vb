@@ -230,6 +230,21 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_VendidosEnRangoAgrupanPorClasificacionYNombranElTipo()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM docventas")
+        Dim d As String = "'" & Hoy.ToString("yyyy-MM-dd") & "',0)"
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_cce,dv_utcode,dv_dateseals,dv_freenow) VALUES " &
+                    "(1,'A1',2,'GASA',50,0,'C1'," & d & ",(2,'A1',3,'GASA',50,0,'C1'," & d & ",(2,'S1',1,'CURA',20,1,''," & d)
+        AbrirReporte("Rango", 1, 55, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(1, g.RowCount)
+        Assert.Equal(5.0, CDbl(g.Item(5, 0).Value))
+        AbrirReporte("Rango", 2, 34, Hoy)
+        Assert.Equal("Servicio", CStr(g.Item(10, Fila(g, 0, "S1")).Value))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_TallasYColoresDetallanCadaProducto()
         Preparar()
         TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM tycolorfull") : TestDb.Exec("DELETE FROM tyctallavinc")
