@@ -245,6 +245,22 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_SaldosGerencialesDelMesCuentanElExentoYElUltimoDia()
+        Preparar()
+        ' A past month: one sale with an exempt part, and the inventory of two days, each with the
+        ' movements of the month so far.
+        Dim m As Date = New Date(Hoy.Year, Hoy.Month, 1).AddMonths(-1)
+        TestDb.Exec("DELETE FROM ventas") : TestDb.Exec("DELETE FROM iestainvent")
+        TestDb.Exec("INSERT INTO ventas (fpedid,fnumero,fdate,ftipo,fcondicion,fexento,fbase1,fclienten) VALUES (1,'0001','" & m.AddDays(4).ToString("yyyy-MM-dd") & "','FCT','CONTADO',10,100,'ANA')")
+        TestDb.Exec("INSERT INTO iestainvent (idate,istarinv,iininv,ifinalinv) VALUES ('" & m.ToString("yyyy-MM-dd") & "',500,100,550),('" & m.AddDays(9).ToString("yyyy-MM-dd") & "',500,300,700)")
+        AbrirReporte("Mes", 5, 62, m.AddDays(9))
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(ModMain.My_Formati(110, 2, 1), CStr(g.Item(1, Fila(g, 0, "Total Ventas Brutas")).Value))
+        Assert.Equal(ModMain.My_Formati(300, 2, 1), CStr(g.Item(1, Fila(g, 0, "Costo de Ingresos por Compras y Ajustes")).Value))
+        Assert.Equal(ModMain.My_Formati(700, 2, 1), CStr(g.Item(1, Fila(g, 0, "Costo de Inventario Final")).Value))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_TallasYColoresDetallanCadaProducto()
         Preparar()
         TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM tycolorfull") : TestDb.Exec("DELETE FROM tyctallavinc")
