@@ -118,27 +118,27 @@ Partial Public Class RventasNew
         ev.Graphics.DrawString(lblOpcione.Text, ffont, Brushes.Blue, Rectf1, drawFormat2)
         yPos += ffont.GetHeight(ev.Graphics) + 10
 
-        Tfont = New Font("Arial", 12, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 12, FontStyle.Regular)
         xPos = 20
         Rectf1 = New Rectangle(xPos, yPos, ev.MarginBounds.Width + 160, 20)
         ev.Graphics.DrawString("DOCUMENTOS DE CONTADO", Tfont, Brushes.Red, Rectf1, RectF)
         yPos += Tfont.GetHeight(ev.Graphics) + 2
         xPos = 300
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL CONTADO documentos fiscales", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ' Amount rows print the label's Text as it is, with the currency label in front. Count
         ' rows further down print the label's Tag instead.
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo9.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL CONTADO Notas de Entrega", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo11.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics) + 4
 
-        Tfont = New Font("Arial", 12, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 12, FontStyle.Bold)
         ev.Graphics.DrawString("SUMA TOTAL CONTADO", Tfont, Brushes.Black, xPos, yPos, drawFormat)
         ' CDbl reads both labels with the current culture's number format and fails if either
         ' holds text that is not a number, including empty text. Example: "1250.50" and "300" give
@@ -146,62 +146,62 @@ Partial Public Class RventasNew
         ev.Graphics.DrawString(Lblmoneda.Text & " " & My_Formati((CDbl(LblCampo9.Text) + CDbl(LblCampo11.Text)), decTot, 1), Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics) * 2
         '*****************************************************************************
-        Tfont = New Font("Arial", 12, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 12, FontStyle.Regular)
         xPos = 20
         Rectf1 = New Rectangle(xPos, yPos, ev.MarginBounds.Width + 160, 20)
         ev.Graphics.DrawString("DOCUMENTOS A CREDITO", Tfont, Brushes.Red, Rectf1, RectF)
         yPos += Tfont.GetHeight(ev.Graphics) + 2
         xPos = 300
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL CREDITO documentos fiscales", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo10.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL CREDITO Notas de Entrega", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo12.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics) + 4
 
-        Tfont = New Font("Arial", 12, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 12, FontStyle.Bold)
         ev.Graphics.DrawString("SUMA TOTAL CREDITO", Tfont, Brushes.Black, xPos, yPos, drawFormat)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & My_Formati((CDbl(LblCampo10.Text) + CDbl(LblCampo12.Text)), decTot, 1), Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics) * 2
         '*****************************************************************************
-        Tfont = New Font("Arial", 12, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 12, FontStyle.Regular)
         xPos = 20
         Rectf1 = New Rectangle(xPos, yPos, ev.MarginBounds.Width + 160, 20)
         ev.Graphics.DrawString("DATOS GENERALES", Tfont, Brushes.Red, Rectf1, RectF)
         yPos += Tfont.GetHeight(ev.Graphics) + 2
         xPos = 300
         'Cantidad de Documentos fiscales
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("Cantidad de Documentos fiscales", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ' lte1 is the only count taken from a label's Text. The other counts come from Tag values,
         ' and CStr turns a Tag of Nothing into an empty string.
         ev.Graphics.DrawString(lte1.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
         'Cantidad de Notas de Entrega
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("Cantidad de Notas de entrega", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(CStr(LblCampo4.Tag), Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
         'Cantidad de Ingresos por Cobros
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("Cantidad de Ingresos por Cobros", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(CStr(LblCampo5.Tag), Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
         'Cantidad de Salidas por Documentos
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("Cantidad de Salidas por Documentos", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(CStr(LblCampo7.Tag), Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
@@ -209,51 +209,52 @@ Partial Public Class RventasNew
         ' number, so empty or non-numeric text counts as 0 and both IGTF rows are left out.
         If Val(lte14.Text) > 0 Then
             'Cantidad de Documentos con IGTF
-            Tfont = New Font("Arial", 10, FontStyle.Regular)
+            Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
             ev.Graphics.DrawString("Cantidad de Documentos con IGTF", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-            Tfont = New Font("Arial", 10, FontStyle.Bold)
+            Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
             ev.Graphics.DrawString(lte14.Text, Tfont, Brushes.Black, xPos + 20, yPos)
             yPos += Tfont.GetHeight(ev.Graphics)
         End If
         'TOTAL documentos fiscales
-        Tfont = New Font("Arial", 10, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL documentos fiscales", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 10, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 10, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & lte16.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 9, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL Notas de Entrega", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 9, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo4.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 9, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL INGRESOS por cobros", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 9, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo5.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 9, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Regular)
         ev.Graphics.DrawString("TOTAL SALIDAS por documentos", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-        Tfont = New Font("Arial", 9, FontStyle.Bold)
+        Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Bold)
         ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo7.Text, Tfont, Brushes.Black, xPos + 20, yPos)
         yPos += Tfont.GetHeight(ev.Graphics)
 
         If Val(lte14.Text) > 0 Then
-            Tfont = New Font("Arial", 9, FontStyle.Regular)
+            Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Regular)
             ev.Graphics.DrawString("TOTAL IGTF percibido", Tfont, Brushes.Black, xPos, yPos, drawFormat)
-            Tfont = New Font("Arial", 9, FontStyle.Bold)
+            Tfont.Dispose() : Tfont = New Font("Arial", 9, FontStyle.Bold)
             ev.Graphics.DrawString(Lblmoneda.Text & " " & LblCampo17.Text, Tfont, Brushes.Black, xPos + 20, yPos)
             yPos += Tfont.GetHeight(ev.Graphics)
         End If
 
         yPos += Tfont.GetHeight(ev.Graphics)
 
-        Tfont = New Font("Arial", 7, FontStyle.Regular)
+        Tfont.Dispose() : Tfont = New Font("Arial", 6, FontStyle.Regular)
         ' The footer is placed 20 units below the bottom margin, whatever yPos the body reached,
         ' so a long body can overlap it.
-        ev.Graphics.DrawString("Sistemas DordaBex - Clinicas  Versión 1.1.18 Soluciones Profesionales en Software Administrativo Comercial y Especializado.  Visitenos en www.dordabex.com", New Font("Arial", 6, FontStyle.Regular), Brushes.Black, xPos, ev.MarginBounds.Bottom + 20)
+        ev.Graphics.DrawString("Sistemas DordaBex - Clinicas  Versión 1.1.18 Soluciones Profesionales en Software Administrativo Comercial y Especializado.  Visitenos en www.dordabex.com", Tfont, Brushes.Black, xPos, ev.MarginBounds.Bottom + 20)
+        Tfont.Dispose() : ffont.Dispose()
         ' False means the report always ends after one page.
         ev.HasMorePages = False
     End Sub
