@@ -346,11 +346,10 @@ Partial Public Class OrderServices
 
         MyData = New DataTable
         MyCommand.Connection = CoN
-        ' Dashes are removed from the stored RIF before comparing, but bfind is used as given. A
-        ' typed value that still contains dashes will not match.
+        ' Dashes are removed from both the stored RIF and bfind before comparing.
         MyCommand.CommandText = "select sproid, snombre, srif, stelefono, sdireccion, scorreo from proveedores where replace(srif,'-','') = @rif;"
         MyCommand.Parameters.Clear()
-        MyCommand.Parameters.AddWithValue("@rif", bfind)
+        MyCommand.Parameters.AddWithValue("@rif", bfind.Replace("-", ""))
         MyAdapter.SelectCommand = MyCommand
         Try
             MyAdapter.Fill(MyData)
