@@ -199,7 +199,10 @@ Partial Public Class Traslados
         Catch ex As Exception
             If EnLinea Then CN_Close(CoNsus)
             ReportPreparing.Terminar()
-            Return 0
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
+            Suma_trasladoOK()
+            RecalcularLosItemsBuenos()
+            Return ctdok
         End Try
     End Function
 
