@@ -78,6 +78,17 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub ReporteDeDocumentos_PorMontoConDecimalesFiltraElTotal()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.TxtCriterio.Text = (200.5).ToString()
+        Assert.True(f.CargarRepDocs("Todos", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "HOY", "Monto Determinado", False, False, ModMain.Mone.ToString, 0))
+        Assert.Equal(1, f.Db1.RowCount)
+        Assert.Equal("0002", f.Db1.Item(3, 0).Value)
+        f.TxtCriterio.Text = ""
+    End Sub
+
+    <Fact>
     Public Sub ReporteDeDocumentos_MarcaElDocumentoAlterado()
         Preparar() : Ventas()
         TestDb.Exec("UPDATE ventas SET fempty3=256, fdetallepago=SHA2(CONCAT(fpedid,'_',ftotal),256)")
@@ -126,6 +137,8 @@ Public Class ReportesTests
             menu.PerformClick()
             Assert.Equal(8.0, CDbl(g.Item(6, Fila(g, 0, "A1")).Value))
             Assert.Equal(24.0, CDbl(g.Item(7, Fila(g, 0, "B2")).Value))
+            ' The current cost total sums the stock costs: 8 x 5 + 3 x 8.
+            Assert.Equal(64.0, CDbl(Global.Clinicas.My.MyProject.Forms.Lreports.lblp5.Text))
         Next
     End Sub
 
