@@ -413,6 +413,31 @@ Public Class OrdenesTests
     End Sub
 
     <Fact>
+    Public Sub UnaRecepcionConDeMasAnotaLoRecibidoEnElRegistroDeInventario()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Datos()
+            Dim f = AbrirOrden()
+            OrdenGuardada(f)
+            f.Close()
+            Dim r = Recepcion()
+            Try
+                Recibir(r, "GUA01", 12)
+                Recibir(r, "GAS02", 20)
+                r.txtnumfac.Text = "F-1002"
+                r.tlsave.PerformClick()
+                r.AplicarExistenciasAlInventarioToolStripMenuItem.PerformClick()
+                Assert.Equal(17.0, Existencia("GUA01", "pexiste"))
+                ' 12 gloves came in where 10 were ordered: the log holds 12 and their cost, 12 x 2.50.
+                Dim linea = File.ReadAllLines(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Data/E_A_I" & Today.ToString("MMyyyy") & ".res").Single(Function(x) x.Split(vbTab)(1) = "GUA01").Split(vbTab)
+                Assert.Equal(12.0, CDbl(linea(3)))
+                Assert.Equal(30.0, CDbl(linea(6)))
+            Finally
+                r.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LaRecepcionSoloAceptaCodigosDeLaOrdenQueEstanEnElInventario()
         Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
             Datos()
