@@ -221,6 +221,7 @@ Module ModMain
                         CN_Close(CoN)
                     Catch ex As Exception
                         CN_Close(CoN)
+                        Throw
                     End Try
                 End If
 
