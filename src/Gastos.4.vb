@@ -340,7 +340,7 @@ Partial Public Class Gastos
         LblTotalMoneda1.Text = My_Formati(Esuno, decTot, 1)
         LblTotalMoneda2.Text = My_Formati(Esdos, decTot, 1)
         ' The third column is averaged over the counted rows, while the first two are summed.
-        LblTotalMoneda2.Tag = My_Formati(EsTres / Contador, decTot, 1)
+        LblTotalMoneda2.Tag = My_Formati(If(Contador > 0, EsTres / Contador, 0), decTot, 1)
         lblitemsall.Text = CStr(Contador)
     End Sub
     ''' <summary>
