@@ -241,7 +241,7 @@ Partial Public Class OrdenC
 
             Txtordensita.Text = lblordennro.Text
             ' Raising the limit to the saved number lets "next" navigation reach this order.
-            imaxlejos = Val(lblordennro.Text)
+            If Val(lblordennro.Text) > imaxlejos Then imaxlejos = Val(lblordennro.Text)
             MostrarOrdensitas(Val(lblordennro.Text))
             Lockpanel(True)
             lockFunciones(True)
