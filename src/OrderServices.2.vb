@@ -576,8 +576,8 @@ Partial Public Class OrderServices
     End Function
 
     Private Sub tlcancel_Click(sender As Object, e As EventArgs) Handles tlcancel.Click
-        ' The current order number is kept in imaxlejos before the fields are reset to 0.
-        imaxlejos = Val(lblordennro.Text)
+        ' A current order number above imaxlejos raises it before the fields are reset to 0.
+        If Val(lblordennro.Text) > imaxlejos Then imaxlejos = Val(lblordennro.Text)
         lblordennro.Text = 0
         Txtordensita.Text = 0
         lockpanel(True)
