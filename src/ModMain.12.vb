@@ -64,7 +64,7 @@ Partial Module ModMain
         End If
     End Function
     Friend Function CrearOrdenesOCandMore(ByVal itiopo As Short, ByVal lcodigo As Integer, ByVal odate As String, ByVal oidprov As Integer, ByVal orifprov As String, ByVal onombreprov As String, ByVal omoneda As Short, ByVal ostatus As Short, ByVal oidea As Integer) As Short
-        Dim QueryCode As String = "INSERT INTO ordencyr(otipo,oidlist,odate,oidprov,orifprov,onombreprov,omoneda,ostatus,oidea) VALUES(" & itiopo & "," & lcodigo & ",'" & FechaFormatedYMD(odate) & "'," & oidprov & ",'" & Replace(orifprov, "'", "") & "','" & Replace(onombreprov, "'", "") & "'," & omoneda & "," & ostatus & "," & oidea & ");"
+        Dim QueryCode As String = "INSERT INTO ordencyr(otipo,oidlist,odate,oidprov,orifprov,onombreprov,omoneda,ostatus,oidea) VALUES(" & itiopo & "," & lcodigo & ",'" & FechaFormatedYMD(odate) & "'," & oidprov & ",'" & Replace(Replace(orifprov, "'", ""), "\", "\\") & "','" & Replace(Replace(onombreprov, "'", ""), "\", "\\") & "'," & omoneda & "," & ostatus & "," & oidea & ");"
         If Module1.CrearVarios(QueryCode, 1) = True Then
             Return 1
         Else
