@@ -259,6 +259,8 @@ Partial Public Class Main
     End Sub
 
     Private Sub BuscarMedicosYProfesioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BuscarMedicosYProfesioToolStripMenuItem.Click
+        If ListaClientes.Visible Then ListaClientes.Close()
+        ListaClientes.MdiParent = Nothing
         ListaClientes.Text = "Listado de Medicos y Profesionales"
         ListaClientes.chkopcion.Text = "Listado de Medicos y Profesionales" : ListaClientes.TextBox1.Focus() : ListaClientes.ShowDialog()
     End Sub
