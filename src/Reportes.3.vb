@@ -1378,6 +1378,8 @@ Partial Public Class Reportes
 
         If key1 = 82 Then 'historico de cliente
             yumanyitemp = ""
+            If ListaClientes.Visible Then ListaClientes.Close()
+            ListaClientes.MdiParent = Nothing
             ListaClientes.chkopcion.Text = "Agregar Resultados a Reportes H"
             ListaClientes.ShowDialog()
             ' The picker returns "code|name" in yumanyitemp. Appending "|" before Split guarantees
@@ -1406,6 +1408,8 @@ Partial Public Class Reportes
 
         If key1 = 83 Then 'historico de PROVEEDOR
             yumanyitemp = ""
+            If ListaClientes.Visible Then ListaClientes.Close()
+            ListaClientes.MdiParent = Nothing
             ListaClientes.chkopcion.Text = "Agregar Resultados a Reportes H"
             ' Makes the same calls as key 82, with the same dialog and messages.
             ListaClientes.ShowDialog()
