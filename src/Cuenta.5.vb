@@ -375,6 +375,8 @@ Partial Public Class Cuenta
         LblCriterioFinal.Tag = 0
         Select Case nx
             Case 0
+                If ListaClientes.Visible Then ListaClientes.Close()
+                ListaClientes.MdiParent = Nothing
                 ListaClientes.chkopcion.Text = "Agregar Resultados a Cuentas"
                 ListaClientes.TextBox1.Focus()
                 ListaClientes.ShowDialog()
