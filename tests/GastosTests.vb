@@ -227,6 +227,22 @@ Public Class GastosTests
     End Sub
 
     <Fact>
+    Public Sub LaVerificacionDeReferenciasRenumeraLosGastosSobreLaSecuenciaConSuLibro()
+        Datos()
+        TestDb.Exec("UPDATE correlos SET corre6=5")
+        TestDb.Exec("INSERT INTO lista_gastos (gref,gfecha,gnumerof) VALUES (9,'2026-01-02','A-9'),(6,'2026-01-01','A-6')")
+        TestDb.Exec("INSERT INTO lbcompras (lbref,lbnfac) VALUES (9,'A-9'),(6,'A-6')")
+        Dim f = Abrir()
+        Using d As New Dialogos(DialogResult.Yes)
+            f.EjecutarUnaVerificaciónDeReferenciasToolStripMenuItem.PerformClick()
+        End Using
+        ' Each expense ends at or below the sequence, and its ledger row follows its new reference.
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_gastos WHERE gref > (SELECT corre6 FROM correlos)")))
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_gastos g LEFT JOIN lbcompras l ON l.lbref=g.gref AND l.lbnfac=g.gnumerof WHERE l.lbref IS NULL")))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ListaLosGastosPorFiscalYPorCondicion()
         Datos()
         Dim f = Abrir()
