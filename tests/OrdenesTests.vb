@@ -138,6 +138,9 @@ Public Class OrdenesTests
                 OrdenGuardada(f)
                 f.tledit.PerformClick()
                 Assert.True(f.tlsave.Enabled)
+                ' The RIF typed as stored, with its dashes, finds the supplier.
+                Proveedor(f, "J-12345678-9")
+                Assert.DoesNotContain("Proveedor no encontrado", d.Titulos)
                 Proveedor(f, "J987654321")
                 f.db1.CurrentCell = f.db1(0, 1)
                 Disparar(f.db1, "OnClick")
