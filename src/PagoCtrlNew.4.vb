@@ -495,11 +495,12 @@ Partial Public Class PagoCtrlNew
         If CtrlInterno > 0 And Procesado = True Then
             Inst_Marcar_PagosPorPedidos(CtrlInterno, Main.LblFecaja.Text, True, DevTipoDocumentoSoloPagosByte(LblTipoDoc.Text))
             GavetaOpenIt(0)
+            LiberaIconos()
             DbPagos.Rows.Clear()
         End If
-        ' Every path that reaches here closes and disposes the form. The Exit Sub paths above
-        ' leave it open.
+        ' Every path that reaches here closes the form. FormClosing refuses while rows remain, so
+        ' after a failed save the form stays open, as it does on the Exit Sub paths above.
         Me.Close()
-        MyBase.Dispose()
+        If IsDisposed = False AndAlso DbPagos.RowCount = 0 Then MyBase.Dispose()
     End Sub
 End Class

@@ -285,6 +285,7 @@ Partial Public Class PagoCtrlNew
             ' Rows are cleared only when the operation saved. FormClosing refuses to close while
             ' rows remain, so after a failed save the Close calls below are cancelled and the form
             ' stays open.
+            LiberaIconos()
             DbPagos.Rows.Clear()
         End If
         ' 862 is the ISO 3166 numeric code for Venezuela. VAT withholding is offered only there.
@@ -297,7 +298,7 @@ Partial Public Class PagoCtrlNew
                 If msR = 6 Then
                     RetenidoIVA.txtnum.Text = LblNrodoc.Text
                     RetenidoIVA.txtmonto.Text = CStr(0)
-                    Close() : Dispose()
+                    Close() : If IsDisposed = False AndAlso DbPagos.RowCount = 0 Then Dispose()
                     RetenidoIVA.ShowDialog()
                 End If
 
