@@ -908,7 +908,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(ListaPagos)
+                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
                 Return False
             Else
                 Return False
