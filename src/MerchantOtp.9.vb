@@ -76,7 +76,7 @@ Partial Public Class MerchantOtp
 
         ElseIf lblfuncion.Text = "Enviar Pago Movil P2P" Then
 
-            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "hh:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
+            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "HH:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
             If IsNumeric(txtmontovalor1.Text) = False Then
                 MsgBox("Valor en " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Valor incorrecto")
                 Exit Sub
@@ -108,7 +108,7 @@ Partial Public Class MerchantOtp
 
 
         ElseIf lblfuncion.Text = "Enviar Vuelto Digital P2P" Then
-            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "hh:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
+            Dim idtrans As String = "Cons" & Replace(Format(CDate(TimeOfDay), "HH:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
             If IsNumeric(txtmontovalor1.Text) = False Then
                 MsgBox("Valor en " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Valor incorrecto")
                 Exit Sub
