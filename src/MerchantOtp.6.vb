@@ -275,11 +275,10 @@ Partial Public Class MerchantOtp
         ElseIf lblfuncion.Text = "Cambio" Then
 
             ' Built as "Cons" plus the time digits plus the caja date label with slashes removed.
-            ' For example, 03:15:42 gives "031542". "hh" is the 12-hour clock, so 03:15:42 and
-            ' 15:15:42 give the same digits, and two changes within one second on the same date
-            ' share a value. This is built before the amount checks, but it is only sent once they
-            ' pass.
-            Dim ConsecutivoCambio As String = "Cons" & Replace(Format(TimeOfDay, "hh:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
+            ' For example, 15:15:42 gives "151542" ("HH" is the 24-hour clock), so two changes
+            ' share a value only within one second on the same date. This is built before the
+            ' amount checks, but it is only sent once they pass.
+            Dim ConsecutivoCambio As String = "Cons" & Replace(Format(TimeOfDay, "HH:mm:ss"), ":", "") & Replace(Main.LblFecaja.Text, "/", "")
 
             If Not IsNumeric(txtmontovalor1.Text) Then
                 MsgBox("Valor en " & Mone.ToString & " incorrecto", MsgBoxStyle.Exclamation, "Valor incorrecto")
