@@ -217,8 +217,14 @@ Namespace Global.Clinicas.Tests
             End Using
             Assert.Equal("Satisfactoria", f.Label4.Text)
             Assert.StartsWith("200", f.txtanswer.Text.Replace("Resultado" & vbNewLine, ""))
-            f.Dispose()
+            ' With the gateway stopped, its check says so and locks the actions.
             s.Detener()
+            Using m As New Dialogos
+                f.tlcheck.PerformClick()
+                Assert.Equal({"Error de comunicación"}, m.Titulos.ToArray())
+            End Using
+            Assert.False(f.grpacciones.Enabled)
+            f.Dispose()
         End Sub
 
         <Fact>
