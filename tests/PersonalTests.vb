@@ -574,6 +574,10 @@ Public Class PersonalTests
         f.TxtCartaAval.Text = "CA-2" : f.TxtIntervencion.Text = "CONTROL"
         Clic(f.TlIncluir)
         Assert.Equal("CONTROL", TestDb.Scalar("SELECT ainterviene FROM acartas WHERE aval='CA-2' AND aidpaciente=7"))
+        ' The payment screen finds the patient's letter, so Enter opens no new procedure.
+        Dim p As New PagoNew
+        Assert.True(p.CartasFind("CA-1", 7))
+        p.Dispose()
     End Sub
     <Fact>
     Public Sub UnPacienteSeGuardaSeEditaDesdeLaListaYElPagoLoEncuentraPorSuCedula()
