@@ -4,15 +4,11 @@ Partial Public Class PagoNew
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Sets the IGTF label on the sales form to zero before AutosumaFac, so the totals are
-    ''' recalculated from that value, and only then closes and disposes this form.
+    ''' Closes this form. FormClosing takes the IGTF back off the sales form and disposes this
+    ''' form only when the close is allowed, so a refused close leaves both as they are.
     ''' </summary>
     Private Sub RegresarAVentasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegresarAVentasToolStripMenuItem.Click
-        Dim n0tas As ventas = DirectCast(My.Forms.ventas, ventas)
-        n0tas.lbligtf.Text = 0
-        n0tas.AutosumaFac()
         Me.Close()
-        Me.Dispose()
     End Sub
     ''' <summary>
     ''' Resets to False on every call. Grouping is on only when AgruParCnctosSi is True and the
