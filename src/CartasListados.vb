@@ -368,7 +368,8 @@ Public Class CartasListados
             ' CarTalIst.
             Dim carta As String = Db1.Item(2, Slrow).Value()
             Dim idpao As Integer = Val(Db1.Item(7, Slrow).Value)
-            PagoNew.txtcarta.Text = PagoNew.CartasFind(carta, idpao)
+            PagoNew.txtcarta.Text = carta
+            PagoNew.CartasFind(carta, idpao)
             Close()
             Dispose()
         End If
