@@ -29,11 +29,11 @@ Partial Public Class FiscalPrinters_TheFactory
 
 
     Friend Function BIO_CambiarTasasIva(ByVal t1 As Double, ByVal t2 As Double, ByVal t3 As Double) As Boolean
-        ' Only commas are stripped, so the four-digit form (16 gives "16,00", then "1600") depends
-        ' on a comma decimal separator. Rates of 100 or more give five digits.
-        Dim Ltasa1 As String = Replace(Format(t1, "00.00"), ",", "")
-        Dim Ltasa2 As String = Replace(Format(t2, "00.00"), ",", "")
-        Dim Ltasa3 As String = Replace(Format(t3, "00.00"), ",", "")
+        ' Both separators are stripped, so 16 gives "16,00" or "16.00", then "1600". Rates of
+        ' 100 or more give five digits.
+        Dim Ltasa1 As String = Replace(Replace(Format(t1, "00.00"), ",", ""), ".", "")
+        Dim Ltasa2 As String = Replace(Replace(Format(t2, "00.00"), ",", ""), ".", "")
+        Dim Ltasa3 As String = Replace(Replace(Format(t3, "00.00"), ",", ""), ".", "")
         Dim Respuesta As Boolean
         BIO_Iniciopts()
 
@@ -676,9 +676,9 @@ Partial Public Class FiscalPrinters_TheFactory
                 Return False
             End If
             Dim eamontocheque As String = Format(etotalcheque, IdBsFormat)
-            ' Payee and date are padded or cut to exactly 50 characters each; only commas are
+            ' Payee and date are padded or cut to exactly 50 characters each; both separators are
             ' stripped from the amount.
-            repflag = SendCmdToLast("<" & CStr(0) & CStr(2) & CStr(1) & CStr(1) & CStr(3) & Replace(eamontocheque, ",", "") & Left(ecliente & Space(50), 50) & Left(lafecha & Space(50), 50), 50)
+            repflag = SendCmdToLast("<" & CStr(0) & CStr(2) & CStr(1) & CStr(1) & CStr(3) & Replace(Replace(eamontocheque, ",", ""), ".", "") & Left(ecliente & Space(50), 50) & Left(lafecha & Space(50), 50), 50)
             Threading.Thread.Sleep(50)
 
             ' Sent after the cheque command whatever its result.

@@ -45,10 +45,10 @@ Partial Public Class FiscalPrintres_Lannerel
                         BIO_CancelTR()
                         Return False
                     End If
-                    ' The second line goes out only when the name is longer than 39
+                    ' The second line goes out only when the name is longer than 38
                     ' characters, and it holds characters 39 to 76 in upper case, under line
                     ' number "00".
-                    If clinti.Length > CantLineasDir + 1 Then
+                    If clinti.Length > CantLineasDir Then
                         Resultado = SendCmdToLast("i00" & Mid(UCase(clinti), CantLineasDir + 1, CantLineasDir), 50)
                     End If
                     If Not diri = Nothing Then
@@ -56,7 +56,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' phone lines are numbered "01", "02" and so on.
                         Clicod += 1 'no obvio si se usa para algo lo aumento
                         Resultado = SendCmdToLast("i" & Format(Clicod, "00") & Left(diri, CantLineasDir), 50)
-                        If diri.Length > CantLineasDir + 1 Then
+                        If diri.Length > CantLineasDir Then
                             Clicod += 1
                             Resultado = SendCmdToLast("i" & Format(Clicod, "00") & Mid(diri, CantLineasDir + 1, CantLineasDir), 50)
                         End If
@@ -94,10 +94,12 @@ Partial Public Class FiscalPrintres_Lannerel
                         tasa = " "c
                     End If
 
-                    ' mon_Desc is assigned only when column 16 is numeric; otherwise the value
-                    ' from the previous row is kept and applied again as this row's discount.
+                    ' mon_Desc is taken from column 16 when it is numeric; otherwise it is
+                    ' zero and no discount is sent for this row.
                     If IsNumeric(Obje.Item(16, s).Value) Then
                         mon_Desc = CDbl(Obje.Item(16, s).Value)
+                    Else
+                        mon_Desc = 0
                     End If
                     PrecioI = CDbl(Obje.Item(3, s).Value)
                     MontoItem = PrecioI * CDbl(Obje.Item(0, s).Value)
@@ -149,7 +151,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' Only commas are removed from the "00.00" text, so the result depends
                         ' on the culture's decimal separator: with a comma separator a
                         ' discount of 5 is sent as "0500".
-                        Resultado = SendCmdToLast("p-" & Replace(dsc1, ",", ""), 50)
+                        Resultado = SendCmdToLast("p-" & Replace(Replace(dsc1, ",", ""), ".", ""), 50)
                         Thread.Sleep(50)
                         If Resultado = False Then
                             BIO_CancelTR()
@@ -213,7 +215,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
                     Dim ddes As String = Format(CDbl(prdes), "00.00")
-                    Resultado = SendCmdToLast("p-" & Replace(ddes, ",", ""), 50)
+                    Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -225,7 +227,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
                     Dim rrec As String = Format(CDbl(prRec), "00.00")
-                    Resultado = SendCmdToLast("p+" & Replace(rrec, ",", ""), 50)
+                    Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -253,7 +255,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If Not FisMsgDynamic.Length <= 2 Then
                     Cli += 1
                     Resultado = SendCmdToLast("i" & Format(Cli, "00") & Left(FisMsgDynamic.ToString(), CantLineasDir), 50)
-                    If FisMsgDynamic.Length > CantLineasDir + 1 Then
+                    If FisMsgDynamic.Length > CantLineasDir Then
                         Cli += 1
                         Resultado = SendCmdToLast("i" & Format(Cli, "00") & Mid(FisMsgDynamic.ToString(), CantLineasDir + 1, CantLineasDir), 50)
                     End If
@@ -266,12 +268,11 @@ Partial Public Class FiscalPrintres_Lannerel
                     Resultado = SendCmdToLast("109", 50)
                     Thread.Sleep(50)
                 Else
-                    ' The payment result is not checked here; only PFNerror decides whether
-                    ' the receipt is closed.
                     Resultado = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, 0)
                     Thread.Sleep(50)
 
                 End If
+                If Not Resultado Then PFNerror = True
 
                 ' When PFNerror is set and the status read reports nothing, neither branch
                 ' returns, and the function ends with its default value False.
@@ -335,14 +336,14 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 ' The name is cut to 25 characters (38 - 13). A continuation line is sent only
-                ' when the name is longer than 26 characters, and it starts at character 26.
+                ' when the name is longer than 25 characters, and it starts at character 26.
                 Resultado = SendCmdToLast("iS*" & Left(clinti, CantLineasDir - 13), 50)
                 If Resultado = False Then
                     BIO_CancelTR()
                     Return False
                 End If
 
-                If clinti.Length > CantLineasDir - 13 + 1 Then
+                If clinti.Length > CantLineasDir - 13 Then
                     Resultado = SendCmdToLast("i00" & Mid(UCase(clinti), CantLineasDir - 13 + 1, CantLineasDir), 50)
                 End If
 
@@ -398,6 +399,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(Obje.Item(16, s).Value) Then
                         mon_Desc = CDbl(Obje.Item(16, s).Value)
+                    Else
+                        mon_Desc = 0
                     End If
                     PrecioI = CDbl(Obje.Item(3, s).Value)
                     MontoItem = PrecioI * CDbl(Obje.Item(0, s).Value)
@@ -434,7 +437,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If mon_Desc > 0 Then
                         Dim dsc1 As String = Format(CDbl(mon_Desc), "00.00")
-                        Resultado = SendCmdToLast("p-" & Replace(dsc1, ",", ""), 50)
+                        Resultado = SendCmdToLast("p-" & Replace(Replace(dsc1, ",", ""), ".", ""), 50)
                         Thread.Sleep(50)
                         If Resultado = False Then
                             BIO_CancelTR()
@@ -485,7 +488,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
                     Dim ddes As String = Format(CDbl(prdes), "00.00")
-                    Resultado = SendCmdToLast("p-" & Replace(ddes, ",", ""), 50)
+                    Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()
@@ -497,7 +500,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
                     Dim rrec As String = Format(CDbl(prRec), "00.00")
-                    Resultado = SendCmdToLast("p+" & Replace(rrec, ",", ""), 50)
+                    Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
                         BIO_CancelTR()

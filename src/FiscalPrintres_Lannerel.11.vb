@@ -73,18 +73,18 @@ Partial Public Class FiscalPrintres_Lannerel
                     BIO_CancelTR()
                     Return False
                 End If
-                ' A name longer than 35 characters gets an extra header line "i00" with the
+                ' A name longer than 34 characters gets an extra header line "i00" with the
                 ' uppercased text from character 35 on, up to 48 characters.
-                If Len(clinti) > 35 Then
+                If Len(clinti) > 34 Then
                     flag = SendCmdToLast("i00" & Mid(UCase(clinti), 35, Acumcli), 50)
                 End If
                 ' autori1 numbers the header lines "i01", "i02" and so on. The address uses 48
                 ' characters per line, and a second line with characters 49 to 96 is sent only
-                ' when it is longer than 49 characters.
+                ' when it is longer than 48 characters.
                 If diri <> Nothing Then
                     autori1 = autori1 + 1
                     flag = SendCmdToLast("i" & Format(autori1, "00") & Left(diri, Acumcli), 50)
-                    If Len(diri) > Acumcli + 1 Then
+                    If Len(diri) > Acumcli Then
                         autori1 = autori1 + 1
                         flag = SendCmdToLast("i" & Format(autori1, "00") & Mid(diri, Acumcli + 1, Acumcli), 50)
                     End If
@@ -162,6 +162,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Tasaim = "0"
                 End If
+                prod = 0
                 If IsNumeric(ObjGrid.Item(prDesc, i).Value) Then
                     prod = ObjGrid.Item(prDesc, i).Value
                 End If
@@ -313,7 +314,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 autori2 = autori2 + 1
                 flag = SendCmdToLast("i" & Format(autori2, "00") & Left(FisMsgDynamic.ToString(), Acumcli), 50)
 
-                If FisMsgDynamic.Length > Acumcli + 1 Then
+                If FisMsgDynamic.Length > Acumcli Then
                     autori2 = autori2 + 1
                     flag = SendCmdToLast("i" & Format(autori2, "00") & Mid(FisMsgDynamic.ToString(), Acumcli + 1, Acumcli), 50)
                 End If
@@ -339,6 +340,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     System.Threading.Thread.Sleep(50)
                 End If
             End If
+            If Not flag Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 flag = SendCmdToLast("199", 50)
@@ -467,7 +469,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If diri <> Nothing Then
                 autori1 = autori1 + 1
                 flag = SendCmdToLast("i" & Format(autori1, "00") & Left(diri, Acumcli), 50)
-                If Len(diri) > Acumcli + 1 Then
+                If Len(diri) > Acumcli Then
                     autori1 = autori1 + 1
                     flag = SendCmdToLast("i" & Format(autori1, "00") & Mid(diri, Acumcli + 1, Acumcli), 50)
                 End If
@@ -502,6 +504,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Else
                     Tasaim = "0"
                 End If
+                prod = 0
                 If IsNumeric(ObjGrid.Item(prDesc, i).Value) Then
                     prod = ObjGrid.Item(prDesc, i).Value
                 End If
@@ -620,6 +623,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     System.Threading.Thread.Sleep(50)
                 End If
             End If
+            If Not flag Then PFNerror = True
 
             If VlFlag50 = 1 Then
                 flag = SendCmdToLast("199", 50)

@@ -60,7 +60,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         BIO_CancelTR()
                         Return False
                     End If
-                    If clinti.Length > maxcar + 1 Then
+                    If clinti.Length > maxcar Then
                         limpr = SendCmdToLast("i00" & Mid(UCase(clinti), maxcar + 1, maxcar), 50) 'nombre
                     End If
                     If diri <> Nothing Then
@@ -69,7 +69,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         ' anything past 80 is dropped.
                         idx1 += 1
                         limpr = SendCmdToLast("i" & Format(idx1, "00") & Left(diri, maxcar), 50)
-                        If diri.Length > maxcar + 1 Then
+                        If diri.Length > maxcar Then
                             idx1 += 1
                             limpr = SendCmdToLast("i" & Format(idx1, "00") & Mid(diri, maxcar + 1, maxcar), 50)
                         End If
@@ -144,9 +144,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     Else
                         CodTax = "0"
                     End If
-                    ' Monto is declared outside the loop and is only assigned when column 16 is
+                    ' Monto is declared outside the loop and is set to 0 when column 16 is not
                     ' numeric.
-                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value)
+                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value) Else Monto = 0
                     Precio = CDbl(Grid1.Item(3, idx).Value)
                     X1 = CDbl(Precio * CDbl(Grid1.Item(0, idx).Value))
                     Dim estr As String = CStr(Grid1.Item(2, idx).Value)
@@ -246,7 +246,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     ' index error, which the Catch turns into a cancelled document.
                     Dim myCupon() As String = Split(CuponDesc, "|")
                     Dim mensaje As String = "*** DCTO " & myCupon(1) & " - " & myCupon(2) & " ***"
-                    limpr = SendCmdToLast("@" & Mid(mensaje, maxlen + 1, maxlen), 50)
+                    limpr = SendCmdToLast("@" & Microsoft.VisualBasic.Left$(mensaje, maxlen), 50)
                     System.Threading.Thread.Sleep(50)
                 End If
                 ' Command 3 ends the item section. The document barcode, total discount and
@@ -296,7 +296,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     idxc = idxc + 1
                     limpr = SendCmdToLast("i" & Format(idxc, "00") & Microsoft.VisualBasic.Left$(FisMsgDynamic.ToString(), maxcar), 50)
                     ' A second footer line carries characters 41-80 of the dynamic message.
-                    If FisMsgDynamic.Length > maxcar + 1 Then
+                    If FisMsgDynamic.Length > maxcar Then
                         idxc = idxc + 1
                         limpr = SendCmdToLast("i" & Format(idxc, "00") & Microsoft.VisualBasic.Mid$(FisMsgDynamic.ToString(), maxcar + 1, maxcar), 50)
                     End If
@@ -323,7 +323,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 limpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(100)
-60:             If VlFlag50 = 1 Then
+60:             If Not limpr Then PFNerror = True
+                If VlFlag50 = 1 Then
                     limpr = SendCmdToLast("199", 50)
                 End If
 
@@ -415,7 +416,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     idx1 += 1
                     limpr = SendCmdToLast("i" & Format(idx1, "00") & Microsoft.VisualBasic.Left$(diri, maxcar), 50)
-                    If diri.Length > maxcar + 1 Then
+                    If diri.Length > maxcar Then
                         idx1 += 1
                         limpr = SendCmdToLast("i" & Format(idx1, "00") & Microsoft.VisualBasic.Mid$(diri, maxcar + 1, maxcar), 50)
                     End If
@@ -450,7 +451,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Else
                         CodTax = "0"
                     End If
-                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value)
+                    If IsNumeric(Grid1.Item(16, idx).Value) = True Then Monto = CDbl(Grid1.Item(16, idx).Value) Else Monto = 0
                     Precio = CDbl(Grid1.Item(3, idx).Value)
                     X1 = Precio * CDbl(Grid1.Item(0, idx).Value)
                     Dim estr As String = CStr(Grid1.Item(2, idx).Value)
@@ -477,6 +478,7 @@ Partial Public Class FiscalPrintres_Lannerel
                             TotalWorkBs = X1
                             BIO_GetReadStatus() 'leer lo que hay en cola de lectura
                             BIO_CancelTR()
+                            Return False
                         End If
                     End If
                     If Monto > 0 Then
@@ -562,7 +564,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 limpr = BIO_MediosdePagos(det_Pago, MontosPagados, MontosPagadosDet, Mipago1, MontoApagar, NmontoIGTF)
                 System.Threading.Thread.Sleep(50)
 
-60:             If VlFlag50 = 1 Then
+60:             If Not limpr Then PFNerror = True
+                If VlFlag50 = 1 Then
                     limpr = SendCmdToLast("199", 50) 'exact devoluciones
                 End If
                 If PFNerror = False Then 'solo imprimo y cancelo factura si no hay error.

@@ -52,7 +52,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                If clinti.Length > Limit_Desc - 9 + 1 Then
+                If clinti.Length > Limit_Desc - 9 Then
                     ContUnVe = ContUnVe + 1
                     ' The name continues from character 42 for up to 50 characters on its own
                     ' header line.
@@ -62,9 +62,9 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Microsoft.VisualBasic.Left(diri, Limit_Desc), Limit_Desc)
-                    ' The address continues from character 51 only when it is longer than 51
+                    ' The address continues from character 51 only when it is longer than 50
                     ' characters.
-                    If diri.Length() > Limit_Desc + 1 Then
+                    If diri.Length() > Limit_Desc Then
                         ContUnVe = ContUnVe + 1
                         End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(diri, Limit_Desc + 1, Limit_Desc), Limit_Desc)
                     End If
@@ -139,9 +139,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     ImpuestoLetra = " "c
                 End If
 
-                ' PorDesc is not reset for each row. When column 16 is not numeric, the previous
-                ' row's percentage stays and is sent again as "p-" for this row.
-                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value
+                ' PorDesc is set for each row. When column 16 is not numeric, it is zero and no
+                ' "p-" is sent for this row.
+                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value Else PorDesc = 0
 
                 PrecioItemTEORE = DGV.Item(3, k).Value
                 TrueX = CDbl(PrecioItemTEORE * CDbl(DGV.Item(0, k).Value))
@@ -188,11 +188,11 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If PorDesc > 0 Then
                     Nvamax = PorDesc
-                    ' The percentage is formatted as "00.00" and only commas are removed. For
-                    ' example, 5.5 gives "05.50" when the decimal separator is a point. Values of
+                    ' The percentage is formatted as "00.00" and both separators are removed. For
+                    ' example, 5.5 gives "0550". Values of
                     ' 100 or more produce three integer digits.
                     Null1 = Format(CDbl(Nvamax), "00.00")
-                    Null1 = Replace(Null1, ",", "")
+                    Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(150)
                     If SHitem = False Then
@@ -233,7 +233,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' CuponDesc must have at least three "|" fields. With fewer, NumCupon(2) throws,
                 ' and the Catch cancels the document.
                 Dim NumCupon = Split(CuponDesc, "|")
-                End_impDocItem = SendCmdToLast("@" & Mid("*** DCTO " & NumCupon(1) & " - " & NumCupon(2) & " ***", Limit_x + 1, Limit_x), 50)
+                End_impDocItem = SendCmdToLast("@" & Mid("*** DCTO " & NumCupon(1) & " - " & NumCupon(2) & " ***", 1, Limit_x), 50)
             End If
 
             ' "3" is sent only after every item and its extra lines. The barcode, global discount
@@ -268,7 +268,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Null1 = "00.00"
                 Nvamax = prdes
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -280,7 +280,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prRec > 0 Then
                 Nvamax = prRec
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -298,7 +298,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If FisMsgDynamic.Length > 2 Then
                 Cm2 = Cm2 + 1
                 End_impDoc = SendCmdToLast("i" & Format(Cm2, "00") & Microsoft.VisualBasic.Left(FisMsgDynamic.ToString(), Limit_Desc), Limit_Desc)
-                If FisMsgDynamic.Length > Limit_Desc + 1 Then
+                If FisMsgDynamic.Length > Limit_Desc Then
                     Cm2 = Cm2 + 1
                     End_impDoc = SendCmdToLast("i" & Format(Cm2, "00") & Mid(FisMsgDynamic.ToString(), Limit_Desc + 1, Limit_Desc), Limit_Desc)
                 End If
@@ -390,7 +390,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Return False
                 End If
 
-                If clinti.Length > Limit_Desc - 9 + 1 Then
+                If clinti.Length > Limit_Desc - 9 Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(UCase(clinti), Limit_Desc - 9 + 1, Limit_Desc), Limit_Desc)
                 End If
@@ -398,7 +398,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     ContUnVe = ContUnVe + 1
                     End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Microsoft.VisualBasic.Left(diri, Limit_Desc), Limit_Desc)
-                    If diri.Length() > Limit_Desc + 1 Then
+                    If diri.Length() > Limit_Desc Then
                         ContUnVe = ContUnVe + 1
                         End_impDoc = SendCmdToLast("i" & Format(ContUnVe, "00") & Mid(diri, Limit_Desc + 1, Limit_Desc), Limit_Desc)
                     End If
@@ -444,9 +444,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     ImpuestoLetra = "0"c
                 End If
 
-                ' PorDesc keeps the previous row's value when column 16 is not numeric, so that
-                ' discount is applied to this row too.
-                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value
+                ' PorDesc is zero when column 16 is not numeric, so no discount is applied to
+                ' this row.
+                If IsNumeric(DGV.Item(16, k).Value) Then PorDesc = DGV.Item(16, k).Value Else PorDesc = 0
 
                 PrecioItemTEORE = DGV.Item(3, k).Value
                 TrueX = CDbl(PrecioItemTEORE * CDbl(DGV.Item(0, k).Value))
@@ -483,7 +483,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If PorDesc > 0 Then
                     Nvamax = PorDesc
                     Null1 = Format(CDbl(Nvamax), "00.00")
-                    Null1 = Replace(Null1, ",", "")
+                    Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(50)
                     If SHitem = False Then
@@ -544,7 +544,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Null1 = "00.00"
                 Nvamax = prdes
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then
@@ -556,7 +556,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prRec > 0 Then
                 Nvamax = prRec
                 Null1 = Format(CDbl(Nvamax), "00.00")
-                Null1 = Replace(Null1, ",", "")
+                Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
                 If SHitem = False Then

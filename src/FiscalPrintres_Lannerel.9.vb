@@ -57,8 +57,8 @@ Partial Public Class FiscalPrintres_Lannerel
                         Indice += 1
                         Ret = SendCmdToLast("i" & Format(Indice, "00") & Microsoft.VisualBasic.Left(diri, tl), 50)
                         ' A second address line holding characters 41 to 80 is sent only when the
-                        ' address is longer than 41 characters.
-                        If diri.Length > tl + 1 Then
+                        ' address is longer than 40 characters.
+                        If diri.Length > tl Then
                             Indice += 1
                             Ret = SendCmdToLast("i" & Format(Indice, "00") & Mid(diri, tl + 1, tl), 50)
                         End If
@@ -133,6 +133,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(DGV.Item(16, i1).Value) Then
                         LoSubt = CDbl(DGV.Item(16, i1).Value)
+                    Else
+                        LoSubt = 0
                     End If
 
                     tRate = CDbl(DGV.Item(3, i1).Value)
@@ -173,9 +175,9 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                     If LoSubt > 0 Then
                         ' The line amount gets at least two integer digits and two decimals (5
-                        ' becomes "05.00"). Only commas are removed afterwards.
+                        ' becomes "05.00"). Both separators are removed afterwards.
                         Dim MontoLinea As String = Format(CDbl(LoSubt), "00.00")
-                        Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                        Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                         Threading.Thread.Sleep(50)
                         If Not Ret Then
                             BIO_CancelTR()
@@ -240,7 +242,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prdes > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
-                    Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -250,7 +252,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prRec > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
-                    Ret = SendCmdToLast("p+" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -273,8 +275,8 @@ Partial Public Class FiscalPrintres_Lannerel
                     Indie += 1
                     Ret = SendCmdToLast("i" & Format(Indie, "00") & Microsoft.VisualBasic.Left(FisMsgDynamic.ToString, tl), 50)
                     ' Characters 41 to 80 of the dynamic message are sent only when it is longer
-                    ' than 41 characters.
-                    If FisMsgDynamic.Length > tl + 1 Then
+                    ' than 40 characters.
+                    If FisMsgDynamic.Length > tl Then
 
                         Indie += 1
                         Ret = SendCmdToLast("i" & Format(Indie, "00") & Mid(FisMsgDynamic.ToString, tl + 1, tl), 50)
@@ -395,7 +397,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If diri <> Nothing Then
                     Indice += 1
                     Ret = SendCmdToLast("i" & Format(Indice, "00") & Microsoft.VisualBasic.Left(diri, tl), 50)
-                    If diri.Length > tl + 1 Then
+                    If diri.Length > tl Then
                         Indice += 1
                         Ret = SendCmdToLast("i" & Format(Indice, "00") & Mid(diri, tl + 1, tl), 50)
                     End If
@@ -433,6 +435,8 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     If IsNumeric(DGV.Item(16, i1).Value) Then
                         LoSubt = CDbl(DGV.Item(16, i1).Value)
+                    Else
+                        LoSubt = 0
                     End If
 
                     tRate = CDbl(DGV.Item(3, i1).Value)
@@ -471,7 +475,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                     If LoSubt > 0 Then
                         Dim MontoLinea As String = Format(CDbl(LoSubt), "00.00")
-                        Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                        Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                         Threading.Thread.Sleep(50)
                         If Not Ret Then
                             BIO_CancelTR()
@@ -520,7 +524,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prdes > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
-                    Ret = SendCmdToLast("p-" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()
@@ -530,7 +534,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 If prRec > 0 Then
                     Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
-                    Ret = SendCmdToLast("p+" & Replace(MontoLinea, ",", ""), 50)
+                    Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
                         BIO_CancelTR()

@@ -64,7 +64,7 @@ Partial Module ModMain
         End If
     End Function
     Friend Function CrearOrdenesOCandMore(ByVal itiopo As Short, ByVal lcodigo As Integer, ByVal odate As String, ByVal oidprov As Integer, ByVal orifprov As String, ByVal onombreprov As String, ByVal omoneda As Short, ByVal ostatus As Short, ByVal oidea As Integer) As Short
-        Dim QueryCode As String = "INSERT INTO ordencyr(otipo,oidlist,odate,oidprov,orifprov,onombreprov,omoneda,ostatus,oidea) VALUES(" & itiopo & "," & lcodigo & ",'" & FechaFormatedYMD(odate) & "'," & oidprov & ",'" & Replace(orifprov, "'", "") & "','" & Replace(onombreprov, "'", "") & "'," & omoneda & "," & ostatus & "," & oidea & ");"
+        Dim QueryCode As String = "INSERT INTO ordencyr(otipo,oidlist,odate,oidprov,orifprov,onombreprov,omoneda,ostatus,oidea) VALUES(" & itiopo & "," & lcodigo & ",'" & FechaFormatedYMD(odate) & "'," & oidprov & ",'" & Replace(Replace(orifprov, "'", ""), "\", "\\") & "','" & Replace(Replace(onombreprov, "'", ""), "\", "\\") & "'," & omoneda & "," & ostatus & "," & oidea & ");"
         If Module1.CrearVarios(QueryCode, 1) = True Then
             Return 1
         Else
@@ -180,11 +180,11 @@ Partial Module ModMain
         If NombreOperador = Nothing Then NombreOperador = ""
         If idCuenta = 0 Then
             insCode = "INSERT INTO deudacustomerlist(lidtipodeuda,lidcliente,lpedidodoc,ltipodoc,ldocnumber,lfecha,lfechavence,lmonedeuda,ltotaldeuda,ltotalpagado,ltasacambio,lstatus,lidvendedor,lfechapagoultima,lidcaja,loperador,lobservaciones,lvinculo) " & _
-                "VALUES(" & tipoDeuda & "," & idCliente & "," & pedidoNro & "," & itipodoc & ",'" & Left(nroDoc.Replace("'", ""), 50) & "','" & FechaFormatedYMD(fechaEmite) & "','" & FechaFormatedYMD(fechaVence) & "'," & monedaDeuda & "," & PrepararMontosDBLparaDB(TotalDeuda) & "," & PrepararMontosDBLparaDB(TotalPagado) & "," & PrepararMontosDBLparaDB(TasaCambioV) & "," & lstatus & "," & idvendedor & _
-            ",'" & FechaFormatedYMD(fechaUltimoPago) & "'," & idCaja & ",'" & Left(NombreOperador.Replace("'", ""), 50) & "','" & Left(observacionesDetalle.Replace("'", ""), 30) & "'," & CampoVacioINt & ")"
+                "VALUES(" & tipoDeuda & "," & idCliente & "," & pedidoNro & "," & itipodoc & ",'" & MySqlHelper.EscapeString(Left(nroDoc.Replace("'", ""), 50)) & "','" & FechaFormatedYMD(fechaEmite) & "','" & FechaFormatedYMD(fechaVence) & "'," & monedaDeuda & "," & PrepararMontosDBLparaDB(TotalDeuda) & "," & PrepararMontosDBLparaDB(TotalPagado) & "," & PrepararMontosDBLparaDB(TasaCambioV) & "," & lstatus & "," & idvendedor & _
+            ",'" & FechaFormatedYMD(fechaUltimoPago) & "'," & idCaja & ",'" & MySqlHelper.EscapeString(Left(NombreOperador.Replace("'", ""), 50)) & "','" & MySqlHelper.EscapeString(Left(observacionesDetalle.Replace("'", ""), 30)) & "'," & CampoVacioINt & ")"
         Else
-            insCode = "UPDATE deudacustomerlist Set lidtipodeuda=" & tipoDeuda & ",lidcliente=" & idCliente & ",lpedidodoc=" & pedidoNro & ",ltipodoc=" & itipodoc & ",ldocnumber='" & Left(nroDoc.Replace("'", ""), 50) & "',lfecha='" & FechaFormatedYMD(fechaEmite) & "',lfechavence='" & FechaFormatedYMD(fechaVence) & "',lmonedeuda=" & monedaDeuda & ",ltotaldeuda=" & PrepararMontosDBLparaDB(TotalDeuda) & ",ltotalpagado=" & PrepararMontosDBLparaDB(TotalPagado) & ",ltasacambio=" & PrepararMontosDBLparaDB(TasaCambioV) & ",lstatus=" & lstatus & ",lidvendedor=" & idvendedor & _
-                ",lfechapagoultima='" & FechaFormatedYMD(fechaUltimoPago) & "',lidcaja=" & idCaja & ",loperador='" & Left(NombreOperador.Replace("'", ""), 50) & "',lobservaciones='" & Left(observacionesDetalle.Replace("'", ""), 30) & "',lvinculo=" & CampoVacioINt & " WHERE lyo=" & idCuenta
+            insCode = "UPDATE deudacustomerlist Set lidtipodeuda=" & tipoDeuda & ",lidcliente=" & idCliente & ",lpedidodoc=" & pedidoNro & ",ltipodoc=" & itipodoc & ",ldocnumber='" & MySqlHelper.EscapeString(Left(nroDoc.Replace("'", ""), 50)) & "',lfecha='" & FechaFormatedYMD(fechaEmite) & "',lfechavence='" & FechaFormatedYMD(fechaVence) & "',lmonedeuda=" & monedaDeuda & ",ltotaldeuda=" & PrepararMontosDBLparaDB(TotalDeuda) & ",ltotalpagado=" & PrepararMontosDBLparaDB(TotalPagado) & ",ltasacambio=" & PrepararMontosDBLparaDB(TasaCambioV) & ",lstatus=" & lstatus & ",lidvendedor=" & idvendedor & _
+                ",lfechapagoultima='" & FechaFormatedYMD(fechaUltimoPago) & "',lidcaja=" & idCaja & ",loperador='" & MySqlHelper.EscapeString(Left(NombreOperador.Replace("'", ""), 50)) & "',lobservaciones='" & MySqlHelper.EscapeString(Left(observacionesDetalle.Replace("'", ""), 30)) & "',lvinculo=" & CampoVacioINt & " WHERE lyo=" & idCuenta
         End If
         Return Module1.CrearVarios(insCode, 1)
     End Function

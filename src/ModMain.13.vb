@@ -56,9 +56,9 @@ Partial Module ModMain
         If NombreOperador = Nothing Then NombreOperador = ""
         If idCuenta = 0 Then
             'CREAR DEUDA
-            ssQL = "INSERT INTO deudasupplierlist(lidtipodeuda,lidcliente,lpedidodoc,ltipodoc,ldocnumber,lfecha,lfechavence,lmonedeuda,ltotaldeuda,ltotalpagado,ltasacambio,lstatus,lidreferencia,lfechapagoultima,lidcaja,loperador,lobservaciones,lvinculo) VALUES(" & tipoDeuda & "," & idCliente & "," & pedidoNro & "," & itipodoc & ",'" & Left(nroDoc.Replace("'", ""), 50) & "','" & FechaFormatedYMD(fechaEmite) & "','" & FechaFormatedYMD(fechaVence) & "'," & monedaDeuda & "," & PrepararMontosDBLparaDB(TotalDeuda) & "," & PrepararMontosDBLparaDB(TotalPagado) & "," & PrepararMontosDBLparaDB(TasaCambioV) & "," & lstatus & "," & idReferenciaCompraVenta & ",'" & FechaFormatedYMD(fechaUltimoPago) & "'," & idCaja & ",'" & Left(NombreOperador.Replace("'", ""), 50) & "','" & Left(observacionesDetalle.Replace("'", ""), 30) & "'," & CampoVacioINt & ")"
+            ssQL = "INSERT INTO deudasupplierlist(lidtipodeuda,lidcliente,lpedidodoc,ltipodoc,ldocnumber,lfecha,lfechavence,lmonedeuda,ltotaldeuda,ltotalpagado,ltasacambio,lstatus,lidreferencia,lfechapagoultima,lidcaja,loperador,lobservaciones,lvinculo) VALUES(" & tipoDeuda & "," & idCliente & "," & pedidoNro & "," & itipodoc & ",'" & MySqlHelper.EscapeString(Left(nroDoc.Replace("'", ""), 50)) & "','" & FechaFormatedYMD(fechaEmite) & "','" & FechaFormatedYMD(fechaVence) & "'," & monedaDeuda & "," & PrepararMontosDBLparaDB(TotalDeuda) & "," & PrepararMontosDBLparaDB(TotalPagado) & "," & PrepararMontosDBLparaDB(TasaCambioV) & "," & lstatus & "," & idReferenciaCompraVenta & ",'" & FechaFormatedYMD(fechaUltimoPago) & "'," & idCaja & ",'" & MySqlHelper.EscapeString(Left(NombreOperador.Replace("'", ""), 50)) & "','" & MySqlHelper.EscapeString(Left(observacionesDetalle.Replace("'", ""), 30)) & "'," & CampoVacioINt & ")"
         Else
-            ssQL = "UPDATE deudasupplierlist Set lidtipodeuda=" & tipoDeuda & ",lidcliente=" & idCliente & ",lpedidodoc=" & pedidoNro & ",ltipodoc=" & itipodoc & ",ldocnumber='" & Left(nroDoc.Replace("'", ""), 50) & "',lfecha='" & FechaFormatedYMD(fechaEmite) & "',lfechavence='" & FechaFormatedYMD(fechaVence) & "',lmonedeuda=" & monedaDeuda & ",ltotaldeuda=" & PrepararMontosDBLparaDB(TotalDeuda) & ",ltasacambio=" & PrepararMontosDBLparaDB(TasaCambioV) & ",lstatus=" & lstatus & ",lidreferencia=" & idReferenciaCompraVenta & ",lfechapagoultima='" & FechaFormatedYMD(fechaUltimoPago) & "',lidcaja=" & idCaja & ",loperador='" & Left(NombreOperador.Replace("'", ""), 50) & "',lobservaciones='" & Left(observacionesDetalle.Replace("'", ""), 30) & "',lvinculo=" & CampoVacioINt & " WHERE lyo=" & idCuenta
+            ssQL = "UPDATE deudasupplierlist Set lidtipodeuda=" & tipoDeuda & ",lidcliente=" & idCliente & ",lpedidodoc=" & pedidoNro & ",ltipodoc=" & itipodoc & ",ldocnumber='" & MySqlHelper.EscapeString(Left(nroDoc.Replace("'", ""), 50)) & "',lfecha='" & FechaFormatedYMD(fechaEmite) & "',lfechavence='" & FechaFormatedYMD(fechaVence) & "',lmonedeuda=" & monedaDeuda & ",ltotaldeuda=" & PrepararMontosDBLparaDB(TotalDeuda) & ",ltasacambio=" & PrepararMontosDBLparaDB(TasaCambioV) & ",lstatus=" & lstatus & ",lidreferencia=" & idReferenciaCompraVenta & ",lfechapagoultima='" & FechaFormatedYMD(fechaUltimoPago) & "',lidcaja=" & idCaja & ",loperador='" & MySqlHelper.EscapeString(Left(NombreOperador.Replace("'", ""), 50)) & "',lobservaciones='" & MySqlHelper.EscapeString(Left(observacionesDetalle.Replace("'", ""), 30)) & "',lvinculo=" & CampoVacioINt & " WHERE lyo=" & idCuenta
         End If
         Return CrearVarios(ssQL, 1)
     End Function
@@ -159,7 +159,7 @@ Partial Module ModMain
     End Function
 
     Friend Function VerificarSiHayPagosVinculadosaReferencia(ByVal Nrefe As Integer) As Boolean
-        If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then Exit Function
+        If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) Then Return True
         MyData = New DataTable
         MyCommand.Connection = CoN
         MyCommand.CommandText = "select pays_vinculoidpay from paysinvoice where pays_idpedidodoc=" & Nrefe
@@ -171,7 +171,7 @@ Partial Module ModMain
             CN_Close(CoN) : Return findata
         Catch ex As Exception
             CN_Close(CoN)
-            Return False
+            Return True
         End Try
     End Function
 
@@ -222,7 +222,7 @@ Partial Module ModMain
             If cumplesNum > 0 Then findata = True
             Return findata
         Catch ex As Exception
-            Return False
+            Return True
         End Try
     End Function
 
@@ -267,7 +267,7 @@ Partial Module ModMain
         Dim lbvaliv4 As Double = 0.0#
         Dim lbbase4 As Double = 0.0#
         Dim lbiva4 As Double = 0.0#
-        Dim ssql As String = "INSERT INTO lbcompras(lbref,lbfecha,lbfechaa,lbrif,lbnombre,lbnfac,lbnnc,lbctrl,lbtipo,lbanula,lbnafec,lbtotal,lbtotalImport,lbexento,lbbase1,lbiva1,lbbase2,lbiva2,lbbase3,lbiva3,lbbase4,lbiva4,lbvaliv1,lbvaliv2,lbvaliv3,lbvaliv4,lbbaseimport,lbivaimport,lbreten,lbimport1,lbimport2,lbimport3,lrete1,lrete2,lgasto,lplanilla,lexpediente) VALUES('" & Replace(lbref, "'", "") & "','" & FechaFormatedYMD(lbfecha) & "','" & FechaFormatedYMD(lbfechaa) & "','" & Left(lbrif.Replace("'", "").Replace("-", ""), 22) & "','" & Left(lbnombre.Replace("'", ""), 150) & "','" & Left(lbnfac.Replace("'", ""), 20) & "','" & Left(lbnnc.Replace("'", ""), 20) & "','" & Left(lbctrl.Replace("'", ""), 20) & "'," & lbtipo & "," & lbanula & ",'" & Left(lbnafec.Replace("'", ""), 20) & "'," & PrepararMontosDBLparaDB(lbtotal) & "," & PrepararMontosDBLparaDB(lbtotalImport) & "," & PrepararMontosDBLparaDB(lbexento) & "," & PrepararMontosDBLparaDB(lbbase1) & "," & PrepararMontosDBLparaDB(lbiva1) & "," & PrepararMontosDBLparaDB(lbbase2) & "," & PrepararMontosDBLparaDB(lbiva2) & "," & PrepararMontosDBLparaDB(lbbase3) & "," & PrepararMontosDBLparaDB(lbiva3) & "," & PrepararMontosDBLparaDB(lbbase4) & "," & PrepararMontosDBLparaDB(lbiva4) & "," & PrepararMontosDBLparaDB(lbvaliv1) & "," & PrepararMontosDBLparaDB(lbvaliv2) & "," & PrepararMontosDBLparaDB(lbvaliv3) & "," & PrepararMontosDBLparaDB(lbvaliv4) & "," & PrepararMontosDBLparaDB(lbbaseimport) & "," & PrepararMontosDBLparaDB(lbivaimport) & "," & PrepararMontosDBLparaDB(lbreten) & "," & PrepararMontosDBLparaDB(lBasePercibido) & "," & PrepararMontosDBLparaDB(lBaseIgtf) & "," & PrepararMontosDBLparaDB(lbimport1) & ",'" & Left(lrete1.Replace("'", ""), 22) & "','" & Left(lrete2.Replace("'", ""), 22) & "'," & lgasto & ",'" & Left(LimpiarINjection(lplanilla), 20) & "','" & Left(LimpiarINjection(lexpediente), 20) & "')"
+        Dim ssql As String = "INSERT INTO lbcompras(lbref,lbfecha,lbfechaa,lbrif,lbnombre,lbnfac,lbnnc,lbctrl,lbtipo,lbanula,lbnafec,lbtotal,lbtotalImport,lbexento,lbbase1,lbiva1,lbbase2,lbiva2,lbbase3,lbiva3,lbbase4,lbiva4,lbvaliv1,lbvaliv2,lbvaliv3,lbvaliv4,lbbaseimport,lbivaimport,lbreten,lbimport1,lbimport2,lbimport3,lrete1,lrete2,lgasto,lplanilla,lexpediente) VALUES('" & Replace(lbref, "'", "") & "','" & FechaFormatedYMD(lbfecha) & "','" & FechaFormatedYMD(lbfechaa) & "','" & Left(lbrif.Replace("'", "").Replace("-", ""), 22) & "','" & Left(lbnombre.Replace("'", ""), 150) & "','" & MySqlHelper.EscapeString(Left(lbnfac.Replace("'", ""), 20)) & "','" & MySqlHelper.EscapeString(Left(lbnnc.Replace("'", ""), 20)) & "','" & MySqlHelper.EscapeString(Left(lbctrl.Replace("'", ""), 20)) & "'," & lbtipo & "," & lbanula & ",'" & MySqlHelper.EscapeString(Left(lbnafec.Replace("'", ""), 20)) & "'," & PrepararMontosDBLparaDB(lbtotal) & "," & PrepararMontosDBLparaDB(lbtotalImport) & "," & PrepararMontosDBLparaDB(lbexento) & "," & PrepararMontosDBLparaDB(lbbase1) & "," & PrepararMontosDBLparaDB(lbiva1) & "," & PrepararMontosDBLparaDB(lbbase2) & "," & PrepararMontosDBLparaDB(lbiva2) & "," & PrepararMontosDBLparaDB(lbbase3) & "," & PrepararMontosDBLparaDB(lbiva3) & "," & PrepararMontosDBLparaDB(lbbase4) & "," & PrepararMontosDBLparaDB(lbiva4) & "," & PrepararMontosDBLparaDB(lbvaliv1) & "," & PrepararMontosDBLparaDB(lbvaliv2) & "," & PrepararMontosDBLparaDB(lbvaliv3) & "," & PrepararMontosDBLparaDB(lbvaliv4) & "," & PrepararMontosDBLparaDB(lbbaseimport) & "," & PrepararMontosDBLparaDB(lbivaimport) & "," & PrepararMontosDBLparaDB(lbreten) & "," & PrepararMontosDBLparaDB(lBasePercibido) & "," & PrepararMontosDBLparaDB(lBaseIgtf) & "," & PrepararMontosDBLparaDB(lbimport1) & ",'" & Left(lrete1.Replace("'", ""), 22) & "','" & Left(lrete2.Replace("'", ""), 22) & "'," & lgasto & ",'" & Left(LimpiarINjection(lplanilla), 20) & "','" & Left(LimpiarINjection(lexpediente), 20) & "')"
         If CrearVarios(ssql, 0) = True Then
             Return True
         Else

@@ -183,10 +183,10 @@ Partial Public Class PagoCtrlNew
                         Dim NxDocPagado As Double = derunDoc(7)
                         Dim PorcentDesc As Object = Val(derunDoc(8))
 
-                        ' This takes field 5 of every non-empty entry, so it ends up holding the
+                        ' This takes field 6 of every non-empty entry, so it ends up holding the
                         ' last entry's value. It is reset to "0" when more than one document was
                         ' paid.
-                        SoloUnNumeroDeFactura = NombreLocalOProveedor
+                        SoloUnNumeroDeFactura = NumeroFacturaDoc
                         ' A paid field of 0 means the document is paid in full. When the field is
                         ' set and the remainder covers the debt, the field's value is used as it
                         ' stands.
@@ -495,11 +495,12 @@ Partial Public Class PagoCtrlNew
         If CtrlInterno > 0 And Procesado = True Then
             Inst_Marcar_PagosPorPedidos(CtrlInterno, Main.LblFecaja.Text, True, DevTipoDocumentoSoloPagosByte(LblTipoDoc.Text))
             GavetaOpenIt(0)
+            LiberaIconos()
             DbPagos.Rows.Clear()
         End If
-        ' Every path that reaches here closes and disposes the form. The Exit Sub paths above
-        ' leave it open.
+        ' Every path that reaches here closes the form. FormClosing refuses while rows remain, so
+        ' after a failed save the form stays open, as it does on the Exit Sub paths above.
         Me.Close()
-        MyBase.Dispose()
+        If IsDisposed = False AndAlso DbPagos.RowCount = 0 Then MyBase.Dispose()
     End Sub
 End Class

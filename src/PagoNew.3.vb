@@ -4,15 +4,11 @@ Partial Public Class PagoNew
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Sets the IGTF label on the sales form to zero before AutosumaFac, so the totals are
-    ''' recalculated from that value, and only then closes and disposes this form.
+    ''' Closes this form. FormClosing takes the IGTF back off the sales form and disposes this
+    ''' form only when the close is allowed, so a refused close leaves both as they are.
     ''' </summary>
     Private Sub RegresarAVentasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegresarAVentasToolStripMenuItem.Click
-        Dim n0tas As ventas = DirectCast(My.Forms.ventas, ventas)
-        n0tas.lbligtf.Text = 0
-        n0tas.AutosumaFac()
         Me.Close()
-        Me.Dispose()
     End Sub
     ''' <summary>
     ''' Resets to False on every call. Grouping is on only when AgruParCnctosSi is True and the
@@ -113,6 +109,11 @@ Partial Public Class PagoNew
         Try
             MyAdapter.Fill(MyData)
             ' Clearing happens after Fill, so a failed query keeps the previous rows in the grid.
+            For Each oldRow As DataGridViewRow In DbPagos.Rows
+                Dim oldImg As Image = TryCast(oldRow.Cells(0).Value, Image)
+                oldRow.Cells(0).Value = Nothing
+                If oldImg IsNot Nothing Then oldImg.Dispose()
+            Next
             DbPagos.Rows.Clear()
 
             Dim i As Integer
@@ -177,6 +178,7 @@ Partial Public Class PagoNew
         Catch ex As Exception
 
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 End Class

@@ -170,6 +170,13 @@ Public Class GastosTests
         Assert.Equal(1, CInt(Gasto("gtipo", "F-1")))
         Assert.Equal(116.0, CDbl(TestDb.Scalar("SELECT ltotaldeuda FROM deudasupplierlist WHERE lidreferencia=" & ref)))
         Assert.Equal(2, CInt(TestDb.Scalar("SELECT ltipodoc FROM deudasupplierlist WHERE lidreferencia=" & ref)))
+        ' A description that ends in a backslash is kept as typed, in the expense and its debt.
+        Escribir(f, "F-2", "100", "0")
+        f.txtdescribo.Text = "Alquiler oficina\"
+        f.cmbcondicion.Text = "Crédito"
+        Guardar(f)
+        ref = CInt(Gasto("gref", "F-2"))
+        Assert.Equal("Alquiler oficina\", TestDb.Scalar("SELECT lobservaciones FROM deudasupplierlist WHERE lidreferencia=" & ref))
         f.Close()
     End Sub
 
@@ -216,6 +223,22 @@ Public Class GastosTests
         Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_gastos")))
         Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lbcompras")))
         Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM deudasupplierlist WHERE lidreferencia=" & ref)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LaVerificacionDeReferenciasRenumeraLosGastosSobreLaSecuenciaConSuLibro()
+        Datos()
+        TestDb.Exec("UPDATE correlos SET corre6=5")
+        TestDb.Exec("INSERT INTO lista_gastos (gref,gfecha,gnumerof) VALUES (9,'2026-01-02','A-9'),(6,'2026-01-01','A-6')")
+        TestDb.Exec("INSERT INTO lbcompras (lbref,lbnfac) VALUES (9,'A-9'),(6,'A-6')")
+        Dim f = Abrir()
+        Using d As New Dialogos(DialogResult.Yes)
+            f.EjecutarUnaVerificaciónDeReferenciasToolStripMenuItem.PerformClick()
+        End Using
+        ' Each expense ends at or below the sequence, and its ledger row follows its new reference.
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_gastos WHERE gref > (SELECT corre6 FROM correlos)")))
+        Assert.Equal(0L, CLng(TestDb.Scalar("SELECT count(*) FROM lista_gastos g LEFT JOIN lbcompras l ON l.lbref=g.gref AND l.lbnfac=g.gnumerof WHERE l.lbref IS NULL")))
         f.Close()
     End Sub
 

@@ -78,6 +78,17 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub ReporteDeDocumentos_PorMontoConDecimalesFiltraElTotal()
+        Preparar() : Ventas()
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.TxtCriterio.Text = (200.5).ToString()
+        Assert.True(f.CargarRepDocs("Todos", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "HOY", "Monto Determinado", False, False, ModMain.Mone.ToString, 0))
+        Assert.Equal(1, f.Db1.RowCount)
+        Assert.Equal("0002", f.Db1.Item(3, 0).Value)
+        f.TxtCriterio.Text = ""
+    End Sub
+
+    <Fact>
     Public Sub ReporteDeDocumentos_MarcaElDocumentoAlterado()
         Preparar() : Ventas()
         TestDb.Exec("UPDATE ventas SET fempty3=256, fdetallepago=SHA2(CONCAT(fpedid,'_',ftotal),256)")
@@ -126,6 +137,8 @@ Public Class ReportesTests
             menu.PerformClick()
             Assert.Equal(8.0, CDbl(g.Item(6, Fila(g, 0, "A1")).Value))
             Assert.Equal(24.0, CDbl(g.Item(7, Fila(g, 0, "B2")).Value))
+            ' The current cost total sums the stock costs: 8 x 5 + 3 x 8.
+            Assert.Equal(64.0, CDbl(Global.Clinicas.My.MyProject.Forms.Lreports.lblp5.Text))
         Next
     End Sub
 
@@ -230,6 +243,37 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub Historicos_VendidosEnRangoAgrupanPorClasificacionYNombranElTipo()
+        Preparar() : Ventas()
+        TestDb.Exec("DELETE FROM docventas")
+        Dim d As String = "'" & Hoy.ToString("yyyy-MM-dd") & "',0)"
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_cce,dv_utcode,dv_dateseals,dv_freenow) VALUES " &
+                    "(1,'A1',2,'GASA',50,0,'C1'," & d & ",(2,'A1',3,'GASA',50,0,'C1'," & d & ",(2,'S1',1,'CURA',20,1,''," & d)
+        AbrirReporte("Rango", 1, 55, Hoy)
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(1, g.RowCount)
+        Assert.Equal(5.0, CDbl(g.Item(5, 0).Value))
+        AbrirReporte("Rango", 2, 34, Hoy)
+        Assert.Equal("Servicio", CStr(g.Item(10, Fila(g, 0, "S1")).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_SaldosGerencialesDelMesCuentanElExentoYElUltimoDia()
+        Preparar()
+        ' A past month: one sale with an exempt part, and the inventory of two days, each with the
+        ' movements of the month so far.
+        Dim m As Date = New Date(Hoy.Year, Hoy.Month, 1).AddMonths(-1)
+        TestDb.Exec("DELETE FROM ventas") : TestDb.Exec("DELETE FROM iestainvent")
+        TestDb.Exec("INSERT INTO ventas (fpedid,fnumero,fdate,ftipo,fcondicion,fexento,fbase1,fclienten) VALUES (1,'0001','" & m.AddDays(4).ToString("yyyy-MM-dd") & "','FCT','CONTADO',10,100,'ANA')")
+        TestDb.Exec("INSERT INTO iestainvent (idate,istarinv,iininv,ifinalinv) VALUES ('" & m.ToString("yyyy-MM-dd") & "',500,100,550),('" & m.AddDays(9).ToString("yyyy-MM-dd") & "',500,300,700)")
+        AbrirReporte("Mes", 5, 62, m.AddDays(9))
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(ModMain.My_Formati(110, 2, 1), CStr(g.Item(1, Fila(g, 0, "Total Ventas Brutas")).Value))
+        Assert.Equal(ModMain.My_Formati(300, 2, 1), CStr(g.Item(1, Fila(g, 0, "Costo de Ingresos por Compras y Ajustes")).Value))
+        Assert.Equal(ModMain.My_Formati(700, 2, 1), CStr(g.Item(1, Fila(g, 0, "Costo de Inventario Final")).Value))
+    End Sub
+
+    <Fact>
     Public Sub Historicos_TallasYColoresDetallanCadaProducto()
         Preparar()
         TestDb.Exec("DELETE FROM productos") : TestDb.Exec("DELETE FROM tycolorfull") : TestDb.Exec("DELETE FROM tyctallavinc")
@@ -259,6 +303,18 @@ Public Class ReportesTests
         AbrirReporte("Mes", 1, 23, Hoy)
         Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
         Assert.Equal(ModMain.My_Formati(24, 2, 1), CStr(g.Item(10, Fila(g, 0, "A1")).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_InformeGerencialDeCostoSumaTodosLosDepositos()
+        Preparar()
+        TestDb.Exec("DELETE FROM productos")
+        TestDb.Exec("INSERT INTO productos (pcode,pdescribe,pmedida,pexiste,pdeposito4,pcosto,pventa1) VALUES ('A1','GASA','UNI',8,5,2,3)")
+        AbrirReporte("Día", 5, 76, Hoy)
+        Dim lineas = File.ReadAllLines(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Data/rgiAllItempo.Res")
+        ' 8 here and 5 in deposit 4: 13 units in all, at a cost of 2 each.
+        Assert.Contains("UNIDAD|8|5|0|0|0|0|0|13", lineas)
+        Assert.Contains(lineas, Function(l) l.StartsWith("UNIDAD|" & ModMain.My_Formati(26, 2, 1) & "|"))
     End Sub
 
     <Fact>
