@@ -376,6 +376,8 @@ Partial Public Class Traslados
 
         Catch myerror As Exception
             CN_Close(CoN)
+            LimpiarTraslados()
+            MsgBox(myerror.Message, vbCritical)
             Buscar_ProdTraslados = False
         End Try
 
