@@ -97,7 +97,7 @@ Partial Public Class Traslados
                 cmdsaves.Enabled = False
                 tlkill2.Enabled = False
             Else
-                MsgBox("¡" & LblFinalDestino.Text & ", Realizado de " & NumError & " de " & DbTrasl.RowCount & " Productos, pero quedaron algunos productos que no se pudieron trasladar!", MsgBoxStyle.Information, LblFinalDestino.Text & " con Errores")
+                MsgBox("¡" & LblFinalDestino.Text & ", Realizado de " & NumError & " de " & (NumError + DbTrasl.RowCount) & " Productos, pero quedaron algunos productos que no se pudieron trasladar!", MsgBoxStyle.Information, LblFinalDestino.Text & " con Errores")
                 GuardarDatosLista(YoSoy)
                 If chkorden.CheckState = CheckState.Checked Then ImprimirOrdenes(0)
             End If
