@@ -6,6 +6,8 @@ Imports MySql.Data.MySqlClient
 Partial Public Class Traslados
     Inherits System.Windows.Forms.Form
 
+    Private GuardadoFallido As Boolean = False
+
     ''' <summary>
     ''' Returns 1 only when every component row of the combo was added to DbTrasl, and 3 on
     ''' connection failure, query or conversion failure, or any component not added. A combo with no
@@ -251,6 +253,7 @@ Partial Public Class Traslados
         If MMsn = 7 Then Exit Sub
         'Antes voy a gurdar la cabecera del lote y despues cada una de las líneas en orden
         GuardarDatosLista("")
+        If GuardadoFallido Then Exit Sub
         Killguardado(YoSoy)
         MsgBox("¡" & LblFinalDestino.Text & " Guardado pendiente por Procesar!", MsgBoxStyle.Information, LblFinalDestino.Text & " Almacenado")
         AutoprotecT(False)
@@ -272,6 +275,7 @@ Partial Public Class Traslados
     Private Sub GuardarDatosLista(ByVal otp As String)
         Dim Nchf As String
         Nchf = RutaMain.ToString & EmpFolder & "Cuentas\MAGxsByOwn" & otp & ".dat"
+        GuardadoFallido = False
         Try
             ' OpenMode.Output replaces any earlier file at this path. File number 1 is also used
             ' by AbrirHere, so the two cannot run at once.
@@ -295,6 +299,7 @@ Partial Public Class Traslados
             Next
             FileClose(1)
         Catch ex As Exception
+            GuardadoFallido = True
             Errores_locales(Err.Number, ex.Message, "Guardando Productos para Ajustes")
             FileClose(1)
             Exit Sub
@@ -358,6 +363,7 @@ Partial Public Class Traslados
             End If
         Catch ex As Exception
             FileClose(1)
+            Errores_locales(Err.Number, ex.Message, "Abriendo Traslado en proceso")
             AbrirHere = False
         End Try
     End Function
@@ -435,7 +441,7 @@ Partial Public Class Traslados
                 End If
             End If
         Catch ex As Exception
-
+            Errores_locales(Err.Number, ex.Message, "Exportar Listado Histórico de Traslados")
         End Try
     End Sub
 End Class
