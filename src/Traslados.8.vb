@@ -87,7 +87,7 @@ Partial Public Class Traslados
                         Dim elementos(37) As String
                         elementos(0) = DC(0)
                         elementos(1) = DC(1)
-                        Dim Tdt = True
+                        Dim Tdt = False
                         If DC(34) = "Y" Then
                             Tdt = True
                         End If
@@ -199,10 +199,12 @@ Partial Public Class Traslados
                 If Guardar.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     If ExportarReporteS(tmpt, "Listado de Traslados y sus Productos Incluidos (" & LblOpciones.Text & ")", Guardar.FileName, "", vbTab, True) Then
                         MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                    Else
+                        MsgBox("¡Imposible exportar información!", MsgBoxStyle.Exclamation, "Exportar")
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
