@@ -23,9 +23,9 @@ Partial Public Class Traslados
 
                 Dbprepara.Rows.Clear()
 
-                ' A file name ending in "txt" is read as tab-delimited; any other name uses
-                ' semicolons.
-                If Microsoft.VisualBasic.Right(nfile, 3) = "txt" Then
+                ' A file name ending in "txt", in any letter case, is read as tab-delimited; any
+                ' other name uses semicolons.
+                If LCase(Microsoft.VisualBasic.Right(nfile, 3)) = "txt" Then
                     delimita = vbTab
                 End If
 
