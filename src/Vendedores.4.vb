@@ -90,6 +90,9 @@ Partial Public Class Vendedores
             Return llavesi
 
         Catch ex As Exception
+            TlEdit.Enabled = False
+            TlKill.Enabled = False
+            Tlcalcular.Enabled = False
             CN_Close(CoN)
             Return False
         End Try
@@ -173,6 +176,10 @@ Partial Public Class Vendedores
             Laccion1(Db1.Item(0, Slrow).Value)
         End If
     End Sub
+    Private Sub Db1_KeyDown(sender As Object, e As KeyEventArgs) Handles Db1.KeyDown
+        ' Enter moves the grid to the next row before KeyPress, so the row is taken here.
+        If e.KeyCode = Keys.Enter AndAlso Db1.CurrentRow IsNot Nothing Then Slrow = Db1.CurrentRow.Index
+    End Sub
     ''' <summary>
     ''' The result of FindVende is ignored. The detail tab opens even when the id was not found.
     ''' </summary>
@@ -194,17 +201,21 @@ Partial Public Class Vendedores
         StrFormatIzq.Alignment = StringAlignment.Near
         strFormat.Alignment = StringAlignment.Far
         If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
-            ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), ev.MarginBounds.Width + 70, ypos, 100, 100)
+            Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                ev.Graphics.DrawImage(logo, ev.MarginBounds.Width + 70, ypos, 100, 100)
+            End Using
         End If
         ev.Graphics.DrawString(NombreEmpresa.ToString, fuente, Brushes.DarkBlue, leftm, ypos)
         ypos += fuente.GetHeight(ev.Graphics)
         ev.Graphics.DrawString(IDpais.ToString & " " & RifEmpresa.ToString, fuente2, Brushes.Black, leftm, ypos)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 7, FontStyle.Regular)
         ev.Graphics.DrawString("Fecha " & Main.LblFecaja.Text, fuente2, Brushes.Black, ev.MarginBounds.Width + 60, ypos, strFormat)
         ypos += fuente2.GetHeight(ev.Graphics) + 3
         ev.Graphics.DrawString(DirEmpresa.ToString, fuente2, Brushes.Black, leftm, ypos)
         ypos += fuente2.GetHeight(ev.Graphics) + 2
 
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString("Teléfonos: " & TelEmpresa.ToString, fuente2, Brushes.Black, leftm, ypos)
         ypos += fuente2.GetHeight(ev.Graphics)
@@ -219,33 +230,44 @@ Partial Public Class Vendedores
         ' The grey divider at +155 falls between the right-aligned captions ending at +150 and the
         ' values starting at +160. Later dividers use the same spacing at +505, +500 and +510.
         ev.Graphics.DrawLine(Pens.Gray, leftm + 155, ypos, leftm + 155, ypos + 80)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString("Nombre del Vendedor", fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString(Txtvendedor.Text.ToUpper, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, leftm + 160, ypos)
+        ev.Graphics.DrawString(Txtvendedor.Text.ToUpper, fuente2, Brushes.Black, leftm + 160, ypos)
         ypos += fuente2.GetHeight(ev.Graphics) + 5
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString(IDpais.ToString & " de Vendedor", fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString(txtrif.Text.ToUpper, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, leftm + 160, ypos)
+        ev.Graphics.DrawString(txtrif.Text.ToUpper, fuente2, Brushes.Black, leftm + 160, ypos)
 
         ev.Graphics.DrawLine(Pens.Gray, leftm + 505, ypos, leftm + 505, ypos + 60)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString("ID", fuente2, Brushes.Black, leftm + 500, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString(LblIdVende.Text.ToUpper, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, leftm + 510, ypos)
+        ev.Graphics.DrawString(LblIdVende.Text.ToUpper, fuente2, Brushes.Black, leftm + 510, ypos)
         ypos += fuente2.GetHeight(ev.Graphics) + 5
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString("Area de Ventas", fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString(Txtarea.Text.ToUpper, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, leftm + 160, ypos)
+        ev.Graphics.DrawString(Txtarea.Text.ToUpper, fuente2, Brushes.Black, leftm + 160, ypos)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString(" Porcentaje", fuente2, Brushes.Black, leftm + 500, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString("No definido  %", New Font("Arial", 10, FontStyle.Bold), Brushes.Black, leftm + 510, ypos)
+        ev.Graphics.DrawString("No definido  %", fuente2, Brushes.Black, leftm + 510, ypos)
 
         ypos += fuente2.GetHeight(ev.Graphics) + 5
 
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
 
         ypos += fuente2.GetHeight(ev.Graphics)
@@ -253,33 +275,42 @@ Partial Public Class Vendedores
         ev.Graphics.DrawString("Detalles Actuales de Ultimas comisiones pagadas", fuente, Brushes.Blue, Rect3, strFormatCentro)
         ypos += fuente.GetHeight(ev.Graphics) + 20
         ev.Graphics.DrawLine(Pens.Gray, leftm + 155, ypos, leftm + 155, ypos + 30)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ' The captions come from the form's labels, so the printed text matches the screen.
         ev.Graphics.DrawString(Label3.Text, fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Bold)
         ev.Graphics.DrawString(LblFechaLastCom.Text, fuente2, Brushes.Black, leftm + 160, ypos)
 
         ypos += fuente2.GetHeight(ev.Graphics) + 10
         ev.Graphics.DrawLine(Pens.Gray, leftm + 155, ypos, leftm + 155, ypos + 30)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString(Label6.Text, fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Bold)
         ev.Graphics.DrawString(LblTotalLastComi.Text, fuente2, Brushes.Black, leftm + 160, ypos)
 
         ypos += fuente2.GetHeight(ev.Graphics) + 10
         ev.Graphics.DrawLine(Pens.Gray, leftm + 155, ypos, leftm + 155, ypos + 30)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Regular)
         ev.Graphics.DrawString(Label19.Text, fuente2, Brushes.Black, leftm + 150, ypos, strFormat)
+        fuente2.Dispose()
         fuente2 = New Font("Arial", 8, FontStyle.Bold)
         ev.Graphics.DrawString(LblLastMOnto.Text, fuente2, Brushes.Black, leftm + 160, ypos)
 
         ypos += fuente2.GetHeight(ev.Graphics) + 10
 
         ypos += fuente2.GetHeight(ev.Graphics)
-        fuente2 = New Font("Arial", 7, FontStyle.Regular)
+        fuente2.Dispose()
+        fuente2 = New Font("Arial", 6, FontStyle.Regular)
         ' The footer is placed 20 units below the bottom margin, outside the area used for
         ' content.
-        ev.Graphics.DrawString("Sistemas DordaBex - Clinicas  Versión 1.1.18 Soluciones Profesionales en Software Administrativo Comercial y Especializado.  Visitenos en www.dordabex.example", New Font("Arial", 6, FontStyle.Regular), Brushes.Black, leftm, ev.MarginBounds.Bottom + 20)
+        ev.Graphics.DrawString("Sistemas DordaBex - Clinicas  Versión 1.1.18 Soluciones Profesionales en Software Administrativo Comercial y Especializado.  Visitenos en www.dordabex.example", fuente2, Brushes.Black, leftm, ev.MarginBounds.Bottom + 20)
+        fuente2.Dispose()
+        fuente.Dispose()
         ' The sheet always prints as a single page.
         ev.HasMorePages = False
     End Sub
