@@ -270,6 +270,7 @@ Partial Public Class Vendedores
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
+        LblNombreVende.Text = Txtvendedor.Text
         Cmbmoving.Text = "MES ANTERIOR"
         Seleccionar(False)
         TxtComiCalculo.Text = TxtPOrcent.Text
@@ -325,7 +326,7 @@ Partial Public Class Vendedores
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Exportar")
         End Try
 
     End Sub
@@ -406,7 +407,10 @@ Partial Public Class Vendedores
         Dim Lmontocomision, lmontosintarjeta As Double
         Dim LinRecibo As Integer
         LintAnsw = MsgBox("¿Desea marcar como pagadas todas las comisiones resultantes de esta consulta?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Marcar comisiones como pagadas")
-        If LintAnsw = 7 Then Return
+        If LintAnsw = 7 Then
+            TlPagar.Enabled = True
+            Return
+        End If
         Lmontocomision = Ltot3.Text
         lmontosintarjeta = Ltot2.Text
         ' The next receipt number is the last one plus one, e.g. 41 gives 42.
@@ -439,6 +443,8 @@ Partial Public Class Vendedores
             If AbrirHistPay(Val(LblIdVende.Text), Main.LblFecaja.Text, LinRecibo) = True Then
                 PrintDataVendedorX(1, True)
             End If
+        Else
+            TlPagar.Enabled = True
         End If
 
     End Sub
