@@ -132,6 +132,9 @@ Public Class Xml_docs
             xmlNode = xmlDoc.CreateElement(DevTaxNameSTR(3))
             xmlNode.InnerText = i3a
             xmlDoc.DocumentElement.AppendChild(xmlNode)
+            xmlNode = xmlDoc.CreateElement("Base4")
+            xmlNode.InnerText = b4a
+            xmlDoc.DocumentElement.AppendChild(xmlNode)
             xmlNode = xmlDoc.CreateElement(DevTaxNameSTR(4))
             xmlNode.InnerText = i4a
             xmlDoc.DocumentElement.AppendChild(xmlNode)
@@ -173,6 +176,7 @@ Public Class Xml_docs
             For Each xmlNode In xmlNodes
                 appListaTemp.Add(xmlNode.ChildNodes.Item(0).InnerText)
             Next
+            XML_Iread = True
         Catch ex As Exception
         End Try
     End Function
