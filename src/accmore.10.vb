@@ -35,8 +35,8 @@ Partial Public Class accmore
 
                 ' A result of zero or less, for example from an empty cost or a negative factor,
                 ' leaves the row untouched and uncounted.
-                If cost1 <= 0 Then PasoCrit = False
                 If cost1 > cost Then cost1 = cost
+                If cost1 <= 0 Then PasoCrit = False
 
                 If PasoCrit = True Then
 
