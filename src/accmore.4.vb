@@ -497,7 +497,7 @@ Partial Public Class accmore
             ' refused because this value is passed on as the divisor.
             If txtfilt1.Text = "" Then MsgBox("¡Debe definir el monto valor a dividir (por ejemplo 1.000.000)!", MsgBoxStyle.Exclamation, "Falta el monto valor divisor") : Exit Sub
             If Not IsNumeric(txtfilt1.Text) Then MsgBox("¡Debe definir un monto valor numerico y superior a Cero!", MsgBoxStyle.Exclamation, "Monto valor divisor incorrecto") : Exit Sub
-            If CDbl(txtfilt1.Text) = 0 Then MsgBox("¡Debe definir un monto valor numerico superior a Cero!", MsgBoxStyle.Exclamation, "Monto valor divisor incorrecto") : Exit Sub
+            If CDbl(txtfilt1.Text) <= 0 Then MsgBox("¡Debe definir un monto valor numerico superior a Cero!", MsgBoxStyle.Exclamation, "Monto valor divisor incorrecto") : Exit Sub
             wr = AjustarCostosporDivisor(CDbl(txtfilt1.Text))
             If wr > 0 Then
                 blchanges = True
