@@ -606,6 +606,7 @@ Partial Public Class accmore
         pb1.Maximum = dbchargue.RowCount
         pb1.Value = 0
 
+        Try
         For i = 0 To dbchargue.RowCount - 1
             ' Column 0 is the row's check box. Only checked rows are written, and a cell holding
             ' Nothing counts as unchecked.
@@ -657,6 +658,9 @@ Partial Public Class accmore
                 pb1.Value += 1
             End If
         Next
+        Catch ex As Exception
+            Call MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Proceso Fallido")
+        End Try
 
         pb1.Value = pb1.Maximum
 
