@@ -76,7 +76,7 @@ Partial Public Class accservi
         Dim save As New SaveFileDialog
         save.Title = "Exportar Listado de Servicios Clasificados"
         save.Filter = "Archivo de Excel (*.csv) |*.csv| Archivo de texto delimitado por tabulaciones (*.txt) |*.txt"
-        ' Any export failure is swallowed here, so the user sees no message.
+        ' Any export failure is shown to the user in a message.
         Try
             If save.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 If ExportarReporteS(dbchargue, "Listado de Servicios Clasificados en/por " & lblavise.Text, save.FileName, "", vbTab, True) Then
@@ -84,6 +84,7 @@ Partial Public Class accservi
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al Exportar")
         End Try
     End Sub
 
@@ -268,6 +269,7 @@ Partial Public Class accservi
             Return dbchargue.RowCount
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error de Busqueda")
             Return 0
         Finally
             CN_Close(CoN)
