@@ -97,11 +97,11 @@ Partial Public Class accservi
                         'Si el nuevo precio es diferente a la moneda base
                         If ab <> Mone.ToString() Then
                             ben = PriceInDifMoneyDownS(ben, DevMonedaValorcambioInternaDBL(ab))
-                            Pre1 = PriceInDifMoneyDownS(Pre1, DevMonedaID(ab))
-                            Pre2 = PriceInDifMoneyDownS(Pre2, DevMonedaID(ab))
-                            Pre3 = PriceInDifMoneyDownS(Pre3, DevMonedaID(ab))
-                            Pre4 = PriceInDifMoneyDownS(Pre4, DevMonedaID(ab))
-                            Pre5 = PriceInDifMoneyDownS(Pre5, DevMonedaID(ab))
+                            Pre1 = PriceInDifMoneyDownS(Pre1, DevMonedaValorcambioInternaDBL(ab))
+                            Pre2 = PriceInDifMoneyDownS(Pre2, DevMonedaValorcambioInternaDBL(ab))
+                            Pre3 = PriceInDifMoneyDownS(Pre3, DevMonedaValorcambioInternaDBL(ab))
+                            Pre4 = PriceInDifMoneyDownS(Pre4, DevMonedaValorcambioInternaDBL(ab))
+                            Pre5 = PriceInDifMoneyDownS(Pre5, DevMonedaValorcambioInternaDBL(ab))
 
                         End If
                     End If
