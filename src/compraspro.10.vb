@@ -51,7 +51,7 @@ Partial Public Class compraspro
         DbProductos.Rows.Clear() ' Limpiamos Grid Productos
 
         Try
-            Dim tstStreamReader As New System.IO.StreamReader(localfile, System.Text.Encoding.UTF8)
+            Using tstStreamReader As New System.IO.StreamReader(localfile, System.Text.Encoding.UTF8)
             Dim linea As String = ""
 
             ' Starting at "" makes the loop run at least once. ReadLine returns Nothing at end of
@@ -200,6 +200,7 @@ Partial Public Class compraspro
             Loop
             tstStreamReader.Close()
             tstStreamReader.Dispose()
+            End Using
             Return True
         Catch ex As Exception
 
