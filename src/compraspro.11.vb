@@ -80,6 +80,7 @@ Partial Public Class compraspro
                                 ' twice.
                                 If trowscount.Set_IncluirExcluirExistProducts(DbProductos.Item(2, myrow).Value, DbProductos.Item(1, myrow).Value, DbProductos.Item(35, myrow).Value, DbProductos.Item(6, myrow).Value, DbProductos.Item(28, myrow).Value, DbProductos.Item(29, myrow).Value, DbProductos.Item(30, myrow).Value, DbProductos.Item(31, myrow).Value, DbProductos.Item(48, myrow).Value, DbProductos.Item(49, myrow).Value, DbProductos.Item(50, myrow).Value, DbProductos.Item(51, myrow).Value, DbProductos.Item(52, myrow).Value, DbProductos.Item(53, myrow).Value, DbProductos.Item(54, myrow).Value, "Compra a: " & Microsoft.VisualBasic.Left(txtprov.Text, 40), txtnumfac.Text, 0, Val(lblcompran.Text)) = True Then
                                     System.Threading.Thread.Sleep(50)
+                                    DbProductos.Item(56, myrow).Value = "OK"
                                     ' Lots are recorded only when columns 37 and 38 both have a
                                     ' value.
                                     If DbProductos.Item(37, myrow).Value <> "" And DbProductos.Item(38, myrow).Value <> "" Then
