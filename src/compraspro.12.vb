@@ -88,9 +88,9 @@ Partial Public Class compraspro
                 ' rows take about 5 seconds.
                 Threading.Thread.Sleep(100)
 
-                ' Column 56 is set to "OK" for every row after its turn, processed or not, so a
-                ' later call considers every row.
-                DbProductos.Item(56, I).Value = "OK"
+                ' Column 56 is set to "OK" only for rows reversed in this turn, so a row that was
+                ' never applied keeps its value and a later call skips it.
+                If DbProductos.Item(57, I).Value = "OK" Then DbProductos.Item(56, I).Value = "OK"
             Next
             Dim mensaje As Boolean = False
 
@@ -333,9 +333,9 @@ Partial Public Class compraspro
         Else
             txtdatevence.Enabled = True
         End If
-        ' Only the month is compared, not the year, so January of different years also moves the
-        ' application date.
-        If txtdateaplica.Value.Month = txtdateemite.Value.Month Then
+        ' The month and the year are both compared, so only the same month of the same year moves
+        ' the application date.
+        If txtdateaplica.Value.Month = txtdateemite.Value.Month And txtdateaplica.Value.Year = txtdateemite.Value.Year Then
             txtdateaplica.Value = txtdateemite.Value
 
         End If
