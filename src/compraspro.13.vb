@@ -76,6 +76,7 @@ Partial Public Class compraspro
         If Not IsNumeric(txtivadeimp.Text) Then txtivadeimp.Text = 0
         ' The rate comes from matching the combo text to tax names 1 to 3; any other text counts
         ' as exempt at 0%.
+        Label102.Text = ""
         If cmbivaImporta1.Text = ModMain.DevTaxNameSTR(1) Then
             PorImpobas = ModMain.Iva1
         ElseIf cmbivaImporta1.Text = ModMain.DevTaxNameSTR(2) Then
