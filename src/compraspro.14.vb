@@ -138,7 +138,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(tiva1 * txtdesc3.Text / 100, decTot)
         tiva1 -= descu2 : totdescu += descu2
         rec1 = My_Formati(tiva1 * txtrec.Text / 100, decTot)
-        tiva1 += totrec : totrec += totrec
+        tiva1 += rec1 : totrec += rec1
 
         descu1 = My_Formati(tiva2 * txtdesc1.Text / 100, decTot)
         tiva2 -= descu1 : totdescu += descu1
@@ -147,7 +147,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(tiva2 * txtdesc3.Text / 100, decTot)
         tiva2 -= descu2 : totdescu += descu2
         rec1 = My_Formati(tiva2 * txtrec.Text / 100, decTot)
-        tiva2 += totrec : totrec += totrec
+        tiva2 += rec1 : totrec += rec1
 
         descu1 = My_Formati(tiva3 * txtdesc1.Text / 100, decTot)
         tiva3 -= descu1 : totdescu += descu1
@@ -156,7 +156,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(tiva3 * txtdesc3.Text / 100, decTot)
         tiva3 -= descu2 : totdescu += descu2
         rec1 = My_Formati(tiva3 * txtrec.Text / 100, decTot)
-        tiva3 += totrec : totrec += totrec
+        tiva3 += rec1 : totrec += rec1
 
         descu1 = My_Formati(tiva4 * txtdesc1.Text / 100, decTot)
         tiva4 -= descu1 : totdescu += descu1
@@ -165,7 +165,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(tiva4 * txtdesc3.Text / 100, decTot)
         tiva4 -= descu2 : totdescu += descu2
         rec1 = My_Formati(tiva4 * txtrec.Text / 100, decTot)
-        tiva4 += totrec : totrec += totrec
+        tiva4 += rec1 : totrec += rec1
 
         descu1 = My_Formati(tiva5 * txtdesc1.Text / 100, decTot)
         tiva5 -= descu1 : totdescu += descu1
@@ -174,7 +174,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(tiva5 * txtdesc3.Text / 100, decTot)
         tiva5 -= descu2 : totdescu += descu2
         rec1 = My_Formati(tiva5 * txtrec.Text / 100, decTot)
-        tiva5 += totrec : totrec += totrec
+        tiva5 += rec1 : totrec += rec1
 
         descu1 = My_Formati(teximp * txtdesc1.Text / 100, decTot)
         teximp -= descu1 : totdescu += descu1
@@ -183,7 +183,7 @@ Partial Public Class compraspro
         descu2 = My_Formati(teximp * txtdesc3.Text / 100, decTot)
         teximp -= descu2 : totdescu += descu2
         rec1 = My_Formati(teximp * txtrec.Text / 100, decTot)
-        teximp += totrec : totrec += totrec
+        teximp += rec1 : totrec += rec1
 
         ' Conversion comes after the percentage discounts. The gross, discount and surcharge
         ' totals are converted too, so every label is in the same currency.
@@ -246,6 +246,8 @@ Partial Public Class compraspro
             tigtf = CDbl(Txtigtf.Text)
             If tigtf > 0 And DbProductos.Rows.Count > 0 Then
                 lblfinaligtf.Text = My_Formati(tigtf, decTot, 1)
+            Else
+                tigtf = 0
             End If
         End If
 
