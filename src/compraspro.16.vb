@@ -31,9 +31,9 @@ Partial Public Class compraspro
             If Not IsNumeric(txtpr1.Text) Then txtpr1.Text = 0 : txtprecio1.Text = 0 : lblpreciop1.Text = 0
             If CDbl(txtpr1.Text) > 0 Then
                 ' The VAT multiplier is built as text. With 16% VAT, Format gives "16.00" or
-                ' "16,00". After the comma is removed and "1." is put in front, Val reads 1.16.
+                ' "16,00". After the separator is removed and "1." is put in front, Val reads 1.16.
                 ' Zero VAT gives 1.00.
-                txtprecio1.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr1.Text), "+"c) * Val("1." & Replace(Format(ivapventa, "00.00"), ",", "")), decTot, 0)
+                txtprecio1.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr1.Text), "+"c) * Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", "")), decTot, 0)
                 ' Shows the same price converted with the rate of the currency in lblmonedasem.
                 lblpreciop1.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio1.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             Else
@@ -41,21 +41,21 @@ Partial Public Class compraspro
             End If
             If Not IsNumeric(txtpr2.Text) Then txtpr2.Text = 0 : txtprecio2.Text = 0 : lblpreciop2.Text = 0
             If CDbl(txtpr2.Text) > 0 Then
-                txtprecio2.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr2.Text), "+"c) * Val("1." & Replace(Format(ivapventa, "00.00"), ",", "")), decTot, 0)
+                txtprecio2.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr2.Text), "+"c) * Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop2.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio2.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             Else
                 txtprecio2.Text = 0
             End If
             If Not IsNumeric(txtpr3.Text) Then txtpr3.Text = 0 : txtprecio3.Text = 0 : lblpreciop3.Text = 0
             If CDbl(txtpr3.Text) > 0 Then
-                txtprecio3.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr3.Text), "+"c) * Val("1." & Replace(Format(ivapventa, "00.00"), ",", "")), decTot, 0)
+                txtprecio3.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr3.Text), "+"c) * Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop3.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio3.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             Else
                 txtprecio3.Text = 0
             End If
             If Not IsNumeric(txtpr4.Text) Then txtpr4.Text = 0 : txtprecio4.Text = 0 : lblpreciop4.Text = 0
             If CDbl(txtpr4.Text) > 0 Then
-                txtprecio4.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr4.Text), "+"c) * Val("1." & Replace(Format(ivapventa, "00.00"), ",", "")), decTot, 0)
+                txtprecio4.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text), CDbl(txtpr4.Text), "+"c) * Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop4.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio4.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             Else
                 txtprecio4.Text = 0
@@ -64,7 +64,7 @@ Partial Public Class compraspro
             If CDbl(txtpr5.Text) > 0 Then
                 ' Price 5 is based on the package cost. For example, a cost of 2.50 with 12 units
                 ' per package gives a base of 30 before the margin and VAT.
-                txtprecio5.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text) * qtyxempaque, CDbl(txtpr5.Text), "+"c) * Val("1." & Replace(Format(ivapventa, "00.00"), ",", "")), decTot, 0)
+                txtprecio5.Text = My_Formati(DevPrecioVal(CDbl(lblCostoOtrMoney.Text) * qtyxempaque, CDbl(txtpr5.Text), "+"c) * Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", "")), decTot, 0)
                 lblpreciop5.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio5.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             Else
                 txtprecio5.Text = 0
@@ -77,7 +77,7 @@ Partial Public Class compraspro
             If CDbl(txtprecio1.Text) > 0 Then
                 ' The entered price includes VAT, so it is divided by the same multiplier first.
                 ' For example, 116 / 1.16 = 100 before the margin is worked out.
-                Dim X As Double = CDbl(txtprecio1.Text) / Val("1." & Replace(Format(ivapventa, "00.00"), ",", ""))
+                Dim X As Double = CDbl(txtprecio1.Text) / Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", ""))
                 txtpr1.Text = DevPorcent(CDbl(lblCostoOtrMoney.Text), X)
             Else
                 txtpr1.Text = 0
@@ -85,7 +85,7 @@ Partial Public Class compraspro
             If Not IsNumeric(txtprecio2.Text) Then txtprecio2.Text = 0 : txtpr2.Text = 0 : lblpreciop2.Text = 0
             lblpreciop2.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio2.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             If CDbl(txtprecio2.Text) > 0 Then
-                Dim X As Double = CDbl(txtprecio2.Text) / Val("1." & Replace(Format(ivapventa, "00.00"), ",", ""))
+                Dim X As Double = CDbl(txtprecio2.Text) / Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", ""))
                 txtpr2.Text = DevPorcent(CDbl(lblCostoOtrMoney.Text), X)
             Else
                 txtpr2.Text = 0
@@ -93,7 +93,7 @@ Partial Public Class compraspro
             If Not IsNumeric(txtprecio3.Text) Then txtprecio3.Text = 0 : txtpr3.Text = 0 : lblpreciop3.Text = 0
             lblpreciop3.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio3.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             If CDbl(txtprecio3.Text) > 0 Then
-                Dim X As Double = CDbl(txtprecio3.Text) / Val("1." & Replace(Format(ivapventa, "00.00"), ",", ""))
+                Dim X As Double = CDbl(txtprecio3.Text) / Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", ""))
                 txtpr3.Text = DevPorcent(CDbl(lblCostoOtrMoney.Text), X)
             Else
                 txtpr3.Text = 0
@@ -101,7 +101,7 @@ Partial Public Class compraspro
             If Not IsNumeric(txtprecio4.Text) Then txtprecio4.Text = 0 : txtpr4.Text = 0 : lblpreciop4.Text = 0
             lblpreciop4.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio4.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             If CDbl(txtprecio4.Text) > 0 Then
-                Dim X As Double = CDbl(txtprecio4.Text) / Val("1." & Replace(Format(ivapventa, "00.00"), ",", ""))
+                Dim X As Double = CDbl(txtprecio4.Text) / Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", ""))
                 txtpr4.Text = DevPorcent(CDbl(lblCostoOtrMoney.Text), X)
             Else
                 txtpr4.Text = 0
@@ -109,7 +109,7 @@ Partial Public Class compraspro
             If Not IsNumeric(txtprecio5.Text) Then txtprecio5.Text = 0 : txtpr5.Text = 0 : lblpreciop5.Text = 0
             lblpreciop5.Text = My_Formati(PriceInDifMoneyUPS(CDbl(txtprecio5.Text), DevMonedaValorcambioInternaDBL(DevMonedaSTR(Val(lblmonedasem.Text)))), decTot, 1)
             If CDbl(txtprecio5.Text) > 0 Then
-                Dim X As Double = CDbl(txtprecio5.Text) / Val("1." & Replace(Format(ivapventa, "00.00"), ",", ""))
+                Dim X As Double = CDbl(txtprecio5.Text) / Val("1." & Replace(Replace(Format(ivapventa, "00.00"), ",", ""), ".", ""))
                 ' Margin 5 is measured against the package cost, to match price 5.
                 txtpr5.Text = DevPorcent(CDbl(lblCostoOtrMoney.Text) * qtyxempaque, X)
             Else
@@ -198,7 +198,7 @@ Partial Public Class compraspro
                     ' Stock is reversed only for choper 0, and before the purchase rows are
                     ' deleted.
                     If choper = 0 Then AnulQ = Des_aplicarTe(Qtyseratsta)
-                    If CrearVarios("delete from lista_compras where buy_codigo=" & Val(lblcompran.Text), 0) Then eliminado = True
+                    If (choper <> 0 OrElse AnulQ) AndAlso CrearVarios("delete from lista_compras where buy_codigo=" & Val(lblcompran.Text), 0) Then eliminado = True
                 End If
             End If
         End If
