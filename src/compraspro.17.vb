@@ -360,10 +360,12 @@ Partial Public Class compraspro
             If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                 If ModMain.ExportarReporteS(DbProductos, "Productos Incluidos en Documento " + lblfact1.Text + " de fecha " + lblfecha1.Text, SaveFileDialog1.FileName, "", vbTab, False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, SaveFileDialog1.Title)
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Exportar Productos en Compra Actual")
         End Try
     End Sub
 
@@ -382,10 +384,12 @@ Partial Public Class compraspro
                 ' culture.
                 If ModMain.ExportarReporteS(Dbcompra, "Listado Historico de Compras " + cmbmoving.Text + ",desde " + date1.Value + " hasta " + date2.Value, SaveFileDialog1.FileName, "Totales" + StrDup(16, vbTab) + lbtotalg.Text, vbTab, False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, SaveFileDialog1.Title)
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Exportar Todas las compras")
         End Try
     End Sub
 End Class
