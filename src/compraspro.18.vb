@@ -61,10 +61,10 @@ Partial Public Class compraspro
                         ' from empty slots and no value carries over from the previous line.
                         Dim iten(56), nombraprod(56) As String
 
-                        ' Padding with 35 tabs guarantees at least 36 fields, so a short line
+                        ' Padding with 56 tabs guarantees at least 57 fields, so a short line
                         ' yields empty strings for its missing trailing fields instead of failing
                         ' on those indexes.
-                        iten = Split(LineInput(1) + StrDup(35, vbTab), vbTab)
+                        iten = Split(LineInput(1) + StrDup(56, vbTab), vbTab)
 
                         ' A line whose first field is "*" already uses the layout read below and
                         ' is copied as is; any other line is remapped into that layout, with "*"
