@@ -110,7 +110,7 @@ Partial Public Class compraspro
         TableLayoutPanel6.RowStyles(5).Height = 24
         TableLayoutPanel6.RowStyles(6).Height = 24
         TableLayoutPanel6.RowStyles(7).Height = 190
-        TableLayoutPanel6.Height -= 582
+        TableLayoutPanel6.Height = 582
     End Sub
 
     Private Sub Txtnaci_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtnaci.KeyPress
