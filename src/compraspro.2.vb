@@ -100,7 +100,7 @@ Partial Public Class compraspro
 
         ElseIf FechaAplicacion > DateHoyis Then
             MsgBox("¡La fecha de aplicación es mayor a la actual!", MsgBoxStyle.Exclamation, "Compras")
-            txtdateemite.Focus()
+            txtdateaplica.Focus()
             Exit Sub
         End If
 
@@ -339,7 +339,7 @@ Partial Public Class compraspro
                 cargados += 1
                 txtcosto.Focus()
             Else
-                MsgBox("¡No existe el codigo " & dbocitems.Item(0, inid).Value & "!", MsgBoxStyle.Exclamation, "Código no registrado")
+                MsgBox("¡No existe el codigo " & dbocitems.Item(1, inid).Value & "!", MsgBoxStyle.Exclamation, "Código no registrado")
                 noencontre += 1
             End If
         Else
