@@ -360,13 +360,13 @@ Partial Public Class compraspro
     End Sub
 
     ''' <summary>
-    ''' Nothing reloads while tlsalvar is enabled. Any LbFiltro caption other than "No Filtrar"
-    ''' requires text in TxtFiltro first.
+    ''' Nothing reloads while tlsalvar is enabled. Any LbFiltro caption other than "No Filtrar" or
+    ''' "Sin Filtrar" requires text in TxtFiltro first.
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
 
         If tlsalvar.Enabled Then Exit Sub
-        If LbFiltro.Text <> "No Filtrar" And TxtFiltro.Text = "" Then
+        If LbFiltro.Text <> "No Filtrar" And LbFiltro.Text <> "Sin Filtrar" And TxtFiltro.Text = "" Then
             MsgBox("¡Debe definir el Detalle del filtro, considerando que esta filtrando " + LbFiltro.Text + "!", MsgBoxStyle.Exclamation, "Falta definir el filtro")
             TxtFiltro.Focus()
             Exit Sub
