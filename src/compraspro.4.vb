@@ -90,6 +90,7 @@ Partial Public Class compraspro
         End If
         '*-*-*-*-*-*-*-*-*-*-*-*-
 
+        tl1.Text = ""
         Dim FiltroAplicadas As String = ""
         ' MyCriterio1 is compared as a number: 0, 1 and 2 pick one Buy_conforma status, and any
         ' other number lists all.
@@ -136,7 +137,6 @@ Partial Public Class compraspro
             Aplicacion = Aplicacion & " and buy_conforma=0"
         End If
         '*-*-*-*-*-*-*-*-*-*-*-*-
-        tl1.Text = ""
         pb1.Value = 0
 
         ' If the connection fails the grid is left with columns and no rows.
@@ -246,9 +246,10 @@ Partial Public Class compraspro
 
             ' Runs only when the fill and the loop complete. An exception skips it.
             SumarHistoricos()
+            CargarCompras = True
         Catch ex As Exception
             CN_Close(CoN)
-
+            MessageBox.Show(ex.Message, "Compras", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
