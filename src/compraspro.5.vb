@@ -70,7 +70,7 @@ Partial Public Class compraspro
                 lbltotalfinal.Text = My_Formati(MyData.Rows(0).Item("Buy_total").ToString, decTot, 1)
                 cmbtipodoc.Text = TipoDocCompraGastosSTR(Val(MyData.Rows(0).Item("Buy_doc").ToString))
 
-                If txtna.Text = "" And TipoDocCompraGastosINT(cmbtipodoc.Text) = 1 Then cmbtipodoc.Text = TipoDocCompraGastosINT(0)
+                If txtna.Text = "" And TipoDocCompraGastosINT(cmbtipodoc.Text) = 1 Then cmbtipodoc.Text = TipoDocCompraGastosSTR(0)
 
 
                 ' buy_define is shown through the same currency lookup as Buy_moneda.
