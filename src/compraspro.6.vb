@@ -137,6 +137,7 @@ Partial Public Class compraspro
                             ' good go forward
                         Else
                             MsgBox("¡Debe seleccionar un impuesto valido para (Precios de Costo)!", MsgBoxStyle.Exclamation, "Compras")
+                            Exit Sub
                         End If
                         ' Quantities and prices are recomputed here, so lbltotexis is read only
                         ' after this step.
