@@ -311,7 +311,7 @@ Partial Public Class dPdf
                             ' The discount text uses size 5, and size 7 must be restored before
                             ' the remaining cells of the row.
                             docCD.SetFontAndSize(fi, 5)
-                            PtotGLL = ModMain.My_Formati(PtotD1 * Otgi(0, i).Value, ModMain.decTot, 0)
+                            PtotGLL = ModMain.My_Formati((Ptot1 - Tnt2) * Otgi(0, i).Value, ModMain.decTot, 0)
                             docCD.ShowTextAligned(0, descntP, calcularmed(Dfis.Plt_Opciones(51)), y, 0)
                             docCD.SetFontAndSize(fi, 7)
                         End If
@@ -447,9 +447,9 @@ Partial Public Class dPdf
                     docCD.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Fecha: " + FechaEmite, Ancho - Dx, y, 0)
                     y = y - 10
 
-                    ' Only invoices (eltip 0) show payment terms on continuation pages. Every
-                    ' other type shows the linked-invoice line.
-                    If eltip = 0 Then
+                    ' Credit and debit notes show the linked-invoice line on continuation pages.
+                    ' Every other type shows payment terms, as on the first page.
+                    If eltip <> 1 And eltip <> 2 Then
                         If Cond_pago = True Then ' it's credit
                             docCD.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, "Condición de Pago: CREDITO,   Vence: " + FechaVence, Ancho - Dx, y, 0)
                         Else 'it's cash
@@ -854,6 +854,10 @@ Partial Public Class dPdf
                 ' The document must be closed first to release the FileShare.None stream, or the
                 ' delete fails. A failed delete is ignored and the call still returns False.
                 If doc.IsOpen = True Then
+                    Try
+                        docCD.EndText()
+                    Catch ex3 As Exception
+                    End Try
                     doc.Close()
                 End If
                 Try
