@@ -218,10 +218,10 @@ Partial Public Class dPdf
                     contentodoc.SetColorFill(BaseColor.BLACK)
 
                     sigydoc = sigydoc - 20
-                    contentodoc.SetFontAndSize(midoc2, 7)
+                    contentodoc.SetFontAndSize(midoc2, tamañoletra2)
                     sigxdoc = 0
                     For i3tmp = 0 To ubmatrices
-                        sigxdoc = sigxdoc + (mcurrent(i3tmp) + 3)
+                        sigxdoc = sigxdoc + (mcurrent(i3tmp) + 2)
                         If maligment(i3tmp) = 0 Then
                             contentodoc.ShowTextAligned(PdfContentByte.ALIGN_LEFT, Left(grd.Columns(matrices(i3tmp)).HeaderText, msizes(i3tmp)), sigxdoc, sigydoc, 0)
                         Else
@@ -229,7 +229,7 @@ Partial Public Class dPdf
                         End If
                     Next
                     sigydoc = sigydoc - 10
-                    contentodoc.SetFontAndSize(midoc1, 7)
+                    contentodoc.SetFontAndSize(midoc1, tamañoletra1)
                 End If
             Next
             sigxdoc = 15
@@ -252,6 +252,12 @@ Partial Public Class dPdf
         Catch ex As Exception
             ' Close the document first so the file can be deleted, leaving no truncated PDF
             ' behind. The exception itself is not passed on.
+            If contentodoc IsNot Nothing Then
+                Try
+                    contentodoc.EndText()
+                Catch
+                End Try
+            End If
             If File.Exists(NombreArchivo) Then
                 If imifiledoc.IsOpen Then imifiledoc.Close()
                 File.Delete(NombreArchivo)
@@ -547,6 +553,12 @@ Partial Public Class dPdf
             imifiledoc.Close()
             PDFCatalogoFiles = True
         Catch ex As Exception
+            If contentodoc IsNot Nothing Then
+                Try
+                    contentodoc.EndText()
+                Catch
+                End Try
+            End If
             If File.Exists(NombreArchivo) Then
                 If imifiledoc.IsOpen Then imifiledoc.Close()
                 File.Delete(NombreArchivo)
