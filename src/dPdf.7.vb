@@ -391,6 +391,21 @@ Partial Public Class dPdf
 
             Loop While T_i < NREG + 1
 
+            ' The totals box ends 30 below vgY and must stay above the stamp placed at 120, so
+            ' otherwise the totals, signatures and footer move to a new page.
+            If vgY - 30 < 120 Then
+                yPag = yPag + 1
+                pdfp.EndText()
+                Doc.NewPage()
+
+                pdfp.BeginText()
+                vgX = 0
+                vgY = iTextSharp.text.PageSize.A4.Rotate().Height
+
+                pdfp.SetColorFill(iTextSharp.text.BaseColor.BLACK)
+                vgY = vgY - 12
+            End If
+
             pdfp.SetFontAndSize(FuenteB, 10)
             vgY = vgY - 25
 
@@ -473,6 +488,13 @@ Partial Public Class dPdf
             ' ignored and the result is False either way.
             If File.Exists(NombreArchivo) Then
                 If Doc.IsOpen Then
+                    ' A text block left open would make Close fail, so it is ended first.
+                    If pdfp IsNot Nothing Then
+                        Try
+                            pdfp.EndText()
+                        Catch
+                        End Try
+                    End If
                     Doc.Close()
                 End If
                 Try
