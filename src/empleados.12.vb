@@ -33,6 +33,8 @@ Partial Public Class empleados
                 Dim pd1 As New PrintPreviewDialog
                 pd1.Document = docs
                 pd1.ShowDialog()
+                pd1.Dispose()
+                docs.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -155,8 +157,8 @@ Partial Public Class empleados
                 ' The leading tabs and the doubled tabs leave empty cells, so each total lines up
                 ' under its grid column in the exported file.
                 Dim tmptexto As String = vbTab + vbTab + vbTab + vbTab + vbTab + "Totales " + Mone.ToString + vbTab + lblp1.Text + vbTab + vbTab + _
-                                            lblp2.Text + vbTab + vbTab + lblp3.Text + vbTab + vbTab + lblp4.Text + vbTab + lblp5.Text + vbTab + lblp6.Text + _
-                                            vbTab + lblp7.Text + vbTab + lblp8.Text + vbTab + lblp9.Text + vbTab + lblp10.Text + vbTab + vbTab + lblp11.Text + vbTab + lblpb1.Text + vbTab + lblpb2.Text + _
+                                            lblp2.Text + vbTab + vbTab + lblp9.Text + vbTab + vbTab + lblp3.Text + vbTab + vbTab + lblp4.Text + vbTab + lblp5.Text + vbTab + lblp6.Text + _
+                                            vbTab + lblp7.Text + vbTab + lblp8.Text + vbTab + lblp10.Text + vbTab + vbTab + lblp11.Text + vbTab + lblpb1.Text + vbTab + lblpb2.Text + _
                                             vbTab + lblpb3.Text + vbTab + lblpb4.Text + vbTab + lblpb5.Text + vbTab + lblpb6.Text + vbTab + lblpb7.Text + vbTab + lblpb8.Text + _
                                             vbTab + lblpb9.Text + vbTab + lblpb10.Text + vbTab + lblpb11.Text
                 ' The title uses the same date range that was used to load the payroll.
@@ -167,6 +169,7 @@ Partial Public Class empleados
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub Btnprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btnprint.Click
