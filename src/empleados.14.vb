@@ -28,7 +28,7 @@ Partial Public Class empleados
             End If
             ' The assignment check must run before the DELETE. The key (id, dash, detail text, cut
             ' to 30 characters) is matched by exact equality against employes.emsueldotxt.
-            If RevisarInEmployes(Microsoft.VisualBasic.Left(Val(Me.lblidsueldos.Text) & "-" & Me.txtdetallesueldo.Text, 30)) = True Then
+            If RevisarInEmployes(Microsoft.VisualBasic.Left(Val(Me.lblidsueldos.Text) & "-" & Me.txtdetallesueldo.Text.ToUpper, 30)) = True Then
                 MsgBox("¡No puede eliminar este sueldo ya que esta vinculado con algún empleado!", MsgBoxStyle.Exclamation, "Debe Desvincular sueldo de empleado antes de eliminar")
                 Exit Sub
             End If
@@ -45,9 +45,9 @@ Partial Public Class empleados
     End Sub
 
     ''' <summary>
-    ''' Returns True only when at least one employee row holds exactly bfind. It also returns False
-    ''' when the connection or the query fails, so callers cannot tell a failure from "not
-    ''' assigned".
+    ''' Returns True when at least one employee row holds exactly bfind, and also when the query
+    ''' fails, so a failed query is never read as "not assigned". It returns False when the
+    ''' connection fails.
     ''' </summary>
     Public Function RevisarInEmployes(bfind As String) As Boolean
         If Not ConectaLe(Ser_localHost, UserD3xDRoot, PassD3xDRoot, DBGlobal) = True Then
@@ -73,7 +73,7 @@ Partial Public Class empleados
             Return datas
         Catch ex As Exception
             CN_Close(CoN)
-            Return False
+            Return True
         End Try
     End Function
 
