@@ -68,10 +68,11 @@ Partial Public Class empleados
                 Next
             End If
             ' The connection is closed on both the success and failure paths. A failed query
-            ' leaves the list partly filled or empty with no message.
+            ' leaves the list partly filled or empty and shows a message.
             CN_Close(CoN)
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Perfiles de sueldo")
         End Try
     End Sub
 
@@ -111,7 +112,7 @@ Partial Public Class empleados
         txtdescuentadeuda.Enabled = truep
         lbltotvalor1.Enabled = truep
         lbltotvalor2.Enabled = truep
-        lbltotvalor2.Enabled = truep
+        lbltotvalor3.Enabled = truep
         lbltotvalor4.Enabled = truep
         lbltotvalor5.Enabled = truep
         ' From here on the controls get the opposite state. Bloq(False) makes the text fields
