@@ -60,6 +60,16 @@ Partial Public Class empleados
             recibocreado = True
             lblnroRecibo.Text = lnrorecibo
         End If
+        If Not Save_ReciboPagoXml(lnrorecibo, txtrif.Text, Main.LblFecaja.Text, Val(lblperiodo.Text), deldate.Value, aldate.Value, CDbl(lblsueldobas.Text), nhorasextrasf.Value, CDbl(lbltothorasestrasf.Text), nhorasextrasad.Value, CDbl(lbltothorasadic.Text),
+                               nhorasextrasadnoche.Value, CDbl(lbltothorasadicnoche.Text), ndiasadic.Value, CDbl(lbltotdiasadic.Text), ndiasferi.Value, CDbl(lbltotdiasfer.Text), ndiasbonoA.Value, CDbl(lbltotdiasbonoa.Text), _
+                               ndiasbonoB.Value, CDbl(lbltotdiasbonoB.Text), nhorasbonoA.Value, CDbl(lbltothorasbonoa.Text), CDbl(txtcomisionesAll.Text), CDbl(txtbonificacionA.Text), CDbl(txtbonificacionB.Text), CDbl(txtdescuentadeuda.Text), ndiasfaltados.Value, CDbl(lbltotdiasfalta.Text), nhorasfaltadas.Value, CDbl(lbltothorasfalta.Text),
+                                CDbl(lblnv1.Text), CDbl(lbltotvalor1.Text), CDbl(lblnv2.Text), CDbl(lbltotvalor2.Text), CDbl(lblnv3.Text), CDbl(lbltotvalor3.Text), CDbl(lblnv4.Text), CDbl(lbltotvalor4.Text), CDbl(lblnv5.Text), CDbl(lbltotvalor5.Text), CDbl(lblnv6.Text), CDbl(lbltotvalor6.Text), CDbl(lblnv7.Text), CDbl(lbltotvalor7.Text), CDbl(lblnv8.Text), CDbl(lbltotvalor8.Text), CDbl(lblnv9.Text), CDbl(lbltotvalor9.Text)) Then
+            If recibocreado Then
+                DisminuirNumbers("g"c)
+                lblnroRecibo.Text = ""
+            End If
+            MsgBox("¡Imposible Guardar Datos!", MsgBoxStyle.Exclamation, "¡Existe algún valor incorrecto!") : Exit Sub
+        End If
         If Module1.CrearVarios("UPDATE employes SET emfechacobro='" & FechaFormatedYMD(Main.LblFecaja.Text) & _
                          "',emafavor=" & Replace(CDbl(lblapagar.Text), ",", ".") & _
                          ",emince =" & Val(TXTPERIODITO.Text) & _
@@ -70,11 +80,6 @@ Partial Public Class empleados
                          ",emdeudaactual = emdeudaactual - " & Replace(CDbl(txtdescuentadeuda.Text), ",", ".") & _
                          ",emrec1 =" & Replace(CDbl(txtacumulamonth.Tag), ",", ".") & _
                          " where emrif ='" & Replace(Replace(txtrif.Text, "\", "\\"), "'", "''") & "';", 0) Then
-
-            Save_ReciboPagoXml(lnrorecibo, txtrif.Text, Main.LblFecaja.Text, Val(lblperiodo.Text), deldate.Value, aldate.Value, CDbl(lblsueldobas.Text), nhorasextrasf.Value, CDbl(lbltothorasestrasf.Text), nhorasextrasad.Value, CDbl(lbltothorasadic.Text),
-                               nhorasextrasadnoche.Value, CDbl(lbltothorasadicnoche.Text), ndiasadic.Value, CDbl(lbltotdiasadic.Text), ndiasferi.Value, CDbl(lbltotdiasfer.Text), ndiasbonoA.Value, CDbl(lbltotdiasbonoa.Text), _
-                               ndiasbonoB.Value, CDbl(lbltotdiasbonoB.Text), nhorasbonoA.Value, CDbl(lbltothorasbonoa.Text), CDbl(txtcomisionesAll.Text), CDbl(txtbonificacionA.Text), CDbl(txtbonificacionB.Text), CDbl(txtdescuentadeuda.Text), ndiasfaltados.Value, CDbl(lbltotdiasfalta.Text), nhorasfaltadas.Value, CDbl(lbltothorasfalta.Text),
-                                CDbl(lblnv1.Text), CDbl(lbltotvalor1.Text), CDbl(lblnv2.Text), CDbl(lbltotvalor2.Text), CDbl(lblnv3.Text), CDbl(lbltotvalor3.Text), CDbl(lblnv4.Text), CDbl(lbltotvalor4.Text), CDbl(lblnv5.Text), CDbl(lbltotvalor5.Text), CDbl(lblnv6.Text), CDbl(lbltotvalor6.Text), CDbl(lblnv7.Text), CDbl(lbltotvalor7.Text), CDbl(lblnv8.Text), CDbl(lbltotvalor8.Text), CDbl(lblnv9.Text), CDbl(lbltotvalor9.Text))
 
             HistoricoDePagosEmpleadoss(txtrif.Text, lnrorecibo, Main.LblFecaja.Text, txtperiodoAntes.Text, CDbl(lbltotalcargosr.Text), CDbl(lbltotaldeducr.Text), CDbl(lblapagar.Text))
 
@@ -135,10 +140,11 @@ Partial Public Class empleados
         End If
 
         Dim miArchivo As String = RutaMain.ToString & EmpFolder & "Cuentas\Employs\Recip" & nrifempoy & nrorecibo & ".xml"
-        Dim writer As XmlTextWriter = New XmlTextWriter(miArchivo, System.Text.Encoding.Default)
+        Dim writer As XmlTextWriter = Nothing
         Dim resultado As Boolean
 
         Try
+            writer = New XmlTextWriter(miArchivo, System.Text.Encoding.Default)
             writer.WriteStartDocument()
             writer.Formatting = Formatting.Indented
 
@@ -203,7 +209,7 @@ Partial Public Class empleados
             writer.Close()
             resultado = True
         Catch ex As Exception
-            writer.Close()
+            If writer IsNot Nothing Then writer.Close()
             MsgBox(ex.Message)
             resultado = False
         End Try
