@@ -96,7 +96,7 @@ Partial Public Class empleados
                         Case "nHorasFalta" : nhorasfaltadas.Value = Matrizdatos(xifile, 1)
                         Case "tHorasFalta" : lbltothorasfalta.Text = My_Formati(Matrizdatos(xifile, 1), decTot, 1)
 
-                        Case "nDescValor1" : lblnv1.Text = Matrizdatos(xifile, 1)
+                        Case "nDescValor1" : lblnv1.Text = My_Formati(Matrizdatos(xifile, 1), decTot, 1)
                         Case "tDescValor1" : lbltotvalor1.Text = My_Formati(Matrizdatos(xifile, 1), decTot, 1)
                         Case "nDescValor2" : lblnv2.Text = My_Formati(Matrizdatos(xifile, 1), decTot, 1)
                         Case "tDescValor2" : lbltotvalor2.Text = My_Formati(Matrizdatos(xifile, 1), decTot, 1)
