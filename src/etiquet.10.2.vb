@@ -18,10 +18,9 @@ Partial Public Class etiquet
             Do While Not EOF(1)
                 Dim Rec(5) As String
                 Rl.Length = 0
-                ' Two extra tabs make a six-field line split into eight parts, so Rec(6) exists
-                ' and is empty. A line with fewer than four tabs still has no Rec(6); it ends in
-                ' the Catch and returns False.
-                Rl.Append(LineInput(1) & vbTab & vbTab)
+                ' Six extra tabs make every line split into at least seven parts, so Rec(6)
+                ' always exists; fields missing from a short line are empty.
+                Rl.Append(LineInput(1) & StrDup(6, vbTab))
                 Rec = Split(Rl.ToString, vbTab)
                 ' An empty tax column gets the default tax name for the current taxpayer status.
                 If Rec(6) = "" Then
