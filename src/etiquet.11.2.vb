@@ -252,6 +252,7 @@ Partial Public Class etiquet
                 mostrarFiles(RutaMain.ToString & EmpFolder & "Servicios\cde\")
                 If list1.Items.Count > 0 Then list1.SetSelected(0, True)
             Catch ex As Exception
+                MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
             End Try
         End If
     End Sub
@@ -304,7 +305,7 @@ Partial Public Class etiquet
                 If BuscaEnProductos(db1.Item(0, cd).Value) = True Then
                     ' The new price is whatever txtprecio holds after the lookup. Rows whose
                     ' current price is zero or less keep their value and are not counted.
-                    If CDbl(db1.Item(2, cd).Value) > 0 Then
+                    If IsNumeric(db1.Item(2, cd).Value) AndAlso CDbl(db1.Item(2, cd).Value) > 0 Then
                         db1.Item(2, cd).Value = txtprecio.Text
                         cuantos = cuantos + 1
                     End If
@@ -360,6 +361,8 @@ Partial Public Class etiquet
         For IRet = 0 To db1.RowCount - 1
             If (IsNumeric(db1.Item(2, IRet).Value)) Then
                 PRet = CDbl(db1.Item(2, IRet).Value)
+            Else
+                Continue For
             End If
             Dim en1 As Integer = 0
             ' en1 is 1 when the current currency is Monex1 and 0 otherwise. It picks the argument
