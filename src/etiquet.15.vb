@@ -530,7 +530,7 @@ Partial Public Class Etiquet
             If Db1.Item(0, totlines).Value <> "" Then
                 'busca el producto en la db
                 If BuscaEnProductos(Db1.Item(0, totlines).Value) Then
-                    If CDbl(Db1.Item(2, totlines).Value) > 0 Then
+                    If IsNumeric(Db1.Item(2, totlines).Value) AndAlso CDbl(Db1.Item(2, totlines).Value) > 0 Then
                         Db1.Item(2, totlines).Value = txtprecio.Text
                         Conta = Conta + 1
                     End If
@@ -585,6 +585,8 @@ Partial Public Class Etiquet
         For conFil = 0 To Db1.RowCount - 1
             If IsNumeric(Db1.Item(2, conFil).Value) Then
                 valira = CDbl(Db1.Item(2, conFil).Value)
+            Else
+                Continue For
             End If
             'valirx es la que deja
             valirx = 0
