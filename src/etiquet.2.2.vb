@@ -86,11 +86,9 @@ Partial Public Class etiquet
                 Else
                     If yesIva = True Then
                         ' yesIva means the stored price already includes tax, so it is divided by
-                        ' 1 plus the rate. The divisor is built as text: 16 formats as "16.00" or
-                        ' "16,00", the comma is dropped, and Val("1.16.00") and Val("1.1600") both
-                        ' give 1.16. The 00.00 pattern pads 8 so it becomes 1.08. Example: 116 at
+                        ' 1 plus the rate, with the rate rounded to two decimals. Example: 116 at
                         ' 16% gives net 100, tax 16 and total 116.
-                        IvaSale = My_Formati(CDbl(db1(2, linea).Value) / Val("1." & Replace(Format(ivass, "00.00"), ",", "")), decTot, 0)
+                        IvaSale = My_Formati(CDbl(db1(2, linea).Value) / (1 + CDbl(Format(ivass, "00.00")) / 100), decTot, 0)
                         mas = My_Formati((IvaSale * CDbl(Format(ivass, "00.00"))) / 100, decTot, 0)
                         IvaOrg = My_Formati(CDbl(db1(2, linea).Value), decTot, 0)
                     Else
@@ -127,6 +125,7 @@ Partial Public Class etiquet
                 Totalk = ""
             End If
             If chkdatos.CheckState = CheckState.Checked Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 4, FontStyle.Regular)
                 ' GetHeight returns a Single, which is rounded when stored in the Integer
                 ' rectangle and in altura.
@@ -145,18 +144,24 @@ Partial Public Class etiquet
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
                     Dim Code39 = New Code39
-                    ev.Graphics.DrawImage(Code39.Generate(db1(0, linea).Value), left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                    Using barImg As Image = Code39.Generate(db1(0, linea).Value)
+                        ev.Graphics.DrawImage(barImg, left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     altura += sizecodeH - 2
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 is used only for a numeric code of at least 13 characters. Anything
                     ' else falls back to Code 128 B.
                     If Not IsNumeric(db1(0, linea).Value) Or CStr(db1(0, linea).Value).Length < 13 Then
                         Dim code128B = New Code128_CharacterSetB
-                        ev.Graphics.DrawImage(code128B.Generate(db1(0, linea).Value, True), left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                        Using barImg As Image = code128B.Generate(db1(0, linea).Value, True)
+                            ev.Graphics.DrawImage(barImg, left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         altura += sizecodeH - 10
                     Else
                         Dim Ean13 = New EAN13
-                        ev.Graphics.DrawImage(Ean13.Generate(db1(0, linea).Value), left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                        Using barImg As Image = Ean13.Generate(db1(0, linea).Value)
+                            ev.Graphics.DrawImage(barImg, left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                        End Using
                         altura += sizecodeH - 2
                     End If
                 Else
@@ -164,7 +169,9 @@ Partial Public Class etiquet
                     ' printed.
                     ComboBox1.Text = "Code128"
                     Dim code128B = New Code128_CharacterSetB
-                    ev.Graphics.DrawImage(code128B.Generate(db1(0, linea).Value, True), left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                    Using barImg As Image = code128B.Generate(db1(0, linea).Value, True)
+                        ev.Graphics.DrawImage(barImg, left + mediados, top + altura, CInt(sizecodeW), CInt(sizecodeH))
+                    End Using
                     altura += sizecodeH - 10
                 End If
             End If
@@ -196,6 +203,7 @@ Partial Public Class etiquet
                     impresiPre = Totalk
                     tipoPrecioi = 1
                 End If
+                myFont.Dispose()
                 myFont = New Font("Arial", System.Convert.ToSingle(nu1.Value), bord)
                 Dim rectF1 As New Rectangle(left, Top + altura, Vwidth - 10, myFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(tempr.ToString, myFont, Brushes.Black, rectF1, drawFormatCenter)
@@ -238,6 +246,7 @@ Partial Public Class etiquet
                     impresiPre2 = Totalk
                     tipoPrecioi = 2
                 End If
+                myFont.Dispose()
                 myFont = New Font("Arial", System.Convert.ToSingle(nu2.Value), bord)
                 Dim rectF2 As New Rectangle(left, Top + altura, Vwidth - 10, myFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(tempr.ToString, myFont, Brushes.Black, rectF2, drawFormatCenter)
@@ -279,6 +288,7 @@ Partial Public Class etiquet
                     impresiPre3 = Totalk
                     tipoPrecioi = 3
                 End If
+                myFont.Dispose()
                 myFont = New Font("Arial", System.Convert.ToSingle(nu3.Value), bord)
                 Dim rectF2 As New Rectangle(left, Top + altura, Vwidth - 10, myFont.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(tempr.ToString, myFont, Brushes.Black, rectF2, drawFormatCenter)
@@ -299,6 +309,7 @@ Partial Public Class etiquet
                 End If
             End If
             If chkfecha.CheckState = CheckState.Checked Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 5, FontStyle.Regular)
                 Dim lasfecha As String = ""
                 ' Column 5 gives the date, and only its first 10 characters are used. The date
@@ -345,6 +356,7 @@ Partial Public Class etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        myFont.Dispose()
         ' When the run is complete the counters are zeroed so the next print starts fresh. linea
         ' and PorActual are untouched in both branches, so a new page resumes at the same row and
         ' copy.
