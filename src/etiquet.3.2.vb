@@ -48,6 +48,8 @@ Partial Public Class etiquet
 
 
         Do While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name. Names 1 to 3 select the matching rate, and anything
             ' else counts as 0%.
@@ -89,10 +91,9 @@ Partial Public Class etiquet
 
                     If yesIva Then
                         ' With yesIva the grid price already includes tax, so it is divided by 1
-                        ' plus the rate. A rate of 16 gives "16.00" or "16,00", which Val reads as
-                        ' 1.16. A rate of 8 gives 1.08. Val always uses "." as its decimal
-                        ' separator, so either culture yields the same divisor.
-                        PricexExAustax = My_Formati((CDbl(db1.Item(2, linea).Value) / Val("1." & Replace(Format(tax, "00.00"), ",", ""))), decTot, False)
+                        ' plus the rate. A rate of 16 gives 1.16. A rate of 8 gives 1.08. The
+                        ' divisor is computed numerically, so every culture yields the same value.
+                        PricexExAustax = My_Formati((CDbl(db1.Item(2, linea).Value) / (1 + tax / 100)), decTot, False)
                         ' For example, a price of 116 at 16% splits into 100 net and 16 tax, with
                         ' a total of 116.
                         ivaPort = My_Formati(CDbl(PricexExAustax * CDbl(Format(tax, "00.00")) / 100), decTot, False)
@@ -139,6 +140,7 @@ Partial Public Class etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
 
+                fntNormal.Dispose()
                 fntNormal = New System.Drawing.Font("Arial", 4, System.Drawing.FontStyle.Regular)
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fntNormal, _
                                           System.Drawing.Brushes.Black, _
@@ -152,11 +154,9 @@ Partial Public Class etiquet
 
             'BARRA
             Dim Paddin As Integer
-            ' The padding is taken from sizecodeW before the next line overwrites it, so it comes
-            ' from the width set for the previous label (or the value sizecodeW held before
-            ' printing began). The padding and width then feed each other from one label to the
-            ' next.
-            Paddin = sizecodeW / 10
+            ' The padding is a tenth of the label width, so every label gets the same barcode
+            ' width and offset.
+            Paddin = Vwidth / 10
             sizecodeW = Vwidth - (Paddin * 2)
             ' The barcode takes half the label height.
             sizecodeH = Vheigh / 2
@@ -229,6 +229,7 @@ Partial Public Class etiquet
                     PorMToneSEc = mText
                     LaFila = 1
                 End If
+                fntNormal.Dispose()
                 fntNormal = New System.Drawing.Font("Arial", nu1.Value, lotoestyle)
                 ev.Graphics.DrawString(Texto.ToString, fntNormal, System.Drawing.Brushes.Black, _
                                           New System.Drawing.Rectangle(Vx, Vy + Desplazador, Vwidth - 10, _
@@ -275,6 +276,7 @@ Partial Public Class etiquet
                     LaFila = 2
 
                 End If
+                fntNormal.Dispose()
                 fntNormal = New System.Drawing.Font("Arial", nu2.Value, lotoestyle)
 
                 ev.Graphics.DrawString(Texto.ToString, fntNormal, _
@@ -317,6 +319,7 @@ Partial Public Class etiquet
                     PorMToneSEc3 = mText
                     LaFila = 3
                 End If
+                fntNormal.Dispose()
                 fntNormal = New System.Drawing.Font("Arial", nu3.Value, lotoestyle)
                 ev.Graphics.DrawString(Texto.ToString, fntNormal, _
                                           System.Drawing.Brushes.Black, _
@@ -338,6 +341,7 @@ Partial Public Class etiquet
             End If
 
             If chkfecha.CheckState = CheckState.Checked Then
+                fntNormal.Dispose()
                 fntNormal = New System.Drawing.Font("Arial", 5, System.Drawing.FontStyle.Regular)
 
                 Dim FechaProduc As String = ""
@@ -399,6 +403,7 @@ Partial Public Class etiquet
             ItemsActuales = ItemsActuales + 1
 
         Loop
+        fntNormal.Dispose()
 
 
         ' Only the page and total counters are reset here. linea and PorActual keep their values.
