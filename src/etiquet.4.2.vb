@@ -44,6 +44,8 @@ Partial Public Class etiquet
 
         ' The page ends at maxItems labels, the job at maximoTotal.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
 
             ev.Graphics.DrawRectangle(Pens.Gray, leftmargin, topmargin - 5, Vwidth, Vheigh)
 
@@ -69,10 +71,9 @@ Partial Public Class etiquet
                     otracoinbs = lblhidemoneda.Text & " " & My_Formati(precioRefe, decTot, 1)
                 Else
                     If yesIva = True Then
-                        ' Builds the divisor from the rate's digits. 16 gives "1.1600", or
-                        ' "1.16.00", which Val reads as 1.16, so a price of 116 splits into 100
-                        ' plus 16 tax. This holds only for rates below 100.
-                        precioRefe = My_Formati(CDbl(db1.Item(2, linea).Value) / Val("1." & Replace(Format(x, "00.00"), ",", "")), decTot, 0)
+                        ' Divides by 1 plus the rate, so a price of 116 at 16 splits into 100
+                        ' plus 16 tax.
+                        precioRefe = My_Formati(CDbl(db1.Item(2, linea).Value) / (1 + x / 100), decTot, 0)
                         preciosindivabs = My_Formati(precioRefe * Format(x, "00.00") / 100, decTot, 0)
                         preciobs = My_Formati(db1.Item(2, linea).Value, decTot, 0)
                     Else
@@ -117,7 +118,9 @@ Partial Public Class etiquet
             ' The logo is read from disk for every label. When it is present, the company text and
             ' barcode shift 130 to the right of the 100-wide image.
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg"), leftmargin + 10, topmargin + (linespace + 5), 100, 100)
+                Using logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.jpg")
+                    ev.Graphics.DrawImage(logo, leftmargin + 10, topmargin + (linespace + 5), 100, 100)
+                End Using
                 incrementX = 130
             End If
 
@@ -127,6 +130,7 @@ Partial Public Class etiquet
             If chkdatos.CheckState = CheckState.Checked Then
 
                 Dim ItemCuatro As Rectangle = New Rectangle(leftmargin + incrementX, topmargin + (linespace + 5), Vwidth - 10, altoDatos)
+                Courier8.Dispose()
                 Courier8 = New Font("Arial", 10, FontStyle.Regular)
 
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, Courier8, System.Drawing.Brushes.Black, ItemCuatro, rsright)
@@ -167,6 +171,7 @@ Partial Public Class etiquet
 
             TextAquiCuatro = New System.Text.StringBuilder()
             If chkfecha.CheckState = CheckState.Checked Then
+                Courier8.Dispose()
                 Courier8 = New Font("Arial", 14, FontStyle.Bold)
                 Dim fecha As String
                 fecha = ""
@@ -252,6 +257,7 @@ Partial Public Class etiquet
 
                     ' The size comes from the matching spin box, and this font also sets the
                     ' line's height.
+                    Courier8.Dispose()
                     Courier8 = New Font("Arial", tamsli(icx), negrita)
 
                     Dim ItemCuatro As Rectangle = New Rectangle(leftmargin, topmargin + linespace, Vwidth - 10, Courier8.GetHeight(ev.Graphics))
@@ -292,7 +298,7 @@ Partial Public Class etiquet
 
 
             ' Column 3 is the copy count: a row is printed that many times before moving to the
-            ' next. A count below 1 never matches, so the row does not advance.
+            ' next.
             If (PorActual = (Val(db1.Item(3, linea).Value) - 1)) Then
                 linea = linea + 1
                 PorActual = 0
@@ -311,6 +317,7 @@ Partial Public Class etiquet
             ItemsImpresos = ItemsImpresos + 1
             ItemsActuales = ItemsActuales + 1
         End While
+        Courier8.Dispose()
 
         ' Resetting the counters lets a new print of the form start again from the first label.
         If ItemsImpresos >= maximoTotal Then
