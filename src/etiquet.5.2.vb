@@ -52,15 +52,20 @@ Partial Public Class etiquet
         Dim marcaPrecio As System.Int16
 
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(db1(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' The background image is drawn only if the file exists, so a missing path just leaves
             ' the label without one.
             If My.Computer.FileSystem.FileExists(lblimagenruta.Text) Then
-                ev.Graphics.DrawImage(Image.FromFile(lblimagenruta.Text), NX, NY, Vwidth, Vheigh)
+                Using imgFondo As Image = Image.FromFile(lblimagenruta.Text)
+                    ev.Graphics.DrawImage(imgFondo, NX, NY, Vwidth, Vheigh)
+                End Using
             End If
 
             If chktitulo.CheckState = CheckState.Checked Then
                 Dim SEGUSL1 As Integer = Val(nuoferta.Value)
+                fuente.Dispose()
                 fuente = New Font("Arial", SEGUSL1, FontStyle.Bold)
                 ' The title box is twice the point size tall, and the offset below then moves down
                 ' three line heights of that font.
@@ -98,10 +103,9 @@ Partial Public Class etiquet
 
                     If yesIva = True Then
                         ' With yesIva the grid price already includes tax, and the net is taken
-                        ' back out. For a rate of 16, "1." and "16.00" give "1.16.00"; Val stops
-                        ' at the second dot and reads 1.16, so 116 becomes 100 net plus 16 tax.
-                        ' With a comma format, "16,00" becomes "1600" and still reads as 1.16.
-                        segCIVA7_price = My_Formati(db1(2, linea).Value / Val("1." & Replace(Format(cc, "00.00"), ",", "")), decTot, 0)
+                        ' back out by dividing by one plus the rate over 100, so at a rate of 16
+                        ' 116 becomes 100 net plus 16 tax.
+                        segCIVA7_price = My_Formati(db1(2, linea).Value / (1 + cc / 100), decTot, 0)
                         segCIVA7_ivaprice = My_Formati(segCIVA7_price * Format(cc, "00.00") / 100, decTot, 0)
                         segCIVA7_cprice = My_Formati(db1(2, linea).Value, decTot, 0)
                     Else
@@ -198,6 +202,7 @@ Partial Public Class etiquet
                         il3 = SEGURIDAD11
                         marcaPrecio = 1
                     End If
+                    fuente.Dispose()
                     fuente = New Font("Arial", li2(cont), Algo)
                     Dim rec2 As Rectangle = New Rectangle(NX, NY + SEGURIDADX1, Vwidth - 10, (fuente.GetHeight(ev.Graphics)))
                     ev.Graphics.DrawString(SEGUX2.ToString(), fuente, System.Drawing.Brushes.Black, rec2, format2)
@@ -236,7 +241,9 @@ Partial Public Class etiquet
             Dim barx As Integer = 700
 
             If My.Computer.FileSystem.FileExists(RutaMain.ToString + EmpFolder + "Servicios\logo.jpg") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.jpg"), NX, NY + (barx + 5), 100, 100)
+                Using imgLogo As Image = Image.FromFile(RutaMain.ToString + EmpFolder + "Servicios\logo.jpg")
+                    ev.Graphics.DrawImage(imgLogo, NX, NY + (barx + 5), 100, 100)
+                End Using
                 ' Shifts the company text and barcode right, past the 100-wide logo plus a gap.
                 cuencoma = 130
             End If
@@ -244,6 +251,7 @@ Partial Public Class etiquet
             ' lines of the last drawn font.
             Dim exist2 As Integer = (fuente.GetHeight(ev.Graphics) * 2)
             If chkdatos.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", 10, FontStyle.Regular)
                 Dim rec0 As Rectangle = New Rectangle(NX + cuencoma, NY + (barx + 5), Vwidth - 10, exist2)
                 ev.Graphics.DrawString(NombreEmpresa.ToString + " " + RifEmpresa.ToString, fuente, System.Drawing.Brushes.Black, rec0, format3)
@@ -290,6 +298,7 @@ Partial Public Class etiquet
 
 
             If chkfecha.CheckState = CheckState.Checked Then
+                fuente.Dispose()
                 fuente = New Font("Arial", 14, FontStyle.Bold)
                 Dim NX2 As String = ""
 
@@ -324,6 +333,7 @@ Partial Public Class etiquet
             ItemsImpresos = ItemsImpresos + 1
             ItemsActuales = ItemsActuales + 1
         End While
+        fuente.Dispose()
 
         ' Run finished: the counters are cleared so the next print starts from zero, and
         ' HasMorePages False ends the job.
