@@ -44,6 +44,8 @@ Partial Public Class etiquet
         Dim Fuente1 As FontStyle
         Dim nprecio As Short
         While ((ItemsActuales < maxItems) And (ItemsImpresos < maximoTotal))
+            ' A row with no copies gets no label.
+            Do While Val(db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             Select Case db1.Item(6, linea).Value
                 ' Column 6 holds the tax name, and any name not matched here is treated as a zero
                 ' rate.
@@ -68,12 +70,10 @@ Partial Public Class etiquet
                     ' are split out of it. Otherwise the stored price is net and tax is added on
                     ' top.
                     If yesIva Then
-                        ' The divisor is built from the rate's text. A rate of 16 formats as
-                        ' "16.00", giving "1.16.00", and Val stops at the second dot, so the
-                        ' divisor is 1.16. With a comma decimal, "16,00" becomes "1600", giving
-                        ' "1.1600", which is the same 1.16. A gross 116.00 then yields a net
-                        ' 100.00 and tax 16.00. The format assumes a rate below 100.
-                        Vp = My_Formati(db1.Item(2, linea).Value / Val("1." & Replace(Format(vtasa, "00.00"), ",", "")), decTot, 0)
+                        ' The divisor is one plus the rate over 100. A rate of 16 gives a
+                        ' divisor of 1.16, and a gross 116.00 then yields a net 100.00 and
+                        ' tax 16.00.
+                        Vp = My_Formati(db1.Item(2, linea).Value / (1 + vtasa / 100), decTot, 0)
                         Viva = My_Formati((Vp * Format(vtasa, "00.00")) / 100, decTot, 0)
                         VpTOTALP = My_Formati(db1.Item(2, linea).Value, decTot, 0)
                     Else
@@ -106,6 +106,7 @@ Partial Public Class etiquet
                 strIVAinc = ""
             End If
             If chkdatos.CheckState = System.Windows.Forms.CheckState.Checked Then
+                Fuente.Dispose()
                 Fuente = New Font("Arial", 4, FontStyle.Regular)
                 Dim rec As New Rectangle(X, Y, Vwidth - 10, Fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, Fuente, Brushes.Black, rec, drawFormat1)
@@ -169,6 +170,7 @@ Partial Public Class etiquet
                     pmon = strIVAinc
                     nprecio = 1
                 End If
+                Fuente.Dispose()
                 Fuente = New Font("Arial", Convert.ToSingle(nu1.Value), Fuente1)
                 Dim rec As New Rectangle(X, Y, Vwidth - 10, Fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(sb.ToString(), Fuente, Brushes.Black, rec, drawFormat1)
@@ -206,6 +208,7 @@ Partial Public Class etiquet
                     pmon = strIVAinc
                     nprecio = 2
                 End If
+                Fuente.Dispose()
                 Fuente = New Font("Arial", Convert.ToSingle(nu2.Value), Fuente1)
                 Dim rec As New Rectangle(X, Y, Vwidth - 10, Fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(sb.ToString(), Fuente, Brushes.Black, rec, drawFormat1)
@@ -241,6 +244,7 @@ Partial Public Class etiquet
                     pmon = strIVAinc
                     nprecio = 3
                 End If
+                Fuente.Dispose()
                 Fuente = New Font("Arial", Convert.ToSingle(nu3.Value), Fuente1)
                 Dim rec As New Rectangle(X, Y, Vwidth - 10, Fuente.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(sb.ToString(), Fuente, Brushes.Black, rec, drawFormat1)
@@ -254,6 +258,7 @@ Partial Public Class etiquet
                 End If
             End If
             If chkfecha.CheckState = System.Windows.Forms.CheckState.Checked Then
+                Fuente.Dispose()
                 Fuente = New Font("Arial", 5, FontStyle.Regular)
                 Dim linef As String = ""
                 ' The date comes from column 5, limited to its first 10 characters. When that cell
@@ -272,7 +277,7 @@ Partial Public Class etiquet
             ' Column 3 holds the copy count for the row, and PorActual counts copies already
             ' printed. With a count of 3, PorActual goes 0, 1, 2, and on the third label the row
             ' advances and the counter restarts.
-            If PorActual = Val(db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else
@@ -281,6 +286,7 @@ Partial Public Class etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         End While
+        Fuente.Dispose()
         ' When the total is reached, both counters go back to zero so a later print job starts
         ' from the first label. Otherwise only the per-page count resets, and linea and PorActual
         ' carry over so the next page continues the same row and copy.
