@@ -29,6 +29,8 @@ Partial Public Class etiquet
         ' fewer labels.
         While ItemsActuales < maxItems And
             ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             Dim ivax As String
             Dim precio As Double
             Dim pIva As Double
@@ -65,10 +67,9 @@ Partial Public Class etiquet
 
                     If yesIva Then
                         ' With yesIva the grid price already includes tax, so it is divided by 1
-                        ' plus the rate. Example: rate 16 builds "1.1600" with a comma decimal or
-                        ' "1.16.00" with a dot, and Val reads both as 1.16. Price 116 gives net
+                        ' plus the rate. Example: rate 16 gives divisor 1.16. Price 116 gives net
                         ' 100, tax 16 and total 116.
-                        precio = CDbl(My_Formati(CDbl(db1.Item(2, linea).Value) / Val("1." + Replace(Format(Vporciva, "00.00"), ",", "")), decTot, 0))
+                        precio = CDbl(My_Formati(CDbl(db1.Item(2, linea).Value) / (1 + Vporciva / 100), decTot, 0))
                         pIva = CDbl(My_Formati(precio * CDbl(Format(Vporciva, "00.00")) / 100, decTot, 0))
                         pTotal = CDbl(My_Formati(CDbl(db1.Item(2, linea).Value), decTot, 0))
                     Else
@@ -107,6 +108,7 @@ Partial Public Class etiquet
 
             If chkdatos.CheckState = CheckState.Checked Then
                 ' The company line uses a fixed 4 pt font so it takes little height.
+                font12.Dispose()
                 font12 = New Font("Arial", 4, FontStyle.Regular)
                 Dim rectF1 As Rectangle = New Rectangle(Vleft, Vtop, LeColumn - LaRazon, font12.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(NombreEmpresa.ToString() + " " + RifEmpresa.ToString(), font12, Brushes.Black, rectF1, centeredFormat2)
@@ -121,7 +123,9 @@ Partial Public Class etiquet
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
                     Dim x As New Code39()
-                    ev.Graphics.DrawImage(x.Generate(CStr(db1.Item(0, linea).Value)), Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                    Using img As Image = x.Generate(CStr(db1.Item(0, linea).Value))
+                        ev.Graphics.DrawImage(img, Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                    End Using
                     ' Code39 moves the next line down by the image height less 2. The other
                     ' symbologies move it by the height less 10, so the next line starts inside
                     ' the lower part of the image.
@@ -131,18 +135,24 @@ Partial Public Class etiquet
                     ' fall back to Code128.
                     If Not IsNumeric(db1.Item(0, linea).Value) Or CStr(db1.Item(0, linea).Value).Length < 13 Then
                         Dim x As New Code128_CharacterSetB()
-                        ev.Graphics.DrawImage(x.Generate(CStr(db1.Item(0, linea).Value), True), Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                        Using img As Image = x.Generate(CStr(db1.Item(0, linea).Value), True)
+                            ev.Graphics.DrawImage(img, Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                        End Using
                         Vtop = Vtop + (sizecodeH - 10)
                     Else
                         Dim x As New EAN13()
-                        ev.Graphics.DrawImage(x.Generate(CStr(db1.Item(0, linea).Value)), Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                        Using img As Image = x.Generate(CStr(db1.Item(0, linea).Value))
+                            ev.Graphics.DrawImage(img, Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                        End Using
                         Vtop = Vtop + (sizecodeH - 10)
                     End If
                 Else
                     ' Any other selection is shown as Code128 in the combo and printed as Code128.
                     ComboBox1.Text = "Code128"
                     Dim x As New Code128_CharacterSetB()
-                    ev.Graphics.DrawImage(x.Generate(CStr(db1.Item(0, linea).Value), True), Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                    Using img As Image = x.Generate(CStr(db1.Item(0, linea).Value), True)
+                        ev.Graphics.DrawImage(img, Vleft + Vcodesize, Vtop, sizecodeW, sizecodeH)
+                    End Using
                     Vtop = Vtop + (sizecodeH - 10)
                 End If
             End If
@@ -177,6 +187,7 @@ Partial Public Class etiquet
                     lae = 1
                     Vlineas = 1
                 End If
+                font12.Dispose()
                 font12 = New Font("Arial", CSng(nu1.Value), FontStyle.Bold)
                 Dim rectF1 As Rectangle = New Rectangle(Vleft, Vtop, LeColumn - LaRazon, font12.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(QT.ToString(), font12, Brushes.Black, rectF1, centeredFormat2)
@@ -215,6 +226,7 @@ Partial Public Class etiquet
                     lae = 2
                     Vlineas = 1
                 End If
+                font12.Dispose()
                 font12 = New Font("Arial", CSng(nu2.Value), FontStyle.Bold)
                 Dim rectF2 As Rectangle = New Rectangle(Vleft, Vtop, LeColumn - LaRazon, font12.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(QT.ToString(), font12, Brushes.Black, rectF2, centeredFormat2)
@@ -253,6 +265,7 @@ Partial Public Class etiquet
                     lae = 3
                     Vlineas = 1
                 End If
+                font12.Dispose()
                 font12 = New Font("Arial", CSng(nu3.Value), FontStyle.Bold)
                 Dim rectF1 As Rectangle = New Rectangle(Vleft, Vtop, LeColumn - LaRazon, font12.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(QT.ToString(), font12, Brushes.Black, rectF1, centeredFormat2)
@@ -266,6 +279,7 @@ Partial Public Class etiquet
                 End If
             End If
             If chkfecha.CheckState = CheckState.Checked Then
+                font12.Dispose()
                 font12 = New Font("Arial", 5, FontStyle.Regular)
                 Dim Vlafechaentermini As String = ""
                 ' The date comes from the first 10 characters of column 5. When that column is
@@ -283,7 +297,7 @@ Partial Public Class etiquet
             End If
             ' Column 3 holds the copy count. Example: count 3 prints PorActual 0, 1 and 2, then
             ' moves to the next grid row.
-            If PorActual = Val(db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else
@@ -311,6 +325,7 @@ Partial Public Class etiquet
             Vleft = 15
             ev.HasMorePages = True
         End If
+        font12.Dispose()
 
     End Sub
 End Class
