@@ -350,8 +350,10 @@ Partial Public Class Etiquet
         Label34.Text = IVApais.ToString
         MostrarFiles(RutaMain.ToString & EmpFolder & "Servicios\cde\")
         AplicaRConf(lblplantilla.Text)
-        ' The last working set is reloaded from the local reserve file every time the form opens.
-        EtiquetasOpen(RutaLocal.ToString & "Reserva.prc") : lblreserva.Text = "Reserva.prc"
+        ' The last working set is reloaded from the local reserve file every time the form opens;
+        ' before the first close there is none, and nothing to report.
+        If My.Computer.FileSystem.FileExists(RutaLocal.ToString & "Reserva.prc") Then EtiquetasOpen(RutaLocal.ToString & "Reserva.prc")
+        lblreserva.Text = "Reserva.prc"
         Me.Location = New Point(4, 7)
     End Sub
 

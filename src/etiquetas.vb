@@ -69,6 +69,7 @@ Partial Public Class Etiquet
             sumar1()
             Return True
         Catch ex As Exception
+            MsgBox(ex.Message)
             FileClose(1)
             Return False
         End Try
@@ -86,10 +87,10 @@ Partial Public Class Etiquet
     End Sub
 
     Private Sub db1_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Db1.RowsRemoved
-        ' When the last row is removed the totals are not recalculated and the edit item keeps its
+        ' When the last row is removed the totals are recalculated, but the edit item keeps its
         ' state.
-        If Db1.Rows.Count = 0 Then Exit Sub
         sumar1()
+        If Db1.Rows.Count = 0 Then Exit Sub
         ' After any removal the old slrow may no longer point at the same row, so editing stays
         ' disabled until the grid is clicked or a key is pressed in it again.
         tleditone.Enabled = False
