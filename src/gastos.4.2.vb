@@ -174,11 +174,13 @@ Partial Public Class gastos
                     pb1.Value = iLoop
                 Next
                 pb1.Value = 0
-                CN_Close(CoN)
             End If
+            CN_Close(CoN)
             Historico_Suma()
+            CargarGastos = True
         Catch ex As Exception
             CN_Close(CoN)
+            pb1.Value = 0
             ' "Unknown column " is 15 characters, so Mid from position 16 puts only the column
             ' name in the title.
             If Microsoft.VisualBasic.Left(ex.Message, 14) = "Unknown column" Then
@@ -186,6 +188,8 @@ Partial Public Class gastos
                 Exit Function
             End If
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Historico_Suma()
             Exit Function
         End Try
     End Function
@@ -274,7 +278,7 @@ Partial Public Class gastos
         Next
         LblTotalMoneda1.Text = My_Formati(totalacumuladomone1, decTot, 1)
         LblTotalMoneda2.Text = My_Formati(totalacumuladomone2, decTot, 1)
-        LblTotalMoneda2.Tag = My_Formati(totalacumuladomone2b / cont1, decTot, 1)
+        LblTotalMoneda2.Tag = My_Formati(If(cont1 > 0, totalacumuladomone2b / cont1, 0), decTot, 1)
         '
         lblitemsall.Text = Dbcompra.RowCount
     End Sub
@@ -299,7 +303,7 @@ Partial Public Class gastos
         Next
         LblTotalMoneda1.Text = My_Formati(totalacumuladomone1, decTot, 1)
         LblTotalMoneda2.Text = My_Formati(totalacumuladomone2, decTot, 1)
-        LblTotalMoneda2.Tag = My_Formati(totalacumuladomone2b / cont1, decTot, 1)
+        LblTotalMoneda2.Tag = My_Formati(If(cont1 > 0, totalacumuladomone2b / cont1, 0), decTot, 1)
         lblitemsall.Text = cont1
     End Sub
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
