@@ -244,7 +244,7 @@ Partial Public Class gastos
             MyAdapter.Fill(MyData)
             MyCommand.Parameters.Clear()
             If MyData.Rows.Count = 0 Then CN_Close(CoN) : Return False
-            Return True
+            CN_Close(CoN) : Return True
         Catch ex As Exception
             MyCommand.Parameters.Clear()
             CN_Close(CoN) : Return False
