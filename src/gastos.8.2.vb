@@ -232,9 +232,14 @@ Partial Public Class gastos
                 For indice1 As Integer = 0 To UBound(verificadordeRefFaltantes) - 1
                     pb1.Value = indice1
                     If verificadordeRefFaltantes(indice1) <> "" Then
-                        ' Each successful update takes the next "f" sequence number. The
-                        ' correction count includes only rows whose update reported success.
-                        If CrearVarios("Update LISTA_GASTOS Set gref ='" & AumentarNumbers("f"c) & "' WHERE GREF='" & MySqlHelper.EscapeString(verificadordeRefFaltantes(indice1)) & "';", 1) Then
+                        ' Each update takes the next "f" sequence number that no listed reference
+                        ' already holds. The correction count includes only rows whose update
+                        ' reported success.
+                        Dim nuevaref As String = AumentarNumbers("f"c)
+                        Do While Array.Exists(verificadordeRefFaltantes, Function(r) r <> "" AndAlso Val(r) = Val(nuevaref))
+                            nuevaref = AumentarNumbers("f"c)
+                        Loop
+                        If CrearVarios("Update LISTA_GASTOS Set gref ='" & nuevaref & "' WHERE GREF='" & MySqlHelper.EscapeString(verificadordeRefFaltantes(indice1)) & "';", 1) Then
                             contadordecorreciones += 1
                         End If
                     End If
