@@ -18,7 +18,7 @@ Partial Public Class gastos
         DBPrepara.Columns.Add(8, "Total " & Monex1.ToString)
         DBPrepara.Columns.Add(9, "T. Cambio " & Mone.ToString)
 
-        DBPrepara.Columns.Item(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
+        DBPrepara.Columns.Item(7).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DBPrepara.Columns.Item(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DBPrepara.Columns.Item(9).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
@@ -127,7 +127,7 @@ Partial Public Class gastos
                         DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & SubStatT1, "", "", "", "", "", "")
                     End If
                     '>>>>> Creando una columna SUMA por Tipo que cambia:
-                    If SubStatT1 <> LeStatus And i < (MyData.Rows.Count - 1) Then
+                    If SubStatT1 <> LeStatus Then
                         ' Simple average of the group's exchange rates, not weighted by amount.
                         ' Rates 10 and 12 on two rows give 11. Subitemscount is at least 1 here,
                         ' because the group already holds the rows counted before the status
@@ -139,7 +139,7 @@ Partial Public Class gastos
                         DBPrepara.Rows.Add("", "", "", "<Bfont=1>Totales " & SubStatT1, "", "", "", My_Formati(SubTotalT1, decTot, 1), My_Formati(mitasatotal1, decTot, 1), My_Formati(mitasatotal, decTot, 1))
                         DBPrepara.Rows.Add("", "", "", "", "", "", "", "", "", "")
                         SubStatT1 = LeStatus
-                        If i < (MyData.Rows.Count - 1) Then DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & SubStatT1, "", "", "", "", "", "")
+                        DBPrepara.Rows.Add("", "", "", "<Bfont=5>" & SubStatT1, "", "", "", "", "", "")
                         TotalT1 = TotalT1 + SubTotalT1
                         SubTotalT1 = 0
                         SubTasaCambio = 0
@@ -168,6 +168,7 @@ Partial Public Class gastos
                 PreparaCosas = True
                 Exit Function
             End If
+            CN_Close(CoN)
 
         Catch ERRSQL3 As Exception
             'Podria haber un error al conectar o Leer la Tabla directa del Servidor:
