@@ -164,10 +164,9 @@ Partial Module ModMain
                 End If
                 'fin actualizamos los registros de factura
             Next
-            ' This returns True as soon as one line is saved, so a partial save still reports
-            ' success, and an empty grid returns False. Lines inserted before an exception stay in
-            ' docventas.
-            If ncuenta > 0 Then
+            ' This returns True only when every grid row was saved, and an empty grid returns
+            ' False. Lines inserted before an exception stay in docventas.
+            If ncuenta > 0 AndAlso ncuenta = AQUI.Rows.Count Then
                 Return True
             Else
                 Return False
@@ -263,8 +262,8 @@ Partial Module ModMain
         dbConnectionString6.ConnectionTimeout = 240
         Dim elreturn As Boolean = False
         Try
-            ' A new connection is opened and closed for each line. Any exception ends in a False
-            ' return with no message.
+            ' A new connection is opened and closed for each line. Any exception is logged and
+            ' ends in a False return.
             Using cn12 As New MySql.Data.MySqlClient.MySqlConnection(dbConnectionString6.ToString)
                 cn12.Open()
 
@@ -323,7 +322,7 @@ Partial Module ModMain
             End Using
 
         Catch ex As Exception
-
+            Errores_locales(Err.Number, ex.Message, "Guardando producto en Ventas " & dv_idpedido)
         End Try
         Return elreturn
     End Function
