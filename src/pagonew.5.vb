@@ -151,7 +151,7 @@ Partial Public Class PagoNew
                 If TxtDirv.Text.Length < 2 Then
                     MsgBox("¡Debe Especificar la dirección de Cliente para facturar!", MsgBoxStyle.Exclamation, "Datos incompletos Tipo B") : Exit Sub
                 End If
-                If LblNcliente.Text = "" Then
+                If LblContribuyente.Text = "" Then
                     MsgBox("¡Debe seleccionar la Letra de Contribuyente para facturar!", MsgBoxStyle.Exclamation, "Datos incompletos Tipo B") : Exit Sub
                 End If
             End If
