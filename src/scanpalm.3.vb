@@ -249,6 +249,7 @@ Partial Public Class scanpalm
         Dim nopermitedx As Integer = 0
         Dim rwx As Integer
         Dim rwd As Integer = 0
+        Dim brk As Boolean = False
         lblfuncion.Text = "Preparando Procesos..... "
         li1.Text = "Sin Resultados aun"
         li1.Tag = 0
@@ -276,7 +277,6 @@ Partial Public Class scanpalm
                 ElseIf lblubicac.Text = "Existencia Local" And EllugarGeti <> 0 Then
                     hayubicadif = True
                 End If
-                Dim brk As Boolean = False
                 ' The full inventory is loaded once, on the first file, after that file has set
                 ' the location label.
                 If rwx = 0 Then
@@ -301,7 +301,7 @@ Partial Public Class scanpalm
         Sumar_AllTotalProds()
         ' After a full loop rwx equals the file count, so this holds only when every file loaded,
         ' matched the location and passed SupPrepara. With no files both are 0.
-        If rwd = rwx Then
+        If rwd = rwx AndAlso brk = False Then
             MsgBox("¡Se procesaron todos los archivos de Recolección Satisfactoriamente!", vbInformation, "Proceso Satisfactorio")
             tlaplicar.Enabled = True
             tlcancel.Enabled = True
