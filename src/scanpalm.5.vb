@@ -383,7 +383,7 @@ Partial Public Class scanpalm
             sancho = {100, 200, 100, 100, 100, 100, 100, 100, 100, 100}
             filslin = {0, 100, 200, 100, 100, 100, 100, 100, 100, 100}
             iAnchos = {0, 0, 1, 1, 1, 1, 1, 1, 1, 1}
-            stabla = {"", "Totales de (" + lblrescnt.Text + ") Items", "", "", "", "", "", "", lbltexisrest.Text, lbltotalres1.Text}
+            stabla = {"", "Totales de (" + lblrescnt.Text + ") Items", lbltexisrest.Text, lbltotalres1.Text, "", "", "", "", "", ""}
             iini = {100, 100, 200, 100, 100, 100, 100, 100, 100, 100}
             inw.MadeReportPrinted(iNorma, dbresult, dbresult.RowCount - 1, lblresultar.Text, "", 6, 7, isTotal, iColums, sancho, filslin, iAnchos, stabla, iini, 0, True)
         ElseIf i = 3 Then
@@ -393,7 +393,7 @@ Partial Public Class scanpalm
             iAnchos = {0, 0, 1, 0}
             stabla = {"", "", "", ""}
             iini = {0, 100, 200, 100}
-            inw.MadeReportPrinted(iNorma, dbhistorico, dbhistorico.RowCount - 1, lblresultar.Text, "", 7, 8, isTotal, iColums, sancho, filslin, iAnchos, stabla, iini, 0, False)
+            inw.MadeReportPrinted(iNorma, dbhistorico, dbhistorico.RowCount - 1, "Listado de Histórico de Procesos Aplicados", "", 7, 8, isTotal, iColums, sancho, filslin, iAnchos, stabla, iini, 0, False)
         End If
     End Sub
 
