@@ -824,7 +824,7 @@ Partial Class scanpalm
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel4.Controls.Add(Me.lblnfilet, 4, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.lbltotalcant, 3, 0)
-        Me.TableLayoutPanel4.Controls.Add(Me.lblitemmax, 0, 0)
+        Me.TableLayoutPanel4.Controls.Add(Me.lblitemmax, 1, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.Label14, 0, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.Label16, 2, 0)
         Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Fill
