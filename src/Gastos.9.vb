@@ -131,12 +131,12 @@ Partial Public Class Gastos
                 Next
                 pb1.Value = 0
 
-                CN_Close(CoN)
                 HistoricoB_Suma()
 
                 PreparaCosas = True
 
             End If
+            CN_Close(CoN)
 
         Catch ex As Exception
             CN_Close(CoN)
