@@ -239,6 +239,7 @@ Partial Public Class Gastos
                 Return True
             Catch explod As Exception
                 CN_Close(CoN)
+                pb1.Value = 0
                 ' A MySQL "Unknown column ..." error is singled out; Mid from position 16 skips
                 ' the 14-character prefix and the following space, so "Unknown column 'x' in
                 ' 'where clause'" puts "'x' in 'where clause'" in the message title.
@@ -247,6 +248,8 @@ Partial Public Class Gastos
                     Return False
                 End If
                 CN_Close(CoN)
+                MsgBox(explod.Message, MsgBoxStyle.Exclamation)
+                Historico_Suma()
                 Return False
             End Try
         End If
