@@ -228,6 +228,7 @@ Partial Public Class Compraspro
 
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Compras")
         End Try
 
     End Function
