@@ -135,7 +135,7 @@ Partial Public Class Gastos
             Exit Sub
         ElseIf DateApp > HOY Then
             MsgBox("¡La fecha de aplicación es mayor a la actual!", MsgBoxStyle.Exclamation, "Gastos")
-            txtdateemite.Focus()
+            txtdateaplica.Focus()
             Exit Sub
 
         ElseIf DateApp > HOY Then
