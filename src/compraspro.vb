@@ -103,7 +103,7 @@ Partial Public Class compraspro
             txtdescuentogex.Text = 0
 
             cmbDefinitionDeuda.Text = DevMonedaSTR(CuentasEnDivisasShort)
-            cmbtipodoc.Text = TipoDocCompraGastosINT(0)
+            cmbtipodoc.Text = TipoDocCompraGastosSTR(0)
             ' Code 0 gives "Contado", matching LoDevConditionINT's 0.
             cmbcondicion.Text = LoDevConditionSTR(0)
 
