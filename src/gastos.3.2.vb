@@ -76,7 +76,7 @@ Partial Public Class gastos
         cmbcaracteristicas.Text = DevolverCaracteristicasSTR(0)
         lblpagadodeuda.Text = 0
         cmbdeudadefine.Text = DevolverDeudadefineSTR(0)
-        cmbtipodoc.Text = TipoDocCompraGastosINT(0)
+        cmbtipodoc.Text = TipoDocCompraGastosSTR(0)
         cmbcondicion.Text = LoDevConditionSTR(0)
         lblpgonc.Text = "No Definido"
         ' Sets the Tag together with the "No Definido" text, so the label and its Tag reset as a
