@@ -283,16 +283,16 @@ Partial Public Class compraspro
         ' tax.
         If yesIva = True Then
             de = " Precio de Venta sin " & IVApais.ToString
-            ' The tax factor is built as text: the rate is formatted as "00.00", any comma is
-            ' removed, and "1." is put in front. Val then reads it up to the first character it
-            ' cannot parse. A rate of 16 gives "1.16.00" or "1.1600", and either way the factor is
-            ' 1.16. A rate of 5 gives 1.05. txteiva1 must hold a number, or CDbl throws.
-            anvalor = ModMain.My_Formati(valin / Val("1." & Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", "")), decTot, 0)
+            ' The tax factor is built as text: the rate is formatted as "00.00", its decimal
+            ' separator is removed, and "1." is put in front. A rate of 16 gives "1.1600", so the
+            ' factor is 1.16, and 16.5 gives 1.165. A rate of 5 gives 1.05. txteiva1 must hold a
+            ' number, or CDbl throws.
+            anvalor = ModMain.My_Formati(valin / Val("1." & Replace(Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", ""), ".", "")), decTot, 0)
             annot = Mone.ToString + " " & anvalor
         Else
             de = " Precio de Venta con " & IVApais.ToString
             ' Example: a shown price of 100 with a rate of 16 gives 116 in the tooltip.
-            anvalor = ModMain.My_Formati(valin * Val("1." & Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", "")), decTot, 0)
+            anvalor = ModMain.My_Formati(valin * Val("1." & Replace(Replace(Format(CDbl(txteiva1.Text), "00.00"), ",", ""), ".", "")), decTot, 0)
             annot = Mone.ToString + " " & anvalor
         End If
         ' A price of 0 or a non-numeric label sets no tooltip.
