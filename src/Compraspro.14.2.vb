@@ -337,8 +337,8 @@ Partial Public Class Compraspro
         Else
             txtdatevence.Enabled = True
         End If
-        ' Only the month number is compared, so the same month in another year also matches.
-        If txtdateaplica.Value.Month = txtdateemite.Value.Month Then
+        ' Only the same month of the same year moves the application date.
+        If txtdateaplica.Value.Month = txtdateemite.Value.Month And txtdateaplica.Value.Year = txtdateemite.Value.Year Then
             txtdateaplica.Value = txtdateemite.Value
         End If
     End Sub
