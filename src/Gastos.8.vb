@@ -183,9 +183,9 @@ Partial Public Class Gastos
             txtdatevence.Enabled = True
         End If
 
-        ' Only the month number is compared, not the year. When they match, the apply date follows
-        ' the emission date; otherwise an apply date the user moved to another month is kept.
-        If Me.txtdateaplica.Value.Month = Me.txtdateemite.Value.Month Then
+        ' When the month and the year match, the apply date follows the emission date; otherwise an
+        ' apply date the user moved to another month is kept.
+        If Me.txtdateaplica.Value.Month = Me.txtdateemite.Value.Month And Me.txtdateaplica.Value.Year = Me.txtdateemite.Value.Year Then
             Me.txtdateaplica.Value = Me.txtdateemite.Value
         End If
 
