@@ -395,6 +395,8 @@ Partial Public Class Compraspro
 
                 If ExportarReporteS(db3, "Productos Incluidos en Documento " + lblfact1.Text + " de fecha " + lblfecha1.Text, sfd.FileName, "", ChrW(9), False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, sfd.Title)
                 End If
 
             Else
@@ -427,6 +429,8 @@ Partial Public Class Compraspro
                 ' culture's format.
                 If ExportarReporteS(Dbcompra, "Listado Historico de Compras " + cmbmoving.Text + ",desde " & date1.Value & " hasta " & date2.Value, sfd.FileName, "Totales" + StrDup(16, ChrW(9)) + lbtotalg.Text, ChrW(9), False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, sfd.Title)
                 End If
 
             Else
