@@ -35,7 +35,7 @@ Partial Public Class Compraspro
                     Do While Not EOF(1)
                         lector = LineInput(1) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9)
                         Dim A1(50) As String
-                        A1 = Split(lector + Chr(9) + Chr(9) + Chr(9) + Chr(9), Chr(9))
+                        A1 = Split(lector + StrDup(27, Chr(9)), Chr(9))
                         ReDim y(40)
                         If A1(0) = "*" Then
                             'old style
