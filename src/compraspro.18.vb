@@ -135,6 +135,8 @@ Partial Public Class compraspro
                     ' Tab is passed as the separator for both file types offered.
                     If ExportarReporteS(dbADN, "Productos Incluidos en Historico de Compras (" + cmbmoving.Text + ")", LUGARTX.FileName, "", vbTab, False) = True Then
                         MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
+                    Else
+                        MsgBox("Imposible Exportar archivo", MsgBoxStyle.Exclamation, LUGARTX.Title)
                     End If
                 End If
             Catch ex As Exception
