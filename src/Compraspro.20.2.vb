@@ -79,6 +79,8 @@ Partial Public Class Compraspro
             If file1.ShowDialog() = DialogResult.OK Then
                 If ExportarReporteS(db, "Productos Incluidos en Historico de Compras (" + cmbmoving.Text + ")", file1.FileName, "", vbTab, False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", vbInformation, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", vbExclamation, file1.Title)
                 End If
             End If
         Catch ex As Exception
