@@ -288,6 +288,9 @@ Namespace Clinicas.Tests
                 Try
                     Documento(f, "", "00-500")
                     Assert.Equal(0, f.TabC2.SelectedIndex)
+                    f.txtdateemite.Value = Today.AddYears(-1)
+                    Assert.Equal(Today, f.txtdateaplica.Value.Date)
+                    f.txtdateemite.Value = Today
                     f.txtnumfac.Text = "F500"
                     f.txtcontrol.Text = ""
                     f.btnfinpaso1.PerformClick()
