@@ -133,11 +133,10 @@ Partial Public Class etiquet
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, myFont, Brushes.Black, rectF3, drawFormatCenter)
                 altura += myFont.GetHeight(ev.Graphics)
             End If
-            ' The side margin is a tenth of the barcode width left by the previous label, and the
-            ' barcode is inset by it on both sides. For example, a width of 160 gives a margin of
-            ' 16 and a new width of 200 - 32 = 168.
+            ' The side margin is a tenth of the label width, and the barcode is inset by it on
+            ' both sides, so every label gets a margin of 20 and a width of 200 - 40 = 160.
             Dim mediados As Integer
-            mediados = sizecodeW / 10
+            mediados = Vwidth / 10
             sizecodeW = Vwidth - (mediados * 2)
             sizecodeH = Vheigh / 2
 
