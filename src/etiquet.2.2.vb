@@ -58,6 +58,8 @@ Partial Public Class etiquet
         ' maxItems caps the labels on one page and maximoTotal caps the whole run. ItemsImpresos
         ' keeps counting across pages.
         While ItemsActuales < maxItems And ItemsImpresos < maximoTotal
+            ' A row with no copies gets no label.
+            Do While Val(db1(3, linea).Value) < 1 : linea += 1 : Loop
 
             ' Column 6 holds the tax name. A name matching none of the three rates counts as 0%.
             If db1(6, linea).Value = DevTaxNameSTR(1) Then
@@ -333,7 +335,7 @@ Partial Public Class etiquet
                 ev.Graphics.DrawLine(Pens.LightGray, 1, Top + 90, 800, Top + 90)
             End If
             ' Column 3 is the number of copies. With 3, PorActual runs 0, 1, 2 before linea moves
-            ' to the next row. The value must be at least 1 for the row to advance.
+            ' to the next row.
             If PorActual = Val(db1(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
