@@ -163,7 +163,9 @@ Partial Public Class etiquet
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
                     Dim code39 As New Code39()
-                    ev.Graphics.DrawImage(code39.Generate(db1.Item(0, linea).Value), Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                    Using barImg As Image = code39.Generate(db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(barImg, Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                    End Using
 
                     ' The advance is smaller than the barcode height, so the next text starts
                     ' inside the image's bottom edge. Code128 overlaps by 10 here, against 2 for
@@ -177,13 +179,17 @@ Partial Public Class etiquet
                     If Not IsNumeric(db1.Item(0, linea).Value) Or CStr(db1.Item(0, linea).Value).Length < 13 Then
 
                         Dim code128_CharacterSetB As New Code128_CharacterSetB()
-                        ev.Graphics.DrawImage(code128_CharacterSetB.Generate(db1.Item(0, linea).Value, True), Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                        Using barImg As Image = code128_CharacterSetB.Generate(db1.Item(0, linea).Value, True)
+                            ev.Graphics.DrawImage(barImg, Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                        End Using
                         Desplazador = Desplazador + (sizecodeH - 10)
                     Else
 
 
                         Dim ean13 As New EAN13()
-                        ev.Graphics.DrawImage(ean13.Generate(db1.Item(0, linea).Value), Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                        Using barImg As Image = ean13.Generate(db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(barImg, Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                        End Using
 
                         Desplazador = Desplazador + (sizecodeH - 2)
                     End If
@@ -195,7 +201,9 @@ Partial Public Class etiquet
                     Dim code128_CharacterSetB As New Code128_CharacterSetB()
 
 
-                    ev.Graphics.DrawImage(code128_CharacterSetB.Generate(db1.Item(0, linea).Value, True), Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                    Using barImg As Image = code128_CharacterSetB.Generate(db1.Item(0, linea).Value, True)
+                        ev.Graphics.DrawImage(barImg, Vx + Paddin, Vy + Desplazador, sizecodeW, sizecodeH)
+                    End Using
                     Desplazador = Desplazador + (sizecodeH - 10)
 
                 End If
