@@ -145,22 +145,30 @@ Partial Public Class etiquet
             If chkbarra.CheckState = CheckState.Checked Then
                 If ComboBox1.Text = "Code39" Then
                     Dim generatedBarCode As Code39 = New Code39()
-                    ev.Graphics.DrawImage(generatedBarCode.Generate(db1.Item(0, linea).Value), leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                    Using barImg As Image = generatedBarCode.Generate(db1.Item(0, linea).Value)
+                        ev.Graphics.DrawImage(barImg, leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                    End Using
                 ElseIf ComboBox1.Text = "Ean13" Then
                     ' EAN-13 is used only for a numeric code of at least 13 characters. Any other
                     ' code falls back to Code128_CharacterSetB.
                     If IsNumeric(db1.Item(0, linea).Value) = False Or CStr(db1.Item(0, linea).Value).Length < 13 Then
                         Dim generatedBarCode As Code128_CharacterSetB = New Code128_CharacterSetB()
-                        ev.Graphics.DrawImage(generatedBarCode.Generate(db1.Item(0, linea).Value, True), leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                        Using barImg As Image = generatedBarCode.Generate(db1.Item(0, linea).Value, True)
+                            ev.Graphics.DrawImage(barImg, leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                        End Using
                     Else
                         Dim generatedBarCode As EAN13 = New EAN13()
-                        ev.Graphics.DrawImage(generatedBarCode.Generate(db1.Item(0, linea).Value), leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                        Using barImg As Image = generatedBarCode.Generate(db1.Item(0, linea).Value)
+                            ev.Graphics.DrawImage(barImg, leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                        End Using
                     End If
                 Else
                     ' Any other barcode choice is reset to Code128 in the combo box.
                     ComboBox1.Text = "Code128"
                     Dim generatedBarCode As Code128_CharacterSetB = New Code128_CharacterSetB()
-                    ev.Graphics.DrawImage(generatedBarCode.Generate(db1.Item(0, linea).Value, True), leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                    Using barImg As Image = generatedBarCode.Generate(db1.Item(0, linea).Value, True)
+                        ev.Graphics.DrawImage(barImg, leftmargin + incrementX, topmargin + (linespace + 5), sizecodeW, sizecodeH)
+                    End Using
                 End If
             Else
                 ' Without a barcode, the text would start beside the logo. Adding 110 moves it
