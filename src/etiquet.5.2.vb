@@ -268,7 +268,9 @@ Partial Public Class etiquet
                 If ComboBox1.Text = "Code39" Then
                     Dim wos As New Code39
 
-                    ev.Graphics.DrawImage(wos.Generate(db1(0, linea).Value), NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                    Using barImg As Image = wos.Generate(db1(0, linea).Value)
+                        ev.Graphics.DrawImage(barImg, NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                    End Using
 
                 ElseIf ComboBox1.Text = "Ean13" Then
 
@@ -277,11 +279,15 @@ Partial Public Class etiquet
                     If Not IsNumeric(db1(0, linea).Value) Or CStr(db1(0, linea).Value).Length < 13 Then
                         Dim nn As New Code128_CharacterSetB
 
-                        ev.Graphics.DrawImage(nn.Generate(db1(0, linea).Value, True), NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                        Using barImg As Image = nn.Generate(db1(0, linea).Value, True)
+                            ev.Graphics.DrawImage(barImg, NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                        End Using
 
                     Else
                         Dim dd As New EAN13
-                        ev.Graphics.DrawImage(dd.Generate(db1(0, linea).Value), NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                        Using barImg As Image = dd.Generate(db1(0, linea).Value)
+                            ev.Graphics.DrawImage(barImg, NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                        End Using
 
                     End If
 
@@ -290,7 +296,9 @@ Partial Public Class etiquet
                     ComboBox1.Text = "Code128"
                     Dim nn As New Code128_CharacterSetB
 
-                    ev.Graphics.DrawImage(nn.Generate(db1(0, linea).Value, True), NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                    Using barImg As Image = nn.Generate(db1(0, linea).Value, True)
+                        ev.Graphics.DrawImage(barImg, NX + cuencoma, NY + (barx + 5), sizecodeW, sizecodeH)
+                    End Using
 
                 End If
 
