@@ -113,6 +113,7 @@ Partial Public Class etiquet
             'SI EL CHEQUEO DE ITEMS A LA DERECHA ESTA MARCADO LO AGREGA
             If chkdatos.CheckState = CheckState.Checked Then
                 ' The company line is printed at 4 pt and centered across the label.
+                Category_Font.Dispose()
                 Category_Font = New System.Drawing.Font("Arial", 4, FontStyle.Regular) 'FONT PARA PRECIO
                 Dim r7 As New Rectangle(left, top + YPos, Vwidth - 10, Category_Font.GetHeight(ev.Graphics))
                 ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, Category_Font, Brushes.Black, r7, Fm2)
@@ -167,6 +168,7 @@ Partial Public Class etiquet
             End If
             Dim TextoAcumulado As New StringBuilder
             If chkfecha.CheckState = CheckState.Checked Then
+                Category_Font.Dispose()
                 Category_Font = New System.Drawing.Font("Arial", 8, FontStyle.Bold)
                 Dim _fec As String = ""
                 ' If the row has no date, the date shown on the main form is used. Otherwise the
@@ -343,6 +345,7 @@ Partial Public Class etiquet
             ItemsImpresos += 1
             ItemsActuales += 1
         Loop 'MAXitems among items in the datagridview
+        Category_Font.Dispose()
         ' All labels are printed, so the page counters and position are reset and printing stops.
         If ItemsImpresos >= maximoTotal Then
             ItemsImpresos = 0
