@@ -42,10 +42,9 @@ Partial Public Class Etiquet
             FileOpen(1, Whoruta, OpenMode.Input)
             Do While Not EOF(1) ' Repite el bucle hasta
                 sline = ""
-                ' Five tabs are appended so that short lines still reach index 6. A line with no
-                ' tab at all splits into only six parts, and reading sparte(6) then throws, which
-                ' makes the whole load return False.
-                sline = LineInput(1) & StrDup(5, vbTab)
+                ' Six tabs are appended so that every line, even one with no tab at all, reaches
+                ' index 6; the fields missing from a short line are empty.
+                sline = LineInput(1) & StrDup(6, vbTab)
                 sparte = Split(sline, vbTab)
                 ' An empty tax cell (column 6) gets the default tax name: index 1 for a taxpayer
                 ' and index 0 otherwise.
