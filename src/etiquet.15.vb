@@ -464,7 +464,7 @@ Partial Public Class Etiquet
         If My.Computer.FileSystem.FileExists(RutaMain.ToString + EmpFolder + "Servicios/cde/" + linea1) Then
             Try
                 ' After a delete the grid and labels are emptied and the first list entry, if any,
-                ' is selected again. Errors are ignored.
+                ' is selected again.
                 My.Computer.FileSystem.DeleteFile(RutaMain.ToString + EmpFolder + "Servicios/cde/" + linea1)
                 lblreserva.Text = ""
                 lbldress.Text = ""
@@ -474,6 +474,7 @@ Partial Public Class Etiquet
                     list1.SetSelected(0, True)
                 End If
             Catch ex As Exception
+                MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
             End Try
         End If
     End Sub
