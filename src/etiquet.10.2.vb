@@ -56,9 +56,10 @@ Partial Public Class etiquet
     End Sub
 
     Private Sub db1_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles db1.RowsRemoved
-        ' When the last row goes, this exits before sumar1 runs and before tleditone is disabled.
-        If db1.Rows.Count = 0 Then Exit Sub
+        ' When the last row goes, the total is recalculated, but this exits before tleditone is
+        ' disabled.
         sumar1()
+        If db1.Rows.Count = 0 Then Exit Sub
         tleditone.Enabled = False
     End Sub
 
