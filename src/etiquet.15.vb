@@ -401,11 +401,12 @@ Partial Public Class Etiquet
             If My.Computer.FileSystem.DirectoryExists(dataChet) = False Then My.Computer.FileSystem.CreateDirectory(dataChet)
             For Each fileFind As String In My.Computer.FileSystem.GetFiles(dataChet,
                     FileIO.SearchOption.SearchTopLevelOnly, "*.prc")
-                ' Only top-level *.prc files are deleted. An error ends the loop and is ignored,
+                ' Only top-level *.prc files are deleted. An error ends the loop and is reported,
                 ' leaving the remaining files in place.
                 My.Computer.FileSystem.DeleteFile(fileFind)
             Next
         Catch ex As Exception
+            MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
         End Try
     End Sub
 
