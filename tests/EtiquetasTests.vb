@@ -73,6 +73,9 @@ Public Class EtiquetasTests
         Assert.Equal(ModMain.DevTaxNameSTR(1), f.Db1.Item(6, 1).Value)
         Assert.Equal("5", f.lbltotalA.Text)
         Assert.Equal("", f.txtcode.Text)
+        ' Rows deleted in the grid, the last one too, leave the total with them.
+        f.Db1.Rows.RemoveAt(1) : f.Db1.Rows.RemoveAt(0)
+        Assert.Equal("0", f.lbltotalA.Text)
         f.Close()
     End Sub
 
@@ -123,6 +126,14 @@ Public Class EtiquetasTests
         Assert.Equal(ModMain.My_Formati(1.75, ModMain.decTot, 1), f.Db1.Item(2, 0).Value)
         Assert.Equal("9.00", f.Db1.Item(2, 1).Value)
         Assert.Equal(Color.LightPink, f.Db1.Rows(1).DefaultCellStyle.BackColor)
+        ' A row without a price, as a short line of a label file leaves it, keeps it empty when the
+        ' prices are updated and when the currency is picked.
+        Using d As New Dialogos(DialogResult.Yes)
+            f.Db1.Rows.Add("GASA01", "GASA ESTERIL", "", 1, "", Today, ModMain.DevTaxNameSTR(0))
+            f.ToolStripButton3.PerformClick()
+            f.tlmonea.PerformClick()
+        End Using
+        Assert.Equal("", f.Db1.Item(2, 2).Value)
         f.Close()
     End Sub
 
@@ -159,6 +170,7 @@ Public Class EtiquetasTests
         Dim f = Abrir()
         ModMain.EtiquetaGuarda(Today.ToShortDateString(), "GASA01" & vbTab & "GASA ESTERIL" & vbTab & "1.25" & vbTab & "12" & vbTab & "REF: *1-55*" & vbTab & Today.ToShortDateString() & vbTab & "", "Compra 1 55")
         ModMain.EtiquetaGuarda(Today.ToShortDateString(), "SINEX" & vbTab & "GUANTES" & vbTab & "3" & vbTab & "6" & vbTab & "REF: *1-55*" & vbTab & Today.ToShortDateString() & vbTab & ModMain.DevTaxNameSTR(1), "Compra 1 55")
+        ModMain.EtiquetaGuarda(Today.ToShortDateString(), "BAJA", "Compra 2 56")
         f.Close()
         Dim g = Abrir(False)
         Assert.Contains("Compra 1 55.prc", g.list1.Items.Cast(Of String)())
@@ -166,6 +178,12 @@ Public Class EtiquetasTests
         Assert.Equal(2, g.Db1.Rows.Count)
         Assert.Equal("GUANTES", g.Db1.Item(1, 1).Value)
         Assert.Equal(ModMain.DevTaxNameSTR(0), g.Db1.Item(6, 0).Value)
+        ' A line with a code alone loads too, its other fields empty.
+        Using d As New Dialogos(DialogResult.OK)
+            g.list1.SelectedItem = "Compra 2 56.prc"
+            Assert.Empty(d.Titulos)
+        End Using
+        Assert.Equal("BAJA", g.Db1.Item(0, 0).Value)
         g.Close()
     End Sub
 
