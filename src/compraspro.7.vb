@@ -251,8 +251,8 @@ Partial Public Class compraspro
         ' A zero or negative tax rate leaves the cost unchanged.
         If MAlicuota <= 0 Then Exit Sub
         ' This removes the tax from a cost that includes it. For example, a rate of 16 gives
-        ' "1.16.00", Val stops at the second dot and returns 1.16, so 116 becomes 100.
-        Dim wCurrentCostWithRTN As Double = MCoste / Val("1." & Replace(Format(MAlicuota, "00.00"), ",", ""))
+        ' "1.1600", so 116 becomes 100, and 12.5 gives 1.125.
+        Dim wCurrentCostWithRTN As Double = MCoste / Val("1." & Replace(Replace(Format(MAlicuota, "00.00"), ",", ""), ".", ""))
         MCoste = wCurrentCostWithRTN
         txtcosto.Text = My_Formati(MCoste, decTot, 0)
     End Sub
