@@ -116,7 +116,7 @@ Partial Public Class gastos
         Else
             txtdatevence.Enabled = True
         End If
-        If txtdateaplica.Value.Month = txtdateemite.Value.Month Then txtdateaplica.Value = txtdateemite.Value
+        If txtdateaplica.Value.Month = txtdateemite.Value.Month And txtdateaplica.Value.Year = txtdateemite.Value.Year Then txtdateaplica.Value = txtdateemite.Value
     End Sub
 
     Private Sub Txtnumfac_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtnumfac.LostFocus
