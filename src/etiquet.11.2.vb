@@ -192,13 +192,14 @@ Partial Public Class etiquet
     Private Sub eliminar_archivitos(ByVal dataChet As String)
         Try
             ' The folder is created if missing so that the listing shown afterwards has a folder
-            ' to read. Any error stops the deletion quietly, and only top-level .prc files are
+            ' to read. Any error stops the deletion and is reported, and only top-level .prc files are
             ' removed.
             If My.Computer.FileSystem.DirectoryExists(dataChet) = False Then My.Computer.FileSystem.CreateDirectory(dataChet)
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(dataChet, FileIO.SearchOption.SearchTopLevelOnly, "*.prc")
                 My.Computer.FileSystem.DeleteFile(foundFile)
             Next
         Catch ex As Exception
+            MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
         End Try
     End Sub
     Private Sub EliminarHistorialDeEtiquetasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminarHistorialDeEtiquetasToolStripMenuItem.Click
