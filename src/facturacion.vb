@@ -317,6 +317,9 @@ Partial Public Class Facturacion
                             ' supplied number is reused as is, and it takes its copy count from
                             ' ncopiasRemote instead of ncopias1.
                             NFacturaGeneral = AumentarNumbers("a")
+                            If NFacturaGeneral = "0" Then
+                                Return False
+                            End If
                             Localcopias = ncopias1
                         Else
                             NFacturaGeneral = nrft
@@ -484,6 +487,9 @@ Partial Public Class Facturacion
                         'añadido02072023
                         If nrft = "0" Then
                             NFacturaGeneral = AumentarNumbers("a")
+                            If NFacturaGeneral = "0" Then
+                                Return False
+                            End If
                             Localcopias = ncopias1
                         Else
                             NFacturaGeneral = nrft
