@@ -420,6 +420,7 @@ Partial Public Class Facturacion
                         Pds.Document.DefaultPageSettings.Landscape = False
                         Pds.ShowDialog()
                         Pds.Dispose()
+                        Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
@@ -473,6 +474,7 @@ Partial Public Class Facturacion
                         Pds.Document.DefaultPageSettings.Landscape = True
                         Pds.ShowDialog()
                         Pds.Dispose()
+                        Return True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
                     End Try
