@@ -92,6 +92,7 @@ Partial Public Class Facturacion
                         ' Any other value is reused as the note number to reprint an existing one.
                         If nrft = "0" Then
                             NNotadeEntrega = AumentarNumbers("q")
+                            If NNotadeEntrega = "0" Then Return False
                             Me.Localcopias = ncopias2
                         Else
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
@@ -150,6 +151,7 @@ Partial Public Class Facturacion
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_CF
                         If nrft = "0" Then
                             NNotadeEntrega = AumentarNumbers("q")
+                            If NNotadeEntrega = "0" Then Return False
                             Me.Localcopias = ncopias2
                         Else
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
@@ -194,6 +196,7 @@ Partial Public Class Facturacion
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_SF
                         If nrft = "0" Then
                             NNotadeEntrega = AumentarNumbers("q")
+                            If NNotadeEntrega = "0" Then Return False
                             Me.Localcopias = ncopias2
                         Else
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
@@ -237,6 +240,7 @@ Partial Public Class Facturacion
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_SF
                         If nrft = "0" Then
                             NNotadeEntrega = AumentarNumbers("q")
+                            If NNotadeEntrega = "0" Then Return False
                             Me.Localcopias = ncopias2
                         Else
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
@@ -280,6 +284,7 @@ Partial Public Class Facturacion
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_prt1
                         If nrft = "0" Then
                             NNotadeEntrega = AumentarNumbers("q")
+                            If NNotadeEntrega = "0" Then Return False
                             Me.Localcopias = ncopias2
                         Else
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
