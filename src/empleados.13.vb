@@ -260,8 +260,8 @@ Partial Public Class empleados
             txtsueldobase.Focus()
             Exit Sub
         End If
-        ' Only an exact zero is caught here. The bonuses may be zero.
-        If CDbl(txtsueldobase.Text) = 0 Then
+        ' Zero and negative amounts are caught here. The bonuses may be zero.
+        If CDbl(txtsueldobase.Text) <= 0 Then
             MsgBox("El Total Sueldo Base debe ser mayor a cero", MsgBoxStyle.Exclamation, "Datos incorrectos")
             txtsueldobase.Focus()
             Exit Sub
