@@ -537,6 +537,10 @@ Partial Public Class dPdf
                 ' The document is closed first so the file handle is released before deleting. A
                 ' failed delete is ignored and the result is still False.
                 If doc.IsOpen Then
+                    Try
+                        cb.EndText()
+                    Catch
+                    End Try
                     doc.Close()
                 End If
                 Try
