@@ -520,6 +520,10 @@ Partial Public Class dPdf
             If IO.File.Exists(NombreArchivo) Then
                 Try
                     If doc.IsOpen Then
+                        Try
+                            cb.EndText()
+                        Catch
+                        End Try
                         doc.Close()
                     End If
                     IO.File.Delete(NombreArchivo)
