@@ -459,6 +459,10 @@ Partial Public Class dPdf
                 ' False.
                 Try
                     If Doc.IsOpen = True Then
+                        Try
+                            Contenido.EndText()
+                        Catch
+                        End Try
                         Doc.Close()
                     End If
                     File.Delete(NombreArchivo)
@@ -649,9 +653,12 @@ Partial Public Class dPdf
         Catch ex As Exception
             ' Si aquí también se da una excepción, no podemos hacer nada más... :-)))
             If File.Exists(NombreArchivo) Then
-                ' Here Doc.Close is outside the inner Try, so an exception while closing leaves
-                ' the Catch and reaches the caller instead of returning False.
+                ' A text block left open is ended first, or Close would fail on it.
                 If Doc.IsOpen = True Then
+                    Try
+                        Contenido.EndText()
+                    Catch
+                    End Try
                     Doc.Close()
                 End If
                 Try
