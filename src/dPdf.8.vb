@@ -204,7 +204,10 @@ Partial Public Class dPdf
             ' The document is closed first so the FileStream is released before the delete. Delete
             ' errors are swallowed, so False is returned either way.
             If IO.File.Exists(NombreArchivo) Then
-                If mDoc.IsOpen Then mDoc.Close()
+                If mDoc.IsOpen Then
+                    Try : mBarcode39.EndText() : Catch : End Try
+                    mDoc.Close()
+                End If
                 Try : IO.File.Delete(NombreArchivo) : Catch : End Try
             End If
             Return False
