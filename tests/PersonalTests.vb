@@ -272,6 +272,27 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
+    Public Sub UnPagoCuyoReciboNoSeEscribeNoSeRegistra()
+        Datos()
+        Dim f = Abrir(Of empleados)()
+        Perfil(f)
+        NuevoEmpleado(f, "Carmen Lopez", "V10111222", 0, "Quincenal")
+        Clic(f.tlsalvar)
+        f.tlPrepararpagos.PerformClick()
+        ' A folder in the place of the receipt's file keeps it from being written.
+        Dim recibo As String = carpeta & ModMain.EmpFolder.Replace("\", "/") & "Cuentas/Employs/RecipV101112221.xml"
+        Directory.CreateDirectory(recibo)
+        Assert.Contains("¡Existe algún valor incorrecto!", Clic(f.Btnpagar1))
+        Assert.Equal(0.0, CDbl(TestDb.Scalar("SELECT emafavor FROM employes")))
+        ' Paid again once it can be written, the receipt keeps the number the counter gave it.
+        Directory.Delete(recibo)
+        Clic(f.Btnpagar1)
+        Assert.Equal("1", f.dbhis.Item(5, 0).Value)
+        Assert.Equal(1L, CLng(TestDb.Scalar("SELECT corre7 FROM correlos")))
+        Cerrar(f)
+    End Sub
+
+    <Fact>
     Public Sub UnPagoNecesitaUnPeriodoDeFechasValido()
         Datos()
         Dim f = Abrir(Of empleados)()
