@@ -224,6 +224,21 @@ Public Class TrasladosTests
     End Sub
 
     <Fact>
+    Public Sub UnTrasladoQueNoSePudoGuardarQuedaEnPantalla()
+        Datos()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
+            Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
+            Directory.Delete(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Cuentas", True)
+            f.cmdsaves.PerformClick()
+            Assert.Equal(1, f.DbTrasl.Rows.Count)
+            Assert.DoesNotContain("Traslado Local Almacenado", d.Titulos)
+            f.cmdcl.PerformClick()
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnProductoConLotesSeTrasladaPorLote()
         Datos()
         TestDb.Exec("UPDATE productos SET ploteis=1 WHERE pcode='JER5'")
