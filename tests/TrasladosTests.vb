@@ -239,6 +239,21 @@ Public Class TrasladosTests
     End Sub
 
     <Fact>
+    Public Sub UnArchivoTXTEnMayusculasSeImportaPorTabuladores()
+        Datos()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
+            Dim archivo As String = carpeta & "LISTA.TXT"
+            File.WriteAllText(archivo, "JER5" & vbTab & "3" & vbTab & "0" & vbTab & "1" & vbCrLf)
+            Assert.True(CBool(GetType(Traslados).GetMethod("AbrirArchivo", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {archivo})))
+            Assert.Equal({"JER5"}, f.DbTrasl.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+            Assert.Equal(3.0, CDbl(f.DbTrasl.Item(2, 0).Value))
+            f.cmdcl.PerformClick()
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnProductoConLotesSeTrasladaPorLote()
         Datos()
         TestDb.Exec("UPDATE productos SET ploteis=1 WHERE pcode='JER5'")
