@@ -131,7 +131,7 @@ Partial Public Class accmore
                     Abl = CDbl(dbchargue.Item(18, I).Value)
                     If Abl > 0 Then
                         Abl = Abl + Ab
-                        l9 = My_Formati((DevPrecioVal(l15, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
+                        l9 = My_Formati((DevPrecioVal(l16, Abl, "+"c)) * Val("1." & Replace(Replace(Format(Piva, "00.00"), ",", ""), ".", "")), decTot, 0)
                         dbchargue.Item(18, I).Value = My_Formati(Abl, decTot, 1)
                     End If
                 End If
