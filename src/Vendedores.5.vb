@@ -24,7 +24,9 @@ Partial Public Class Vendedores
 
         Try
             If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
-                ev.Graphics.DrawImage(Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png"), ev.MarginBounds.Width + 70, Linea, 100, 100)
+                Using Logo As Image = Image.FromFile(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
+                    ev.Graphics.DrawImage(Logo, ev.MarginBounds.Width + 70, Linea, 100, 100)
+                End Using
             End If
             ev.Graphics.DrawString(NombreEmpresa.ToString, Letra, Brushes.DarkBlue, X, Linea)
             Linea += Alto
@@ -173,6 +175,8 @@ Partial Public Class Vendedores
                 ev.HasMorePages = True
             End If
         Catch ex As Exception
+            ItemsImpresos = 0
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Imprimir")
         End Try
     End Sub
 
@@ -187,6 +191,7 @@ Partial Public Class Vendedores
                 ExportarReporte(Filexport.FileName)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Exportar")
         End Try
     End Sub
 
