@@ -37,6 +37,7 @@ Partial Public Class accservi
 
         ' This loop declares its own slrow, so the form-level slrow set by cell clicks is left
         ' untouched.
+        Try
         For slrow As Integer = 0 To dbchargue.RowCount - 1
             ' Column 0 is the row's check box. Only checked rows are written.
             If dbchargue.Item(0, slrow).Value Then
@@ -67,6 +68,9 @@ Partial Public Class accservi
                 pb1.Value += 1
             End If
         Next
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Proceso Fallido")
+        End Try
         pb1.Value = pb1.Maximum
 
         ' Only the all-failed case gets the failure message. A run where just some rows fail still
