@@ -133,7 +133,7 @@ Partial Public Class accmore
         MyCommand.Parameters.AddWithValue("@bfind", "%" & bfind & "%")
         Try
             MyAdapter.SelectCommand = MyCommand
-            ' If Fill throws, the grid keeps its previous rows and 0 is returned.
+            ' If Fill throws, the grid keeps its previous rows, the error is shown and 0 is returned.
             MyAdapter.Fill(MyData)
             dbchargue.Rows.Clear()
             ' With zero rows, Maximum is 0 and the loop does not run.
@@ -156,6 +156,7 @@ Partial Public Class accmore
             encontrados = dbchargue.RowCount
         Catch ex As Exception
             CN_Close(CoN)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error de Busqueda")
             Return 0
         Finally
             CN_Close(CoN)
