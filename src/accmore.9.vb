@@ -149,6 +149,7 @@ finalizar:
                 If ExportarReporteS(dbchargue, "Listado de Productos Clasificados en/por " + lblavise.Text, dialogo1.FileName, "", vbTab, True) = True Then MsgBox("¡Reporte Exportado Satisfactoriamente!", MsgBoxStyle.Information, "Reporte Satisfactorio")
             End If
         Catch ess As Exception
+            MsgBox(ess.Message, MsgBoxStyle.Critical, "Error al Exportar")
         End Try
     End Sub
 
