@@ -307,6 +307,35 @@ Public Class TrasladosTests
     End Sub
 
     <Fact>
+    Public Sub EditorDeProductosSubeElQuintoPrecioSobreElEmpaqueYNoBorraElCostoSinPrecio()
+        Datos()
+        TestDb.Exec("DELETE FROM mlinea")
+        TestDb.Exec("INSERT INTO mlinea (lcodigo,llinea,ltipolinea) VALUES (1,'MATERIAL MEDICO',0)")
+        TestDb.Exec("UPDATE productos SET pdepaid=1, pempaque=12, pporc5=10, pventa1=IF(pcode='GASA01',0,pventa1), pporc1=IF(pcode='GASA01',0,pporc1)")
+        ModMain.yesIva = False
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Global.Clinicas.My.MyProject.Forms.accmore
+            f.Show()
+            Application.DoEvents()
+            f.DepartamentoToolStripMenuItem.PerformClick()
+            f.MnuGanSobreGan.PerformClick()
+            f.txtfilt1.Text = "5"
+            f.tlcheck.PerformClick()
+            f.tlapplic.PerformClick()
+            ' 1,8 of cost a unit, 12 a package, 10 % plus 5 %.
+            Assert.Equal(24.84, Valor("select pventa5 from productos where pcode='JER5'"))
+            f.DepartamentoToolStripMenuItem.PerformClick()
+            f.AjustarLosCostosPorRecoversióndividirEntreToolStripMenuItem.PerformClick()
+            f.txtfilt1.Text = "2"
+            f.tlcheck.PerformClick()
+            f.tlapplic.PerformClick()
+            Assert.Equal(0.9, Valor("select pcostoreal from productos where pcode='JER5'"))
+            Assert.Equal(1.0, Valor("select pcostoreal from productos where pcode='GASA01'"))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditorDeServiciosFiltraCambiaYGuarda()
         Datos()
         TestDb.Exec("DELETE FROM servicios")
