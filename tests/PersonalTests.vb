@@ -116,6 +116,20 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
+    Public Sub EnterAbreElVendedorDeLaFilaEnQueEstaLaLista()
+        Datos()
+        Ventas()
+        TestDb.Exec("INSERT INTO vendedores (vidvende,vnombre,vporcnt) VALUES (3,'ZOE RUIZ',2)")
+        Dim f = Abrir(Of Vendedores)()
+        ' Moved with the arrows to MARIA PEREZ, between JOSE GOMEZ and ZOE RUIZ.
+        f.Db1.CurrentCell = f.Db1.Item(1, 1)
+        GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Db1, {New KeyEventArgs(Keys.Enter)})
+        GetType(DataGridView).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Db1, {New KeyPressEventArgs(ChrW(13))})
+        Assert.Equal("MARIA PEREZ", f.Txtvendedor.Text)
+        Cerrar(f)
+    End Sub
+
+    <Fact>
     Public Sub CalculaLasComisionesDelMesDeTodosLosVendedores()
         Datos()
         Ventas()
