@@ -35,7 +35,7 @@ Partial Public Class Compraspro
                     Do While Not EOF(1)
                         lector = LineInput(1) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9) + Chr(9)
                         Dim A1(50) As String
-                        A1 = Split(lector + Chr(9) + Chr(9) + Chr(9) + Chr(9), Chr(9))
+                        A1 = Split(lector + StrDup(27, Chr(9)), Chr(9))
                         ReDim y(40)
                         If A1(0) = "*" Then
                             'old style
@@ -79,6 +79,8 @@ Partial Public Class Compraspro
             If file1.ShowDialog() = DialogResult.OK Then
                 If ExportarReporteS(db, "Productos Incluidos en Historico de Compras (" + cmbmoving.Text + ")", file1.FileName, "", vbTab, False) Then
                     MsgBox("¡Reporte Exportado Satisfactoriamente!", vbInformation, "Reporte Satisfactorio")
+                Else
+                    MsgBox("Imposible Exportar archivo", vbExclamation, file1.Title)
                 End If
             End If
         Catch ex As Exception

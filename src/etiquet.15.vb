@@ -401,11 +401,12 @@ Partial Public Class Etiquet
             If My.Computer.FileSystem.DirectoryExists(dataChet) = False Then My.Computer.FileSystem.CreateDirectory(dataChet)
             For Each fileFind As String In My.Computer.FileSystem.GetFiles(dataChet,
                     FileIO.SearchOption.SearchTopLevelOnly, "*.prc")
-                ' Only top-level *.prc files are deleted. An error ends the loop and is ignored,
+                ' Only top-level *.prc files are deleted. An error ends the loop and is reported,
                 ' leaving the remaining files in place.
                 My.Computer.FileSystem.DeleteFile(fileFind)
             Next
         Catch ex As Exception
+            MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
         End Try
     End Sub
 
@@ -464,7 +465,7 @@ Partial Public Class Etiquet
         If My.Computer.FileSystem.FileExists(RutaMain.ToString + EmpFolder + "Servicios/cde/" + linea1) Then
             Try
                 ' After a delete the grid and labels are emptied and the first list entry, if any,
-                ' is selected again. Errors are ignored.
+                ' is selected again.
                 My.Computer.FileSystem.DeleteFile(RutaMain.ToString + EmpFolder + "Servicios/cde/" + linea1)
                 lblreserva.Text = ""
                 lbldress.Text = ""
@@ -474,6 +475,7 @@ Partial Public Class Etiquet
                     list1.SetSelected(0, True)
                 End If
             Catch ex As Exception
+                MsgBox("¡No se pudo eliminar el archivo de etiquetas!" & vbCrLf & ex.Message, 48, "Eliminar etiquetas")
             End Try
         End If
     End Sub
@@ -530,7 +532,7 @@ Partial Public Class Etiquet
             If Db1.Item(0, totlines).Value <> "" Then
                 'busca el producto en la db
                 If BuscaEnProductos(Db1.Item(0, totlines).Value) Then
-                    If CDbl(Db1.Item(2, totlines).Value) > 0 Then
+                    If IsNumeric(Db1.Item(2, totlines).Value) AndAlso CDbl(Db1.Item(2, totlines).Value) > 0 Then
                         Db1.Item(2, totlines).Value = txtprecio.Text
                         Conta = Conta + 1
                     End If
@@ -585,6 +587,8 @@ Partial Public Class Etiquet
         For conFil = 0 To Db1.RowCount - 1
             If IsNumeric(Db1.Item(2, conFil).Value) Then
                 valira = CDbl(Db1.Item(2, conFil).Value)
+            Else
+                Continue For
             End If
             'valirx es la que deja
             valirx = 0

@@ -42,10 +42,9 @@ Partial Public Class Etiquet
             FileOpen(1, Whoruta, OpenMode.Input)
             Do While Not EOF(1) ' Repite el bucle hasta
                 sline = ""
-                ' Five tabs are appended so that short lines still reach index 6. A line with no
-                ' tab at all splits into only six parts, and reading sparte(6) then throws, which
-                ' makes the whole load return False.
-                sline = LineInput(1) & StrDup(5, vbTab)
+                ' Six tabs are appended so that every line, even one with no tab at all, reaches
+                ' index 6; the fields missing from a short line are empty.
+                sline = LineInput(1) & StrDup(6, vbTab)
                 sparte = Split(sline, vbTab)
                 ' An empty tax cell (column 6) gets the default tax name: index 1 for a taxpayer
                 ' and index 0 otherwise.
@@ -69,6 +68,7 @@ Partial Public Class Etiquet
             sumar1()
             Return True
         Catch ex As Exception
+            MsgBox(ex.Message)
             FileClose(1)
             Return False
         End Try
@@ -86,10 +86,10 @@ Partial Public Class Etiquet
     End Sub
 
     Private Sub db1_RowsRemoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles Db1.RowsRemoved
-        ' When the last row is removed the totals are not recalculated and the edit item keeps its
+        ' When the last row is removed the totals are recalculated, but the edit item keeps its
         ' state.
-        If Db1.Rows.Count = 0 Then Exit Sub
         sumar1()
+        If Db1.Rows.Count = 0 Then Exit Sub
         ' After any removal the old slrow may no longer point at the same row, so editing stays
         ' disabled until the grid is clicked or a key is pressed in it again.
         tleditone.Enabled = False

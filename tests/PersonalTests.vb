@@ -116,6 +116,20 @@ Public Class PersonalTests
     End Sub
 
     <Fact>
+    Public Sub EnterAbreElVendedorDeLaFilaEnQueEstaLaLista()
+        Datos()
+        Ventas()
+        TestDb.Exec("INSERT INTO vendedores (vidvende,vnombre,vporcnt) VALUES (3,'ZOE RUIZ',2)")
+        Dim f = Abrir(Of Vendedores)()
+        ' Moved with the arrows to MARIA PEREZ, between JOSE GOMEZ and ZOE RUIZ.
+        f.Db1.CurrentCell = f.Db1.Item(1, 1)
+        GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Db1, {New KeyEventArgs(Keys.Enter)})
+        GetType(DataGridView).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Db1, {New KeyPressEventArgs(ChrW(13))})
+        Assert.Equal("MARIA PEREZ", f.Txtvendedor.Text)
+        Cerrar(f)
+    End Sub
+
+    <Fact>
     Public Sub CalculaLasComisionesDelMesDeTodosLosVendedores()
         Datos()
         Ventas()
@@ -268,6 +282,27 @@ Public Class PersonalTests
         Assert.Equal(M(653), f.dbnomina.Item(32, 0).Value)
         Assert.Equal(1, f.dbhis.Rows.Count)
         Assert.Equal("1", f.dbhis.Item(5, 0).Value)
+        Cerrar(f)
+    End Sub
+
+    <Fact>
+    Public Sub UnPagoCuyoReciboNoSeEscribeNoSeRegistra()
+        Datos()
+        Dim f = Abrir(Of empleados)()
+        Perfil(f)
+        NuevoEmpleado(f, "Carmen Lopez", "V10111222", 0, "Quincenal")
+        Clic(f.tlsalvar)
+        f.tlPrepararpagos.PerformClick()
+        ' A folder in the place of the receipt's file keeps it from being written.
+        Dim recibo As String = carpeta & ModMain.EmpFolder.Replace("\", "/") & "Cuentas/Employs/RecipV101112221.xml"
+        Directory.CreateDirectory(recibo)
+        Assert.Contains("¡Existe algún valor incorrecto!", Clic(f.Btnpagar1))
+        Assert.Equal(0.0, CDbl(TestDb.Scalar("SELECT emafavor FROM employes")))
+        ' Paid again once it can be written, the receipt keeps the number the counter gave it.
+        Directory.Delete(recibo)
+        Clic(f.Btnpagar1)
+        Assert.Equal("1", f.dbhis.Item(5, 0).Value)
+        Assert.Equal(1L, CLng(TestDb.Scalar("SELECT corre7 FROM correlos")))
         Cerrar(f)
     End Sub
 

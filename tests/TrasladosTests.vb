@@ -224,6 +224,36 @@ Public Class TrasladosTests
     End Sub
 
     <Fact>
+    Public Sub UnTrasladoQueNoSePudoGuardarQuedaEnPantalla()
+        Datos()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
+            Agregar(f, "JER5", "Existencia Local", "Deposito 1", "3")
+            Directory.Delete(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Cuentas", True)
+            f.cmdsaves.PerformClick()
+            Assert.Equal(1, f.DbTrasl.Rows.Count)
+            Assert.DoesNotContain("Traslado Local Almacenado", d.Titulos)
+            f.cmdcl.PerformClick()
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnArchivoTXTEnMayusculasSeImportaPorTabuladores()
+        Datos()
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Nuevo(0)
+            Dim archivo As String = carpeta & "LISTA.TXT"
+            File.WriteAllText(archivo, "JER5" & vbTab & "3" & vbTab & "0" & vbTab & "1" & vbCrLf)
+            Assert.True(CBool(GetType(Traslados).GetMethod("AbrirArchivo", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {archivo})))
+            Assert.Equal({"JER5"}, f.DbTrasl.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+            Assert.Equal(3.0, CDbl(f.DbTrasl.Item(2, 0).Value))
+            f.cmdcl.PerformClick()
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnProductoConLotesSeTrasladaPorLote()
         Datos()
         TestDb.Exec("UPDATE productos SET ploteis=1 WHERE pcode='JER5'")
@@ -272,6 +302,35 @@ Public Class TrasladosTests
             Assert.Equal(15.0, Valor("select pdescuenta from productos where pcode='GASA01'"))
             Assert.Equal(15.0, Valor("select pdescuenta from productos where pcode='JER5'"))
             Assert.Equal(0.0, Valor("select pdescuenta from productos where pcode='ALC1'"))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditorDeProductosSubeElQuintoPrecioSobreElEmpaqueYNoBorraElCostoSinPrecio()
+        Datos()
+        TestDb.Exec("DELETE FROM mlinea")
+        TestDb.Exec("INSERT INTO mlinea (lcodigo,llinea,ltipolinea) VALUES (1,'MATERIAL MEDICO',0)")
+        TestDb.Exec("UPDATE productos SET pdepaid=1, pempaque=12, pporc5=10, pventa1=IF(pcode='GASA01',0,pventa1), pporc1=IF(pcode='GASA01',0,pporc1)")
+        ModMain.yesIva = False
+        Using d As New Dialogos(DialogResult.Yes, AddressOf Responder)
+            Dim f = Global.Clinicas.My.MyProject.Forms.accmore
+            f.Show()
+            Application.DoEvents()
+            f.DepartamentoToolStripMenuItem.PerformClick()
+            f.MnuGanSobreGan.PerformClick()
+            f.txtfilt1.Text = "5"
+            f.tlcheck.PerformClick()
+            f.tlapplic.PerformClick()
+            ' 1,8 of cost a unit, 12 a package, 10 % plus 5 %.
+            Assert.Equal(24.84, Valor("select pventa5 from productos where pcode='JER5'"))
+            f.DepartamentoToolStripMenuItem.PerformClick()
+            f.AjustarLosCostosPorRecoversióndividirEntreToolStripMenuItem.PerformClick()
+            f.txtfilt1.Text = "2"
+            f.tlcheck.PerformClick()
+            f.tlapplic.PerformClick()
+            Assert.Equal(0.9, Valor("select pcostoreal from productos where pcode='JER5'"))
+            Assert.Equal(1.0, Valor("select pcostoreal from productos where pcode='GASA01'"))
             f.Close()
         End Using
     End Sub
