@@ -24,7 +24,7 @@ Partial Public Class RventasNew
             objPrintDoc.DefaultPageSettings = PagConfig
             objPrintDlg.Document = objPrintDoc
 
-            If i = 2 Then
+            If i = rTFiscal Then
                 objPrintDoc.DefaultPageSettings.Landscape = False
                 If iNorma = True Then
                     Dim ans As DialogResult = objPrintDlg.ShowDialog()
@@ -45,7 +45,7 @@ Partial Public Class RventasNew
                     objPrintPreviewDlg.ShowDialog()
                 End If
 
-            ElseIf i = 3 Then
+            ElseIf i = rTResumelocal Then
                 objPrintDoc.DefaultPageSettings.Landscape = False
                 If iNorma = True Then
                     Dim ans As DialogResult = objPrintDlg.ShowDialog()
@@ -59,7 +59,7 @@ Partial Public Class RventasNew
                     objPrintPreviewDlg.Document = objPrintDoc
                     objPrintPreviewDlg.ShowDialog()
                 End If
-            ElseIf i = 4 Then
+            ElseIf i = rTResumeminimo Then
                 objPrintDoc.DefaultPageSettings.Landscape = False
                 If iNorma = True Then
                     Dim ans As DialogResult = objPrintDlg.ShowDialog()
@@ -451,7 +451,7 @@ Partial Public Class RventasNew
     Public Sub ImprimirAlla(ByVal i As Int16, ByVal iNorma As Boolean)
         Dim vdPintarLinIniFin As Boolean = False
         Dim dl As New OpcionPrint
-        If i = 0 Then
+        If i = rTDocto Then
             ' All six column arrays have 14 entries, one for each printed column, and must stay
             ' the same length and in the same order.
             Dim iArrColLefTitle() As Integer = {0, 1, 2, 3, 4, 5, 6, 7, 8, 19, 16, 20, 30, 10}
