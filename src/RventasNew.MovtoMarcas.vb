@@ -125,7 +125,7 @@ Partial Public Class RventasNew
                                     If datosproducto <> "" Then
                                         Dim datoparte() As String = Split(datosproducto, "|")
                                         myMedidadRel = datoparte(3)
-                                        If MarcaoClassif = 1 Then myMedidadRel = datoparte(10)
+                                        If MarcaoClassif = tpClasificacion Then myMedidadRel = datoparte(10)
                                     End If
                                     Dim ElProducto As New NProductoSeal With {.NCodigo = Idproducto, .NDescripcion = NombreProd, .NmarcaoClasif = myMedidadRel, .NTotalSalidas = Salidas, .NPrecioVenta = preciodvta, .NtipoProducto = TipoProd,
                                .Nmedida = Medida, .NPreciocosto = PCostoTotUnidades}
@@ -164,7 +164,7 @@ Partial Public Class RventasNew
 
                 ReportPreparing.PreparaEntornoBar(xtot, "Fase 2 de 2 - Incluyendo los datos")
                 Dim sdEtiquetaMarca = "Marcas"
-                If MarcaoClassif = 1 Then sdEtiquetaMarca = "Clasificación"
+                If MarcaoClassif = tpClasificacion Then sdEtiquetaMarca = "Clasificación"
                 Lreports.dbh.Columns.Clear()
                 Lreports.dbh.Rows.Clear()
                 Lreports.dbh.Columns.Add(0, "Codigo")
