@@ -70,7 +70,6 @@ WHERE " & MyWhere1 & " GROUP BY
                     .Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     .Rows.Clear()
                     .Columns(2).Width = 250
-                    Dim Color__1 As Boolean = False
                     For ee As Integer = 0 To MyData.Rows.Count - 1
                         Dim MyIdDepartamento As Integer = Val(MyData.Rows(ee).Item("IDDepartamento").ToString())
                         Dim MyDepartamento As String = MyData.Rows(ee).Item("Departamento").ToString()
@@ -151,7 +150,6 @@ WHERE " & MyWhere1 & " GROUP BY
                 .Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns(6).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                Dim Color__1 As Boolean = False
                 For ee As Integer = 0 To MyData.Rows.Count - 1
 
                     Dim mOKaddX As Boolean = True
@@ -249,7 +247,6 @@ WHERE " & MyWhere1 & " GROUP BY
                     .Columns.Add(6, "Deuda " & DevMonedaSTR(CuentasEnDivisasShort))
                     .Columns(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     .Columns(6).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                    Dim Color__1 As Boolean = False
                     For ee As Integer = 0 To MyData.Rows.Count - 1
 
                         ' A NULL column becomes an empty string, and its implicit conversion to
@@ -315,7 +312,6 @@ WHERE " & MyWhere1 & " GROUP BY
                 .Columns.Add(4, "Documento")
                 .Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                Dim Color__1 As Boolean = False
                 For ee As Integer = 0 To MyData.Rows.Count - 1
 
                     Dim mOKaddX As Boolean = True
