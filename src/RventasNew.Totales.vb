@@ -276,9 +276,9 @@ Partial Public Class RventasNew
             ' This builds on Utilidad before costs and tax are taken off.
             LblCampo24.Text = My_Formati(Utilidad + Pa1 + Cb1 - Dev1, decTot, 1)
             ' Style 48 is the exclamation icon with an OK button.
-            If RegA1 > 0 Then MsgBox("¡Existen " & RegA1 & " Registros alterados por intrusión en la Base de Datos!", 48, "Intrusión reconocida en la Base de Datos")
+            If RegA1 > 0 Then MsgBox("¡Existen " & RegA1 & " Registros alterados por intrusión en la Base de Datos!", MsgBoxStyle.Exclamation, "Intrusión reconocida en la Base de Datos")
         Catch ex As Exception
-            MsgBox("Error al calcular los totales: " & ex.Message, 16, "Totales")
+            MsgBox("Error al calcular los totales: " & ex.Message, MsgBoxStyle.Critical, "Totales")
         End Try
     End Sub
     ''' <summary>
