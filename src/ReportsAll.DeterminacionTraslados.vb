@@ -107,7 +107,7 @@ Partial Public Class ReportsAll
                         ' decimal point. For taxper 16, Format gives "16.00" or "16,00", the
                         ' separator is dropped, and Val sees "1.1600" and returns 1.16. A sale price of 116 then
                         ' becomes 100. This only holds for rates below 100.
-                        v1 = My_Formati(CDbl(v1) / CDbl(Val("1." + Replace(Replace(Format(taxper, "00.00"), ",", ""), ".", ""))), decTot, 0)
+                        v1 = My_Formati(CDbl(v1) / Val("1." + Replace(Replace(Format(taxper, "00.00"), ",", ""), ".", "")), decTot, 0)
                     End If
 
                     Dim moneyu As Integer = 1
