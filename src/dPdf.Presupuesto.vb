@@ -79,7 +79,7 @@ Partial Public Class dPdf
             ' Right margin for the right-aligned header lines. With the logo it becomes 90: the
             ' 70-point logo spans ancho-85 to ancho-15, so the text ends 5 points left of it.
             Dim correc_ancho As Integer = 20
-            If ImpPres.ToString.ToString <> "Tipo 1" Then
+            If ImpPres.ToString <> "Tipo 1" Then
                 If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                     Dim image1 As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
                     ' The position is the image's lower-left corner. With a height of 70, its top
