@@ -76,7 +76,7 @@ Partial Public Class dPdf
             ' 90 when the logo is drawn. The logo spans Ancho-85 to Ancho-15, so text
             ' right-aligned at Ancho-90 clears it.
             Dim Dx As Integer = 20
-            If ModMain.ImpPres.ToString.ToString = "Tipo 1" Then
+            If ModMain.ImpPres.ToString = "Tipo 1" Then
             Else
                 If My.Computer.FileSystem.FileExists(ModMain.RutaMain.ToString & ModMain.EmpFolder & "Servicios\logo.png") Then
                     Dim gif2 As Image = Image.GetInstance(ModMain.RutaMain.ToString & ModMain.EmpFolder & "Servicios\logo.png")
@@ -394,7 +394,7 @@ Partial Public Class dPdf
                     ' This block repeats the first-page header so every page carries company,
                     ' document and customer data. Changes to one header must be mirrored in the
                     ' other.
-                    If ModMain.ImpPres.ToString.ToString = "Tipo 1" Then
+                    If ModMain.ImpPres.ToString = "Tipo 1" Then
                     Else
                         If My.Computer.FileSystem.FileExists(ModMain.RutaMain.ToString & ModMain.EmpFolder & "Servicios\logo.png") Then
                             Dim gif2 As Image = Image.GetInstance(ModMain.RutaMain.ToString & ModMain.EmpFolder & "Servicios\logo.png")
