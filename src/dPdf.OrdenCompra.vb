@@ -86,7 +86,7 @@ Partial Public Class dPdf
             ' Right-aligned header text ends 20 points from the right edge. With the logo it ends
             ' at 595 - 90 = 505, just left of the logo, which spans x 510 to 580.
             Dim disx As Integer = 20 'distancia de x para venta status
-            If ImpPres.ToString.ToString <> "Tipo 1" Then
+            If ImpPres.ToString <> "Tipo 1" Then
                 If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                     Dim jpg As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
                     jpg.SetAbsolutePosition(AnchoPagina - 85, y - 60)
@@ -252,7 +252,7 @@ Partial Public Class dPdf
                     cb.ShowTextAligned(0, NombreEmpresa.ToString, x, y, 0)
 
                     disx = 20 'distancia de x para venta status
-                    If ImpPres.ToString.ToString <> "Tipo 1" Then
+                    If ImpPres.ToString <> "Tipo 1" Then
                         If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                             Dim jpg As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
                             jpg.SetAbsolutePosition(AnchoPagina - 85, y - 60)
