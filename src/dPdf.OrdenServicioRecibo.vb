@@ -75,7 +75,7 @@ Partial Public Class dPdf
             Dim posxi As Integer = 20
             ' The logo is drawn only when ImpPres is not "Tipo 1" and the file exists. A missing
             ' file is skipped without error.
-            If ImpPres.ToString.ToString <> "Tipo 1" Then
+            If ImpPres.ToString <> "Tipo 1" Then
                 If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                     Dim imageEnTabla As iTextSharp.text.Image
                     imageEnTabla = iTextSharp.text.Image.GetInstance(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
@@ -274,7 +274,7 @@ Partial Public Class dPdf
                     Contenido.SetFontAndSize(FuenteNegTit, 14)
                     Contenido.ShowTextAligned(0, NombreEmpresa.ToString, x, y, 0)
 
-                    If ImpPres.ToString.ToString <> "Tipo 1" Then
+                    If ImpPres.ToString <> "Tipo 1" Then
 
                         If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                             Dim imageEnTabla As iTextSharp.text.Image
@@ -522,7 +522,7 @@ Partial Public Class dPdf
             Contenido.SetFontAndSize(FuenteNegTit, 14)
             Contenido.ShowTextAligned(0, NombreEmpresa.ToString, x, y, 0)
             Dim posxi As Integer = 20
-            If ImpPres.ToString.ToString <> "Tipo 1" Then
+            If ImpPres.ToString <> "Tipo 1" Then
                 If My.Computer.FileSystem.FileExists(RutaMain.ToString & EmpFolder & "Servicios\logo.png") Then
                     Dim imageEnTabla As iTextSharp.text.Image
                     imageEnTabla = iTextSharp.text.Image.GetInstance(RutaMain.ToString & EmpFolder & "Servicios\logo.png")
