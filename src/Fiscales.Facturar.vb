@@ -25,8 +25,7 @@ Partial Public Class Fiscales
             "Impresora Fiscal HKA 20") Or ModelodeImpresionDoc = ("Impresora Fiscal Pantum 3100DL") Or ModelodeImpresionDoc = ("Impresora Fiscal STAR HSP7000") Then
 
             Dim QZ As New FiscalPrinters_TheFactory
-            Dim Q1 = QZ.BIO_PrintText(Ntext)
-            Return Q1
+            Return QZ.BIO_PrintText(Ntext)
 
             'PNP 220 --------------------------------------------------
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal PNP PFII 220") Or ModelodeImpresionDoc = ("Impresora Fiscal pnpd DT01") Or
@@ -34,24 +33,20 @@ Partial Public Class Fiscales
 
             Dim QY As New FiscalPrinters_Pnp
 
-            Dim Q1 = QY.PNP_PrintText(Ntext)
-            Return Q1
+            Return QY.PNP_PrintText(Ntext)
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal Rigazsa") Then
 
             Dim QX As New FiscalPrinters_TorroBex
 
-            Dim Q1 = QX.RIGPrintText(Ntext)
-
-            Return Q1
+            Return QX.RIGPrintText(Ntext)
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal Bematech MP-2100") Or ModelodeImpresionDoc = ("Impresora Fiscal Bematech MP-4000") Or
              ModelodeImpresionDoc = ("Impresora Fiscal Solux SX-MP-4200") Then
 
             Dim QX As New FiscalPrinters_Bematech
 
-            Dim Q1 = QX.BM_PrintText(Ntext)
-            Return Q1
+            Return QX.BM_PrintText(Ntext)
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal Vmax 280") Or ModelodeImpresionDoc = ("Impresora Fiscal Vmax 223/224") Or
             ModelodeImpresionDoc = ("Impresora Fiscal Vmax 580") Or
@@ -59,15 +54,13 @@ Partial Public Class Fiscales
 
             Dim QN As New FiscalPrinters_Vmax
 
-            Dim Q1 = QN.Vx_PrintText(Ntext)
-            Return Q1
+            Return QN.Vx_PrintText(Ntext)
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal Sewoo SLK-TS400FP") Or ModelodeImpresionDoc = ("Impresora Fiscal Sewoo SLK-T212FP") Then
 
             Dim QB As New FiscalPrinters_CorpEcrs
 
-            Dim Q1 = QB.QUO_PrintText(Ntext)
-            Return Q1
+            Return QB.QUO_PrintText(Ntext)
 
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal Devtech DTP-80I") Then
@@ -76,15 +69,13 @@ Partial Public Class Fiscales
             ' Sewoo models, although the method name is the same.
             Dim QZ As New FiscalPrinters_IICorpEcrs
 
-            Dim Q1 = QZ.QUO_PrintText(Ntext)
-            Return Q1
+            Return QZ.QUO_PrintText(Ntext)
 
         ElseIf ModelodeImpresionDoc = ("Impresora Fiscal LANNEREL R1") Then
 
             Dim GIz As New FiscalPrinters_Lannerel
 
-            Dim GI1 = GIz.LANNEREL_PrintText(Ntext)
-            Return GI1
+            Return GIz.LANNEREL_PrintText(Ntext)
 
         Else
 
