@@ -154,8 +154,7 @@ Partial Module ModMain
 
     Friend Function BorraDeudaSupplier(ByVal iddeudaRegitro As Integer) As Boolean
         Dim ssQL As String = "delete from deudasupplierlist where lyo=" & iddeudaRegitro
-        Dim NewID As Boolean = CrearVarios(ssQL, 1)
-        Return NewID
+        Return CrearVarios(ssQL, 1)
     End Function
 
     Friend Function VerificarSiHayPagosVinculadosaReferencia(ByVal Nrefe As Integer) As Boolean
