@@ -238,8 +238,7 @@ Partial Module ModMain
         'Extraemos el descuento global
         eldto1 = nwBase * (dctogloal) / 100
         nwBase -= eldto1
-        Dim Xpor As Double = My_Formati((nwBase * tprcom) / 100, decTot, 0)
-        Return Xpor
+        Return My_Formati((nwBase * tprcom) / 100, decTot, 0)
     End Function
 
     Friend Function Guardar_Bancos_Moving(ByVal quinfue As Integer, ByVal mas As String, ByVal valorToTal As Double, ByVal cfecha As String, ByVal ref As String, ByVal concept As String, ByVal NoModifibanco As Boolean, ByVal origen As String) As Boolean
