@@ -161,8 +161,7 @@ Partial Module ModMain
         Catch ex As Exception
             ' This runs only when CDate fails. Under a day-first culture "12/25/2020" becomes
             ' "25/12/2020". It expects fixed positions 1-2, 4-5 and 7-10.
-            Dim eformat As String = Microsoft.VisualBasic.Mid(chip, 4, 2) + "/" + Microsoft.VisualBasic.Left(chip, 2) + "/" + Microsoft.VisualBasic.Mid(chip, 7, 4)
-            Return eformat
+            Return Microsoft.VisualBasic.Mid(chip, 4, 2) + "/" + Microsoft.VisualBasic.Left(chip, 2) + "/" + Microsoft.VisualBasic.Mid(chip, 7, 4)
 
         End Try
     End Function
