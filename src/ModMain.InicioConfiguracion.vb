@@ -99,13 +99,12 @@ Partial Module ModMain
             CN_Close(CoN)
 
             If ok1 Then
-                ' 77S is a Short literal, so Val(77S) is 77. The same limit is used in
-                ' VerificarVerDB.
-                If verfordb > Val(77S) Then
+                ' The same limit is used in VerificarVerDB.
+                If verfordb > MyDBersion Then
                     MsgBox("¡Debe tener una Versión Superior del Programa a 1.1.18!", MsgBoxStyle.Exclamation, "Incompatibilidad de Base de Datos")
                     End
                 Else
-                    If verfordb < Val(77S) Then
+                    If verfordb < MyDBersion Then
                         ' Databases below 26 cannot be upgraded by this build. End terminates
                         ' the process at once.
                         If verfordb < 26 Then
@@ -348,9 +347,9 @@ Partial Module ModMain
                 Return False
             End If
 
-            ' 77 is the schema version this build works with. A newer database stops the
-            ' program, and 49 through 76 are upgraded in place.
-            If verfordb > 77 Then
+            ' MyDBersion is the schema version this build works with. A newer database stops the
+            ' program, and older ones from MyDBersionLastUpdate on are upgraded in place.
+            If verfordb > MyDBersion Then
                 MsgBox("¡Debe tener una Versión Superior del Programa a 1.1.18!", MsgBoxStyle.Exclamation, "Incompatibilidad de Base de Datos")
                 End
                 Return False
@@ -358,9 +357,9 @@ Partial Module ModMain
 
             ok1 = True
 
-            If verfordb < 77 Then
-                ' Below 49 the program stops instead of upgrading.
-                If verfordb < 49 Then
+            If verfordb < MyDBersion Then
+                ' Below MyDBersionLastUpdate the program stops instead of upgrading.
+                If verfordb < MyDBersionLastUpdate Then
                     MsgBox("Para Actualizar a esta Versión 1.1 es necesario haber actualizado previamente a la versión 1.1.29 o superior", MsgBoxStyle.Exclamation, "Versión incompatible para actualizar a 1.1")
                     ok1 = False
                     End
