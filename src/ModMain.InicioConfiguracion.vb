@@ -143,7 +143,7 @@ Partial Module ModMain
         Connector.Database = DBGlobal
         Connector.UserID = UserD3xDRoot
         Connector.Password = PassD3xDRoot
-        Connector.ConnectionTimeout = 240
+        Connector.ConnectionTimeout = TimeOutMainSql
         With Connector
             Dim OKE As Boolean = False
             Dim TempOLDV As String = ""
@@ -307,7 +307,7 @@ Partial Module ModMain
         Connector.Database = DBGlobal
         Connector.UserID = UserD3xDRoot
         Connector.Password = PassD3xDRoot
-        Connector.ConnectionTimeout = 240
+        Connector.ConnectionTimeout = TimeOutMainSql
         With Connector
             Dim ok1 As Boolean = False
             Dim verfordb As Integer = 0
