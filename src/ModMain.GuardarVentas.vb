@@ -259,7 +259,7 @@ Partial Module ModMain
         dbConnectionString6.Database = ModMain.DBGlobal
         dbConnectionString6.UserID = ModMain.UserDordaBexRoot
         dbConnectionString6.Password = ModMain.PassDordaBexRoot
-        dbConnectionString6.ConnectionTimeout = 240
+        dbConnectionString6.ConnectionTimeout = TimeOutMainSql
         Dim elreturn As Boolean = False
         Try
             ' A new connection is opened and closed for each line. Any exception is logged and
@@ -343,7 +343,7 @@ Partial Module ModMain
         dbConnectionString5.Database = ModMain.DBGlobal
         dbConnectionString5.UserID = ModMain.UserDordaBexRoot
         dbConnectionString5.Password = ModMain.PassDordaBexRoot
-        dbConnectionString5.ConnectionTimeout = 240
+        dbConnectionString5.ConnectionTimeout = TimeOutMainSql
         Dim elreturn As Boolean = False
         ' Any failure, including a connection that cannot open, returns False without a message.
         Try
