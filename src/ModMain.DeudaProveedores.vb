@@ -84,7 +84,7 @@ Partial Module ModMain
             conStrcuenta.Database = DBGlobal
             conStrcuenta.UserID = UserD3xDRoot
             conStrcuenta.Password = PassD3xDRoot
-            conStrcuenta.ConnectionTimeout = 240
+            conStrcuenta.ConnectionTimeout = TimeOutMainSql
             Dim aRegistros(1) As Integer
             Using con As New MySqlConnection(conStrcuenta.ToString)
                 con.Open()
@@ -112,7 +112,7 @@ Partial Module ModMain
             conStrcuenta.Database = DBGlobal
             conStrcuenta.UserID = UserD3xDRoot
             conStrcuenta.Password = PassD3xDRoot
-            conStrcuenta.ConnectionTimeout = 240
+            conStrcuenta.ConnectionTimeout = TimeOutMainSql
             Dim NewID As Double = 0
             Using con As New MySqlConnection(conStrcuenta.ToString)
                 con.Open()
@@ -183,7 +183,7 @@ Partial Module ModMain
             conStr.Database = DBGlobal
             conStr.UserID = UserD3xDRoot
             conStr.Password = PassD3xDRoot
-            conStr.ConnectionTimeout = 240
+            conStr.ConnectionTimeout = TimeOutMainSql
             Using con As New MySqlConnection(conStr.ToString)
                 con.Open()
                 If iddocmento > 0 Then
@@ -231,7 +231,7 @@ Partial Module ModMain
         conStr1.Database = DBGlobal
         conStr1.UserID = UserD3xDRoot
         conStr1.Password = PassD3xDRoot
-        conStr1.ConnectionTimeout = 240
+        conStr1.ConnectionTimeout = TimeOutMainSql
         Dim nCompra As Boolean = False
 
         Try
