@@ -106,7 +106,7 @@ Partial Module ModMain
         ConsConexionlbhhyy.UserID = UserD3xDRoot
         ConsConexionlbhhyy.Password = PassD3xDRoot
         ' 240 seconds, so a slow server can hold the UI this long before the retry logic runs.
-        ConsConexionlbhhyy.ConnectionTimeout = 240
+        ConsConexionlbhhyy.ConnectionTimeout = TimeOutMainSql
 
         Dim Sstatusbhh As Boolean
         Do
