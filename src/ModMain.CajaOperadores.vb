@@ -133,7 +133,7 @@ Partial Module ModMain
         IngresoSafeKeyPass = False
         If suer = "" Or ekey = "" Then Return False
         Dim m As Correo = New Correo
-        Dim add As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal, .UserID = UserDordaBexRoot, .Password = PassDordaBexRoot, .ConnectionTimeout = 240}
+        Dim add As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal, .UserID = UserDordaBexRoot, .Password = PassDordaBexRoot, .ConnectionTimeout = TimeOutMainSql}
         Try
             Using connection = New MySqlConnection(add.ToString)
                 connection.Open()
