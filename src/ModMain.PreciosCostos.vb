@@ -13,21 +13,21 @@ Partial Module ModMain
         My.Computer.FileSystem.CreateDirectory(Nrutal)
         My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data")
         My.Computer.FileSystem.CreateDirectory(Nrutal & "\Servicios")
-        If "5" = CodigoVersion.Limited Then
+        If MyOwnCode = CodigoVersion.Limited Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Presupuestos")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
-        ElseIf "5" = CodigoVersion.Restaurantes Then
+        ElseIf MyOwnCode = CodigoVersion.Restaurantes Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\Fotos")
-        ElseIf "5" = CodigoVersion.Motos Then
+        ElseIf MyOwnCode = CodigoVersion.Motos Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Engines")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Serv")
-        ElseIf "5" = CodigoVersion.Repuestos Then
+        ElseIf MyOwnCode = CodigoVersion.Repuestos Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
@@ -35,18 +35,18 @@ Partial Module ModMain
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\RCust")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\RCust\Icount")
-        ElseIf "5" = CodigoVersion.Inventario Then
+        ElseIf MyOwnCode = CodigoVersion.Inventario Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Resources")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\Imports")
-        ElseIf "5" = CodigoVersion.Seguro Then
+        ElseIf MyOwnCode = CodigoVersion.Seguro Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Presupuestos")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
-        ElseIf "5" = CodigoVersion.Construccion Then
+        ElseIf MyOwnCode = CodigoVersion.Construccion Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Resources")
-        ElseIf "5" = CodigoVersion.ARepuestos Then
+        ElseIf MyOwnCode = CodigoVersion.ARepuestos Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
@@ -54,20 +54,20 @@ Partial Module ModMain
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\RCust")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\RCust\Icount")
-        ElseIf "5" = CodigoVersion.Banco Then
+        ElseIf MyOwnCode = CodigoVersion.Banco Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Presupuestos")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
-        ElseIf "5" = CodigoVersion.EBooks Then
+        ElseIf MyOwnCode = CodigoVersion.EBooks Then
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Clientes")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Cuentas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Ventas")
             My.Computer.FileSystem.CreateDirectory(Nrutal & "\Presupuestos")
             My.Computer.FileSystem.CreateDirectory(Nrutal + "\Data\inh")
         End If
-        ' Each branch runs only when its CodigoVersion value equals "5", and only the first match
+        ' Each branch runs only when its CodigoVersion value equals MyOwnCode, and only the first match
         ' runs. CreateDirectory also creates missing parents and does not fail on an existing
         ' folder. Only the root folder is checked after the pause, so a missing subfolder still
         ' returns True. Exceptions from CreateDirectory are not caught here.
