@@ -198,12 +198,12 @@ Partial Public Class FiscalPrinters_Lannerel
             LANNEREL_SendItemDocNofiscal("", StrDup(isizes, "-"))
             If prdes > 0 Then
                 ' A value of 5 prints as "05.00".
-                Dim prdess As String = Format(CDbl(prdes), "00.00")
+                Dim prdess As String = Format(prdes, "00.00")
                 LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left("DESCUENTO " & prdess & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Mone.ToString & Format(Tot_Desc, "#,##0.00"), 17))
             End If
 
             If prRec > 0 Then
-                Dim prdess As String = Format(CDbl(prRec), "00.00")
+                Dim prdess As String = Format(prRec, "00.00")
                 LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left("RECARGO " & prdess & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Mone.ToString & Format(Tot_Recargo, "#,##0.00"), 17))
             End If
             If be > 0 Then
