@@ -147,7 +147,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     ' The column 16 amount is sent as "GP-*" right after its item. A failure
                     ' cancels the receipt.
                     If montoRetencionIva > 0 Then
-                        Dim RetenValorStr As String = Format(CDbl(montoRetencionIva), "0.00")
+                        Dim RetenValorStr As String = Format(montoRetencionIva, "0.00")
                         rst = (Impr_thfka.SendCmd("GP-*" & RetenValorStr))
                         Thread.Sleep(50)
                         If rst = False Then : BIO_CancelTR() : Return (False) : End If
@@ -188,14 +188,14 @@ Partial Public Class FiscalPrinters_TheFactory
                     End If
                 End If
                 If prdes > 0 Then
-                    Dim Descuento1Str As String = Format(CDbl(prdes), "0.00")
+                    Dim Descuento1Str As String = Format(prdes, "0.00")
                     rst = (Impr_thfka.SendCmd("GP-*" & Descuento1Str))
                     Thread.Sleep(50)
                     If rst = False Then : BIO_CancelTR() : Return (False) : End If
                 End If
 
                 If prRec > 0 Then
-                    Dim RecargoValorStr As String = Format(CDbl(prRec), "0.00")
+                    Dim RecargoValorStr As String = Format(prRec, "0.00")
                     rst = (Impr_thfka.SendCmd("GP+*" & RecargoValorStr))
                     Thread.Sleep(50)
                     If rst = False Then : BIO_CancelTR() : Return (False) : End If
