@@ -182,7 +182,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 'precio Garantia
                 If impreGarantia > 0 Then
                     ' With a comma-decimal culture, 5 becomes "05,00" and is sent as "p-0500".
-                    Dim Pgarantia As String = Format(CDbl(impreGarantia), "00.00")
+                    Dim Pgarantia As String = Format(impreGarantia, "00.00")
                     sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pgarantia, ",", ""), ".", "")) 'precio Garantia
                     Thread.Sleep(50)
                     If sTa = False Then
@@ -243,7 +243,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prdes > 0 Then
                 ' Discount and surcharge are only sent after the "3" command, and a rejected one
                 ' cancels the receipt.
-                Dim Pdescuento As String = Format(CDbl(prdes), "00.00")
+                Dim Pdescuento As String = Format(prdes, "00.00")
                 sTa = Impr_thfka.SendCmd("p-" + Replace(Replace(Pdescuento, ",", ""), ".", "")) 'precio descuento
                 Thread.Sleep(50)
                 If sTa = False Then
@@ -253,7 +253,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prRec > 0 Then
-                Dim Precargo As String = Format(CDbl(prRec), "00.00")
+                Dim Precargo As String = Format(prRec, "00.00")
                 sTa = Impr_thfka.SendCmd("p+" + Replace(Replace(Precargo, ",", ""), ".", "")) 'precio Recargo
                 Thread.Sleep(50)
                 If sTa = False Then
