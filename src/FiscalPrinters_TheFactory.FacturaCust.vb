@@ -173,7 +173,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If MontoIVAstr > CDbl(0) Then
                     ' If the decimal separator is a comma, 5 becomes "05,00" and then "0500". Both
                     ' commas and dots are removed, so a dot separator gives the same digits.
-                    Dim h As String = Format(CDbl(MontoIVAstr), "00.00")
+                    Dim h As String = Format(MontoIVAstr, "00.00")
                     ret = Impr_thfka.SendCmd("p-" & Replace(Replace(h, ",", ""), ".", ""))
                     System.Threading.Thread.Sleep(50)
                     If ret = False Then BIO_CancelTR() : Return False
@@ -217,14 +217,14 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             '----
             If prdes > 0 Then
-                Dim d As String = Format(CDbl(prdes), "00.00")
+                Dim d As String = Format(prdes, "00.00")
                 ret = Impr_thfka.SendCmd("p-" & Replace(Replace(d, ",", ""), ".", ""))
                 System.Threading.Thread.Sleep(50)
                 If ret = False Then BIO_CancelTR() : Return False
             End If
             '-----
             If prRec > 0 Then
-                Dim d As String = Format(CDbl(prRec), "00.00")
+                Dim d As String = Format(prRec, "00.00")
                 ret = Impr_thfka.SendCmd("p+" & Replace(Replace(d, ",", ""), ".", ""))
                 System.Threading.Thread.Sleep(50)
                 If ret = False Then BIO_CancelTR() : Return False
