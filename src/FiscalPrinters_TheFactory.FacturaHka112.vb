@@ -223,7 +223,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If suma > 0 Then
                     ' A discount of 5.5 gives "05,50" (or "05.50") and is sent as 0550. Both
                     ' separators are removed.
-                    Dim DT_Desc As String = Format(CDbl(suma), "00.00")
+                    Dim DT_Desc As String = Format(suma, "00.00")
                     'Descuentos por producto
                     enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(DT_Desc, ",", ""), ".", ""))
 
@@ -291,7 +291,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prdes > 0 Then
                 ' Descuentos en total que aplicaran a los productos 
-                Dim prDes2 As String = Format(CDbl(prdes), "00.00")
+                Dim prDes2 As String = Format(prdes, "00.00")
 
                 enviodo = impr_thfka.SendCmd("p-" & Replace(Replace(prDes2, ",", ""), ".", ""))
 
@@ -305,7 +305,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prRec > 0 Then
-                Dim prRec2 As String = Format(CDbl(prRec), "00.00")
+                Dim prRec2 As String = Format(prRec, "00.00")
                 'incluir recargo en total que aplicaran a los productos
                 enviodo = impr_thfka.SendCmd("p+" & Replace(Replace(prRec2, ",", ""), ".", ""))
 
