@@ -186,7 +186,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' The column 16 amount is sent as a discount ("GP-*") on the item just printed, so
                 ' it must follow that item's "G" command.
                 If imp0 > 0 Then
-                    Dim Precio0 As String = Format(CDbl(imp0), "0.00")
+                    Dim Precio0 As String = Format(imp0, "0.00")
                     fstr = Impr_thfka.SendCmd("GP-*" & Precio0)
                     System.Threading.Thread.Sleep(50)
                     If fstr = False Then
@@ -245,7 +245,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prdes > 0 Then
-                Dim prd0 As String = Format(CDbl(prdes), "0.00")
+                Dim prd0 As String = Format(prdes, "0.00")
                 fstr = Impr_thfka.SendCmd("GP-*" & prd0) '- descuento al subtotal
                 System.Threading.Thread.Sleep(50)
                 If fstr = False Then
@@ -256,7 +256,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prRec > 0 Then
-                Dim prd0 As String = Format(CDbl(prRec), "0.00")
+                Dim prd0 As String = Format(prRec, "0.00")
                 fstr = Impr_thfka.SendCmd("GP+*" & prd0) '+ al subtotal
                 System.Threading.Thread.Sleep(50)
                 If fstr = False Then
@@ -474,7 +474,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
                 If imp0 > 0 Then
-                    Dim Precio0 As String = Format(CDbl(imp0), "0.00")
+                    Dim Precio0 As String = Format(imp0, "0.00")
                     fstr = Impr_thfka.SendCmd("GP-*" & Precio0)
                     System.Threading.Thread.Sleep(50)
                     If fstr = False Then
@@ -528,7 +528,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prdes > 0 Then
-                Dim prd0 As String = Format(CDbl(prdes), "0.00")
+                Dim prd0 As String = Format(prdes, "0.00")
                 fstr = Impr_thfka.SendCmd("GP-*" & prd0) '- descuento al subtotal
                 System.Threading.Thread.Sleep(50)
                 If fstr = False Then
@@ -539,7 +539,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prRec > 0 Then
-                Dim prd0 As String = Format(CDbl(prRec), "0.00")
+                Dim prd0 As String = Format(prRec, "0.00")
                 fstr = Impr_thfka.SendCmd("GP+*" & prd0) '+ al subtotal
                 System.Threading.Thread.Sleep(50)
                 If fstr = False Then
