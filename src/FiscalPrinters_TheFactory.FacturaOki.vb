@@ -203,7 +203,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 If MontoRec > 0 Then
                     ' Commas and dots are removed. 5 becomes "05,00" or "05.00" and is sent as
                     ' "0500".
-                    Dim prD As String = Strings.Format(CDbl(MontoRec), "00.00")
+                    Dim prD As String = Strings.Format(MontoRec, "00.00")
                     OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                     Threading.Thread.Sleep(50)
                     If OkSend = False Then : BIO_CancelTR() : Return False : End If
@@ -268,7 +268,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             'TOTAL DESCUENTO GENERAL
             If prdes > 0 Then
-                Dim prD As String = Strings.Format(CDbl(prdes), "00.00")
+                Dim prD As String = Strings.Format(prdes, "00.00")
                 OkSend = Impr_thfka.SendCmd("p-" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If OkSend = False Then : BIO_CancelTR() : Return False : End If
@@ -277,7 +277,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             'TOTAL CARGO GENERAL
             If prRec > 0 Then
-                Dim prD As String = Strings.Format(CDbl(prRec), "00.00")
+                Dim prD As String = Strings.Format(prRec, "00.00")
                 OkSend = Impr_thfka.SendCmd("p+" + Strings.Replace(Strings.Replace(prD, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If OkSend = False Then : BIO_CancelTR() : Return False : End If
