@@ -222,7 +222,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                     Dim newRecarg As String
 
-                    newRecarg = Format(CDbl(preciolinea), "0.00")
+                    newRecarg = Format(preciolinea, "0.00")
 
                     st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd("GP-*" + newRecarg)
                     System.Threading.Thread.Sleep(50)
@@ -322,7 +322,7 @@ Partial Public Class FiscalPrinters_TheFactory
             '============================ Descuento ============================ 
             If prdes > 0 Then
                 Dim Newdescuento As String
-                Newdescuento = Format(CDbl(prdes), "0.00")
+                Newdescuento = Format(prdes, "0.00")
 
                 st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd("GP-*" + Newdescuento)
                 System.Threading.Thread.Sleep(50)
@@ -339,7 +339,7 @@ Partial Public Class FiscalPrinters_TheFactory
             If prRec > 0 Then
 
                 Dim newRecargo As String
-                newRecargo = Format(CDbl(prRec), "0.00")
+                newRecargo = Format(prRec, "0.00")
 
                 st_Impr_fiscal = CType(Impr_thfka, TfhkaNet.IF.TfhkaCommon).SendCmd("GP+*" & newRecargo)
                 System.Threading.Thread.Sleep(50)
