@@ -180,7 +180,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If MontoDes > 0 Then
                     Dim dd As String
-                    dd = Format(CDbl(MontoDes), "0.00")
+                    dd = Format(MontoDes, "0.00")
                     R = Impr_thfka.SendCmd("GP-*" & dd)
                     System.Threading.Thread.Sleep(50)
                     If R = False Then
@@ -228,7 +228,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             If prdes > 0 Then
                 Dim dd As String
-                dd = Format(CDbl(prdes), "0.00")
+                dd = Format(prdes, "0.00")
                 R = Impr_thfka.SendCmd("GP-*" & dd)
                 System.Threading.Thread.Sleep(50)
                 If R = False Then
@@ -238,7 +238,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             If prRec > 0 Then
                 Dim dd As String
-                dd = Format(CDbl(prRec), "0.00")
+                dd = Format(prRec, "0.00")
                 R = Impr_thfka.SendCmd("GP+*" & dd)
                 System.Threading.Thread.Sleep(50)
                 If R = False Then
