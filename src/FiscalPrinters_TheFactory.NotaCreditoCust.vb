@@ -234,7 +234,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             '''''''''''''Descuento
             If prdes > 0 Then
-                Dim Descu As String = Format(CDbl(prdes), "00.00")
+                Dim Descu As String = Format(prdes, "00.00")
                 st = Impr_thfka.SendCmd("p-" & Replace(Replace(Descu, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If Not (st) Then
@@ -244,7 +244,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prRec > 0 Then
-                Dim recar As String = Format(CDbl(prRec), "00.00")
+                Dim recar As String = Format(prRec, "00.00")
                 st = Impr_thfka.SendCmd("p+" & Replace(Replace(recar, ",", ""), ".", ""))
                 Thread.Sleep(50)
                 If Not (st) Then
