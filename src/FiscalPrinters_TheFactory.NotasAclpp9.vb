@@ -240,7 +240,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' The row's discount is sent right after its item, for example 5 as "GP-*5.00". A
                 ' failure cancels the document.
                 If GValPos > 0 Then
-                    Dim MontGp As String = Format(CType(GValPos, Double), "0.00")
+                    Dim MontGp As String = Format(GValPos, "0.00")
                     lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP-*" & MontGp)
                     System.Threading.Thread.Sleep(50)
                     If Not lLinx Then
@@ -308,7 +308,7 @@ Partial Public Class FiscalPrinters_TheFactory
             ' The document discount goes before the surcharge. Both use the same 2-decimal format
             ' as the line discount, and each failure cancels.
             If prdes > 0 Then
-                Dim MontDes As String = Format(CType(prdes, Double), "0.00")
+                Dim MontDes As String = Format(prdes, "0.00")
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP-*" & MontDes)
                 System.Threading.Thread.Sleep(50)
                 If Not lLinx Then
@@ -320,7 +320,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             'RECARGO POSITIVOS
             If prRec > 0 Then
-                Dim MontDesin As String = Format(CType(prRec, Double), "0.00")
+                Dim MontDesin As String = Format(prRec, "0.00")
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP+*" & MontDesin)
                 System.Threading.Thread.Sleep(50)
                 If Not lLinx Then
@@ -589,7 +589,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 End If
 
                 If GValPos > 0 Then
-                    Dim MontGp As String = Format(CType(GValPos, Double), "0.00")
+                    Dim MontGp As String = Format(GValPos, "0.00")
                     lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP-*" & MontGp)
                     System.Threading.Thread.Sleep(50)
                     If Not lLinx Then
@@ -647,7 +647,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
 
             If prdes > 0 Then
-                Dim MontDes As String = Format(CType(prdes, Double), "0.00")
+                Dim MontDes As String = Format(prdes, "0.00")
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP-*" & MontDes)
                 System.Threading.Thread.Sleep(50)
                 If Not lLinx Then
@@ -659,7 +659,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             'RECARGO POSITIVOS
             If prRec > 0 Then
-                Dim MontDesin As String = Format(CType(prRec, Double), "0.00")
+                Dim MontDesin As String = Format(prRec, "0.00")
                 lLinx = DirectCast(Impr_thfka, TfhkaCommon).SendCmd("GP+*" & MontDesin)
                 System.Threading.Thread.Sleep(50)
                 If Not lLinx Then
