@@ -168,7 +168,7 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
                 ' document discount. It applies right after the item, and a failure cancels the
                 ' note.
                 If tasifi > 0 Then
-                    Dim prod3 As String = Format(CDbl(tasifi), "0.00")
+                    Dim prod3 As String = Format(tasifi, "0.00")
                     marcafinimpr = Impr_thfka.SendCmd("GP-*" & prod3)
                     Thread.Sleep(1000 * 0.05)
                     If Not marcafinimpr Then
@@ -224,7 +224,7 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
             ' prdes and prRec are percentages with two decimals. The discount ("GP-*") is always
             ' sent before the surcharge ("GP+*"), and either one failing cancels the note.
             If prdes > 0 Then
-                Dim prod3 As String = Format(CDbl(prdes), "0.00")
+                Dim prod3 As String = Format(prdes, "0.00")
                 marcafinimpr = Impr_thfka.SendCmd("GP-*" & prod3)
                 Thread.Sleep(1000 * 0.05)
                 If Not marcafinimpr Then
@@ -234,7 +234,7 @@ ByVal cartaAval As String, ByVal cartafecha As String, ByVal ciipaciente As Stri
                 End If
             End If
             If prRec > 0 Then
-                Dim prod3 As String = Format(CDbl(prRec), "0.00")
+                Dim prod3 As String = Format(prRec, "0.00")
                 marcafinimpr = Impr_thfka.SendCmd("GP+*" & prod3)
                 Thread.Sleep(1000 * 0.05)
                 If Not marcafinimpr Then
@@ -427,7 +427,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                     End If
                 End If
                 If tasifi > 0 Then
-                    Dim prod3 As String = Format(CDbl(tasifi), "0.00")
+                    Dim prod3 As String = Format(tasifi, "0.00")
                     marcafinimpr = Impr_thfka.SendCmd("GP-*" & prod3)
                     Thread.Sleep(1000 * 0.05)
                     If Not marcafinimpr Then
@@ -471,7 +471,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                 End If
             End If
             If prdes > 0 Then
-                Dim prod3 As String = Format(CDbl(prdes), "0.00")
+                Dim prod3 As String = Format(prdes, "0.00")
                 marcafinimpr = Impr_thfka.SendCmd("GP-*" & prod3)
                 Thread.Sleep(1000 * 0.05)
                 If Not marcafinimpr Then
@@ -481,7 +481,7 @@ ByVal Transporte As String, ByVal CajasBul As String, ByVal MontosPagados() As D
                 End If
             End If
             If prRec > 0 Then
-                Dim prod3 As String = Format(CDbl(prRec), "0.00")
+                Dim prod3 As String = Format(prRec, "0.00")
                 marcafinimpr = Impr_thfka.SendCmd("GP+*" & prod3)
                 Thread.Sleep(1000 * 0.05)
                 If Not marcafinimpr Then
