@@ -176,7 +176,7 @@ Partial Public Class FiscalPrinters_TheFactory
                 ' The item discount is sent right after the item it belongs to. If it fails, the
                 ' whole note is cancelled.
                 If PMonto > 0 Then
-                    Dim var3 As String = Format(CDbl(PMonto), "0.00")
+                    Dim var3 As String = Format(PMonto, "0.00")
                     Status = Impr_thfka.SendCmd("GP-*" & var3)
                     Threading.Thread.Sleep(50)
                     If Status = False Then
@@ -458,7 +458,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     End If
                 End If
                 If PMonto > 0 Then
-                    Dim var3 As String = Format(CDbl(PMonto), "0.00")
+                    Dim var3 As String = Format(PMonto, "0.00")
                     Status = Impr_thfka.SendCmd("GP-*" & var3)
                     Threading.Thread.Sleep(50)
                     If Status = False Then
