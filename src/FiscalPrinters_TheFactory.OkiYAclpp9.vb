@@ -173,7 +173,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     ' Unit price and quantity go out as bare digits with "," and "." removed, so
                     ' the implied decimals come from the format; quantity 2.5 formats as
                     ' "00002.500" and is sent as "00002500".
-                    Dim pU As String = Replace(Replace(Format(CDbl(mPreReal), IdBsFormat), ",", ""), ".", "")
+                    Dim pU As String = Replace(Replace(Format(mPreReal, IdBsFormat), ",", ""), ".", "")
                     Dim pQt As String = Replace(Replace(Format(CDbl(_Dg.Item(0, p).Value), "00000.000"), ",", ""), ".", "")
 
                     strComand = "d" & Descr & pU & pQt & Microsoft.VisualBasic.Left(ReemP(Detalle), LimiteCaracteres)
@@ -199,7 +199,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If Des > 0 Then
                     'p-
-                    strComand = Format(CDbl(Des), "00.00")
+                    strComand = Format(Des, "00.00")
                     Est = Impr_thfka.SendCmd("p-" & Replace(Replace(strComand, ",", ""), ".", ""))
                     Threading.Thread.Sleep(50)
                     If Est = False Then
@@ -234,7 +234,7 @@ Partial Public Class FiscalPrinters_TheFactory
             End If
             If prdes > 0 Then
                 'p-
-                Dim strComand As String = Format(CDbl(prdes), "00.00")
+                Dim strComand As String = Format(prdes, "00.00")
                 Est = Impr_thfka.SendCmd("p-" & Replace(Replace(strComand, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If Est = False Then
@@ -245,7 +245,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prRec > 0 Then
                 'p+
-                Dim strComand As String = Format(CDbl(prRec), "00.00")
+                Dim strComand As String = Format(prRec, "00.00")
                 Est = Impr_thfka.SendCmd("p+" & Replace(Replace(strComand, ",", ""), ".", ""))
                 Threading.Thread.Sleep(50)
                 If Est = False Then
@@ -477,7 +477,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
                 If Des > 0 Then
                     'p-
-                    strComand = Format(CDbl(Des), "0.00")
+                    strComand = Format(Des, "0.00")
                     Est = Impr_thfka.SendCmd("GP-*" & strComand)
                     Threading.Thread.Sleep(50)
                     If Est = False Then
@@ -532,7 +532,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prdes > 0 Then
                 'p-
-                Dim strComand As String = Format(CDbl(prdes), "0.00")
+                Dim strComand As String = Format(prdes, "0.00")
                 Est = Impr_thfka.SendCmd("GP-*" & strComand)
                 Threading.Thread.Sleep(50)
                 If Est = False Then
@@ -543,7 +543,7 @@ Partial Public Class FiscalPrinters_TheFactory
 
             If prRec > 0 Then
                 'p+
-                Dim strComand As String = Format(CDbl(prRec), "0.00")
+                Dim strComand As String = Format(prRec, "0.00")
                 Est = Impr_thfka.SendCmd("GP+*" & strComand)
                 Threading.Thread.Sleep(50)
                 If Est = False Then
