@@ -224,7 +224,7 @@ Partial Public Class FiscalPrintres_Lannerel
             ' The footer discount and surcharge are sent after the closing "3", so they apply to
             ' the whole document.
             If prdes > 0.0 Then 'descuento pie de factura 
-                Dim Total_Descuento As String = Format(CDbl(prdes), "0.00")
+                Dim Total_Descuento As String = Format(prdes, "0.00")
                 res_BIO = SendCmdToLast("GP-*" + Total_Descuento, 50)
                 System.Threading.Thread.Sleep(50)
                 If res_BIO = False Then
@@ -234,7 +234,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0.0 Then 'recargo pie de factura
-                Dim Total_Recargo As String = Format(CDbl(prRec), "0.00")
+                Dim Total_Recargo As String = Format(prRec, "0.00")
                 res_BIO = SendCmdToLast("GP+*" + Total_Recargo, 50)
                 System.Threading.Thread.Sleep(50)
                 If res_BIO = False Then
@@ -592,7 +592,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prdes > 0.0 Then 'descuento pie de factura 
-                Dim Total_Descuento As String = Format(CDbl(prdes), "0.00")
+                Dim Total_Descuento As String = Format(prdes, "0.00")
                 res_BIO = SendCmdToLast("GP-*" + Total_Descuento, 50)
                 System.Threading.Thread.Sleep(50)
                 If res_BIO = False Then
@@ -602,7 +602,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0.0 Then 'recargo pie de factura
-                Dim Total_Recargo As String = Format(CDbl(prRec), "0.00")
+                Dim Total_Recargo As String = Format(prRec, "0.00")
                 res_BIO = SendCmdToLast("GP+*" + Total_Recargo, 50)
                 System.Threading.Thread.Sleep(50)
                 If res_BIO = False Then
