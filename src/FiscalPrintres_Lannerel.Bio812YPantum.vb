@@ -152,7 +152,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
                 ' Sent right after its item line, so it follows the item it belongs to.
                 If Monto_Desc > 0 Then
-                    MO = Format(CDbl(Monto_Desc), "0.00")
+                    MO = Format(Monto_Desc, "0.00")
                     Respok = SendCmdToLast("GP-*" & MO, 50)
                     System.Threading.Thread.Sleep(50)
                     If Not Respok Then
@@ -202,7 +202,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
             End If
             If prdes > 0 Then 'descuento por pago
-                MO = Format(CDbl(prdes), "0.00")
+                MO = Format(prdes, "0.00")
                 Respok = SendCmdToLast("GP-*" & MO, 50)
                 System.Threading.Thread.Sleep(50)
                 If Not Respok Then
@@ -211,7 +211,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
             End If
             If prRec > 0 Then 'RECARGO pago
-                MO = Format(CDbl(prRec), "0.00")
+                MO = Format(prRec, "0.00")
                 Respok = SendCmdToLast("GP+*" & MO, 50)
                 System.Threading.Thread.Sleep(50)
                 If Not Respok Then
@@ -407,7 +407,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     Exit Do
                 Loop
                 If Monto_Desc > 0 Then
-                    MO = Format(CDbl(Monto_Desc), "0.00")
+                    MO = Format(Monto_Desc, "0.00")
                     Respok = SendCmdToLast("GP-*" & MO, 50)
                     System.Threading.Thread.Sleep(50)
                     If Not Respok Then
@@ -462,7 +462,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prdes > 0 Then 'descuento por pago
-                MO = Format(CDbl(prdes), "0.00")
+                MO = Format(prdes, "0.00")
 
                 Respok = SendCmdToLast("GP-*" & MO, 50)
                 System.Threading.Thread.Sleep(50)
@@ -472,7 +472,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
             End If
             If prRec > 0 Then 'RECARGO pago
-                MO = Format(CDbl(prRec), "0.00")
+                MO = Format(prRec, "0.00")
 
                 Respok = SendCmdToLast("GP+*" & MO, 50)
                 System.Threading.Thread.Sleep(50)
