@@ -193,11 +193,11 @@ Partial Public Class FiscalPrintres_Lannerel
             SendCmdToLast("800" & Microsoft.VisualBasic.Left("SUBTTL " & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Clinicas.ModMain.Mone.ToString & Format(SubTotal, "#,##0.00"), 17), 50)
             SendCmdToLast("800" & StrDup(isizes, "-"), 50)
             If prdes > 0 Then
-                Dim stdesc As String = Format(CDbl(prdes), "00.00")
+                Dim stdesc As String = Format(prdes, "00.00")
                 SendCmdToLast("800" & Microsoft.VisualBasic.Left("DESCUENTO " & stdesc & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Clinicas.ModMain.Mone.ToString & Format(Tot_Desc, "#,##0.00"), 17), 50)
             End If
             If prRec > 0 Then
-                Dim stRecargo As String = Format(CDbl(prRec), "00.00")
+                Dim stRecargo As String = Format(prRec, "00.00")
                 SendCmdToLast("800" & Microsoft.VisualBasic.Left("RECARGO " & stRecargo & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Clinicas.ModMain.Mone.ToString & Format(Tot_Recargo, "#,##0.00"), 17), 50)
             End If
             If be > 0 Then SendCmdToLast("800" & Microsoft.VisualBasic.Left("TOTAL EXENTO " & Space(isizes), isizes - 18) & " " & Microsoft.VisualBasic.Right(Space(17) & Clinicas.ModMain.Mone.ToString & Format(be, "#,##0.00"), 17), 50)
