@@ -191,7 +191,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     ' The percentage is formatted as "00.00" and both separators are removed. For
                     ' example, 5.5 gives "0550". Values of
                     ' 100 or more produce three integer digits.
-                    Null1 = Format(CDbl(Nvamax), "00.00")
+                    Null1 = Format(Nvamax, "00.00")
                     Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(150)
@@ -267,7 +267,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prdes > 0 Then
                 Null1 = "00.00"
                 Nvamax = prdes
-                Null1 = Format(CDbl(Nvamax), "00.00")
+                Null1 = Format(Nvamax, "00.00")
                 Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
@@ -279,7 +279,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             If prRec > 0 Then
                 Nvamax = prRec
-                Null1 = Format(CDbl(Nvamax), "00.00")
+                Null1 = Format(Nvamax, "00.00")
                 Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
@@ -482,7 +482,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 If PorDesc > 0 Then
                     Nvamax = PorDesc
-                    Null1 = Format(CDbl(Nvamax), "00.00")
+                    Null1 = Format(Nvamax, "00.00")
                     Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                     SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                     Thread.Sleep(50)
@@ -543,7 +543,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prdes > 0 Then
                 Null1 = "00.00"
                 Nvamax = prdes
-                Null1 = Format(CDbl(Nvamax), "00.00")
+                Null1 = Format(Nvamax, "00.00")
                 Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p-" & Null1, Limit_Desc)
                 Thread.Sleep(150)
@@ -555,7 +555,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             If prRec > 0 Then
                 Nvamax = prRec
-                Null1 = Format(CDbl(Nvamax), "00.00")
+                Null1 = Format(Nvamax, "00.00")
                 Null1 = Replace(Replace(Null1, ",", ""), ".", "")
                 SHitem = SendCmdToLast("p+" & Null1, Limit_Desc)
                 Thread.Sleep(150)
