@@ -241,7 +241,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prdes > 0 Then
-                    Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
+                    Dim MontoLinea As String = Format(prdes, "00.00")
                     Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
@@ -251,7 +251,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prRec > 0 Then
-                    Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
+                    Dim MontoLinea As String = Format(prRec, "00.00")
                     Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
@@ -523,7 +523,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prdes > 0 Then
-                    Dim MontoLinea As String = Format(CDbl(prdes), "00.00")
+                    Dim MontoLinea As String = Format(prdes, "00.00")
                     Ret = SendCmdToLast("p-" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
@@ -533,7 +533,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prRec > 0 Then
-                    Dim MontoLinea As String = Format(CDbl(prRec), "00.00")
+                    Dim MontoLinea As String = Format(prRec, "00.00")
                     Ret = SendCmdToLast("p+" & Replace(Replace(MontoLinea, ",", ""), ".", ""), 50)
                     Threading.Thread.Sleep(50)
                     If Not Ret Then
