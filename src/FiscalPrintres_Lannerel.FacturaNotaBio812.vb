@@ -193,7 +193,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                     ' The line discount is sent right after its item, and a failure cancels.
                     If Monto > 0 Then
-                        Dim MontoD As String = Format(CDbl(Monto), "0.00")
+                        Dim MontoD As String = Format(Monto, "0.00")
                         limpr = SendCmdToLast("GP-*" & MontoD, 50)
                         System.Threading.Thread.Sleep(70)
                         If limpr = False Then
@@ -268,7 +268,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' prdes and prRec are sent with two decimals; zero or negative values send
                 ' nothing.
                 If prdes > 0 Then 'descuento Total
-                    Dim preDV As String = Format(CDbl(prdes), "0.00") 'Descuento
+                    Dim preDV As String = Format(prdes, "0.00") 'Descuento
                     limpr = SendCmdToLast("GP-*" & preDV, 50)
                     System.Threading.Thread.Sleep(100)
                     If limpr = False Then
@@ -277,7 +277,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prRec > 0 Then 'Recargo
-                    Dim preRv As String = Format(CDbl(prRec), "0.00") 'Recargo
+                    Dim preRv As String = Format(prRec, "0.00") 'Recargo
                     limpr = SendCmdToLast("GP+*" & preRv, 50)
                     System.Threading.Thread.Sleep(100)
                     If limpr = False Then
@@ -482,7 +482,7 @@ Partial Public Class FiscalPrintres_Lannerel
                         End If
                     End If
                     If Monto > 0 Then
-                        Dim MontoD As String = Format(CDbl(Monto), "0.00")
+                        Dim MontoD As String = Format(Monto, "0.00")
                         limpr = SendCmdToLast("GP-*" & MontoD, 50)
                         System.Threading.Thread.Sleep(50)
                         If limpr = False Then
@@ -526,7 +526,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prdes > 0 Then 'descuento Total
-                    Dim preDV As String = Format(CDbl(prdes), "0.00")
+                    Dim preDV As String = Format(prdes, "0.00")
                     limpr = SendCmdToLast("GP-*" & preDV, 50)
                     System.Threading.Thread.Sleep(50)
                     If limpr = False Then
@@ -535,7 +535,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If prRec > 0 Then 'Recargo
-                    Dim prerv As String = Format(CDbl(prRec), "0.00")
+                    Dim prerv As String = Format(prRec, "0.00")
                     limpr = SendCmdToLast("GP+*" & prerv, 50)
                     System.Threading.Thread.Sleep(50)
                     If limpr = False Then
