@@ -201,7 +201,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If MontoRecargo > 0 Then
                     ' Both separators are removed, so 5 becomes "05,00" or "05.00" and then
                     ' "0500".
-                    Dim recargoBsLarg As String = Format(CDbl(MontoRecargo), "00.00")
+                    Dim recargoBsLarg As String = Format(MontoRecargo, "00.00")
                     Exit_Func = SendCmdToLast("p-" & Replace(Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                     Thread.Sleep(50)
                     If Exit_Func = False Then
@@ -277,7 +277,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prdes > 0 Then
                 ' The global discount goes as "p-" in the "00.00" form with both separators
                 ' stripped. A failure cancels the receipt.
-                Dim TOTDescBsLarg As String = Format(CDbl(prdes), "00.00")
+                Dim TOTDescBsLarg As String = Format(prdes, "00.00")
                 Exit_Func = SendCmdToLast("p-" & Replace(Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
@@ -290,7 +290,7 @@ Partial Public Class FiscalPrintres_Lannerel
             If prRec > 0 Then
                 ' The global surcharge goes as "p+": with a comma separator, 2.5 becomes "02,50"
                 ' and then "0250".
-                Dim TOTRecargoLarg As String = Format(CDbl(prRec), "00.00")
+                Dim TOTRecargoLarg As String = Format(prRec, "00.00")
                 Exit_Func = SendCmdToLast("p+" & Replace(Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
@@ -500,7 +500,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 If MontoRecargo > 0 Then
-                    Dim recargoBsLarg As String = Format(CDbl(MontoRecargo), "00.00")
+                    Dim recargoBsLarg As String = Format(MontoRecargo, "00.00")
                     Exit_Func = SendCmdToLast("p-" & Replace(Replace(recargoBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                     Thread.Sleep(50)
                     If Exit_Func = False Then
@@ -556,7 +556,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             'Imprime el descuento
             If prdes > 0 Then
-                Dim TOTDescBsLarg As String = Format(CDbl(prdes), "00.00")
+                Dim TOTDescBsLarg As String = Format(prdes, "00.00")
                 Exit_Func = SendCmdToLast("p-" & Replace(Replace(TOTDescBsLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
@@ -567,7 +567,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             'Imprime el Recargo
             If prRec > 0 Then
-                Dim TOTRecargoLarg As String = Format(CDbl(prRec), "00.00")
+                Dim TOTRecargoLarg As String = Format(prRec, "00.00")
                 Exit_Func = SendCmdToLast("p+" & Replace(Replace(TOTRecargoLarg, ",", "", 1, -1, CompareMethod.Binary), ".", "", 1, -1, CompareMethod.Binary), 50)
                 Thread.Sleep(50)
                 If Exit_Func = False Then
