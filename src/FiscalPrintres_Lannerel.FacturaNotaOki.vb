@@ -213,7 +213,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 If cep > 0 Then
                     ' Both separators are removed, so 5 becomes "05,00" or "05.00" and then
                     ' "0500".
-                    Str_Recargo = Format(CDbl(cep), "00.00")
+                    Str_Recargo = Format(cep, "00.00")
                     p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), ".", ""), 50)
                     System.Threading.Thread.Sleep(50)
                     If p = False Then BIO_CancelTR() : Return False
@@ -262,7 +262,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             If z > 0 Then
 
-                Dim d As String = Format(CDbl(z), "00.00")
+                Dim d As String = Format(z, "00.00")
                 p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False
@@ -273,7 +273,7 @@ Partial Public Class FiscalPrintres_Lannerel
             z = prRec
             If z > 0 Then
 
-                Dim d As String = Format(CDbl(z), "00.00")
+                Dim d As String = Format(z, "00.00")
                 p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
 
                 System.Threading.Thread.Sleep(50)
@@ -530,7 +530,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
 
                 If cep > 0 Then
-                    Str_Recargo = Format(CDbl(cep), "00.00")
+                    Str_Recargo = Format(cep, "00.00")
                     p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(Str_Recargo, ",", ""), ".", ""), 50)
                     System.Threading.Thread.Sleep(50)
                     If p = False Then BIO_CancelTR() : Return False
@@ -557,7 +557,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             If z > 0 Then
 
-                Dim d As String = Format(CDbl(z), "00.00")
+                Dim d As String = Format(z, "00.00")
                 p = SendCmdToLast("p-" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
                 System.Threading.Thread.Sleep(50)
                 If p = False Then BIO_CancelTR() : Return False
@@ -568,7 +568,7 @@ Partial Public Class FiscalPrintres_Lannerel
             z = prRec
             If z > 0 Then
 
-                Dim d As String = Format(CDbl(z), "00.00")
+                Dim d As String = Format(z, "00.00")
                 p = SendCmdToLast("p+" & Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Replace(d, ",", ""), ".", ""), 50)
 
                 System.Threading.Thread.Sleep(50)
