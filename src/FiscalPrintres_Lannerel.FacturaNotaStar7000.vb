@@ -222,7 +222,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' The item discount is sent straight after its item line, before that item's
                 ' comment lines.
                 If Descuento > 0 Then
-                    Dim txtTot As String = Format$(CDbl(Descuento), "0.00")
+                    Dim txtTot As String = Format$(Descuento, "0.00")
                     retInt = SendCmdToLast("GP-*" & txtTot, 50)
                     System.Threading.Thread.Sleep(50)
                     If retInt = False Then
@@ -298,7 +298,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             ' prdes and prRec are sent with two decimals, and only when positive.
             If prdes > 0 Then
-                Dim txtTot As String = Format$(CDbl(prdes), "0.00")
+                Dim txtTot As String = Format$(prdes, "0.00")
                 retInt = SendCmdToLast("GP-*" & txtTot, 50)
                 System.Threading.Thread.Sleep(50)
                 If retInt = False Then
@@ -308,7 +308,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0 Then
-                Dim txtTot As String = Format$(CDbl(prRec), "0.00")
+                Dim txtTot As String = Format$(prRec, "0.00")
                 retInt = SendCmdToLast("GP+*" & txtTot, 50)
                 System.Threading.Thread.Sleep(50)
                 If retInt = False Then
@@ -539,7 +539,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Loop
 
                 If Descuento > 0 Then 'Valor MontoxProdCant
-                    Dim txtTot As String = Format$(CDbl(Descuento), "0.00")
+                    Dim txtTot As String = Format$(Descuento, "0.00")
                     retInt = SendCmdToLast("GP-*" & txtTot, 50)
                     System.Threading.Thread.Sleep(50)
                     If retInt = False Then
@@ -589,7 +589,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prdes > 0 Then
-                Dim txtTot As String = Format$(CDbl(prdes), "0.00")
+                Dim txtTot As String = Format$(prdes, "0.00")
                 retInt = SendCmdToLast("GP-*" & txtTot, 50)
                 System.Threading.Thread.Sleep(50)
                 If retInt = False Then
@@ -599,7 +599,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0 Then
-                Dim txtTot As String = Format$(CDbl(prRec), "0.00")
+                Dim txtTot As String = Format$(prRec, "0.00")
                 retInt = SendCmdToLast("GP+*" & txtTot, 50)
                 System.Threading.Thread.Sleep(50)
                 If retInt = False Then
