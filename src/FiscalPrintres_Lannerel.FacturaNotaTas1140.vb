@@ -257,7 +257,7 @@ lasp:
                 ' The item discount from column 16 is sent right after its item line and
                 ' before that item's text lines. A failure cancels the receipt.
                 If pcon19 > 0 Then
-                    Dim pcom As String = Format(CDbl(pcon19), "0.00")
+                    Dim pcom As String = Format(pcon19, "0.00")
                     flg = SendCmdToLast("GP-*" & pcom, 50)
                     System.Threading.Thread.Sleep(10)
                     If flg = False Then
@@ -348,7 +348,7 @@ lasp:
             ''IMPRIME DESCUENTO 
 
             If prdes > 0 Then
-                Dim pco As String = Format(CDbl(prdes), "0.00")
+                Dim pco As String = Format(prdes, "0.00")
                 flg = SendCmdToLast("GP-*" & pco, 50)
                 System.Threading.Thread.Sleep(10)
                 If flg = False Then
@@ -361,7 +361,7 @@ lasp:
             ''IMPRIME RECARGO
 
             If prRec > 0 Then
-                Dim pco As String = Format(CDbl(prRec), "0.00")
+                Dim pco As String = Format(prRec, "0.00")
                 flg = SendCmdToLast("GP+*" & pco, 50)
                 System.Threading.Thread.Sleep(10)
                 If flg = False Then
@@ -634,7 +634,7 @@ lasp:
                 Loop
 
                 If pcon19 > 0 Then
-                    Dim pcom As String = Format(CDbl(pcon19), "0.00")
+                    Dim pcom As String = Format(pcon19, "0.00")
                     flg = SendCmdToLast("GP-*" & pcom, 50)
                     System.Threading.Thread.Sleep(50)
                     If flg = False Then
@@ -698,7 +698,7 @@ lasp:
 
             If prdes > 0 Then
 
-                Dim pco As String = Format(CDbl(prdes), "0.00")
+                Dim pco As String = Format(prdes, "0.00")
 
                 flg = SendCmdToLast("GP-*" & pco, 50)
 
@@ -716,7 +716,7 @@ lasp:
 
             If prRec > 0 Then
 
-                Dim pco As String = Format(CDbl(prRec), "0.00")
+                Dim pco As String = Format(prRec, "0.00")
 
                 flg = SendCmdToLast("GP+*" & pco, 50)
 
