@@ -156,7 +156,7 @@ Friend Function Tas_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, By
 
 
                 If iva100 > 0 Then
-                    Dim ivs As String = Format(CDbl(iva100), "0.00")
+                    Dim ivs As String = Format(iva100, "0.00")
                     miStatus = SendCmdToLast("GP-*" & ivs, 50)
                     Thread.Sleep(50)
                     If Not miStatus Then BIO_CancelTR() : Return False
@@ -208,14 +208,14 @@ Friend Function Tas_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, By
             End If
 
             If prdes > 0 Then
-                Dim ivs As String = Format(CDbl(prdes), "0.00")
+                Dim ivs As String = Format(prdes, "0.00")
                 miStatus = SendCmdToLast("GP-*" & ivs, 50)
                 Thread.Sleep(50)
                 If Not miStatus Then BIO_CancelTR() : Return False
             End If
 
             If prRec > 0 Then
-                Dim ivs As String = Format(CDbl(prRec), "0.00")
+                Dim ivs As String = Format(prRec, "0.00")
                 miStatus = SendCmdToLast("GP+*" & ivs, 50)
                 Thread.Sleep(50)
                 If Not miStatus Then BIO_CancelTR() : Return False
