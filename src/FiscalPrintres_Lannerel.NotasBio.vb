@@ -182,7 +182,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' The item discount is sent right after its item line and before that item's
                 ' comment lines.
                 If MiMonDes > 0 Then
-                    Dim NmMon As String = Format(CDbl(MiMonDes), "0.00")
+                    Dim NmMon As String = Format(MiMonDes, "0.00")
                     RespCmd = SendCmdToLast("GP-*" & NmMon, 50)
                     System.Threading.Thread.Sleep(50)
                     If RespCmd = False Then
@@ -239,7 +239,7 @@ Partial Public Class FiscalPrintres_Lannerel
             ' Overall discount (GP-*) and surcharge (GP+*) come after the item section, each with
             ' two decimals. Either failing cancels the note.
             If prdes > 0 Then
-                Dim NmMon As String = Format(CDbl(prdes), "0.00")
+                Dim NmMon As String = Format(prdes, "0.00")
                 RespCmd = SendCmdToLast("GP-*" & NmMon, 50)
                 System.Threading.Thread.Sleep(50)
                 If RespCmd = False Then
@@ -248,7 +248,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
             End If
             If prRec > 0 Then
-                Dim NmMon As String = Format(CDbl(prRec), "0.00")
+                Dim NmMon As String = Format(prRec, "0.00")
                 RespCmd = SendCmdToLast("GP+*" & NmMon, 50)
                 System.Threading.Thread.Sleep(50)
                 If RespCmd = False Then
@@ -465,7 +465,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
 
                 If MiMonDes > 0 Then
-                    Dim NmMon As String = Format(CDbl(MiMonDes), "0.00")
+                    Dim NmMon As String = Format(MiMonDes, "0.00")
                     RespCmd = SendCmdToLast("GP-*" & NmMon, 50)
                     System.Threading.Thread.Sleep(50)
                     If RespCmd = False Then
@@ -511,7 +511,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prdes > 0 Then
-                Dim NmMon As String = Format(CDbl(prdes), "0.00")
+                Dim NmMon As String = Format(prdes, "0.00")
                 RespCmd = SendCmdToLast("GP-*" & NmMon, 50)
                 System.Threading.Thread.Sleep(50)
                 If RespCmd = False Then
@@ -520,7 +520,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 End If
             End If
             If prRec > 0 Then
-                Dim NmMon As String = Format(CDbl(prRec), "0.00")
+                Dim NmMon As String = Format(prRec, "0.00")
                 RespCmd = SendCmdToLast("GP+*" & NmMon, 50)
                 System.Threading.Thread.Sleep(50)
                 If RespCmd = False Then
