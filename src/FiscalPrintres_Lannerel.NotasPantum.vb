@@ -209,7 +209,7 @@ Mandalinea:
                 ' The item discount is sent right after its item line, with two decimals. For
                 ' example 5 becomes "GP-*5.00". A rejected discount cancels the document.
                 If mpr > 0 Then
-                    Dim vppesd As String = Format(CDbl(mpr), "0.00")
+                    Dim vppesd As String = Format(mpr, "0.00")
                     vltm1 = SendCmdToLast("GP-*" & vppesd, 50)
                     System.Threading.Thread.Sleep(50)
                     If vltm1 = False Then
@@ -271,7 +271,7 @@ Mandalinea:
             ' The document-level discount and surcharge come after the "3" command. Each one
             ' cancels the document if rejected.
             If prdes > 0 Then
-                Dim vppesd As String = Format(CDbl(prdes), "0.00")
+                Dim vppesd As String = Format(prdes, "0.00")
                 vltm1 = SendCmdToLast("GP-*" & vppesd, 50)
                 System.Threading.Thread.Sleep(50)
                 If vltm1 = False Then
@@ -281,7 +281,7 @@ Mandalinea:
             End If
 
             If prRec > 0 Then
-                Dim vppesd As String = Format(CDbl(prRec), "0.00")
+                Dim vppesd As String = Format(prRec, "0.00")
                 vltm1 = SendCmdToLast("GP+*" & vppesd, 50)
                 System.Threading.Thread.Sleep(50)
                 If vltm1 = False Then
@@ -542,7 +542,7 @@ Mandalinea:
                 End If
 
                 If mpr > 0 Then
-                    Dim vppesd As String = Format(CDbl(mpr), "0.00")
+                    Dim vppesd As String = Format(mpr, "0.00")
                     vltm1 = SendCmdToLast("GP-*" & vppesd, 50)
                     System.Threading.Thread.Sleep(50)
                     If vltm1 = False Then
@@ -595,7 +595,7 @@ Mandalinea:
             End If
 
             If prdes > 0 Then
-                Dim vppesd As String = Format(CDbl(prdes), "0.00")
+                Dim vppesd As String = Format(prdes, "0.00")
                 vltm1 = SendCmdToLast("GP-*" & vppesd, 50)
                 System.Threading.Thread.Sleep(50)
                 If vltm1 = False Then
@@ -605,7 +605,7 @@ Mandalinea:
             End If
 
             If prRec > 0 Then
-                Dim vppesd As String = Format(CDbl(prRec), "0.00")
+                Dim vppesd As String = Format(prRec, "0.00")
                 vltm1 = SendCmdToLast("GP+*" & vppesd, 50)
                 System.Threading.Thread.Sleep(50)
                 If vltm1 = False Then
