@@ -385,14 +385,14 @@ Partial Public Class FiscalPrintres_Lannerel
             'Si existe porc de descuento
             If prdes > 0 Then
                 ' "00.00" pads to two integer digits, so 5 prints as "05.00".
-                Dim formatedM As String = Format(CDbl(prdes), "00.00")
+                Dim formatedM As String = Format(prdes, "00.00")
                 SendCmdToLast("800" & Left("DESCUENTO " & formatedM & Space(isizes), isizes - 18) & " " & Right(Space(17) & Mone.ToString & Format(Tot_Desc, "#,##0.00"), 17), 50)
 
             End If
 
             'Si existe porc de Recargo
             If prRec > 0 Then
-                Dim formatedM As String = Format(CDbl(prRec), "00.00")
+                Dim formatedM As String = Format(prRec, "00.00")
                 SendCmdToLast("800" & Left("RECARGO " & formatedM & Space(isizes), isizes - 18) & " " & Right(Space(17) & Mone.ToString & Format(Tot_Recargo, "#,##0.00"), 17), 50)
 
             End If
@@ -428,7 +428,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             ' The label takes one character less than on the other total lines to make room for
             ' the two spaces, which keeps the width at isizes.
-            SendCmdToLast(DatosT & Left("TOTAL " & Space(isizes), isizes - 19) & "  " & Right(Space(17) & Mone.ToString & Format(CDbl(TotalDoc), "#,##0.00"), 17), 50)
+            SendCmdToLast(DatosT & Left("TOTAL " & Space(isizes), isizes - 19) & "  " & Right(Space(17) & Mone.ToString & Format(TotalDoc, "#,##0.00"), 17), 50)
             'Cerrar voucher
             SendCmdToLast("800" & StrDup(isizes, "-"), 50)
             Comando = SendCmdToLast("810" & "   ", 50)
