@@ -169,7 +169,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' A numeric column 16 is sent as a percentage discount on the item just printed,
                 ' so 5 becomes "GP-*5.00".
                 If WIva > 0 Then
-                    Dim TxtWiva As String = Format(CDbl(WIva), "0.00")
+                    Dim TxtWiva As String = Format(WIva, "0.00")
                     respuesta = SendCmdToLast("GP-*" & TxtWiva, 50)
                     System.Threading.Thread.Sleep(50)
                     If respuesta = False Then BIO_CancelTR() : Return False
@@ -221,7 +221,7 @@ Partial Public Class FiscalPrintres_Lannerel
             ' The global discount and surcharge are percentages, and each is sent only when above
             ' zero.
             If prdes > 0 Then
-                Dim TansaDesc As String = Format(CDbl(prdes), "0.00")
+                Dim TansaDesc As String = Format(prdes, "0.00")
                 respuesta = SendCmdToLast("GP-*" & TansaDesc, 50)
                 System.Threading.Thread.Sleep(50)
                 If respuesta = False Then BIO_CancelTR() : Return False
@@ -229,7 +229,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0 Then
-                Dim TansaRec As String = Format(CDbl(prRec), "0.00")
+                Dim TansaRec As String = Format(prRec, "0.00")
 
                 respuesta = SendCmdToLast("GP+*" & TansaRec, 50)
                 System.Threading.Thread.Sleep(50)
@@ -407,7 +407,7 @@ Partial Public Class FiscalPrintres_Lannerel
                     End If
                 End If
                 If WIva > 0 Then
-                    Dim TxtWiva As String = Format(CDbl(WIva), "0.00")
+                    Dim TxtWiva As String = Format(WIva, "0.00")
                     respuesta = SendCmdToLast("GP-*" & TxtWiva, 50)
                     System.Threading.Thread.Sleep(50)
                     If respuesta = False Then BIO_CancelTR() : Return False
@@ -451,7 +451,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
             End If
             If prdes > 0 Then
-                Dim TansaDesc As String = Format(CDbl(prdes), "0.00")
+                Dim TansaDesc As String = Format(prdes, "0.00")
                 respuesta = SendCmdToLast("GP-*" & TansaDesc, 50)
                 System.Threading.Thread.Sleep(50)
                 If respuesta = False Then BIO_CancelTR() : Return False
@@ -459,7 +459,7 @@ Partial Public Class FiscalPrintres_Lannerel
             End If
 
             If prRec > 0 Then
-                Dim TansaRec As String = Format(CDbl(prRec), "0.00")
+                Dim TansaRec As String = Format(prRec, "0.00")
 
                 respuesta = SendCmdToLast("GP+*" & TansaRec, 50)
                 System.Threading.Thread.Sleep(50)
