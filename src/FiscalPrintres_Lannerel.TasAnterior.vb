@@ -147,7 +147,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
 
                     If mon_Desc > 0 Then
-                        Dim dsc1 As String = Format(CDbl(mon_Desc), "00.00")
+                        Dim dsc1 As String = Format(mon_Desc, "00.00")
                         ' Only commas are removed from the "00.00" text, so the result depends
                         ' on the culture's decimal separator: with a comma separator a
                         ' discount of 5 is sent as "0500".
@@ -214,7 +214,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
-                    Dim ddes As String = Format(CDbl(prdes), "00.00")
+                    Dim ddes As String = Format(prdes, "00.00")
                     Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
@@ -226,7 +226,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
-                    Dim rrec As String = Format(CDbl(prRec), "00.00")
+                    Dim rrec As String = Format(prRec, "00.00")
                     Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
@@ -436,7 +436,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
 
                     If mon_Desc > 0 Then
-                        Dim dsc1 As String = Format(CDbl(mon_Desc), "00.00")
+                        Dim dsc1 As String = Format(mon_Desc, "00.00")
                         Resultado = SendCmdToLast("p-" & Replace(Replace(dsc1, ",", ""), ".", ""), 50)
                         Thread.Sleep(50)
                         If Resultado = False Then
@@ -487,7 +487,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 'SE EJECUTA EL DESCUENTO
                 If prdes > 0 Then
-                    Dim ddes As String = Format(CDbl(prdes), "00.00")
+                    Dim ddes As String = Format(prdes, "00.00")
                     Resultado = SendCmdToLast("p-" & Replace(Replace(ddes, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
@@ -499,7 +499,7 @@ Partial Public Class FiscalPrintres_Lannerel
 
                 'SE EJECUTA EL RECARGO
                 If prRec > 0 Then
-                    Dim rrec As String = Format(CDbl(prRec), "00.00")
+                    Dim rrec As String = Format(prRec, "00.00")
                     Resultado = SendCmdToLast("p+" & Replace(Replace(rrec, ",", ""), ".", ""), 50)
                     Thread.Sleep(50)
                     If Resultado = False Then
