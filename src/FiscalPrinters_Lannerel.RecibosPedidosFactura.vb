@@ -138,7 +138,7 @@ Partial Public Class FiscalPrinters_Lannerel
 
         Dim isvalid As Boolean = False
 
-        Dim ig189 As String
+        Dim marcaGravado As String
         Dim precio1 As Double, descuen As Double
 
         LANNEREL_Iniciopts()
@@ -205,9 +205,9 @@ Partial Public Class FiscalPrinters_Lannerel
                 ' Every rate other than exempt, the 0% entry included, is tagged "(G)".
                 Select Case alicuot
                     Case "(E)"
-                        ig189 = "(E)"
+                        marcaGravado = "(E)"
                     Case Else
-                        ig189 = "(G)"
+                        marcaGravado = "(G)"
                 End Select
 
 
@@ -220,17 +220,17 @@ Partial Public Class FiscalPrinters_Lannerel
                     ' tax tag and two 14-wide money columns take 35 more, leaving isizes - 44 for
                     ' the description: 36 characters at isizes 80.
                     If isizes > 77 Then
-                        LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(9) & My_Formati(gr.Item(0, i).Value, 3, 0), 9) & " " & Microsoft.VisualBasic.Left(Varc.ToUpper & Microsoft.VisualBasic.Space(isizes - +44), isizes - +44) & " " & ig189 & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(14) & Microsoft.VisualBasic.Format(precio1, "#,##0.00"), 14) & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(14) & Microsoft.VisualBasic.Format(linea, "#,##0.00"), 14))
+                        LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(9) & My_Formati(gr.Item(0, i).Value, 3, 0), 9) & " " & Microsoft.VisualBasic.Left(Varc.ToUpper & Microsoft.VisualBasic.Space(isizes - +44), isizes - +44) & " " & marcaGravado & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(14) & Microsoft.VisualBasic.Format(precio1, "#,##0.00"), 14) & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(14) & Microsoft.VisualBasic.Format(linea, "#,##0.00"), 14))
                     Else
                         ' The narrow layout keeps 22 columns for the tag and a 17-wide amount, so
                         ' at isizes 40 the description is cut to 18. Quantity 1 prints on one
                         ' line; any other quantity adds a "qty x price" line and shows the line
                         ' total.
                         If CDbl(gr.Item(0, i).Value) = 1 Then
-                            LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left(Varc & Microsoft.VisualBasic.Space(isizes), isizes - +22) & " " & ig189 & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & Mone.ToString & Microsoft.VisualBasic.Format(precio1, "#,##0.00"), 17))
+                            LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left(Varc & Microsoft.VisualBasic.Space(isizes), isizes - +22) & " " & marcaGravado & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & Mone.ToString & Microsoft.VisualBasic.Format(precio1, "#,##0.00"), 17))
                         Else
                             LANNEREL_SendItemDocNofiscal("", My_Formati(gr.Item(0, i).Value, 3, 0) & " x " & Mone.ToString & Microsoft.VisualBasic.Format(precio1, "#,##0.00"))
-                            LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left(Varc & Microsoft.VisualBasic.Space(isizes), isizes - +22) & " " & ig189 & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & Mone.ToString & Microsoft.VisualBasic.Format(linea, "#,##0.00"), 17))
+                            LANNEREL_SendItemDocNofiscal("", Microsoft.VisualBasic.Left(Varc & Microsoft.VisualBasic.Space(isizes), isizes - +22) & " " & marcaGravado & " " & Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Space(17) & Mone.ToString & Microsoft.VisualBasic.Format(linea, "#,##0.00"), 17))
                         End If
                     End If
                 End If
