@@ -114,8 +114,7 @@ Partial Public Class Gastos
         Dim BuleMsg As Short
         BuleMsg = MsgBox("¿Desea eliminar este Gasto / Servicio? " & vbNewLine & "Referencia: " & Dbcompra.Item(0, Slrow).Value & " - Numero # " & Dbcompra.Item(2, Slrow).Value, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Eliminar registro")
 
-        ' MsgBox returns 7 when the user answers No.
-        If BuleMsg = 7 Then Exit Sub
+        If BuleMsg = vbNo Then Exit Sub
 
         ' Withholdings are checked before payments, and both checks run before the permission
         ' prompt in Seguro, so an entry with linked records is refused without asking for
@@ -276,7 +275,7 @@ Partial Public Class Gastos
 
         RessBalde = MsgBox("¿Desea ejecutar esta función de ajuste Referencias incorrectas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Ajustar registros")
 
-        If RessBalde = 7 Then Exit Sub
+        If RessBalde = vbNo Then Exit Sub
 
         ' HrespA is cleared first so an earlier True value cannot carry over; only Seguro setting
         ' it again lets the adjustment run.
@@ -470,7 +469,7 @@ Partial Public Class Gastos
                 Exit Sub
             Else
                 Dim RessBalde As Short = MsgBox("Los gastos de Contado o Credito pudiesen tener pagos y abonos previos, si modifica este gasto no se modificaran los pagos o movimientos previos del mismo, ¿desea continuar a pesar de la advertencia?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Gasto a eliminar con posible pago previo")
-                If RessBalde = 7 Then Exit Sub
+                If RessBalde = vbNo Then Exit Sub
             End If
         End If
 
