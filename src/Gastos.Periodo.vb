@@ -112,7 +112,7 @@ Partial Public Class Gastos
     '6 Yes
     '7 No
     '//////////////////////////
-    If R = 7 Then Exit Sub
+    If R = vbNo Then Exit Sub
     ' Clears the entry first, then returns to the first tab and disables the buttons that need an
     ' expense in progress.
     LIMPIAR_tODOS()
