@@ -45,7 +45,7 @@ Partial Public Class empleados
         End If
 
         If MsgBox("¿Desea Procesar el pago " & cmbperiodo.Text & " a " & Microsoft.VisualBasic.Left(txtnombre.Text, 30) & ", Por " & Mone.ToString & lblapagar.Text & vbNewLine & "Periodo Desde (" & deldate.Text & ") hasta (" & aldate.Text & ")?", _
-                  MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Procesar Pago") = 7 Then Exit Sub
+                  MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Procesar Pago") = vbNo Then Exit Sub
         txtperiodoAntes.Text = "Del " & deldate.Text & " Al " & aldate.Text
         TXTPERIODITO.Text = Val(lblperiodo.Text) ' para mientras 10-10-2015
         txtFechaPeriA.Text = aldate.Text
