@@ -336,13 +336,13 @@ Partial Public Class empleados
 
             ' The RIF is escaped before it is placed inside the quoted SQL literal.
             If CrearVarios("DELETE FROM employes where emrif ='" + MySqlHelper.EscapeString(Me.txtrif.Text) + "'", 0) = True Then
-                MsgBox("¡Empleado Eliminado Satisfactoriamente!", 64, "Eliminación de Empleados")
+                MsgBox("¡Empleado Eliminado Satisfactoriamente!", MsgBoxStyle.Information, "Eliminación de Empleados")
                 FindEmploy(Me.txtrif.Text)
                 Listar_Empleados("")
                 Iconosact(False)
                 tlnuevoemp.Enabled = True
             Else
-                MsgBox("¡Petición no realizada!", 64, "Error al Eliminar")
+                MsgBox("¡Petición no realizada!", MsgBoxStyle.Information, "Error al Eliminar")
             End If
 
         End If
