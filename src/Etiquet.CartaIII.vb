@@ -383,7 +383,7 @@ Partial Public Class Etiquet
 
             ' Column 3 holds the number of copies for the row, and PorActual counts the copies
             ' already printed. With 3 copies, PorActual goes 0, 1, 2 and then the next row starts.
-            If PorActual >= CDbl(Val(Db1.Item(3, linea).Value)) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1 'aumentamos la linea
                 PorActual = 0
             Else
