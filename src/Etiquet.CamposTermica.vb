@@ -280,7 +280,7 @@ Partial Public Class Etiquet
             ' Column 3 holds how many copies of the row to print. PorActual counts the copies
             ' already done, and the form moves to the next row only after the last one. For
             ' example, a quantity of 3 prints at PorActual 0, 1 and 2, then linea advances.
-            If PorActual >= (CDbl(Val(Db1(3, linea).Value)) - 1) Then
+            If PorActual >= (Val(Db1(3, linea).Value) - 1) Then
                 linea += 1 : PorActual = 0
             Else
                 PorActual += 1
