@@ -10,14 +10,14 @@ Partial Public Class Etiquet
     Private Sub Rms7(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
         Dim marginleft As Integer = 2
         Dim margintop As Integer = 2
-        Dim dt As New StringFormat
+        Dim formatoTexto As New StringFormat
         ' NoClip lets text that does not fit its rectangle still be drawn outside it.
-        Dim st As New StringFormat(StringFormatFlags.NoClip)
-        Dim stl As New StringFormat(StringFormatFlags.NoClip)
-        Dim css As Font = New Font("Arial", 8, FontStyle.Regular)
-        dt.Alignment = StringAlignment.Far
-        st.Alignment = StringAlignment.Center
-        stl.Alignment = StringAlignment.Near
+        Dim formatoTextoCentrado As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoIzquierdo As New StringFormat(StringFormatFlags.NoClip)
+        Dim fuente As Font = New Font("Arial", 8, FontStyle.Regular)
+        formatoTexto.Alignment = StringAlignment.Far
+        formatoTextoCentrado.Alignment = StringAlignment.Center
+        formatoTextoIzquierdo.Alignment = StringAlignment.Near
         Dim vi As Double
         Dim oi As String = Me.txtprex.Text & " " & Me.lblhidemoneda.Text
         Dim simb As String
@@ -51,11 +51,11 @@ Partial Public Class Etiquet
             Do While Val(Db1.Item(3, linea).Value) < 1 : linea += 1 : Loop
             If Me.chktitulo.CheckState = CheckState.Checked Then
                 Dim tif As Integer = Val(Me.nuoferta.Value)
-                css.Dispose()
-                css = New Font("Arial", tif, FontStyle.Bold)
+                fuente.Dispose()
+                fuente = New Font("Arial", tif, FontStyle.Bold)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth, tif)
-                ev.Graphics.DrawString(Me.txtmensoferta.Text, css, Brushes.Black, rectx, stl)
-                margintop += css.GetHeight(ev.Graphics)
+                ev.Graphics.DrawString(Me.txtmensoferta.Text, fuente, Brushes.Black, rectx, formatoTextoIzquierdo)
+                margintop += fuente.GetHeight(ev.Graphics)
 
             End If
 
@@ -163,18 +163,18 @@ Partial Public Class Etiquet
             If Me.chkl2.CheckState = CheckState.Checked Then lbx(1) = txtli2.Text : sibx(1) = nu2.Value
             If Me.chkl3.CheckState = CheckState.Checked Then lbx(2) = txtli3.Text : sibx(2) = nu3.Value
 
-            ' css still holds the last font set, so this height follows the title font, the
+            ' fuente still holds the last font set, so this height follows the title font, the
             ' initial 8-point font, or the font left over from the previous label.
-            Dim heightRow As Integer = css.GetHeight(ev.Graphics) * 2
+            Dim heightRow As Integer = fuente.GetHeight(ev.Graphics) * 2
 
             If Me.chkdatos.CheckState = CheckState.Checked Then
-                css.Dispose()
-                css = New Font("Arial", CInt(Val(Me.NuDatosEmpresa.Value)), FontStyle.Regular)
+                fuente.Dispose()
+                fuente = New Font("Arial", CInt(Val(Me.NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rectx As New Rectangle(marginleft, margintop, Vwidth - 10, heightRow)
-                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, css, Brushes.Black, rectx, stl)
+                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fuente, Brushes.Black, rectx, formatoTextoIzquierdo)
                 ' Advances two lines to match heightRow, leaving room for the name and tax number
                 ' to wrap.
-                margintop += css.GetHeight(ev.Graphics) * 2
+                margintop += fuente.GetHeight(ev.Graphics) * 2
 
             End If
             ' These fields are Short, so Vwidth - 20 must fit in a Short.
@@ -250,13 +250,13 @@ Partial Public Class Etiquet
                     ' The font size comes from the slot's NumericUpDown, rounded to Integer. Font
                     ' throws ArgumentException for a size of zero or less, so checked slots need a
                     ' positive size.
-                    css.Dispose()
-                    css = New Font("Arial", sibx(c), FStyle)
+                    fuente.Dispose()
+                    fuente = New Font("Arial", sibx(c), FStyle)
                     If Not p Then
 
-                        Dim rectx As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                        ev.Graphics.DrawString(msg.ToString, css, Brushes.Black, rectx, stl)
-                        margintop += css.GetHeight(ev.Graphics)
+                        Dim rectx As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                        ev.Graphics.DrawString(msg.ToString, fuente, Brushes.Black, rectx, formatoTextoIzquierdo)
+                        margintop += fuente.GetHeight(ev.Graphics)
                     Else
 
                         ' Each price block prints an optional quantity heading, the price, and the
@@ -265,18 +265,18 @@ Partial Public Class Etiquet
                         If Spr1 <> "" Then
 
 
-                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(Spr1, css, Brushes.Black, recti, stl)
+                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                            ev.Graphics.DrawString(Spr1, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
 
                             If mprx <> "" Then
 
 
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                                ev.Graphics.DrawString(mprx, css, Brushes.Black, recti, stl)
-                                margintop += css.GetHeight(ev.Graphics)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(mprx, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
+                                margintop += fuente.GetHeight(ev.Graphics)
                             End If
-                            margintop += css.GetHeight(ev.Graphics) + 5
+                            margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
 
                         End If
@@ -285,21 +285,21 @@ Partial Public Class Etiquet
                         If Spr2 <> "" Then
 
 
-                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             If pbj(0) <> "" Then
-                                ev.Graphics.DrawString(pbj(0), css, Brushes.Black, recti, stl)
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(pbj(0), fuente, Brushes.Black, recti, formatoTextoIzquierdo)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             End If
-                            ev.Graphics.DrawString(Spr2.ToString, css, Brushes.Black, recti, stl)
+                            ev.Graphics.DrawString(Spr2.ToString, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
                             If dey1 <> "" Then
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                                ev.Graphics.DrawString(dey1, css, Brushes.Black, recti, stl)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(dey1, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
 
                             End If
 
-                            margintop += css.GetHeight(ev.Graphics) + 5
+                            margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
                         End If
 
@@ -309,61 +309,61 @@ Partial Public Class Etiquet
                         If Spr3 <> "" Then
 
 
-                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             If pbj(1) <> "" Then
-                                ev.Graphics.DrawString(pbj(1), css, Brushes.Black, recti, stl)
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(pbj(1), fuente, Brushes.Black, recti, formatoTextoIzquierdo)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             End If
-                            ev.Graphics.DrawString(Spr3, css, Brushes.Black, recti, stl)
+                            ev.Graphics.DrawString(Spr3, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
                             If mpry <> "" Then
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                                ev.Graphics.DrawString(mpry, css, Brushes.Black, recti, stl)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(mpry, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
 
                             End If
 
-                            margintop += css.GetHeight(ev.Graphics) + 5
+                            margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
                         End If
                         'precio Pack.
                         If Spr4 <> "" Then
-                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             If pbj(3) <> "" Then
-                                ev.Graphics.DrawString(pbj(3), css, Brushes.Black, recti, stl)
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(pbj(3), fuente, Brushes.Black, recti, formatoTextoIzquierdo)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             End If
 
-                            ev.Graphics.DrawString(Spr4, css, Brushes.Black, recti, stl)
+                            ev.Graphics.DrawString(Spr4, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
                             If dep1 <> "" Then
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                                ev.Graphics.DrawString(dep1, css, Brushes.Black, recti, stl)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(dep1, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
                             End If
 
-                            margintop += css.GetHeight(ev.Graphics) + 5
+                            margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
                         End If
 
                         'Spr5.
                         If Spr5 <> "" Then
 
-                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                            Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             If pbj(2) <> "" Then
-                                ev.Graphics.DrawString(pbj(2), css, Brushes.Black, recti, stl)
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(pbj(2), fuente, Brushes.Black, recti, formatoTextoIzquierdo)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             End If
-                            ev.Graphics.DrawString(Spr5, css, Brushes.Black, recti, stl)
+                            ev.Graphics.DrawString(Spr5, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
                             If dey2 <> "" Then
-                                margintop += css.GetHeight(ev.Graphics)
-                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, css.GetHeight(ev.Graphics))
-                                ev.Graphics.DrawString(dey2, css, Brushes.Black, recti, stl)
+                                margintop += fuente.GetHeight(ev.Graphics)
+                                recti = New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                                ev.Graphics.DrawString(dey2, fuente, Brushes.Black, recti, formatoTextoIzquierdo)
 
                             End If
 
-                            margintop += css.GetHeight(ev.Graphics) + 5
+                            margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
                         End If
 
@@ -373,8 +373,8 @@ Partial Public Class Etiquet
                 End If
             Next
             If Me.chkfecha.CheckState = CheckState.Checked Then
-                css.Dispose()
-                css = New Font("Arial", CInt(Val(Me.NuFecha.Value)), FontStyle.Regular)
+                fuente.Dispose()
+                fuente = New Font("Arial", CInt(Val(Me.NuFecha.Value)), FontStyle.Regular)
                 Dim Fex As String = ""
                 ' Takes the first 10 characters of column 5. An empty string falls back to
                 ' Main.LblFecaja.Text.
@@ -384,9 +384,9 @@ Partial Public Class Etiquet
                 Else
                     Fex = Main.LblFecaja.Text
                 End If
-                Dim rectx As New Rectangle(marginleft, margintop, Vwidth, css.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(Fex, css, Brushes.Black, rectx, stl)
-                margintop += css.GetHeight(ev.Graphics)
+                Dim rectx As New Rectangle(marginleft, margintop, Vwidth, fuente.GetHeight(ev.Graphics))
+                ev.Graphics.DrawString(Fex, fuente, Brushes.Black, rectx, formatoTextoIzquierdo)
+                margintop += fuente.GetHeight(ev.Graphics)
 
             End If
             ' Column 3 holds the copy count for the row, and PorActual counts copies already
@@ -400,7 +400,7 @@ Partial Public Class Etiquet
             Me.ItemsImpresos += 1
             Me.ItemsActuales += 1
         End While
-        css.Dispose()
+        fuente.Dispose()
         If Me.ItemsImpresos >= Me.maximoTotal Then
             ' Counters reset so a later print job starts from zero. linea and PorActual are not
             ' reset here.
