@@ -17,20 +17,20 @@ Partial Public Class Etiquet
         Dim X As Integer = 2
         Dim Y As Integer = 2
 
-        Dim ospf5 As New StringFormat
+        Dim formatoTexto As New StringFormat
         ' NoClip lets text overflow its rectangle, so a font taller than the rectangle height
         ' still prints in full.
-        Dim ospf4 As New StringFormat(StringFormatFlags.NoClip)
-        Dim ospf3 As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoCentrado As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoIzquierdo As New StringFormat(StringFormatFlags.NoClip)
         Dim StdF As New Font("Arial", 8, FontStyle.Regular)
         Dim depX As Integer
-        'dpf5 ---> justificado derecha
-        'dpf4 ---> justificado centrado
-        'dpf3 ---> justificado izquierda
+        'formatoTexto ---> justificado derecha
+        'formatoTextoCentrado ---> justificado centrado
+        'formatoTextoIzquierdo ---> justificado izquierda
 
-        ospf5.Alignment = StringAlignment.Far
-        ospf4.Alignment = StringAlignment.Center
-        ospf3.Alignment = StringAlignment.Near
+        formatoTexto.Alignment = StringAlignment.Far
+        formatoTextoCentrado.Alignment = StringAlignment.Center
+        formatoTextoIzquierdo.Alignment = StringAlignment.Near
         Dim mprecio As String
         Dim miva As Double = 0
         Dim mstr1 As String
@@ -55,7 +55,7 @@ Partial Public Class Etiquet
                 StdF = New Font("Arial", sizeoferta, FontStyle.Bold)
 
                 Dim printRect As New Rectangle(X, Y, Vwidth, sizeoferta)
-                ev.Graphics.DrawString(txtmensoferta.Text, StdF, Brushes.Black, printRect, ospf3)
+                ev.Graphics.DrawString(txtmensoferta.Text, StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                 ' The title reserves three line heights of its own font, not one.
                 Y = Y + (StdF.GetHeight(ev.Graphics) * (3))
             End If
@@ -160,7 +160,7 @@ Partial Public Class Etiquet
                 StdF.Dispose()
                 StdF = New Font("Arial", sizelineas, FontStyle.Regular)
                 Dim printRect As New Rectangle(X, Y, Vwidth - 10, depX)
-                ev.Graphics.DrawString(NombreEmpresa.ToString() & " " & RifEmpresa.ToString(), StdF, Brushes.Black, printRect, ospf3)
+                ev.Graphics.DrawString(NombreEmpresa.ToString() & " " & RifEmpresa.ToString(), StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                 Y = Y + (StdF.GetHeight(ev.Graphics) * (2))
             End If
 
@@ -241,25 +241,25 @@ Partial Public Class Etiquet
                     StdF = New Font("Arial", mval(I), fstyle)
                     Dim printRect As New Rectangle(X, Y, Vwidth - 10, StdF.GetHeight(ev.Graphics))
 
-                    ev.Graphics.DrawString(StrTemp.ToString, StdF, Brushes.Black, printRect, ospf3)
+                    ev.Graphics.DrawString(StrTemp.ToString, StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                     Y = Y + StdF.GetHeight(ev.Graphics)
                     If lprecio = True Then
                         If mprecio1.Length > 0 Then
                             printRect = New Rectangle(X, Y, Vwidth - 10, StdF.GetHeight(ev.Graphics))
                             ev.Graphics.DrawString(mprecio1, StdF,
-                                                   Brushes.Black, printRect, ospf3)
+                                                   Brushes.Black, printRect, formatoTextoIzquierdo)
                             Y = Y + StdF.GetHeight(ev.Graphics)
                         End If
 
                         If mprecio2.Length > 0 Then
                             printRect = New Rectangle(X, Y, Vwidth - 10, StdF.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(mprecio2, StdF, Brushes.Black, printRect, ospf3)
+                            ev.Graphics.DrawString(mprecio2, StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                             Y = Y + StdF.GetHeight(ev.Graphics)
                         End If
 
                         If mprecio3.Length > 0 Then
                             printRect = New Rectangle(X, Y, Vwidth - 10, StdF.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(mprecio3, StdF, Brushes.Black, printRect, ospf3)
+                            ev.Graphics.DrawString(mprecio3, StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                             Y = Y + StdF.GetHeight(ev.Graphics)
                         End If
                     End If 'lprecio = true
@@ -285,7 +285,7 @@ Partial Public Class Etiquet
                 StrTemp.Append(GetLaFechaAqui(mfechac))
                 Dim printRect As New Rectangle(X, Y, Vwidth, StdF.GetHeight(ev.Graphics))
 
-                ev.Graphics.DrawString(StrTemp.ToString, StdF, Brushes.Black, printRect, ospf3)
+                ev.Graphics.DrawString(StrTemp.ToString, StdF, Brushes.Black, printRect, formatoTextoIzquierdo)
                 Y = Y + StdF.GetHeight(ev.Graphics)
             End If
             'final de etiqueta
