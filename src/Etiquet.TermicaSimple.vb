@@ -10,13 +10,13 @@ Partial Public Class Etiquet
     Private Sub Term1(ByVal sender As System.Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         Dim x As Integer = 0
         Dim y As Integer = 0
-        Dim stringForCustomer As New StringFormat
-        Dim stringFormat As New StringFormat(StringFormatFlags.NoClip)
-        Dim stringFormat2 As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTexto As New StringFormat
+        Dim formatoTextoCentrado As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoIzquierdo As New StringFormat(StringFormatFlags.NoClip)
         Dim fontfor As New Font("Arial", 8, FontStyle.Regular)
-        stringForCustomer.Alignment = StringAlignment.Far
-        stringFormat.Alignment = StringAlignment.Center
-        stringFormat2.Alignment = StringAlignment.Near
+        formatoTexto.Alignment = StringAlignment.Far
+        formatoTextoCentrado.Alignment = StringAlignment.Center
+        formatoTextoIzquierdo.Alignment = StringAlignment.Near
         ' Horizontal start of every label; the Integer assignment rounds it.
         x = (103.935 - (Vwidth / 2.2))
 
@@ -116,7 +116,7 @@ Partial Public Class Etiquet
                 fontfor.Dispose()
                 fontfor = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontfor, Brushes.Black, rec1, stringFormat)
+                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontfor, Brushes.Black, rec1, formatoTextoCentrado)
                 y = y + fontfor.GetHeight(ev.Graphics)
             End If
 
@@ -178,7 +178,7 @@ Partial Public Class Etiquet
             'primera linea
             Dim mediot As String
             Dim mediod As String
-            Dim Weirder As FontStyle
+            Dim estilo As FontStyle
             ' These locals have no initializer, so on each pass of the loop they keep the previous
             ' label's values.
             Dim lineaPrecio As Short
@@ -189,28 +189,28 @@ Partial Public Class Etiquet
                     ' Length = 0 empties the builder reused for every text line.
                     chl.Length = 0
                     chl.Append(Db1.Item(0, linea).Value)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli1.Text = "Descripción" Then
                     chl.Length = 0
                     ' Description and reference are cut to 30 characters.
                     chl.Append(Microsoft.VisualBasic.Left(Db1.Item(1, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli1.Text = "Referencia" Then
                     chl.Length = 0
                     chl.Append("Ref: " & Microsoft.VisualBasic.Left(Db1.Item(4, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli1.Text = "Precio" Then
                     chl.Length = 0
                     chl.Append(linea3)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     mediot = linea2
                     mediod = linea1
                     lineaPrecio = 1
                 End If
                 fontfor.Dispose()
-                fontfor = New Font("Arial", NuLinea1.Value, Weirder)
+                fontfor = New Font("Arial", NuLinea1.Value, estilo)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
+                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, formatoTextoCentrado)
                 y = y + fontfor.GetHeight(ev.Graphics)
 
                 ' Under the price line the tax-inclusive total prints in the same font, only when
@@ -218,7 +218,7 @@ Partial Public Class Etiquet
                 If lineaPrecio = 1 Then
                     If mediod.Length > 0 Then
                         Dim mer As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, stringFormat)
+                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, formatoTextoCentrado)
                         y = y + fontfor.GetHeight(ev.Graphics)
                     End If
 
@@ -232,33 +232,33 @@ Partial Public Class Etiquet
                 If txtli2.Text = "Codigo" Then
                     chl.Length = 0
                     chl.Append(Db1.Item(0, linea).Value)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli2.Text = "Descripción" Then
                     chl.Length = 0
                     chl.Append(Microsoft.VisualBasic.Left(Db1.Item(1, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli2.Text = "Referencia" Then
                     chl.Length = 0
                     chl.Append("Ref: " & Microsoft.VisualBasic.Left(Db1.Item(4, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli2.Text = "Precio" Then
                     chl.Length = 0
                     chl.Append(linea3)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     mediot = linea2
                     mediod = linea1
                     lineaPrecio = 2
                 End If
                 fontfor.Dispose()
-                fontfor = New Font("Arial", nu2.Value, Weirder)
+                fontfor = New Font("Arial", nu2.Value, estilo)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
+                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, formatoTextoCentrado)
                 y = y + fontfor.GetHeight(ev.Graphics)
 
                 If lineaPrecio = 2 Then
                     If mediod.Length > 0 Then
                         Dim mer As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, stringFormat)
+                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, formatoTextoCentrado)
                         y = y + fontfor.GetHeight(ev.Graphics)
                     End If
 
@@ -271,35 +271,35 @@ Partial Public Class Etiquet
                 If txtli3.Text = "Codigo" Then
                     chl.Length = 0
                     chl.Append(Db1.Item(0, linea).Value)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli3.Text = "Descripción" Then
                     chl.Length = 0
                     chl.Append(Microsoft.VisualBasic.Left(Db1.Item(1, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli3.Text = "Referencia" Then
                     chl.Length = 0
                     chl.Append("Ref: " & Microsoft.VisualBasic.Left(Db1.Item(4, linea).Value, 30))
-                    Weirder = FontStyle.Regular
+                    estilo = FontStyle.Regular
 
                 ElseIf txtli3.Text = "Precio" Then
                     chl.Length = 0
                     chl.Append(linea3)
-                    Weirder = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     mediot = linea2
                     mediod = linea1
                     lineaPrecio = 3
 
                 End If
                 fontfor.Dispose()
-                fontfor = New Font("Arial", nu3.Value, Weirder)
+                fontfor = New Font("Arial", nu3.Value, estilo)
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
+                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, formatoTextoCentrado)
                 y = y + fontfor.GetHeight(ev.Graphics)
 
                 If lineaPrecio = 3 Then
                     If mediod.Length > 0 Then
                         Dim mer As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, stringFormat)
+                        ev.Graphics.DrawString(mediod, fontfor, Brushes.Black, mer, formatoTextoCentrado)
                         y = y + fontfor.GetHeight(ev.Graphics)
                     End If
 
@@ -321,7 +321,7 @@ Partial Public Class Etiquet
                 chl.Length = 0
                 chl.Append(GetLaFechaAqui(whichdate))
                 Dim rec1 As New Rectangle(x, y, Vwidth - 10, fontfor.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, stringFormat)
+                ev.Graphics.DrawString(chl.ToString, fontfor, Brushes.Black, rec1, formatoTextoCentrado)
                 y = y + fontfor.GetHeight(ev.Graphics)
             End If
 
