@@ -14,7 +14,7 @@ Partial Public Class Etiquet
         Dim IXX2 As Integer = 0
 
 
-        Dim ahora As New StringFormat
+        Dim derecha As New StringFormat
         ' NoClip lets text wider or taller than its one-line rectangle spill past it instead of
         ' being cut off.
         Dim centro As New StringFormat(StringFormatFlags.NoClip)
@@ -22,7 +22,7 @@ Partial Public Class Etiquet
         Dim xFont As New Font("Arial", 8, FontStyle.Regular)
 
 
-        ahora.Alignment = StringAlignment.Far
+        derecha.Alignment = StringAlignment.Far
         centro.Alignment = StringAlignment.Center
         izquierda.Alignment = StringAlignment.Near
 
