@@ -20,18 +20,18 @@ Partial Public Class Etiquet
 
         Dim yza As Double 'Variable para almacenarel Iva
 
-        Dim centerofstring As New StringFormat
-        Dim centerofstring2 As New StringFormat(StringFormatFlags.NoClip)
-        Dim centerofstring3 As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTexto As New StringFormat
+        Dim formatoTextoCentrado As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoIzquierdo As New StringFormat(StringFormatFlags.NoClip)
         Dim font1 As New Font("Arial", 8, FontStyle.Regular)
 
-        centerofstring.Alignment = StringAlignment.Far
-        centerofstring2.Alignment = StringAlignment.Center
-        centerofstring3.Alignment = StringAlignment.Near
+        formatoTexto.Alignment = StringAlignment.Far
+        formatoTextoCentrado.Alignment = StringAlignment.Center
+        formatoTextoIzquierdo.Alignment = StringAlignment.Near
 
         Dim PreVenta As String = txtprex.Text & " " & lblhidemoneda.Text
         Dim iniciodatos As Integer
-        Dim fentonyogo As FontStyle
+        Dim estilo As FontStyle
         Dim sal As Int16
 
         ' maxItems caps the labels on one page and maximoTotal caps the whole job. ItemsImpresos
@@ -137,7 +137,7 @@ Partial Public Class Etiquet
                 font1 = New Font("Arial", CInt(Val(NuDatosEmpresa.Value)), FontStyle.Regular)
                 Dim rect As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
 
-                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, font1, Brushes.Black, rect, centerofstring2)
+                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, font1, Brushes.Black, rect, formatoTextoCentrado)
 
                 iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
             End If
@@ -223,7 +223,7 @@ Partial Public Class Etiquet
                 templine.Length = 0
                 templine.Append(GetLaFechaAqui(stringconfecha))
                 Dim rectfecha As New Rectangle(x + logotipoancho, y + iniciodatos, sizecodeW - logotipoancho, CInt(font1.GetHeight(ev.Graphics)))
-                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rectfecha, centerofstring3)
+                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rectfecha, formatoTextoIzquierdo)
                 iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
             End If
 
@@ -234,20 +234,20 @@ Partial Public Class Etiquet
                 If txtli1.Text = "Codigo" Then
                     templine.Length = 0
                     templine.Append("Código: " & Db1.Item(0, linea).Value)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli1.Text = "Descripción" Then
                     templine.Length = 0
                     templine.Append(Db1.Item(1, linea).Value)
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli1.Text = "Referencia" Then
                     templine.Length = 0
                     ' The reference is cut to 30 characters to keep it on one line.
                     templine.Append("Ref: " & Strings.Left(CType(Db1.Item(4, linea).Value, String), 30))
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli1.Text = "Precio" Then
                     templine.Length = 0
                     templine.Append(strprecio)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     temps1 = y_exen
                     temps2 = sub_total_and_ota
                     ' sal records which line holds the price, so the tax line and the subtotal
@@ -257,23 +257,23 @@ Partial Public Class Etiquet
                 End If
 
                 font1.Dispose()
-                font1 = New Font("Arial", NuLinea1.Value, fentonyogo)
+                font1 = New Font("Arial", NuLinea1.Value, estilo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, centerofstring2)
+                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, formatoTextoCentrado)
                 iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
 
                 If sal = 1 Then
                     If temps1.Length > 0 Then
 
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
 
                     If temps2.Length > 0 Then
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
                 End If
@@ -288,19 +288,19 @@ Partial Public Class Etiquet
                 If txtli2.Text = "Codigo" Then
                     templine.Length = 0
                     templine.Append("Código: " & Db1.Item(0, linea).Value)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli2.Text = "Descripción" Then
                     templine.Length = 0
                     templine.Append(Db1.Item(1, linea).Value)
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli2.Text = "Referencia" Then
                     templine.Length = 0
                     templine.Append("Ref: " & Strings.Left(CType(Db1.Item(4, linea).Value, String), 30))
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli2.Text = "Precio" Then
                     templine.Length = 0
                     templine.Append(strprecio)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     temps1 = y_exen
                     temps2 = sub_total_and_ota
                     sal = 2
@@ -308,23 +308,23 @@ Partial Public Class Etiquet
                 End If
 
                 font1.Dispose()
-                font1 = New Font("Arial", nu2.Value, fentonyogo)
+                font1 = New Font("Arial", nu2.Value, estilo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, centerofstring2)
+                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, formatoTextoCentrado)
 
                 iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                 If sal = 2 Then
                     If temps1.Length > 0 Then
 
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
 
                     If temps2.Length > 0 Then
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
                 End If
@@ -337,19 +337,19 @@ Partial Public Class Etiquet
                 If txtli3.Text = "Codigo" Then
                     templine.Length = 0
                     templine.Append("Código: " & Db1.Item(0, linea).Value)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                 ElseIf txtli3.Text = "Descripción" Then
                     templine.Length = 0
                     templine.Append(Db1.Item(1, linea).Value)
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli3.Text = "Referencia" Then
                     templine.Length = 0
                     templine.Append("Ref: " & Strings.Left(CType(Db1.Item(4, linea).Value, String), 30))
-                    fentonyogo = FontStyle.Regular
+                    estilo = FontStyle.Regular
                 ElseIf txtli3.Text = "Precio" Then
                     templine.Length = 0
                     templine.Append(strprecio)
-                    fentonyogo = FontStyle.Bold
+                    estilo = FontStyle.Bold
                     temps1 = y_exen
                     temps2 = sub_total_and_ota
                     sal = 3
@@ -357,23 +357,23 @@ Partial Public Class Etiquet
                 End If
 
                 font1.Dispose()
-                font1 = New Font("Arial", nu3.Value, fentonyogo)
+                font1 = New Font("Arial", nu3.Value, estilo)
 
                 Dim rect1 As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, centerofstring2)
+                ev.Graphics.DrawString(templine.ToString, font1, Brushes.Black, rect1, formatoTextoCentrado)
 
                 iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                 If sal = 3 Then
                     If temps1.Length > 0 Then
 
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps1, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
 
                     If temps2.Length > 0 Then
                         Dim rect1a As New Rectangle(x, y + iniciodatos, Vwidth - 10, CInt(font1.GetHeight(ev.Graphics)))
-                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, centerofstring2)
+                        ev.Graphics.DrawString(temps2, font1, Brushes.Black, rect1a, formatoTextoCentrado)
                         iniciodatos = CInt(iniciodatos + font1.GetHeight(ev.Graphics))
                     End If
                 End If
