@@ -8,13 +8,13 @@ Partial Public Class Etiquet
         Dim VlEiY As Integer
         VlEiY = 2
         VlEix = 2
-        Dim VlAlignF As New StringFormat
-        Dim VlAlignW As New StringFormat(StringFormatFlags.NoClip)
-        Dim VlAlignYource As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTexto As New StringFormat
+        Dim formatoTextoCentrado As New StringFormat(StringFormatFlags.NoClip)
+        Dim formatoTextoIzquierdo As New StringFormat(StringFormatFlags.NoClip)
         Dim fontVl As New Font("Arial", 8, FontStyle.Regular)
-        VlAlignF.Alignment = StringAlignment.Far
-        VlAlignW.Alignment = StringAlignment.Center
-        VlAlignYource.Alignment = StringAlignment.Near
+        formatoTexto.Alignment = StringAlignment.Far
+        formatoTextoCentrado.Alignment = StringAlignment.Center
+        formatoTextoIzquierdo.Alignment = StringAlignment.Near
         Dim ivaapli As Double
         Dim Vlet As String = txtprex.Text & " " & lblhidemoneda.Text
         ' Text lines start 50 units below VlEiY and move down through tope.
@@ -41,7 +41,7 @@ Partial Public Class Etiquet
                 fontVl.Dispose()
                 fontVl = New Font("Arial", VlsizeOfert, FontStyle.Bold)
                 Dim Rct As New Rectangle(VlEix, tope + 10, Vwidth, (VlsizeOfert * 2))
-                ev.Graphics.DrawString(txtmensoferta.Text, fontVl, Brushes.Black, Rct, VlAlignW)
+                ev.Graphics.DrawString(txtmensoferta.Text, fontVl, Brushes.Black, Rct, formatoTextoCentrado)
                 ' The title moves the text flow down by three lines of its own font size.
                 tope += fontVl.GetHeight(ev.Graphics) * 3
             End If
@@ -136,33 +136,33 @@ Partial Public Class Etiquet
                     If VLv(VlI) = "Codigo" Then
                         sb.Length = 0
                         sb.Append("Código: " & Db1.Item(0, linea).Value)
-                        VlAlignYource.Alignment = StringAlignment.Near
-                        VlAlignYource.LineAlignment = StringAlignment.Near
-                        VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        formatoTextoIzquierdo.Alignment = StringAlignment.Near
+                        formatoTextoIzquierdo.LineAlignment = StringAlignment.Near
+                        formatoTextoIzquierdo.FormatFlags = StringFormatFlags.LineLimit
                         fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Bold)
                     ElseIf VLv(VlI) = "Descripción" Then
                         sb.Length = 0
                         sb.Append(Db1.Item(1, linea).Value)
-                        VlAlignYource.Alignment = StringAlignment.Near
-                        VlAlignYource.LineAlignment = StringAlignment.Near
-                        VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        formatoTextoIzquierdo.Alignment = StringAlignment.Near
+                        formatoTextoIzquierdo.LineAlignment = StringAlignment.Near
+                        formatoTextoIzquierdo.FormatFlags = StringFormatFlags.LineLimit
                         fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Regular)
                     ElseIf VLv(VlI) = "Referencia" Then
                         sb.Length = 0
                         sb.Append("Ref: " & Microsoft.VisualBasic.Left(Db1.Item(4, linea).Value, 30))
-                        VlAlignYource.Alignment = StringAlignment.Near
-                        VlAlignYource.LineAlignment = StringAlignment.Near
-                        VlAlignYource.FormatFlags = StringFormatFlags.LineLimit
+                        formatoTextoIzquierdo.Alignment = StringAlignment.Near
+                        formatoTextoIzquierdo.LineAlignment = StringAlignment.Near
+                        formatoTextoIzquierdo.FormatFlags = StringFormatFlags.LineLimit
                         fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Regular)
                     ElseIf VLv(VlI) = "Precio" Then
                         sb.Length = 0
                         sb.Append(PresentarPrecio)
-                        VlAlignYource.Alignment = StringAlignment.Near
-                        VlAlignYource.LineAlignment = StringAlignment.Near
-                        VlAlignYource.FormatFlags = StringFormatFlags.NoClip
+                        formatoTextoIzquierdo.Alignment = StringAlignment.Near
+                        formatoTextoIzquierdo.LineAlignment = StringAlignment.Near
+                        formatoTextoIzquierdo.FormatFlags = StringFormatFlags.NoClip
                         fontVl.Dispose()
                         fontVl = New Font("Arial", vlvl(VlI), FontStyle.Bold)
                         PrintIvaVlAd1 = PresentarIva
@@ -171,25 +171,25 @@ Partial Public Class Etiquet
                         ToAct = 1
                     End If
                     Dim Rct As New Rectangle(VlEix, VlEiY + tope, Vwidth - 10, fontVl.GetHeight(ev.Graphics))
-                    ' Text is always drawn centred with VlAlignW. The alignment set on
-                    ' VlAlignYource in the branches above only affects the company data drawn
+                    ' Text is always drawn centred with formatoTextoCentrado. The alignment set on
+                    ' formatoTextoIzquierdo in the branches above only affects the company data drawn
                     ' further down.
-                    ev.Graphics.DrawString(sb.ToString, fontVl, Brushes.Black, Rct, VlAlignW)
+                    ev.Graphics.DrawString(sb.ToString, fontVl, Brushes.Black, Rct, formatoTextoCentrado)
                     tope += fontVl.GetHeight(ev.Graphics)
                     If ToAct = 1 Then
                         If PrintIvaVlAd1.Length > 0 Then
                             Dim RctIva27 As New Rectangle(VlEix, VlEiY + tope, Vwidth - 10, fontVl.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(PrintIvaVlAd1, fontVl, Brushes.Black, RctIva27, VlAlignW)
+                            ev.Graphics.DrawString(PrintIvaVlAd1, fontVl, Brushes.Black, RctIva27, formatoTextoCentrado)
                             tope += fontVl.GetHeight(ev.Graphics)
                         End If
                         If PrintIvaVlAd2.Length > 0 Then
                             Dim RctIva27 As New Rectangle(VlEix, VlEiY + tope, Vwidth - 10, fontVl.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(PrintIvaVlAd2, fontVl, Brushes.Black, RctIva27, VlAlignW)
+                            ev.Graphics.DrawString(PrintIvaVlAd2, fontVl, Brushes.Black, RctIva27, formatoTextoCentrado)
                             tope += fontVl.GetHeight(ev.Graphics)
                         End If
                         If PrintIvaVlAd3.Length > 0 Then
                             Dim RctIva27 As New Rectangle(VlEix, VlEiY + tope, Vwidth - 10, fontVl.GetHeight(ev.Graphics))
-                            ev.Graphics.DrawString(PrintIvaVlAd3, fontVl, Brushes.Black, RctIva27, VlAlignW)
+                            ev.Graphics.DrawString(PrintIvaVlAd3, fontVl, Brushes.Black, RctIva27, formatoTextoCentrado)
                             tope += fontVl.GetHeight(ev.Graphics)
                         End If
                     End If
@@ -217,7 +217,7 @@ Partial Public Class Etiquet
                 fontVl.Dispose()
                 fontVl = New Font("Arial", VltamFont, FontStyle.Regular)
                 Dim RctNOm As New Rectangle(VlEix + TamañoLogo, VlEiY + (TamLogo + 5), Vwidth - 10, alturadef)
-                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontVl, Brushes.Black, RctNOm, VlAlignYource)
+                ev.Graphics.DrawString(NombreEmpresa.ToString & " " & RifEmpresa.ToString, fontVl, Brushes.Black, RctNOm, formatoTextoIzquierdo)
                 TamLogo += (fontVl.GetHeight(ev.Graphics) * 2)
             End If
             sizecodeW = 140
@@ -273,7 +273,7 @@ Partial Public Class Etiquet
                 ' 22 + 130 + 140 + 20 = 312.
                 Dim Ixmelix As Integer = VlEix + TamañoLogo + sizecodeW + 20
                 Dim RctFecha As New Rectangle(Ixmelix, VlEiY + TamLogo + 20, Vwidth - Ixmelix, fontVl.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(sb.ToString, fontVl, Brushes.Black, RctFecha, VlAlignW)
+                ev.Graphics.DrawString(sb.ToString, fontVl, Brushes.Black, RctFecha, formatoTextoCentrado)
                 TamLogo += (fontVl.GetHeight(ev.Graphics))
             End If
             ' Column 3 holds the number of copies for the row. With 3 copies, PorActual runs 0, 1,
