@@ -243,8 +243,8 @@ Partial Public Class Etiquet
                 End If
                 fuente.Dispose()
                 fuente = New Font("Arial", CType(nu2.Value, Single), estilo)
-                Dim desc22222222222222222222222222222222222222222222 As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, desc22222222222222222222222222222222222222222222, formatcenter)
+                Dim descripPRODUCTO As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descripPRODUCTO, formatcenter)
                 leftMargin = leftMargin + fuente.GetHeight(ev.Graphics)
 
                 If totaprecio = 2 Then
@@ -286,8 +286,8 @@ Partial Public Class Etiquet
                 End If
                 fuente.Dispose()
                 fuente = New Font("Arial", CType(nu3.Value, Single), estilo)
-                Dim descinutil As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
-                ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descinutil, formatcenter)
+                Dim descripPRODUCTO As New Rectangle(Xpos, YPos + leftMargin, Vwidth - 10, fuente.GetHeight(ev.Graphics))
+                ev.Graphics.DrawString(mytextrow.ToString, fuente, Brushes.Black, descripPRODUCTO, formatcenter)
                 leftMargin = leftMargin + fuente.GetHeight(ev.Graphics)
 
                 If totaprecio = 3 Then
