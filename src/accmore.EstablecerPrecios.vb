@@ -108,15 +108,15 @@ Partial Public Class accmore
                 ' "21.00" or "21,00", then "1.2100", which Val reads as 1.21. This holds for
                 ' rates from 0 to 99.99, and a rate of 0 gives 1. p1 is the price with tax
                 ' taken out.
-                p1 = pvp1 / Val("1." + Replace(Replace(Format(CDbl(p), "00.00"), ",", ""), ".", ""))
+                p1 = pvp1 / Val("1." + Replace(Replace(Format(p, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(10, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                p1 = pvp2 / Val("1." + Replace(Replace(Format(CDbl(p), "00.00"), ",", ""), ".", ""))
+                p1 = pvp2 / Val("1." + Replace(Replace(Format(p, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(12, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                p1 = pvp3 / Val("1." + Replace(Replace(Format(CDbl(p), "00.00"), ",", ""), ".", ""))
+                p1 = pvp3 / Val("1." + Replace(Replace(Format(p, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(14, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                p1 = pvp4 / Val("1." + Replace(Replace(Format(CDbl(p), "00.00"), ",", ""), ".", ""))
+                p1 = pvp4 / Val("1." + Replace(Replace(Format(p, "00.00"), ",", ""), ".", ""))
                 dbchargue.Item(16, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                p1 = pvp5 / Val("1." + Replace(Replace(Format(CDbl(p), "00.00"), ",", ""), ".", ""))
+                p1 = pvp5 / Val("1." + Replace(Replace(Format(p, "00.00"), ",", ""), ".", ""))
                 ' The fifth level's margin is measured against the base price times column 23,
                 ' while levels one to four use the base price alone.
                 dbchargue.Item(18, nfila).Value = My_Formati(DevPorcent(precioF, p1), decTot, 1)
@@ -258,15 +258,15 @@ Partial Public Class accmore
                     dbchargue.Item(15, nfila).Value = My_Formati(pvp4, decTot, 1)
                     dbchargue.Item(17, nfila).Value = My_Formati(pvp5, decTot, 1)
 
-                    p1 = pvp1 / Val("1." + Replace(Replace(Format(CDbl(xiva), "00.00"), ",", ""), ".", ""))
+                    p1 = pvp1 / Val("1." + Replace(Replace(Format(xiva, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(10, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                    p1 = pvp2 / Val("1." + Replace(Replace(Format(CDbl(xiva), "00.00"), ",", ""), ".", ""))
+                    p1 = pvp2 / Val("1." + Replace(Replace(Format(xiva, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(12, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                    p1 = pvp3 / Val("1." + Replace(Replace(Format(CDbl(xiva), "00.00"), ",", ""), ".", ""))
+                    p1 = pvp3 / Val("1." + Replace(Replace(Format(xiva, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(14, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                    p1 = pvp4 / Val("1." + Replace(Replace(Format(CDbl(xiva), "00.00"), ",", ""), ".", ""))
+                    p1 = pvp4 / Val("1." + Replace(Replace(Format(xiva, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(16, nfila).Value = My_Formati(DevPorcent(precio, p1), decTot, 1)
-                    p1 = pvp5 / Val("1." + Replace(Replace(Format(CDbl(xiva), "00.00"), ",", ""), ".", ""))
+                    p1 = pvp5 / Val("1." + Replace(Replace(Format(xiva, "00.00"), ",", ""), ".", ""))
                     dbchargue.Item(18, nfila).Value = My_Formati(DevPorcent(precioF, p1), decTot, 1)
 
                     If CDbl(dbchargue.Item(10, nfila).Value) < 0 Then

@@ -126,15 +126,15 @@ Partial Public Class accservi
                     ' This builds the tax divisor from the rate: 16 formats as "16.00" and becomes
                     ' 1.16, and 5 becomes "05.00" and 1.05. The decimal comma or dot is removed, so
                     ' 12.5 gives 1.125 in any locale.
-                    Dim PreSinIva As Double = (Pre1 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                    Dim PreSinIva As Double = (Pre1 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                     dbchargue.Item(10, I).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                    PreSinIva = (Pre2 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                    PreSinIva = (Pre2 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                     dbchargue.Item(12, I).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                    PreSinIva = (Pre3 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                    PreSinIva = (Pre3 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                     dbchargue.Item(14, I).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                    PreSinIva = (Pre4 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                    PreSinIva = (Pre4 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                     dbchargue.Item(16, I).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                    PreSinIva = (Pre5 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                    PreSinIva = (Pre5 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                     dbchargue.Item(18, I).Value = My_Formati(DevPorcent(preVent, PreSinIva), decTot, 1)
 
                     ' Prices below the net cost would give negative margins; these are stored as
@@ -221,21 +221,21 @@ Partial Public Class accservi
                     ' The new price is tot marked up by ab, then grossed up by the tax factor. The
                     ' margin column stores ab as given rather than recomputing it from the rounded
                     ' price.
-                    Pre1 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", ""))), decTot, 0))
+                    Pre1 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", ""))), decTot, 0))
                     dbchargue.Item(10, i).Value = My_Formati(ab, decTot, 1)
                 ElseIf lcacc = 1 Then
-                    Pre2 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", ""))), decTot, 0))
+                    Pre2 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", ""))), decTot, 0))
                     dbchargue.Item(12, i).Value = My_Formati(ab, decTot, 1)
                 ElseIf lcacc = 2 Then
-                    Pre3 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", ""))), decTot, 0))
+                    Pre3 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", ""))), decTot, 0))
                     dbchargue.Item(14, i).Value = My_Formati(ab, decTot, 1)
                 ElseIf lcacc = 3 Then
-                    Pre4 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", ""))), decTot, 0))
+                    Pre4 = CDbl(My_Formati(((DevPrecioVal(tot, ab, "+"c)) * Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", ""))), decTot, 0))
                     dbchargue.Item(16, i).Value = My_Formati(ab, decTot, 1)
                 ElseIf lcacc = 4 Then
                     ' The fifth level is marked up from preVent instead of tot, matching how its
                     ' margin is measured elsewhere.
-                    Pre5 = CDbl(My_Formati(((DevPrecioVal(preVent, ab, "+"c)) * Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", ""))), decTot, 0))
+                    Pre5 = CDbl(My_Formati(((DevPrecioVal(preVent, ab, "+"c)) * Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", ""))), decTot, 0))
                     dbchargue.Item(18, i).Value = My_Formati(ab, decTot, 1)
                 End If
                 ' All five prices are written back, so levels not chosen by lcacc are still
@@ -359,15 +359,15 @@ Partial Public Class accservi
 
                 ' Margins are recomputed because the rounded price, not the original one, now sets
                 ' the net-of-tax gain.
-                Dim PreSinIva As Double = (Pre1 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                Dim PreSinIva As Double = (Pre1 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                 dbchargue.Item(10, i).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                PreSinIva = (Pre2 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                PreSinIva = (Pre2 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                 dbchargue.Item(12, i).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                PreSinIva = (Pre3 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                PreSinIva = (Pre3 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                 dbchargue.Item(14, i).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                PreSinIva = (Pre4 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                PreSinIva = (Pre4 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                 dbchargue.Item(16, i).Value = My_Formati(DevPorcent(tot, PreSinIva), decTot, 1)
-                PreSinIva = (Pre5 / Val("1." & Replace(Replace(Format(CDbl(tax), "00.00"), ",", ""), ".", "")))
+                PreSinIva = (Pre5 / Val("1." & Replace(Replace(Format(tax, "00.00"), ",", ""), ".", "")))
                 dbchargue.Item(18, i).Value = My_Formati(DevPorcent(preVent, PreSinIva), decTot, 1)
 
                 If CDbl(dbchargue.Item(10, i).Value) < 0 Then dbchargue.Item(10, i).Value = 0
