@@ -10,7 +10,7 @@ Partial Public Class accservi
     ''' Closing is refused while TipTon is True, so the user cannot leave in the middle of a bulk
     ''' operation. Otherwise the form is disposed right away.
     ''' </summary>
-    Private Sub accmore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub accservi_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' TipTon marks an operation in progress. Cancelling here keeps the form open until it is
         ' cleared.
         If TipTon = True Then
@@ -28,7 +28,7 @@ Partial Public Class accservi
     ''' Columns are laid out before Linkdeacciones runs, and the window is placed at a fixed point
     ''' near the top-left.
     ''' </summary>
-    Private Sub accmore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub accservi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblacciones.BackColor = MyColorD3xD
         Call LocalColumns()
         Me.Location = New Point(4, 5)
