@@ -92,11 +92,11 @@ Partial Public Class Bancos
             While Not EOF(1)
                 DataBank = Trim(LineInput(1))
                 If Microsoft.VisualBasic.Left(DataBank, 1) = "*" Then
-                    Dim John As String()
-                    ReDim John(2)
-                    John = Split(Mid(DataBank, 2), "^") 'Saldo
-                    If IsNumeric(John(0)) = True Then
-                        txtsaldoinicia.Text = My_Formati(CDbl(John(0)), decTot, 1)
+                    Dim Saldo As String()
+                    ReDim Saldo(2)
+                    Saldo = Split(Mid(DataBank, 2), "^") 'Saldo
+                    If IsNumeric(Saldo(0)) = True Then
+                        txtsaldoinicia.Text = My_Formati(CDbl(Saldo(0)), decTot, 1)
                     Else
                         txtsaldoinicia.Text = 0
                     End If
@@ -222,10 +222,10 @@ Partial Public Class Bancos
             While Not EOF(1)
                 DataBank = Trim(LineInput(1))
                 If Microsoft.VisualBasic.Left(DataBank, 1) = "*" Then
-                    Dim John As String()
-                    John = Split(Mid(DataBank, 2), "^") 'Saldo
+                    Dim Saldo As String()
+                    Saldo = Split(Mid(DataBank, 2), "^") 'Saldo
                     Dim sImp As Double = 0
-                    If IsNumeric(John(0)) = True Then sImp = CDbl(John(0))
+                    If IsNumeric(Saldo(0)) = True Then sImp = CDbl(Saldo(0))
                     txtsaldoinicia.Text = My_Formati(sImp, decTot, 1)
                 ElseIf Microsoft.VisualBasic.Left(DataBank, 1) = "{" Then
                     Dim str_1 As String()
