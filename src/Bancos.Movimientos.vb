@@ -217,9 +217,9 @@ Partial Public Class Bancos
             ' runs only after the database delete succeeded.
             Do
                 Dim emes As String = Strings.Left(Dev_Mes(naIni.Month), 3).ToUpper + "-" & naIni.Year
-                Dim pycwe As String = RutaMain.ToString + EmpFolder + "Servicios\" + lblidcuenta.Text + (emes) + ".ban"
-                If My.Computer.FileSystem.FileExists(pycwe) = True Then
-                    My.Computer.FileSystem.DeleteFile(pycwe)
+                Dim ArchivoBan As String = RutaMain.ToString + EmpFolder + "Servicios\" + lblidcuenta.Text + (emes) + ".ban"
+                If My.Computer.FileSystem.FileExists(ArchivoBan) = True Then
+                    My.Computer.FileSystem.DeleteFile(ArchivoBan)
                 End If
                 naIni = DateAndTime.DateAdd(DateInterval.Month, -1, naIni).ToString
                 contador += 1
@@ -408,13 +408,13 @@ Partial Public Class Bancos
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim na As Date = datefiltro.Value
         Dim emes As String = Strings.Left(Dev_Mes(na.Month), 3).ToUpper + "-" & na.Year
-        Dim femother As String = Format(na.Day, "00") + "/" + Format(na.Month, "00") + "/" & na.Year
+        Dim FechaBuscar As String = Format(na.Day, "00") + "/" + Format(na.Month, "00") + "/" & na.Year
         If Lblmoving.Text <> emes Then
             MsgBox("El mes y año de consulta es diferente al mes en conciliación", 64, "Valores incorrectos") : Exit Sub
 
         End If
-        Label15.Text = "Buscando la fecha " + femother
-        AbrirMovBanks(Val(lblidcuenta.Text), Lblmoving.Text, femother)
+        Label15.Text = "Buscando la fecha " + FechaBuscar
+        AbrirMovBanks(Val(lblidcuenta.Text), Lblmoving.Text, FechaBuscar)
     End Sub
     Sub ActiOrNOt(ByVal falsep As Boolean)
         t1.Enabled = falsep : t2.Enabled = falsep : t3.Enabled = falsep : t4.Enabled = falsep
