@@ -294,11 +294,11 @@ Partial Public Class CajaInfp
             CmontoPesos = NmontoAdd
         End If
 
-        Dim ntugg As Boolean = False
+        Dim Resultado As Boolean = False
         If AddFondoaCajaEquipo(CmbEstation.Text, CmbOperador.Text, esimbol, CmontoPesos, CmontoDolar, CmontoDolarFANT, DescriptionStr) = True Then
-            ntugg = True
+            Resultado = True
         End If
-        Return ntugg
+        Return Resultado
     End Function
 
     Private Sub DisminuirFondoDeCaja(ByVal Nmoneda As Byte)
@@ -311,29 +311,29 @@ Partial Public Class CajaInfp
             MsgBox("¡No hay ningún Usuario Vinculado!", MsgBoxStyle.Exclamation, "Sin usuario vinculado")
             Exit Sub
         End If
-        Dim ahihihi As Boolean = False
+        Dim SinFondo As Boolean = False
         ' The three text boxes must hold numeric text, since CDbl converts them without a check.
         ' Code 1 reads box 2, code 2 box 3, others box 1.
         Dim MontoDisp As Double = CDbl(txtfondocaja1.Text)
         If Nmoneda = 1 Then
             If CDbl(txtfondocaja2.Text) = 0 Then
-                ahihihi = True
+                SinFondo = True
             End If
             MontoDisp = CDbl(txtfondocaja2.Text)
         ElseIf Nmoneda = 2 Then
             If CDbl(txtfondocaja3.Text) = 0 Then
-                ahihihi = True
+                SinFondo = True
             End If
             MontoDisp = CDbl(txtfondocaja3.Text)
         Else
             If CDbl(txtfondocaja1.Text) = 0 Then
-                ahihihi = True
+                SinFondo = True
             End If
             MontoDisp = CDbl(txtfondocaja1.Text)
         End If
 
         ' A zero balance in the chosen currency stops before confirmation and the security check.
-        If ahihihi = True Then
+        If SinFondo = True Then
             MsgBox("¡No hay fondo de caja " & DevMonedaSTR(Nmoneda) & " disponible para disminuir!", MsgBoxStyle.Exclamation, "Monto inválido")
             Exit Sub
         End If
