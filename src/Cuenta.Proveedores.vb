@@ -516,57 +516,57 @@ Partial Public Class Cuenta
         Dim myPageProjuridica As Printing.PageSettings = New Printing.PageSettings
         Dim pd As PrintPreviewDialog = New PrintPreviewDialog
         Dim DialogPrint As PrintDialog = New PrintDialog
-        Dim dog As Printing.PrintDocument = New Printing.PrintDocument
+        Dim Documento As Printing.PrintDocument = New Printing.PrintDocument
 
         DialogPrint.UseEXDialog = True
         Try
             ' Page numbering restarts at 1 for every print or preview.
             Page1 = 1
-            dog.DefaultPageSettings = myPageProjuridica
-            DialogPrint.Document = dog
+            Documento.DefaultPageSettings = myPageProjuridica
+            DialogPrint.Document = Documento
             ' Values of i other than 0 and 1 do nothing.
             If i = 0 Then
                 Dim _Result As DialogResult
-                dog.DefaultPageSettings.Landscape = False
+                Documento.DefaultPageSettings.Landscape = False
 
                 If iNorma Then
                     _Result = DialogPrint.ShowDialog()
                     If _Result = Windows.Forms.DialogResult.OK Then
                         ' A new PrintDocument is created on each call, so the handler is attached
                         ' only once per job.
-                        AddHandler dog.PrintPage, AddressOf Print_RepCxCClienteCategorizado
+                        AddHandler Documento.PrintPage, AddressOf Print_RepCxCClienteCategorizado
                         ' StandardPrintController prints without the progress window that the
                         ' default controller shows.
-                        dog.PrintController = New StandardPrintController
-                        dog.Print()
+                        Documento.PrintController = New StandardPrintController
+                        Documento.Print()
                     End If
                 Else
                     ' When iNorma is False, a preview is shown instead of printing.
-                    AddHandler dog.PrintPage, AddressOf Print_RepCxCClienteCategorizado
-                    pd.Document = dog
+                    AddHandler Documento.PrintPage, AddressOf Print_RepCxCClienteCategorizado
+                    pd.Document = Documento
                     pd.ShowDialog()
                 End If
             ElseIf i = 1 Then
                 Dim _Result As DialogResult
-                dog.DefaultPageSettings.Landscape = False
+                Documento.DefaultPageSettings.Landscape = False
 
                 If iNorma Then
                     _Result = DialogPrint.ShowDialog()
                     If _Result = Windows.Forms.DialogResult.OK Then
-                        AddHandler dog.PrintPage, AddressOf Print_RepCxCClienteCategorizado
-                        dog.PrintController = New StandardPrintController
-                        dog.Print()
+                        AddHandler Documento.PrintPage, AddressOf Print_RepCxCClienteCategorizado
+                        Documento.PrintController = New StandardPrintController
+                        Documento.Print()
                     End If
                 Else
-                    AddHandler dog.PrintPage, AddressOf Print_RepCxCClienteCategorizado
-                    pd.Document = dog
+                    AddHandler Documento.PrintPage, AddressOf Print_RepCxCClienteCategorizado
+                    pd.Document = Documento
                     pd.ShowDialog()
                 End If
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
-            dog.Dispose()
+            Documento.Dispose()
             DialogPrint.Dispose()
             pd.Dispose()
         End Try
