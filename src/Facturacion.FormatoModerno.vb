@@ -246,12 +246,12 @@ Partial Public Class Facturacion
 
                 If Trim(Objtt(10, ItemsImpresos).Value) <> vbNullString Then
                     Cory = Cory + Filainter1
-                    Dim droga As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
-                    ev.Graphics.DrawString(Microsoft.VisualBasic.Left(droga, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
+                    Dim Serial As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
+                    ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Serial, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
                     ItemsActuales = ItemsActuales + 1
-                    If droga.Length > 90 Then
+                    If Serial.Length > 90 Then
                         Cory = Cory + Filainter1
-                        ev.Graphics.DrawString(Mid(droga, 91, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
+                        ev.Graphics.DrawString(Mid(Serial, 91, 90), fuente1, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales = ItemsActuales + 1
                     End If
                 End If
