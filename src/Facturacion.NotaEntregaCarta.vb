@@ -310,15 +310,15 @@ Partial Public Class Facturacion
                 If Trim(Objtt(10, ItemsImpresos).Value) <> Nothing Then
 
                     Cory += AltoLineaItem
-                    Dim Carataula As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
-                    ev.Graphics.DrawString(Strings.Left(Carataula, 90), tfont, Brushes.Black, Plt_Opciones(35), Cory)
+                    Dim Serial As String = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
+                    ev.Graphics.DrawString(Strings.Left(Serial, 90), tfont, Brushes.Black, Plt_Opciones(35), Cory)
                     ItemsActuales += 1
                     ' Serials print in 90-character chunks, with the second line starting at
                     ' character 91. Text past 180 characters does not print. Each "#" is replaced
                     ' by two spaces.
-                    If Carataula.Length > 90 Then
+                    If Serial.Length > 90 Then
                         Cory += AltoLineaItem
-                        ev.Graphics.DrawString(Mid(Carataula, 91, 90), tfont, Brushes.Black, Plt_Opciones(35), Cory)
+                        ev.Graphics.DrawString(Mid(Serial, 91, 90), tfont, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales += 1
                     End If
 
