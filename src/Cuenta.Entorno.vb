@@ -197,11 +197,11 @@ Partial Public Class Cuenta
                 ' "#|" lines are skipped but still take a slot, so the lines after them shift one
                 ' column.
                 If Strings.Left(N, 2) = ".*" Then
-                    __valor(NcualDato) = CDbl(Val(Mid(N, 3)))
+                    __valor(NcualDato) = Val(Mid(N, 3))
                 ElseIf Strings.Left(N, 2) = "#|" Then
-                    Dim nValor As Integer = CDbl(Val(Mid(N, 3, 1)))
+                    Dim nValor As Integer = Val(Mid(N, 3, 1))
                 Else
-                    __valor(NcualDato) = CDbl(Val(N))
+                    __valor(NcualDato) = Val(N)
                 End If
 
                 NcualDato = NcualDato + 1
