@@ -247,7 +247,7 @@ Partial Public Class Facturacion
 
                     End If
                     If Plt_Opciones(13) = 1 Then
-                        ev.Graphics.DrawString("Precio " & Monex2.ToString.ToString, mifont,
+                        ev.Graphics.DrawString("Precio " & Monex2.ToString, mifont,
                                  Brushes.Black,
                              Plt_Opciones(15),
                             Cory, formatoDer)
