@@ -158,7 +158,7 @@ Partial Public Class Facturacion
                 ' MonedaSe equals Mone. The same rule applies to the row values below.
                 If MonedaSe.ToString = Mone.ToString Then
                     If Plt_Opciones(12) = 1 Then ev.Graphics.DrawString("Precio " + Monex1.ToString, tfont, Brushes.Black, Plt_Opciones(14), Cory, centrar)
-                    If Plt_Opciones(13) = 1 Then ev.Graphics.DrawString("Precio " + Monex2.ToString.ToString, tfont, Brushes.Black, Plt_Opciones(15), Cory, centrar)
+                    If Plt_Opciones(13) = 1 Then ev.Graphics.DrawString("Precio " + Monex2.ToString, tfont, Brushes.Black, Plt_Opciones(15), Cory, centrar)
                 End If
                 If Plt_Opciones(31) = 1 Then ev.Graphics.DrawString("Sub Total " + MonedaSe.ToString, tfont, Brushes.Black, Plt_Opciones(38), Cory, centrar)
             End If
