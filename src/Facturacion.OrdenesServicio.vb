@@ -311,7 +311,7 @@ Partial Public Class Facturacion
         Cory += printFontX.GetHeight(ev.Graphics)
 
         printFontX = New Font("Arial", 10, FontStyle.Bold)
-        ev.Graphics.DrawString(CajasBulticos1.ToString.ToString & "  ///  Referencia: " & mensajeNuevo1.ToString, printFontX, Brushes.Black, CSng(CorX), Cory)
+        ev.Graphics.DrawString(CajasBulticos1.ToString & "  ///  Referencia: " & mensajeNuevo1.ToString, printFontX, Brushes.Black, CSng(CorX), Cory)
 
         Cory += printFontX.GetHeight(ev.Graphics) + 10
 
