@@ -116,8 +116,7 @@ Partial Public Class Facturacion
     End Function
 
     Private Function DevolverLeyendaformlIbreVzla() As String
-        Dim icomp As String = ""
-        Return icomp
+        Return ""
     End Function
 
 
