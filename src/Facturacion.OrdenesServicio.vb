@@ -59,10 +59,9 @@ Partial Public Class Facturacion
         MaximoTotal = Objtt.Rows.Count - 1
 
         Dim pd As New System.Drawing.Printing.PrintDocument
-        Dim por As String = ModelodeImpresionDoc
         ' "Ticket" and "Ticket Mini" differ only in TipoTicket (0 or 1) and share the ticket
         ' handler. Any other value prints the full-page layout and leaves TipoTicket unchanged.
-        Select Case por
+        Select Case ModelodeImpresionDoc
             Case "Ticket"
                 TipoTicket = 0
                 If VeroImprimir = False Then
