@@ -133,12 +133,10 @@ Partial Public Class Cuenta
         fecha_1 = fecha1
         fecha_2 = fecha2
 
-        Dim lista As String = CmbMoving.Text
-
         ' A month choice spans from day 1 of fecha_1's month to Fin_del_Mes of fecha_2. A year
         ' choice spans from 01/01 of fecha_1's year to Fin_del_Mes of December of fecha_2's year.
         ' Any other text adds no date clause at all.
-        Select Case lista
+        Select Case CmbMoving.Text
             Case Is = "MES ACTUAL", "MES ANTERIOR", "MES"
                 Dim busca1 As String = "01/" & Format(fecha_1.Month(), "00") & "/" & CStr(fecha_1.Year())
 
