@@ -74,12 +74,10 @@ Partial Public Class Facturacion
         ' Zero-pads numeric document numbers to option 19 digits. For example, "123" with 8
         ' becomes "00000123". Longer numbers are not cut. Non-numeric values print as they are.
         If Plt_Opciones(19) > 0 And IsNumeric(Df) Then
-            Dim Formatedc As String = Format(Val(Df), StrDup(Plt_Opciones(19), "0"))
-            Df = Formatedc
+            Df = Format(Val(Df), StrDup(Plt_Opciones(19), "0"))
         End If
         If Plt_Opciones(19) > 0 And IsNumeric(NumeroDocAfecta1X) Then
-            Dim Formatedc As String = Format(Val(NumeroDocAfecta1X), StrDup(Plt_Opciones(19), "0"))
-            NumeroDocAfecta1X = Formatedc
+            NumeroDocAfecta1X = Format(Val(NumeroDocAfecta1X), StrDup(Plt_Opciones(19), "0"))
         End If
         Dim LeyAduan As String = ""
 
