@@ -71,8 +71,7 @@ Partial Public Class Facturacion
         ' Zero-pads numeric document numbers to option 19 digits. For example, 8 and "123" give
         ' "00000123". Non-numeric numbers are printed as they are.
         If Plt_Opciones(19) > 0 And IsNumeric(serie_num) Then
-            Dim anterior_x = Format(Val(serie_num), StrDup(Plt_Opciones(19), "0"))
-            serie_num = anterior_x
+            serie_num = Format(Val(serie_num), StrDup(Plt_Opciones(19), "0"))
         End If
 
         If Plt_Opciones(8) = 1 Then
