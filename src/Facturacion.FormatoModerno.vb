@@ -71,13 +71,7 @@ Partial Public Class Facturacion
         ' Pads numeric document numbers to Plt_Opciones(19) digits. For example, 8 turns "1234"
         ' into "00001234". Non-numeric numbers are left as they are.
         If Plt_Opciones(19) > 0 And IsNumeric(TipDoc2) = True Then
-            Dim cadenas1 As String
-            Dim Value As Double
-            Dim Formated As String
-            Value = Val(TipDoc2)
-            Formated = Format(Value, StrDup(Plt_Opciones(19), "0"))
-            cadenas1 = Formated
-            TipDoc2 = cadenas1
+            TipDoc2 = Format(Val(TipDoc2), StrDup(Plt_Opciones(19), "0"))
         End If
         If (Plt_Opciones(8) = 1) Then ev.Graphics.DrawString(Tipdocu1 & TipDoc2, New Font("Arial", 12.0F, FontStyle.Bold), Brushes.Black, Plt_Opciones(23), Cory, dr)
         Cory = Cory + (Filah1 + 5)
