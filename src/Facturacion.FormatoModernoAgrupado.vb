@@ -71,12 +71,10 @@ Partial Public Class Facturacion
         End If
 
 
-        Dim ssss As String
         ' Zero-pads numeric document numbers to a fixed width. Example: width 8 turns "123" into
         ' "00000123". Non-numeric numbers are left as they are.
         If Plt_Opciones(19) > 0 And IsNumeric(NERO) Then
-            ssss = Format(Val(NERO), StrDup(Plt_Opciones(19), "0"))
-            NERO = ssss
+            NERO = Format(Val(NERO), StrDup(Plt_Opciones(19), "0"))
         End If
 
 
