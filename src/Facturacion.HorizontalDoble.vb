@@ -82,15 +82,13 @@ Partial Public Class Facturacion
             ' option 19 = 8 turns "123" into "00000123". Non-numeric numbers are left unchanged,
             ' and longer numbers are not cut.
             If Plt_Opciones(19) > 0 And IsNumeric(Numerodocu) Then
-                Dim x As String = Format(Val(Numerodocu), StrDup(Plt_Opciones(19), "0"))
-                Numerodocu = x
+                Numerodocu = Format(Val(Numerodocu), StrDup(Plt_Opciones(19), "0"))
             End If
 
 
             Dim NumeroAfec As String = NdocAfectado1.ToString
             If Plt_Opciones(19) > 0 And IsNumeric(NumeroAfec) Then
-                Dim x As String = Format(Val(NumeroAfec), StrDup(Plt_Opciones(19), "0"))
-                NumeroAfec = x
+                NumeroAfec = Format(Val(NumeroAfec), StrDup(Plt_Opciones(19), "0"))
             End If
 
 
