@@ -70,20 +70,16 @@ Partial Public Class Facturacion
                 tx = DocSTR.ToString & " " & txdoc
                 nc = NFacturaGeneral
             End If
-            Dim tf As String
             ' Zero-pads numeric document numbers to Plt_Opciones(19) digits, so with 8 digits
             ' "123" becomes "00000123". Non-numeric numbers print unchanged.
             If Plt_Opciones(19) > 0 And IsNumeric(nc) = True Then
-                tf = Format(Val(nc), StrDup(Plt_Opciones(19), "0"))
-                nc = tf
+                nc = Format(Val(nc), StrDup(Plt_Opciones(19), "0"))
             End If
 
             Dim nTfactura As String = NdocAfectado1.ToString
-            Dim nTF As String
 
             If Plt_Opciones(19) > 0 And IsNumeric(nTfactura) = True Then
-                nTF = Format(Val(nTfactura), StrDup(Plt_Opciones(19), "0"))
-                nTfactura = nTF
+                nTfactura = Format(Val(nTfactura), StrDup(Plt_Opciones(19), "0"))
             End If
 
             Dim xnrocontrol As String = ""
