@@ -65,9 +65,7 @@ Partial Public Class Facturacion
             ' Only numeric numbers are padded. For example, Plt_Opciones(19) = 8 turns "123" into
             ' "00000123".
             If Plt_Opciones(19) > 0 And IsNumeric(nfact) Then
-                Dim rellenoNFACT As String
-                rellenoNFACT = Format(Val(nfact), StrDup(Plt_Opciones(19), "0"))
-                nfact = rellenoNFACT
+                nfact = Format(Val(nfact), StrDup(Plt_Opciones(19), "0"))
             End If
             If Plt_Opciones(8) = 1 Then ev.Graphics.DrawString(tipoDoc & nfact, New Font("Arial", 12, FontStyle.Bold), Brushes.Black, Plt_Opciones(23), Cory, formato)
             Cory += margencasillas + 5  'MAYO 2023
