@@ -223,14 +223,14 @@ Partial Public Class Facturacion
                 If Not Serfact And Not PREPARAsERIAL Then
                     If Trim(Objtt(10, ItemsImpresos).Value) <> Nothing Then
                         Cory += alturaitems
-                        Dim ouldinfo$ = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
-                        ev.Graphics.DrawString(Microsoft.VisualBasic.Left(ouldinfo$, 90), fuente, Brushes.Black, Plt_Opciones(35), Cory)
+                        Dim Serial$ = "S/N: " & Replace(Objtt(10, ItemsImpresos).Value, "#", "  ")
+                        ev.Graphics.DrawString(Microsoft.VisualBasic.Left(Serial$, 90), fuente, Brushes.Black, Plt_Opciones(35), Cory)
                         ItemsActuales += 1
                         ' A second line holds characters 91 to 180, and anything past 180
                         ' characters is not printed. Each line counts as a page row.
-                        If ouldinfo$.Length > 90 Then
+                        If Serial$.Length > 90 Then
                             Cory += alturaitems
-                            ev.Graphics.DrawString(Mid(ouldinfo$, 91, 90), fuente, Brushes.Black, Plt_Opciones(35), Cory)
+                            ev.Graphics.DrawString(Mid(Serial$, 91, 90), fuente, Brushes.Black, Plt_Opciones(35), Cory)
                             ItemsActuales += 1
                         End If
                     End If
