@@ -1,4 +1,0 @@
-Partial Class compraspro
-    Inherits System.Windows.Forms.Form
-
-End Class
