@@ -239,7 +239,7 @@ Partial Public Class Compraspro
     ''' </summary>
     Public Function GuardaCompraDatos(ByVal nfile As String) As Boolean
 
-        Dim ArchivoRaiz As String = CStr(Clinicas.RutaMain.ToString & Clinicas.EmpFolder & "Servicios\" & nfile & ".dat")
+        Dim ArchivoRaiz As String = Clinicas.RutaMain.ToString & Clinicas.EmpFolder & "Servicios\" & nfile & ".dat"
 
         Try
 
