@@ -205,7 +205,7 @@ Partial Public Class Compraspro
         ' These three states mean the purchase was already applied. In that case only the document
         ' header may be edited; product editing, removal and applying stay disabled.
         If Me.lblestaaplicada.Text = "Aplicada" Or Me.lblestaaplicada.Text = "Aplicada parcialmente" Or Me.lblestaaplicada.Text = "Aplicada parcialmente SE" Then
-            MsgBox("¡La compra ya esta aplicada, solo puede editar los datos del documento pero no de los productos!", 48, "Compra aplicada")
+            MsgBox("¡La compra ya esta aplicada, solo puede editar los datos del documento pero no de los productos!", MsgBoxStyle.Exclamation, "Compra aplicada")
             Dim ress As Int16 = MsgBox("¿Confirme que desea editar los datos básicos de esta compra Nro. " + Me.lblcompran.Text + " previamente aplicada?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Editar compra Aplicada")
             If ress = vbNo Then Exit Sub
             ' HrespA is reset before Seguro sets it, so a result left over from an earlier check
@@ -281,7 +281,7 @@ Partial Public Class Compraspro
         Me.lbloldcode.Text = db3.Item(2, slrow1).Value
         Buscar_producto_enCompras(Me.lbloldcode.Text, 0)
         If LimitarEdit Then
-            MsgBox("¡Existe una Limitante de seguridad para Editar esta compra!", 48, "Imposible continuar")
+            MsgBox("¡Existe una Limitante de seguridad para Editar esta compra!", MsgBoxStyle.Exclamation, "Imposible continuar")
             Exit Sub
         End If
         Me.lbltotexis.Text = db3.Item(1, slrow1).Value
@@ -395,11 +395,11 @@ Partial Public Class Compraspro
     Private Sub tlremoveitem_Click(sender As Object, e As EventArgs) Handles tlremoveitem.Click
         If db3.Rows.Count < 1 Then Exit Sub
         If LimitarEdit Then
-            MsgBox("¡Existe una Limitante de seguridad en su usuario para editar esta compra!", 48, "Imposible continuar")
+            MsgBox("¡Existe una Limitante de seguridad en su usuario para editar esta compra!", MsgBoxStyle.Exclamation, "Imposible continuar")
             Exit Sub
         End If
         If KeepLock Then
-            MsgBox("¡No tiene acceso para Eliminar este producto!", 48, "Sin privilegios administrativos")
+            MsgBox("¡No tiene acceso para Eliminar este producto!", MsgBoxStyle.Exclamation, "Sin privilegios administrativos")
             Exit Sub
         End If
         Dim ress As Int16 = MsgBox("Codigo # " & db3.Item(1, slrow1).Value & vbCrLf & "¿Confirme que desea eliminar este producto?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Compras")
@@ -416,11 +416,11 @@ Partial Public Class Compraspro
     Private Sub tlremoveall_Click(sender As Object, e As EventArgs) Handles tlremoveall.Click
         If db3.Rows.Count < 1 Then Exit Sub
         If LimitarEdit Then
-            MsgBox("¡Existe una Limitante de seguridad en su usuario para editar esta compra!", 48, "Imposible continuar")
+            MsgBox("¡Existe una Limitante de seguridad en su usuario para editar esta compra!", MsgBoxStyle.Exclamation, "Imposible continuar")
             Exit Sub
         End If
         If KeepLock Then
-            MsgBox("¡No tiene acceso para Eliminar todos los productos!", 48, "Sin privilegios administrativos")
+            MsgBox("¡No tiene acceso para Eliminar todos los productos!", MsgBoxStyle.Exclamation, "Sin privilegios administrativos")
             Exit Sub
         End If
         Dim ress As Int16 = MsgBox("¿Confirme que desea eliminar todos los productos de la compra?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Eliminar todos los productos de la Compra")
