@@ -96,7 +96,7 @@ Partial Public Class Compraspro
         If minifact And LoDevConditionINT(cmbcondicion.Text) = 0 Then 'tipo de factura de venta
             If CDbl(lblpagado.Text) <= 0 Then
                 Dim cuadre11 As Short = MsgBox("¿Desea Aplicar esta compra sin definir los medios de pago?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Faltan los medios de pago")
-                If cuadre11 = 7 Then 'NO
+                If cuadre11 = vbNo Then
                     MsgBox("¡Debe definir los medios de pago de esta compra!", vbExclamation, "Faltan los medios de pago por definir")
                     Exit Function
                 Else
@@ -128,13 +128,13 @@ Partial Public Class Compraspro
         Dim ums As String = "¿Seguro que desea Aplicar esta compra sobre el Inventario?"
         Dim estiloapli As Integer = 1
         Dim cuadre As Short = MsgBox(ums, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Aplicar Compra")
-        If cuadre = 7 Then 'NO
+        If cuadre = vbNo Then
             Exit Function
         Else
             If ClaveAplicarCompra Then
                 Seguro(112, "Aplicar compra " + txtnumfac.Text + " " + txtprov.Text)
                 If Not HrespA Then
-                    MsgBox("¡No autorizado para Aplicar compras de productos!", 48, "Usuario no autorizado")
+                    MsgBox("¡No autorizado para Aplicar compras de productos!", MsgBoxStyle.Exclamation, "Usuario no autorizado")
                     Exit Function
                 End If
             End If
