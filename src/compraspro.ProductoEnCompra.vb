@@ -103,27 +103,27 @@ Partial Public Class Compraspro
         If Not IsNumeric(txtpr4.Text) Then txtpr4.Text = 0
         If Not IsNumeric(txtpr5.Text) Then txtpr5.Text = 0
         ' Price 1 warns even when it equals the full cost. Prices 2 to 4 warn only when set above
-        ' 0 and strictly below cost, so a 0 price level is treated as unused. A MsgBox result of 7
-        ' means No and sends focus back to that price.
+        ' 0 and strictly below cost, so a 0 price level is treated as unused. No sends focus back
+        ' to that price.
         If CDbl(lblpreciop1.Text) <= CDbl(lblcostofullMain.Text) Then
             Dim btnclick As Short
             btnclick = MsgBox("¡El precio de venta (1) es menor O Igual al precio de costo!" & Chr(13) & Chr(10) & "¿Desea Permitir esta exepción en Precio(1)?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Compras")
-            If btnclick = 7 Then txtprecio1.Focus() : Exit Sub
+            If btnclick = vbNo Then txtprecio1.Focus() : Exit Sub
         End If
         If CDbl(lblpreciop2.Text) > 0 And CDbl(lblpreciop2.Text) < CDbl(lblcostofullMain.Text) Then
             Dim btnclick As Short
             btnclick = MsgBox("¡El precio de venta (2) es menor que el precio de costo!" & Chr(13) & Chr(10) & "¿Desea Permitir esta exepción en Precio(2)?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Compras")
-            If btnclick = 7 Then txtprecio2.Focus() : Exit Sub
+            If btnclick = vbNo Then txtprecio2.Focus() : Exit Sub
         End If
         If CDbl(lblpreciop3.Text) > 0 And CDbl(lblpreciop3.Text) < CDbl(lblcostofullMain.Text) Then
             Dim btnclick As Short
             btnclick = MsgBox("¡El precio de venta (3) es menor que el precio de costo!" & Chr(13) & Chr(10) & "¿Desea Permitir esta exepción en Precio(3)?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Compras")
-            If btnclick = 7 Then txtprecio3.Focus() : Exit Sub
+            If btnclick = vbNo Then txtprecio3.Focus() : Exit Sub
         End If
         If CDbl(lblpreciop4.Text) > 0 And CDbl(lblpreciop4.Text) < CDbl(lblcostofullMain.Text) Then
             Dim btnclick As Short
             btnclick = MsgBox("¡El precio de venta (4) es menor que el precio de costo!" & Chr(13) & Chr(10) & "¿Desea Permitir esta exepción en Precio(4)?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Compras")
-            If btnclick = 7 Then txtprecio4.Focus() : Exit Sub
+            If btnclick = vbNo Then txtprecio4.Focus() : Exit Sub
         End If
         If CDbl(lblpreciop5.Text) > 0 Then
             ' Price 5 is a package price, so it is divided by the package quantity before the cost
@@ -152,7 +152,7 @@ Partial Public Class Compraspro
             MsgBox("¡Ya existe este producto (" & lbloldcode.Text & ") en la lista de Compras!", MsgBoxStyle.Exclamation, "Producto ya existente en la Compra")
             Dim btnclick As Short
             btnclick = MsgBox("¿Desea agregarlo nuevamente en el mismo documento?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Producto ya existente en la Compra")
-            If btnclick = 7 Then Exit Sub
+            If btnclick = vbNo Then Exit Sub
         End If
         Dim lote As String = ""
         Dim lotevence As String = ""
@@ -235,11 +235,11 @@ Partial Public Class Compraspro
             End If
             If existe = False Then
                 MsgBox("¡El Código " & txtsearch.Text & ",solicitado no existe!", MsgBoxStyle.Exclamation, "Producto No existente")
-                ' Creation is offered only when KeepLock is False. A MsgBox result of 6 means Yes.
+                ' Creation is offered only when KeepLock is False.
                 If KeepLock = False Then
                     Dim btnclick As Integer
                     btnclick = MsgBox("¿Desea crear este producto?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Crear Producto Nuevo")
-                    If btnclick = 6 Then
+                    If btnclick = vbYes Then
                         invent.lblcrearaqui.Text = 1
                         invent.txtidprovee.Tag = txtidprov.Text
                         invent.txtprovee.Tag = txtprov.Text.ToUpper
