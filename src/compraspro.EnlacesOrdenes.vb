@@ -336,8 +336,7 @@ Partial Public Class Compraspro
 
     Private Sub LinkLabel6_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel6.LinkClicked
         Dim eliminado As Int16 = MsgBox("¿Desea evitar la inclusión de este item en la compra?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Agregar Items desde Listado")
-        ' 7 is the No result of MsgBox.
-        If eliminado = 7 Then Exit Sub
+        If eliminado = vbNo Then Exit Sub
         ' Moves to the next imported item only when panel mode is 1.
         If Val(lblpaneloc.Text) = 1 Then
             lblvoypor.Text = Val(lblvoypor.Text) + 1
