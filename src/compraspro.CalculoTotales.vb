@@ -464,7 +464,7 @@ Partial Public Class Compraspro
     End Sub
 
 
-    Private Sub txtotr1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtajusti.KeyPress
+    Private Sub txtajusti_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtajusti.KeyPress
         If e.KeyChar = "."c Or e.KeyChar = ","c Then
             e.KeyChar = Chr(Cambiadecimales(e.KeyChar))
         End If
