@@ -506,7 +506,7 @@ Partial Public Class Compraspro
         ' With no rows, 0 = 0 gives True.
         If dbocitems.Rows.Count = si Then Return True Else Return False
     End Function
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btndescascade.Click
+    Private Sub btndescascade_Click(sender As Object, e As EventArgs) Handles btndescascade.Click
         ' The four current discounts are passed in before the modal dialog opens.
         DctosCpras.txtdesa.Text = lbldesa.Text
         DctosCpras.txtdesb.Text = lbldesb.Text
