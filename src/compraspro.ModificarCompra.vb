@@ -273,7 +273,7 @@ Partial Public Class Compraspro
         If e.KeyChar = Chr(13) Then Me.txtdateemite.Focus()
     End Sub
 
-    Private Sub ToolStripButton12_Click(sender As Object, e As EventArgs) Handles tledititem.Click
+    Private Sub tledititem_Click(sender As Object, e As EventArgs) Handles tledititem.Click
         ' The selected row is copied into the entry fields and then removed from the grid. Every
         ' cell must be read before RemoveAt, because slrow1 no longer points to that row
         ' afterwards.
