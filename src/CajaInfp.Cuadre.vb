@@ -573,7 +573,7 @@ Partial Public Class CajaInfp
         csBuilder.Database = DBGlobal
         csBuilder.UserID = UserD3xDRoot
         csBuilder.Password = PassD3xDRoot
-        csBuilder.ConnectionTimeout = 240
+        csBuilder.ConnectionTimeout = TimeOutMainSql
         Dim connStr As String = csBuilder.ToString
         Dim las As Boolean = False
         Try

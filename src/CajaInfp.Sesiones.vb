@@ -57,7 +57,7 @@ Partial Public Class CajaInfp
         CadenaConSerNewA.Database = DBGlobal
         CadenaConSerNewA.UserID = UserD3xDRoot
         CadenaConSerNewA.Password = PassD3xDRoot
-        CadenaConSerNewA.ConnectionTimeout = 240
+        CadenaConSerNewA.ConnectionTimeout = TimeOutMainSql
 
         CmbEstation.Items.Clear()
         Try
@@ -90,7 +90,7 @@ Partial Public Class CajaInfp
         CadenaConSerNewA.Database = DBGlobal
         CadenaConSerNewA.UserID = UserD3xDRoot
         CadenaConSerNewA.Password = PassD3xDRoot
-        CadenaConSerNewA.ConnectionTimeout = 240
+        CadenaConSerNewA.ConnectionTimeout = TimeOutMainSql
 
         CmbOperador.Items.Clear()
 
@@ -231,7 +231,7 @@ Partial Public Class CajaInfp
         CadenaConSerNewA.Database = DBGlobal
         CadenaConSerNewA.UserID = UserD3xDRoot
         CadenaConSerNewA.Password = PassD3xDRoot
-        CadenaConSerNewA.ConnectionTimeout = 240
+        CadenaConSerNewA.ConnectionTimeout = TimeOutMainSql
 
 
         LimpiarCTrls()

@@ -471,7 +471,7 @@ Partial Public Class RventasNew
         myConnectionString1.UserID = ModMain.UserD3xDRoot
         myConnectionString1.Password = ModMain.PassD3xDRoot
         ' Allows up to 240 seconds to connect.
-        myConnectionString1.ConnectionTimeout = 240
+        myConnectionString1.ConnectionTimeout = TimeOutMainSql
         CmbCaja.Items.Clear()
         CmbCaja.Items.Add("Todos")
         Try

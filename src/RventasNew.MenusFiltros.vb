@@ -9,7 +9,7 @@ Partial Public Class RventasNew
             .Database = DBGlobal,
             .UserID = UserDordaBexRoot,
             .Password = PassDordaBexRoot,
-            .ConnectionTimeout = 240
+            .ConnectionTimeout = TimeOutMainSql
         }
 
         ' The list is cleared first, so calling this again does not duplicate names.
