@@ -50,7 +50,7 @@ Public Class CajaMain
     Sub ListarEstaciones()
         Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
-                                        .ConnectionTimeout = 4 * 60}
+                                        .ConnectionTimeout = TimeOutMainSql}
         ' Rows are cleared before the query, so a failed connection or query leaves an empty grid
         ' rather than stale rows.
         Db1.Rows.Clear()
@@ -81,7 +81,7 @@ Public Class CajaMain
         Try
             Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
-                                        .ConnectionTimeout = 4 * 60}
+                                        .ConnectionTimeout = TimeOutMainSql}
             Using datosMt = New MySqlConnection(MyStringConMy.ToString)
                 datosMt.Open()
                 Dim myConsultaA As String = "select * from stations where nidcaja=" & nid
@@ -144,7 +144,7 @@ Public Class CajaMain
     Private Function ObtenerLastIdCodeMp() As Integer
         Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
-                                        .ConnectionTimeout = 4 * 60}
+                                        .ConnectionTimeout = TimeOutMainSql}
         Dim exits As Integer = 0
         Try
             Using datosMt = New MySqlConnection(MyStringConMy.ToString)
@@ -282,7 +282,7 @@ Public Class CajaMain
 
         Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
-                                        .ConnectionTimeout = 4 * 60}
+                                        .ConnectionTimeout = TimeOutMainSql}
         Dim exits As Boolean = False
         Try
             Using datosMt = New MySqlConnection(MyStringConMy.ToString)
@@ -324,7 +324,7 @@ Public Class CajaMain
         End If
         Dim MyStringConMy As New MySqlConnectionStringBuilder With {.Server = Ser_localHost, .Database = DBGlobal,
                                         .UserID = UserD3xDRoot, .Password = PassD3xDRoot,
-                                        .ConnectionTimeout = 4 * 60}
+                                        .ConnectionTimeout = TimeOutMainSql}
         Try
             Using datosMt = New MySqlConnection(MyStringConMy.ToString)
                 datosMt.Open()
