@@ -11,7 +11,7 @@ Partial Public Class CodigosBarraAll
         Dim Escritor As New BarcodeWriter
         Escritor.Format = Formato
         Escritor.Options = New EncodingOptions With {.Width = Ancho, .Height = Alto, .Margin = 0, .PureBarcode = Not ConTexto}
-        Return Escritor.Write(CStr(Texto))
+        Return Escritor.Write(Texto)
     End Function
 
     Public Function ReturnCodeBarCode128(ByVal Texto As String, ByVal ConTexto As Boolean) As Image
