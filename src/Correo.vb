@@ -247,8 +247,7 @@ Public Class Correo
     Friend Function CleanStringHtml(inputString As String) As String
         If inputString = "" Then Return ""
         Try
-            Dim PHS As String = System.Web.HttpUtility.HtmlEncode(inputString)
-            Return PHS
+            Return System.Web.HttpUtility.HtmlEncode(inputString)
         Catch ex As Exception
             Return inputString
         End Try
@@ -260,9 +259,7 @@ Public Class Correo
             ' Comprueba que la cadena se pueda codificar como UTF-8
             Dim utf8Encoding As New System.Text.UTF8Encoding(False, True) ' Lanza excepción ante caracteres inválidos
             Dim utf8Bytes As Byte() = utf8Encoding.GetBytes(inputString)
-            Dim cleanedString As String = utf8Encoding.GetString(utf8Bytes)
-
-            Return cleanedString
+            Return utf8Encoding.GetString(utf8Bytes)
         Catch ex As Exception
             ' Si la cadena no es UTF-8 válida, se devuelve sin cambios
             Console.WriteLine("Error al limpiar la cadena: " & ex.Message)
