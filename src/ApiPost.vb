@@ -33,8 +33,7 @@ Public Class ApiPost
                 Dim jsoncontent As Object = If(response.Content, response.ErrorMessage)
                 ' Status code, a pipe, then the response text. Split on the first pipe, because
                 ' the text may contain more.
-                Dim cadena As String = response.StatusCode & "|" & jsoncontent
-                Return cadena
+                Return response.StatusCode & "|" & jsoncontent
 
             Catch ex As Exception
                 Return ""
