@@ -87,7 +87,7 @@ Public Class Especility
         End Try
     End Sub
 
-    Private Sub Departamentos_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub Especility_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         txtsearch.Focus()
     End Sub
 
@@ -97,7 +97,7 @@ Public Class Especility
         End If
     End Sub
 
-    Private Sub ToolStripButton4_Click(sender As Object, e As EventArgs) Handles tlexit.Click
+    Private Sub tlexit_Click(sender As Object, e As EventArgs) Handles tlexit.Click
         SalirToolStripMenuItem.PerformClick()
     End Sub
 
