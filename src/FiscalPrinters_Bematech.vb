@@ -1516,11 +1516,11 @@ Public Class FiscalPrinters_Bematech
             End If
 
             If prdes > 0 Then
-                Dim nextnumberDC As String = Format(CDbl(prdes), "00.00")
+                Dim nextnumberDC As String = Format(prdes, "00.00")
                 StringFAC.Append(Left("Descuento Global: % " & nextnumberDC & " - " & Tot_Desc, 38) & vbNewLine)
             End If
             If prRec > 0 Then
-                Dim nextnumberDR As String = Format(CDbl(prRec), "00.00")
+                Dim nextnumberDR As String = Format(prRec, "00.00")
                 StringFAC.Append(Left("Recargo Global: % " & nextnumberDR & " - " & Tot_Recargo, 38) & vbNewLine)
             End If
 
@@ -1757,11 +1757,11 @@ Public Class FiscalPrinters_Bematech
 
             End If
             If prdes > 0 Then
-                Dim nextnumberDC As String = Format(CDbl(prdes), "00.00")
+                Dim nextnumberDC As String = Format(prdes, "00.00")
                 StringFAC.Append(Left("Descuento Global: % " & nextnumberDC & " - " & Tot_Desc, 38) & vbNewLine)
             End If
             If prRec > 0 Then
-                Dim nextnumberDR As String = Format(CDbl(prRec), "00.00")
+                Dim nextnumberDR As String = Format(prRec, "00.00")
                 StringFAC.Append(Left("Recargo Global: % " & nextnumberDR & " - " & Tot_Recargo, 38) & vbNewLine)
             End If
 
@@ -1909,7 +1909,7 @@ Public Class FiscalPrinters_Bematech
                 ' Only the line discount from column 16 is applied here. Global discount and
                 ' surcharge appear as their own total lines.
                 preitpp = CDbl(dbGrilla.Item(3, ProdID).Value) - (CDbl(dbGrilla.Item(3, ProdID).Value) * PrdesLin / 100)  'Get the value 
-                TOTALmonto = CDbl(preitpp * CDbl(dbGrilla.Item(0, ProdID).Value))
+                TOTALmonto = preitpp * CDbl(dbGrilla.Item(0, ProdID).Value)
                 _str = StrDup(40, "-") & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
                 ' A quantity of zero or less prints only the description. A quantity of 1 prints
@@ -1948,12 +1948,12 @@ Public Class FiscalPrinters_Bematech
             Bematech_FI_InformeGerencial(_str)
 
             If prdes > 0 Then
-                Dim nextnumberDC As String = Format(CDbl(prdes), "00.00")
+                Dim nextnumberDC As String = Format(prdes, "00.00")
                 _str = "DESCUENTO " & nextnumberDC & Space(14) & Right(Space(9) & My_Formati(Tot_Desc, 3, 0), 11) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
             If prRec > 0 Then
-                Dim nextnumberDR As String = Format(CDbl(prRec), "00.00")
+                Dim nextnumberDR As String = Format(prRec, "00.00")
                 _str = "RECARGO   " & nextnumberDR & Space(14) & Right(Space(9) & My_Formati(Tot_Recargo, 3, 0), 11) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
@@ -2085,7 +2085,7 @@ Public Class FiscalPrinters_Bematech
                     PrdesLin = dbGrilla.Item(16, ProdID).Value
                 End If
                 preitpp = CDbl(dbGrilla.Item(3, ProdID).Value) - (CDbl(dbGrilla.Item(3, ProdID).Value) * PrdesLin / 100)  'Get the value 
-                TOTALmonto = CDbl(preitpp * CDbl(dbGrilla.Item(0, ProdID).Value))
+                TOTALmonto = preitpp * CDbl(dbGrilla.Item(0, ProdID).Value)
                 _str = StrDup(40, "-") & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
                 If CDbl(dbGrilla.Item(0, ProdID).Value) <= 0 Then
@@ -2120,12 +2120,12 @@ Public Class FiscalPrinters_Bematech
             Bematech_FI_InformeGerencial(_str)
 
             If prdes > 0 Then
-                Dim nextnumberDC As String = Format(CDbl(prdes), "00.00")
+                Dim nextnumberDC As String = Format(prdes, "00.00")
                 _str = "DESCUENTO " & nextnumberDC & Space(14) & Right(Space(9) & My_Formati(Tot_Desc, 3, 0), 11) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
             If prRec > 0 Then
-                Dim nextnumberDR As String = Format(CDbl(prRec), "00.00")
+                Dim nextnumberDR As String = Format(prRec, "00.00")
                 _str = "RECARGO   " & nextnumberDR & Space(14) & Right(Space(9) & My_Formati(Tot_Recargo, 3, 0), 11) & vbNewLine
                 Bematech_FI_InformeGerencial(_str)
             End If
