@@ -280,8 +280,7 @@ Public Class FiscalPrinters_Bematech
                     xDocumento = Val(tmp) + 1
                 End If
             End If
-            Dim result As String = "Ultimo Documento Fiscal " & xDocumento
-            Return result
+            Return "Ultimo Documento Fiscal " & xDocumento
         Catch ex As Exception
             Return ""
         End Try
