@@ -154,9 +154,7 @@ Partial Public Class Facturacion
         ' fields or the indexing throws. With the sample in the comment below, the line reads "***
         ' CUPON DESCUENTO - 0101 - XXX ***".
         If CuponDesc <> "" Then
-            Dim cadena = CuponDesc 'caracter|0101|XXX|Prueba|20.02 
-            Dim separador = "|"
-            Dim MatrisCup() As String = Split(cadena, separador)
+            Dim MatrisCup() As String = Split(CuponDesc, "|") 'caracter|0101|XXX|Prueba|20.02 
             CuponDesco.Append("*** CUPON DESCUENTO - " & MatrisCup(1) & " - " & MatrisCup(2) & " ***")
         End If
 
