@@ -171,7 +171,7 @@ Partial Public Class Etiquet
             MyData = New DataTable
             MyCommand.Connection = CoN
             Dim prempa As String = "preferencia,pempaque,"
-            If "5" = 3 Or "5" = 7 Then
+            If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                 prempa = ""
             End If
             MyCommand.CommandText = "select pcode," & prempa & "pdescribe, pventa1,pventa2,pventa3,pventa4,pventa5, piva, pmoneydif,ptasac,pmaxp2,pmaxp3 FROM productos where pcode=@bfind;"
@@ -199,7 +199,7 @@ Partial Public Class Etiquet
                     txtcode.Text = MyData.Rows(0)("pcode").ToString
                     txtdescribe.Text = MyData.Rows(0)("pdescribe").ToString
 
-                    If "5" = 3 Or "5" = 7 Then
+                    If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                         txtref.Text = ""
                     Else
                         txtref.Text = MyData.Rows(0)("preferencia").ToString
@@ -239,7 +239,7 @@ Partial Public Class Etiquet
                         myvp5 = PriceInDifMoneyDownS(myvp5, vadola)
                     End If
 
-                    If "5" = 3 Or "5" = 7 Then
+                    If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                         slempaq = ""
                     Else
                         slempaq = ";" & MyData.Rows(0)("pempaque").ToString
