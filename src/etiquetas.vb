@@ -126,7 +126,7 @@ Partial Public Class Etiquet
         tleditone.Enabled = False
     End Sub
 
-    Private Sub ListBox1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles list1.KeyUp
+    Private Sub list1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles list1.KeyUp
         If Db1.RowCount = 0 Then Exit Sub
         ' Delete passes the selected file name to deletefila, but only while the grid has rows.
         If e.KeyCode = Keys.Delete Then
@@ -134,7 +134,7 @@ Partial Public Class Etiquet
         End If
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles list1.SelectedIndexChanged
+    Private Sub list1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles list1.SelectedIndexChanged
         lblreserva.Text = list1.SelectedItem
         ' The selected name is loaded from the Servicios/cde folder. The Boolean result is
         ' ignored, so a failed load leaves the grid cleared.
