@@ -20,7 +20,7 @@ Public Class HTM_print
 
         idatefile.Append(Rutal)
         imain.Length = 0
-        imain.Append("<html><head>" & "<style>body{font-family: Segoe UI, Arial, serif;}.ftit1{color:#666; font-size:20px;}.ftit2{ color:#900;font-size:12px;}.ftit3{ color:#039;font-size:13px;}.ftit4{ color:#009;font-size:12px;}.ftit5{ color:#333;font-size:12px;}</style>" & "</head><body>" & vbCrLf)
+        imain.Append("<html><head>" & Ecodes & "</head><body>" & vbCrLf)
 
         Return True
 
