@@ -4,11 +4,11 @@ Public Class invImagenB
         Me.Dispose()
     End Sub
 
-    Private Sub Imagen_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub invImagenB_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         Me.Close()
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles pb1.Click
+    Private Sub pb1_Click(sender As Object, e As EventArgs) Handles pb1.Click
         Me.Close()
     End Sub
 End Class
