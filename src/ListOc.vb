@@ -220,7 +220,7 @@ Public Class ListOc
         txtbuscar.Focus()
     End Sub
 
-    Private Sub PorVendedorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles mnuporidprovee.Click
+    Private Sub mnuporidprovee_Click(sender As Object, e As EventArgs) Handles mnuporidprovee.Click
         txtbuscar.Enabled = True
         txtbuscar.Text = ""
         ' Same IDpais-based text as the menu item and FindOrdenes, so the RIF branch matches.
