@@ -281,7 +281,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub mnusearch_Click(sender As Object, e As EventArgs) Handles mnubuscaproductos.Click
+    Private Sub mnubuscaproductos_Click(sender As Object, e As EventArgs) Handles mnubuscaproductos.Click
         Busqueda.lblllamada.Text = "General"
         Busqueda.TlAdd.Enabled = False
         Busqueda.MdiParent = Me
