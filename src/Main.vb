@@ -394,8 +394,8 @@ Partial Public Class Main
 
         MsgBox("¡Por favor, Espere un poquito mientras el sistema Inicia el día y prepara todos los procesos", MsgBoxStyle.Information, "Tenga un poquito de paciencia")
         'Iniciar productos y servicios
-        Dim cbokakis As Boolean
-        cbokakis = False
+        Dim copiaCompletaHoy As Boolean
+        copiaCompletaHoy = False
         Dim xcount As Short
         ' Only the month number is compared. A change of month triggers the monthly reports for
         ' Diaiter's month, keyed as "MM-yyyy" with a two-digit month.
@@ -443,7 +443,7 @@ Partial Public Class Main
             End If
             ' A full backup can only be scheduled on a change of month.
             If NBackFullYesHere1 = True Then
-                cbokakis = True
+                copiaCompletaHoy = True
             End If
         End If
 
@@ -499,7 +499,7 @@ Partial Public Class Main
                 End If
             End If
         End If
-        If cbokakis = True Then
+        If copiaCompletaHoy = True Then
             MsgBox("¡Hoy corresponde realizar una copia de seguridad completa!", MsgBoxStyle.Information, "Copia de Seguridad Automatica")
 
             backup.Tx2.Text = RutaBackup.ToString
