@@ -584,8 +584,7 @@ Partial Public Class FiscalPrintres_Lannerel
     ''' Opens no port; it expects one already open and closes it afterwards.
     ''' </summary>
     Friend Sub BIO_CancelTR()
-        Dim TEXTsto As String = "7"
-        Dim kklok As Boolean = SendCmdToLast(TEXTsto)
+        Dim kklok As Boolean = SendCmdToLast("7")
         Threading.Thread.Sleep(50)
         BIO_Closeport()
         If kklok Then
