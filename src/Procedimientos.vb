@@ -133,7 +133,7 @@ Public Class Procedimientos
         End If
     End Sub
 
-    Private Sub ClienteSet_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub Procedimientos_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         TxtCartaAval.Focus()
     End Sub
 
