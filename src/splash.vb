@@ -5,11 +5,11 @@ Public NotInheritable Class splash
 
     Private Sub app_previntance()
             If (NroInstancias = True) Then
-                UsuarioWin = Environment.UserName.ToString
+                UsuarioWin = Environment.UserName
             Else
                 ' GetProcessesByName also returns this process, so a count above one means another
                 ' copy is already running.
-                Dim aProcess As Process() = Process.GetProcessesByName(Application.ProductName.ToString)
+                Dim aProcess As Process() = Process.GetProcessesByName(Application.ProductName)
                 If (aProcess.Length > 1) Then
                     MsgBox("Ya se está ejecutando una instancia de Sistemas DordaBex - Clinicas ", MsgBoxStyle.Information + MsgBoxStyle.SystemModal, "Sistemas DordaBex - Clinicas ")
                     ' Application.Exit returns and the Shown handler would carry on, so End
