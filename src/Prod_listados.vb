@@ -104,7 +104,7 @@ Partial Public Class Prod_listados
                 Return CInt(p.codigoNumPaisSTR)
             End If
         Next
-        Return 862
+        Return CodigosPaises.Vzla
     End Function
 
     Friend Function Dev_Data_Integrated_Countries(ByVal codigo As Integer) As DataCountryIntegred

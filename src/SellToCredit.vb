@@ -10,7 +10,7 @@ Partial Public Class SellToCredit
     End Sub
 
     Private Sub SellToCredit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ChkIgtf.Visible = (MyCodeCountry = 862)
+        ChkIgtf.Visible = (MyCodeCountry = CodigosPaises.Vzla)
     End Sub
 
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
