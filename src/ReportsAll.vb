@@ -262,15 +262,15 @@ Partial Public Class ReportsAll
                     If UBound(aryrell4) > 0 Then
                         Lreports.dbh.Item(4, j).Value = aryrell4(0)
                         Lreports.dbh.Item(5, j).Value = aryrell4(1)
-                        Dim sdada As Double = 0
+                        Dim Cantidad As Double = 0
                         Dim Cost As Double = DevPcostoProducto(Lreports.dbh.Item(3, j).Value)
 
                         ' A quantity that is not numeric counts as 0, so that row's total cost is
                         ' 0.
-                        If IsNumeric(Lreports.dbh.Item(7, j).Value) = True Then sdada = Lreports.dbh.Item(7, j).Value
+                        If IsNumeric(Lreports.dbh.Item(7, j).Value) = True Then Cantidad = Lreports.dbh.Item(7, j).Value
 
                         ' With a unit cost of 2.5 and a quantity of 4, the total is 10.
-                        Dim CostTot As Double = Cost * sdada
+                        Dim CostTot As Double = Cost * Cantidad
 
                         ' The Monex1 columns are converted from the same cost using the exchange
                         ' value of Monex1.
