@@ -31,7 +31,7 @@ Public NotInheritable Class splash
         System.Threading.Thread.Sleep(tim1)
     End Sub
     Private Sub SplashScreen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        lblVersion.Text = "Versión: " + "1.1.18"
+        lblVersion.Text = "Versión: " + localVert
         lblCopyright.Text = "© 2025 Sistemas DordaBex. Reservados todos los derechos"
 
     End Sub
