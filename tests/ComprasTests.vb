@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace Clinicas.Tests
+Namespace Global.Clinicas.Tests
 
     ''' <summary>
     ''' Purchases of products (Compraspro): the supplier's document and its lines, saving, applying
