@@ -275,8 +275,8 @@ Public Class EtiquetasTests
             f.VistaPreviaToolStripMenuItem.PerformClick()
             Plantilla(f, "Ticket por Rollo (57 mm) Multi Precio")
             ' Prices kept without tax (Setup's "Precios de Venta con Iva incluido" off) get it added.
-            For Each sinIva In {False, True}
-                ModMain.yesIva = sinIva
+            For Each ivaIncluido In {False, True}
+                ModMain.yesIva = ivaIncluido
                 f.VistaPreviaToolStripMenuItem.PerformClick()
             Next
             ModMain.yesIva = conIva
