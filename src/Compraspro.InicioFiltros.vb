@@ -82,7 +82,7 @@ Partial Public Class Compraspro
         Label210.Text = ""
         ' These two labels read "IGTF" only when MyCodeCountry is 862. Every other country gets
         ' "Otros" and a blank Label210.
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             Label215.Text = "IGTF"
             Label210.Text = "IGTF"
         End If

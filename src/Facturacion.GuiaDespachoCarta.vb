@@ -146,7 +146,7 @@ Partial Public Class Facturacion
             If Plt_Opciones(4) = 1 Then ev.Graphics.DrawString("Total Items " & ItemsImpresos, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Plt_Opciones(24), Cory)
             ' This writes into the shared options array, so the change also applies to later
             ' prints.
-            If MyCodeCountry = 862 Then Plt_Opciones(55) = 0
+            If MyCodeCountry = CodigosPaises.Vzla Then Plt_Opciones(55) = 0
             If Plt_Opciones(57) = 1 Then
                 Cory += cant_lines * 2
                 EncabezadoDetalles = New Font("Arial", 7, FontStyle.Regular)

@@ -150,10 +150,10 @@ Partial Public Class Facturacion
 
             ' When MyCodeCountry is 862, the price and subtotal columns are hidden on every row.
             ' The grand total is also suppressed.
-            If MyCodeCountry <> 862 Then If Plt_Opciones(30) = 1 Then ev.Graphics.DrawString("Precio " + MonedaSe.ToString, tfont, Brushes.Black, Plt_Opciones(37), Cory, centrar)
+            If MyCodeCountry <> CodigosPaises.Vzla Then If Plt_Opciones(30) = 1 Then ev.Graphics.DrawString("Precio " + MonedaSe.ToString, tfont, Brushes.Black, Plt_Opciones(37), Cory, centrar)
             If Plt_Opciones(50) = 1 Then ev.Graphics.DrawString("Descuento", tfont, Brushes.Black, Plt_Opciones(51), Cory, centrar)
 
-            If MyCodeCountry <> 862 Then
+            If MyCodeCountry <> CodigosPaises.Vzla Then
                 ' The two secondary-currency columns appear only when the selected currency
                 ' MonedaSe equals Mone. The same rule applies to the row values below.
                 If MonedaSe.ToString = Mone.ToString Then
@@ -222,7 +222,7 @@ Partial Public Class Facturacion
 
                 DatoLocalNew2 = Objtt(4, ItemsImpresos).Value
 
-                If MyCodeCountry <> 862 Then
+                If MyCodeCountry <> CodigosPaises.Vzla Then
                     If Plt_Opciones(30) = 1 Then ev.Graphics.DrawString(My_Formati(LTmonedaCH(LocalVmoneda1, DatosLocalP, MonedaSe.ToString), decTot, 1), tfont, Brushes.Black, Plt_Opciones(37), Cory, centrar)
                 End If
 
@@ -255,7 +255,7 @@ Partial Public Class Facturacion
                 'es obvio que las monedas anteriores venian con el valor obtenido originalmente en la nota de entrega
                 '(cualquiera que esta fuese)
 
-                If MyCodeCountry <> 862 Then
+                If MyCodeCountry <> CodigosPaises.Vzla Then
                     If MonedaSe.ToString = Mone.ToString Then
 
                         If Plt_Opciones(12) = 1 Then
@@ -274,7 +274,7 @@ Partial Public Class Facturacion
 
                     If Plt_Opciones(31) = 1 Then ev.Graphics.DrawString(My_Formati(LTmonedaCH(LocalVmoneda1, DatoLocalNew2, MonedaSe.ToString), decTot, 1), tfont, Brushes.Black, Plt_Opciones(38), Cory, centrar)
                 End If
-                If MyCodeCountry = 862 Then tfont = New System.Drawing.Font("Arial", CSng(Plt_Opciones(48)), FontStyle.Regular)
+                If MyCodeCountry = CodigosPaises.Vzla Then tfont = New System.Drawing.Font("Arial", CSng(Plt_Opciones(48)), FontStyle.Regular)
             End If
 
             If Plt_Opciones(32) = 1 Then
@@ -353,7 +353,7 @@ Partial Public Class Facturacion
 
             ' This writes to the shared option array, so Plt_Opciones(55) stays 0 after this print
             ' as well.
-            If MyCodeCountry = 862 Then Plt_Opciones(55) = 0
+            If MyCodeCountry = CodigosPaises.Vzla Then Plt_Opciones(55) = 0
 
             If Plt_Opciones(55) = 1 Then
                 Cory += AltoLinea

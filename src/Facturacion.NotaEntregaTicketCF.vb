@@ -315,7 +315,7 @@ Partial Public Class Facturacion
             End If
 
             'INICIO-
-            If MyCodeCountry = 862 Then
+            If MyCodeCountry = CodigosPaises.Vzla Then
                 ' This writes into the shared option array, so for country code 862 the total
                 ' block stays off for later prints as well.
                 Plt_Opciones(55) = 0

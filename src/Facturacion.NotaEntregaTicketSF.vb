@@ -210,7 +210,7 @@ Partial Public Class Facturacion
             End If
 
             ' Country code 862 never shows per-line amounts.
-            If MyCodeCountry <> 862 Then
+            If MyCodeCountry <> CodigosPaises.Vzla Then
 
 
                 If Plt_Opciones(31) = 1 Then
@@ -302,7 +302,7 @@ Partial Public Class Facturacion
             Dim mensaje4 As String
             ' This writes into the shared options array, so the total stays off for later tickets
             ' as well, not only this one.
-            If MyCodeCountry = 862 Then Plt_Opciones(55) = 0
+            If MyCodeCountry = CodigosPaises.Vzla Then Plt_Opciones(55) = 0
             If Plt_Opciones(55) = 1 Then
                 dtPrint.Dispose()
                 dtPrint = New Font(MiFuente, 8, FontStyle.Bold)

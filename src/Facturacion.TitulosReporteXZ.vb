@@ -233,7 +233,7 @@ Partial Public Class Facturacion
         Dim lleva45 As String = ""
         Dim Lvmoneda As String = ""
         ' The "BCV " prefix on the rate is added only for country code 862.
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             Lvmoneda = "BCV "
         End If
 

@@ -526,7 +526,7 @@ Partial Public Class Gastos
         Me.Label44.Text = ""
 
         ' The IGTF total label is filled only for country code 862 and stays empty elsewhere.
-        If MyCodeCountry = 862 Then Me.Label44.Text = "Total IGTF"
+        If MyCodeCountry = CodigosPaises.Vzla Then Me.Label44.Text = "Total IGTF"
 
         Me.cmbtipodoc.Items.Clear()
 

@@ -209,7 +209,7 @@ Partial Public Class Main
         cvar = "fiscal"
         If MyCodeCountry = 170 Then
             cvar = "dian"
-        ElseIf MyCodeCountry = 862 Then
+        ElseIf MyCodeCountry = CodigosPaises.Vzla Then
             cvar = "seniat"
         End If
         cvar = cvar & FechaCaja.Year

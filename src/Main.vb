@@ -486,7 +486,7 @@ Partial Public Class Main
         End If
         ' The pending delivery order check runs only for country code 862. At 200 or more pending
         ' orders, the system is locked right after the warning.
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             Dim OrdenesXFact As Object
             OrdenesXFact = ListarOrdenesEntregaPorFacturar()
 

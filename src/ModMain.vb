@@ -517,7 +517,7 @@ Friend Sub VerificarModulos()   '::: Activo Y Desactivo los modos de trabajo
 
     ' The retention menus depend on country code 862 and stay hidden elsewhere. Inside it, the
     ' emit and receive options stay disabled unless the company is a VAT retention agent.
-    If MyCodeCountry = 862 Then     '' Is Venezuela
+    If MyCodeCountry = CodigosPaises.Vzla Then     '' Is Venezuela
         Main.RetenMnuItem.Visible = True
         Main.mnuline.Visible = True
         Main.mnuRetIvaEmite.Enabled = False

@@ -289,7 +289,7 @@ Partial Public Class PagoCtrlNew
             DbPagos.Rows.Clear()
         End If
         ' 862 is the ISO 3166 numeric code for Venezuela. VAT withholding is offered only there.
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             If RetencionTipo = True Then
                 MsgBox("Hay documentos que vinculados por aplicar", MsgBoxStyle.Information, "Aplicación de Documentos")
                 Dim msR As Short = CShort(MsgBox("¿Desea aplicar esta retención de " & IVApais.ToString & " sobre el libro de Ventas?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Registrar Retenciones de " & IVApais.ToString))

@@ -49,7 +49,7 @@ Partial Public Class PagoNew
         End If
 
         PnlIGTF.Visible = False
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             PnlIGTF.Visible = True
         End If
 

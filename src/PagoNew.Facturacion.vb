@@ -157,7 +157,7 @@ Partial Public Class PagoNew
             End If
         ElseIf MyCodeCountry = 170 Then
             If Not IsNumeric(Me.TxtRif.Text) Then : MsgBox("¡El Numero de " + DevIdentificaSTR(Val(Me.LblIdentifica.Text)) + " tiene un formato incorrecto!", MsgBoxStyle.Exclamation, "Datos incorrectos") : Exit Sub : End If
-        ElseIf MyCodeCountry = 862 Then
+        ElseIf MyCodeCountry = CodigosPaises.Vzla Then
             If Pfiscal = False Then
                 If TxtRif.Text.Length < 1 Or LblNcliente.Text.Length < 1 Then
                     MsgBox("¡Debe colocar el Nombre y " & IDpais.ToString & " del cliente para facturar!", MsgBoxStyle.Exclamation, "Datos incompletos") : Exit Sub

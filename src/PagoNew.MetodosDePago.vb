@@ -439,7 +439,7 @@ Partial Public Class PagoNew
         lbltotigtf.Text = My_Formati(0, decTot, 1)
         LblFinal.Text = ventas.Lbltotalventa.Text
         'TenerEnCuenta que Para el BCV si presentas PDV Pagas Por IGTF la Utility
-        If MyCodeCountry <> 862 Then Exit Sub 'Exentos Todos los paises S2
+        If MyCodeCountry <> CodigosPaises.Vzla Then Exit Sub 'Exentos Todos los paises S2
         If Not IsAgenteRetIva Then Exit Sub
         ' ya Se incluye o no incluye el igtf en el consumo es escojencia del usuario
         If Not siAplicaIGTFenpagos Then Exit Sub

@@ -95,7 +95,7 @@ Partial Friend Class Pagos
             cmbcontribuye.Items.Add("U = No Categorizado")
             cmbidentifica.Items.Add(IDpais.ToString)
             cmbidentifica.Text = IDpais.ToString
-        ElseIf MyCodeCountry = 862 Then 'Venezuela
+        ElseIf MyCodeCountry = CodigosPaises.Vzla Then 'Venezuela
             cmbidentifica.Enabled = True
             cmbidentifica.Items.Add(IDpais.ToString)
             cmbidentifica.Items.Add("Cédula")
@@ -176,7 +176,7 @@ Partial Friend Class Pagos
     End Sub
 
     Public Sub FuncionesEspecialesByCountry()
-        If MyCodeCountry = 862 Then 'Venezuela
+        If MyCodeCountry = CodigosPaises.Vzla Then 'Venezuela
             ' Dashes and dots are stripped before counting. "J-12345678-9" becomes "J123456789"
             ' (10 characters, Persona Jurídica), and "V-12.345.678" becomes "V12345678" (9
             ' characters, Persona Natural).

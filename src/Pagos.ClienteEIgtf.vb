@@ -173,7 +173,7 @@ Partial Friend Class Pagos
     ''' label keeps its previous value.
     ''' </summary>
     Friend Sub CheckIGTF()
-        If IsAgenteRetIva And MyCodeCountry = 862 Then
+        If IsAgenteRetIva And MyCodeCountry = CodigosPaises.Vzla Then
             ' Tax labels and lblfinal are reset before any early exit. A sale that ends up untaxed
             ' therefore shows zero tax and the plain sale total.
             lblcaligtf.Text = My_Formati(0, decTot, 1)
