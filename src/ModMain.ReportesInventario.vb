@@ -27,9 +27,9 @@ Partial Module ModMain
         MyCommand.Connection = CoN
         Dim grupos As String
         grupos = ""
-        ' VB converts "5" to the number 5 here, so the second test always holds and the line,
-        ' brand, reference and commission columns are always added to the query.
-        If "5" = 0 Or "5" = 5 Or "5" = 9 Then grupos = ",preferencia,plinid,psublinea,pmarid,pmarca,papartado,pcomision"
+        ' VB converts MyOwnCode ("5") to the number 5 here, so the second test always holds and
+        ' the line, brand, reference and commission columns are always added to the query.
+        If MyOwnCode = CodigoVersion.Limited Or MyOwnCode = CodigoVersion.Seguro Or MyOwnCode = CodigoVersion.EBooks Then grupos = ",preferencia,plinid,psublinea,pmarid,pmarca,papartado,pcomision"
         MyCommand.CommandText = "select pcode,pdescribe,pdepaid,pdepartamento,pden,pproid,pproveedor,piva,pmedida,pcosto,pexiste,pdeposito1,pdeposito2,pdeposito3,pdeposito4,pdeposito5,pdeposito6,pdeposito7,pdeposito8,pdeposito9,pdeposito10,pcomprometido,pproduce,pcostoxuniini,pinventarioinicial,pcostoinventi,pentradasx,ptotalentradas,psalidasx,ptotalsalidas,pajustadox,ptotalajustado,pcostosalen,ptrasladoenviado,ptrasladorecibido,pproducido,ptotalproducido,pinproduce,ptotinproduce,pventa1,pmoneydif" & grupos & " FROM productos order by pdescribe ASC"
         MyAdapter.SelectCommand = MyCommand
         Dim idr As Integer
@@ -67,9 +67,9 @@ Partial Module ModMain
                     Dim isaldosI As Double
 
                     iVentasI = 0.0
-                    ' "5" = 0 is never true, so iVentasI stays 0 and papartado never adds to the
-                    ' balance.
-                    If "5" = 0 Then iVentasI = MyData.Rows(idr).Item("papartado").ToString
+                    ' MyOwnCode ("5") is never CodigoVersion.Limited (0), so iVentasI stays 0 and
+                    ' papartado never adds to the balance.
+                    If MyOwnCode = CodigoVersion.Limited Then iVentasI = MyData.Rows(idr).Item("papartado").ToString
                     iEntradasI = CDbl(MyData.Rows(idr).Item("pentradasx").ToString)
                     iSalidasI = CDbl(MyData.Rows(idr).Item("psalidasx").ToString)
                     iajustosI = CDbl(MyData.Rows(idr).Item("pajustadox").ToString)
@@ -109,7 +109,7 @@ Partial Module ModMain
                     totfinalvol += filvolajuste
                     Dim grupotitle As String
                     grupotitle = ""
-                    If "5" = 0 Or "5" = 5 Or "5" = 9 Then
+                    If MyOwnCode = CodigoVersion.Limited Or MyOwnCode = CodigoVersion.Seguro Or MyOwnCode = CodigoVersion.EBooks Then
                         grupotitle = MyData.Rows(idr).Item("plinid").ToString & vbTab & MyData.Rows(idr).Item("psublinea").ToString & vbTab & MyData.Rows(idr).Item("pmarid").ToString & vbTab & MyData.Rows(idr).Item("pmarca").ToString & vbTab & MyData.Rows(idr).Item("preferencia").ToString & vbTab & CDbl(MyData.Rows(idr).Item("pcomision").ToString) & vbTab
                     End If
                     Dim Transpo_Salientes, Transpo_Entrante As Double

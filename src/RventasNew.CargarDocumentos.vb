@@ -34,7 +34,7 @@ Partial Public Class RventasNew
             Db1.Columns.Add(20, "Cobros e Ingresos " & Nmoneda)
             Db1.Columns.Add(21, "Retenciones " & Nmoneda)
             Dim Xrecargo As String = "Tot. Recargos "
-            If "5" = 3 Or "5" = 7 Then Xrecargo = "Servicios "
+            If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then Xrecargo = "Servicios "
             Db1.Columns.Add(22, Xrecargo & Nmoneda)
             Db1.Columns.Add(23, "Retiro Efect " & Nmoneda)
             Db1.Columns.Add(24, "Propinas " & Nmoneda)

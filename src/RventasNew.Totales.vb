@@ -152,7 +152,7 @@ Partial Public Class RventasNew
                 Dim DSt As String = "36"
                 ' "5" converts to the number 5, so with these constants the condition never holds
                 ' and DSt stays "36".
-                If "5" = 3 Or "5" = 7 Then DSt = "37"
+                If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then DSt = "37"
                 ' The column is looked up by the name in DSt. Any value other than "OK" counts the
                 ' row as altered. This runs after the type colouring, so its colour replaces
                 ' theirs.
@@ -266,7 +266,7 @@ Partial Public Class RventasNew
 
             ' As above, this condition never holds, so LblTit21 and LblTit22 keep the empty text
             ' from LocalClear.
-            If "5" = 3 Or "5" = 7 Then
+            If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                 LblTit21.Text = "Total Propinas " & Lblmoneda.Text
                 LblTit22.Text = "Total Servicios " & Lblmoneda.Text
             End If
