@@ -242,7 +242,7 @@ Partial Public Class RecepcInven
         lblque.Text = "Por proveedor"
         txtbuscar.Focus()
     End Sub
-    Private Sub PorVendedorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuporidprovee.Click
+    Private Sub mnuporidprovee_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuporidprovee.Click
         txtbuscar.Enabled = True
         txtbuscar.Text = ""
         ' This mode text includes IDpais, so it changes with that value.
