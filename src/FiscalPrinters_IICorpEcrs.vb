@@ -40,12 +40,12 @@ Partial Public Class FiscalPrinters_IICorpEcrs
     ''' close and then restored, so later calls keep the caller's setting.
     ''' </summary>
     Friend Sub QUO_IniciarPuertosInForze()
-        Dim tMpKp22 As Boolean
-        tMpKp22 = KeepPortFPOpen
+        Dim okKeepPort As Boolean
+        okKeepPort = KeepPortFPOpen
         KeepPortFPOpen = False
         Call QUO_CerrarPuerto()
         Call QUO_OpenPort()
-        KeepPortFPOpen = tMpKp22
+        KeepPortFPOpen = okKeepPort
     End Sub
 
     Friend Sub QUO_Iniciopts()
@@ -60,17 +60,17 @@ Partial Public Class FiscalPrinters_IICorpEcrs
     ''' </summary>
     Friend Function QUO_CheckPrinter() As Boolean
         Dim identificador As Integer
-        Dim epError As Boolean = False
+        Dim epOk As Boolean = False
         Call QUO_Iniciopts()
         identificador = DTPDfiscal.ObtenerEstado()
         If DTPDfiscal.RetornoObtenerEstado.iEstado = 0 Then
-            epError = True
+            epOk = True
         Else
             Call QUO_StatusErroR(identificador)
         End If
 
         Call QUO_CerrarPuerto()
-        Return epError
+        Return epOk
     End Function
     ''' <summary>
     ''' Neither opens nor closes the port, so the caller must already hold it open; a result of zero
@@ -93,16 +93,16 @@ Partial Public Class FiscalPrinters_IICorpEcrs
     ''' </summary>
     Friend Sub QUO_func(ByVal hp22 As Short)
         Try
-            Dim hKls As String
+            Dim lFecha As String
             Dim hhour As String
             Dim iRes As Integer
             Call QUO_Iniciopts()
             iRes = DTPDfiscal.ObtenerFechaHora()
-            hKls = DTPDfiscal.RetornoObtenerFechaHora.sFecha
+            lFecha = DTPDfiscal.RetornoObtenerFechaHora.sFecha
             hhour = DTPDfiscal.RetornoObtenerFechaHora.sHora
             Pfdate.Length = 0
             ' QUO_fechaPrinter reads this as four year digits, then two of month, then two of day.
-            Pfdate.Append(Replace(Left(hKls, 10), "/", "", 1, -1, vbBinaryCompare))
+            Pfdate.Append(Replace(Left(lFecha, 10), "/", "", 1, -1, vbBinaryCompare))
             pftime.Length = 0
             pftime.Append(hhour)
             iRes = DTPDfiscal.ObtenerDatosSerializacion(
@@ -213,8 +213,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 Return QUO_StatusErroRCMD(identificador)
             End If
         Catch ex As Exception
-            Dim rA44 As Boolean
-            rA44 = QUO_GetReadStatus()
+            Call QUO_GetReadStatus()
             Call QUO_CerrarPuerto()
             Return False
         End Try
@@ -260,8 +259,7 @@ Partial Public Class FiscalPrinters_IICorpEcrs
                 Return QUO_StatusErroRCMD(identificador)
             End If
         Catch ex As Exception
-            Dim rA44 As Boolean
-            rA44 = QUO_GetReadStatus()
+            Call QUO_GetReadStatus()
             Call QUO_CerrarPuerto()
             Return False
         End Try
