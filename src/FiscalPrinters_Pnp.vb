@@ -51,7 +51,7 @@ Partial Public Class FiscalPrinters_Pnp
     Public Function PNPOpenPortWifi() As Boolean
 
         Dim XnIP As String = NdataPrintIPFollow.ToString
-        Dim Xngoose As String
+        Dim Losopne As String
 
         Try
             If Yesisopne = True Then
@@ -59,22 +59,22 @@ Partial Public Class FiscalPrinters_Pnp
             End If
             ' The network path also uses Yesisopne, so a serial open and a network open share one
             ' open flag.
-            Xngoose = OpenPortWifi(XnIP, "5000")
-            If Xngoose = "OK" Then
+            Losopne = OpenPortWifi(XnIP, "5000")
+            If Losopne = "OK" Then
                 Yesisopne = True
                 Return True
             Else
-                If Xngoose = "ER" Then
-                ElseIf Xngoose = "NP" Then
+                If Losopne = "ER" Then
+                ElseIf Losopne = "NP" Then
                     ' No autorizado a cambiar de estatus
                     ' Simplemente ignoramos Y seguimos
-                    Xngoose = OpenPortWifi(XnIP, "5000")
-                    If Xngoose = "OK" Then
+                    Losopne = OpenPortWifi(XnIP, "5000")
+                    If Losopne = "OK" Then
                         Yesisopne = True
                         Return True
                     End If
 
-                ElseIf Xngoose = "TO" Then
+                ElseIf Losopne = "TO" Then
                 End If
                 Yesisopne = False
                 Return False
@@ -88,23 +88,23 @@ Partial Public Class FiscalPrinters_Pnp
 
 
     Friend Function PNPCierraPuerto() As Boolean
-        Dim Pipo As String
+        Dim PtrFis As String
         Try
             ' While KeepPortFPOpen is set, the port stays open and Yesisopne keeps its value, so
             ' the next PNPOpenPort returns at once.
             If KeepPortFPOpen = True Then
                 Return True
             End If
-            Pipo = ClosePort()
+            PtrFis = ClosePort()
 
             ' The flag is cleared even when ClosePort does not report "OK".
             Yesisopne = False
 
-            If Pipo = "OK" Then
+            If PtrFis = "OK" Then
                 Return True
-            ElseIf Pipo = "ER" Then
-            ElseIf Pipo = "NP" Then
-            ElseIf Pipo = "TO" Then
+            ElseIf PtrFis = "ER" Then
+            ElseIf PtrFis = "NP" Then
+            ElseIf PtrFis = "TO" Then
             End If
 
             Return False
@@ -166,18 +166,18 @@ Partial Public Class FiscalPrinters_Pnp
     End Sub
 
     Friend Sub PNPIniciarPuertosInForze()
-        Dim Xjiwee As Boolean = KeepPortFPOpen
+        Dim okKeepPort As Boolean = KeepPortFPOpen
         ' The flag is cleared only for this call and restored afterwards, so the caller's
         ' keep-open choice survives.
         KeepPortFPOpen = False
         PNPiniciaPuerto()
-        KeepPortFPOpen = Xjiwee
+        KeepPortFPOpen = okKeepPort
     End Sub
 
 
     Friend Function EPfechaPrinter() As Boolean
 
-        Dim Xrate As String
+        Dim lfechapf As String
 
 
         ' Hoyes is built as ddMMyy so it compares directly with Pfdate, e.g. 05/03/2024 gives
@@ -188,18 +188,18 @@ Partial Public Class FiscalPrinters_Pnp
         AhoraEs.Append(CStr(TimeOfDay))
 
         ' For display only, e.g. Pfdate "050324" gives "05/03/2024".
-        Xrate = Left(Pfdate.ToString, 2) & "/" & Mid(Pfdate.ToString, 3, 2) & "/20" & Mid(Pfdate.ToString, 5, 2)
+        lfechapf = Left(Pfdate.ToString, 2) & "/" & Mid(Pfdate.ToString, 3, 2) & "/20" & Mid(Pfdate.ToString, 5, 2)
 
         If Pfdate.ToString = Hoyes.ToString Then
             Return True
         Else
             ' An empty Pfdate gives "//20", which is read as no printer communication rather than
             ' a date mismatch.
-            If Left(Xrate, 2) = "//" Then
+            If Left(lfechapf, 2) = "//" Then
                 MsgBox("¡No Existe comunicación Activa con la Impresora Fiscal!" & vbNewLine & "¡Verifique que este encendida y correctamente conectada!", 16, "Error de Comunicación")
 
             Else
-                MsgBox("La Fecha de la Impresora fiscal no coincide con la fecha del programa" & vbNewLine & "Impresora fiscal: " & Xrate & vbNewLine & "Fecha de Programa: " & Main.LblFecaja.Text & vbNewLine & "Deben coincidir las fechas para facturar", 16, "Error de Fecha")
+                MsgBox("La Fecha de la Impresora fiscal no coincide con la fecha del programa" & vbNewLine & "Impresora fiscal: " & lfechapf & vbNewLine & "Fecha de Programa: " & Main.LblFecaja.Text & vbNewLine & "Deben coincidir las fechas para facturar", 16, "Error de Fecha")
             End If
         End If
         Return False
@@ -219,18 +219,18 @@ Partial Public Class FiscalPrinters_Pnp
         PNPiniciaPuerto()
         Try
             Dim allretDATA As String = GetTheStatus("N")
-            Dim demoAll As String() = Split(allretDATA, "|")
-            If demoAll(0) = "OK" Then
+            Dim cadena As String() = Split(allretDATA, "|")
+            If cadena(0) = "OK" Then
                 Pfdate.Length = 0
                 ' The status date field comes as yyMMdd and is stored reordered as ddMMyy, e.g.
                 ' "240305" becomes "050324".
-                Pfdate.Append(Right(demoAll(4), 2) & Mid(demoAll(4), 3, 2) & Left(demoAll(4), 2))
+                Pfdate.Append(Right(cadena(4), 2) & Mid(cadena(4), 3, 2) & Left(cadena(4), 2))
                 pftime.Length = 0
-                pftime.Append(demoAll(5))
-                lAZz = Val(demoAll(10)) + 1
+                pftime.Append(cadena(5))
+                lAZz = Val(cadena(10)) + 1
                 If hp22 = 0 Then
                     ' FACTURAS
-                    NFacturaGeneral = Val(demoAll(8)) + 1
+                    NFacturaGeneral = Val(cadena(8)) + 1
                     NControlft = NFacturaGeneral
                 ElseIf (hp22 = 1) Then
                     'NOTAS DE CREDITO
@@ -255,7 +255,7 @@ Partial Public Class FiscalPrinters_Pnp
                 Return True
 
             Else
-                MsgBox("Mensaje de Error desde la Maquina fiscal (" & demoAll(0) & ")", 48, "Mensaje de Maquina " & demoAll(0))
+                MsgBox("Mensaje de Error desde la Maquina fiscal (" & cadena(0) & ")", 48, "Mensaje de Maquina " & cadena(0))
                 ' Clearing the date makes EPfechaPrinter report lost communication rather than an
                 ' old date.
                 Pfdate.Length = 0
@@ -296,9 +296,9 @@ Partial Public Class FiscalPrinters_Pnp
         PNPiniciaPuerto()
         Try
 
-            Dim davida = ConsultarConfiguraciones("S")
-            Dim vada = Split(davida, "|")
-            If vada(0) = "OK" Then
+            Dim estados = ConsultarConfiguraciones("S")
+            Dim cadena = Split(estados, "|")
+            If cadena(0) = "OK" Then
                 Return True
             Else
                 Return False
@@ -396,98 +396,98 @@ Partial Public Class FiscalPrinters_Pnp
     ''' </summary>
     Friend Function PNP_ReciboPago(ByVal NroRecibo As Integer, ByVal alldata As Object, ByVal isizes As Short) As Boolean
 
-        Dim xngine As ReciboDatos
-        Dim xnvr As ReciboDatosInlude
-        Dim Xtens As Boolean
-        Dim Xngoose As Integer
-        Dim Xamp As Integer
-        Dim xnines As Integer
-        Dim Xcuenta As Integer
-        Dim xjeje As Integer
+        Dim recibito As ReciboDatos
+        Dim palldata As ReciboDatosInlude
+        Dim okDnf As Boolean
+        Dim lcl As Integer
+        Dim lcc As Integer
+        Dim ll As Integer
+        Dim nc As Integer
+        Dim ras As Integer
 
 
-        Xtens = PNPAbrirDNF()
+        okDnf = PNPAbrirDNF()
 
-        If Xtens = False Then
+        If okDnf = False Then
             Return False
         End If
 
         Try
             ' The fresh ReciboDatos provides the leading text of each line, and the matching
             ' values come from alldata.
-            xngine = New ReciboDatos
+            recibito = New ReciboDatos
             ' alldata must be a ReciboDatosInlude. Anything else throws and goes to the cancel
             ' path.
-            xnvr = CType(alldata, ReciboDatosInlude)
+            palldata = CType(alldata, ReciboDatosInlude)
             ' The receipt number is padded to six digits, e.g. 42 becomes "000042".
-            PNPTextoNF(Left(xngine.reciboNro & Format(Val(NreciboX), "000000"), isizes))
-            PNPTextoNF(Left(xngine.nombre, isizes))
-            PNPTextoNF(Left(xnvr.nombre, isizes))
-            PNPTextoNF(Left(xngine.rifCedula & " " & xnvr.rifCedula, isizes))
-            PNPTextoNF(Left(xngine.concepto, isizes))
-            PNPTextoNF(Left(xnvr.concepto, isizes))
-            PNPTextoNF(Left(xngine.fechaEmite & " " & xnvr.fechaEmite, isizes))
-            PNPTextoNF(Left(xngine.horaEmite & " " & xnvr.horaEmite, isizes))
-            PNPTextoNF(Left(xngine.ambitoDocumento, isizes))
-            PNPTextoNF(Left(xnvr.ambitoDocumentos, isizes))
-            PNPTextoNF(Left(xngine.numeroDocumento, isizes))
-            PNPTextoNF(Left(xnvr.numeroDocumento, isizes))
-            PNPTextoNF(Left(xngine.monedaDoc & " " & xnvr.monedaDoc, isizes))
-            PNPTextoNF(Left(xngine.tasaCambioMoneda & " " & xnvr.tasaCambioMoneda, isizes))
+            PNPTextoNF(Left(recibito.reciboNro & Format(Val(NreciboX), "000000"), isizes))
+            PNPTextoNF(Left(recibito.nombre, isizes))
+            PNPTextoNF(Left(palldata.nombre, isizes))
+            PNPTextoNF(Left(recibito.rifCedula & " " & palldata.rifCedula, isizes))
+            PNPTextoNF(Left(recibito.concepto, isizes))
+            PNPTextoNF(Left(palldata.concepto, isizes))
+            PNPTextoNF(Left(recibito.fechaEmite & " " & palldata.fechaEmite, isizes))
+            PNPTextoNF(Left(recibito.horaEmite & " " & palldata.horaEmite, isizes))
+            PNPTextoNF(Left(recibito.ambitoDocumento, isizes))
+            PNPTextoNF(Left(palldata.ambitoDocumentos, isizes))
+            PNPTextoNF(Left(recibito.numeroDocumento, isizes))
+            PNPTextoNF(Left(palldata.numeroDocumento, isizes))
+            PNPTextoNF(Left(recibito.monedaDoc & " " & palldata.monedaDoc, isizes))
+            PNPTextoNF(Left(recibito.tasaCambioMoneda & " " & palldata.tasaCambioMoneda, isizes))
             ' Optional lines are printed only when their value is not empty.
-            If xnvr.fechaInicio <> "" Then
-                PNPTextoNF(Left(xngine.fechaInicio & " " & xnvr.fechaInicio, isizes))
+            If palldata.fechaInicio <> "" Then
+                PNPTextoNF(Left(recibito.fechaInicio & " " & palldata.fechaInicio, isizes))
             End If
-            If xnvr.totalDeudaInicial <> "" Then
-                PNPTextoNF(Left(xngine.totalDeudaInicial & " " & xnvr.totalDeudaInicial, isizes))
+            If palldata.totalDeudaInicial <> "" Then
+                PNPTextoNF(Left(recibito.totalDeudaInicial & " " & palldata.totalDeudaInicial, isizes))
             End If
-            If xnvr.totalPagosPrevios <> "" Then
-                PNPTextoNF(Left(xngine.totalPagosPrevios & " " & xnvr.totalPagosPrevios, isizes))
+            If palldata.totalPagosPrevios <> "" Then
+                PNPTextoNF(Left(recibito.totalPagosPrevios & " " & palldata.totalPagosPrevios, isizes))
             End If
-            If xnvr.totalRecibo <> "" Then
-                PNPTextoNF(Left(xngine.totalRecibo & " " & xnvr.totalRecibo, isizes))
+            If palldata.totalRecibo <> "" Then
+                PNPTextoNF(Left(recibito.totalRecibo & " " & palldata.totalRecibo, isizes))
             End If
-            If xnvr.totalDeuda <> "" Then
-                PNPTextoNF(Left(xngine.totalDeuda & " " & xnvr.totalDeuda, isizes))
+            If palldata.totalDeuda <> "" Then
+                PNPTextoNF(Left(recibito.totalDeuda & " " & palldata.totalDeuda, isizes))
             End If
-            If xnvr.listadoPagosCodif <> "" Then
-                PNPTextoNF(Left(xngine.titulodeMediosPagosCobros, isizes))
+            If palldata.listadoPagosCodif <> "" Then
+                PNPTextoNF(Left(recibito.titulodeMediosPagosCobros, isizes))
                 ' Payment entries are separated by " -!>" and their fields by "|". Fields are
                 ' joined with "-", e.g. "A|B" becomes "A-B-".
-                Dim Logiw As String() = Split(xnvr.listadoPagosCodif, " -!>")
-                For Xngoose = 0 To UBound(Logiw)
-                    Dim Xshure As String() = Split(Logiw(Xngoose), "|")
-                    Dim xjirr As String = ""
-                    For Xamp = 0 To UBound(Xshure)
-                        xjirr = xjirr & Xshure(Xamp) & "-"
+                Dim pagoscadena As String() = Split(palldata.listadoPagosCodif, " -!>")
+                For lcl = 0 To UBound(pagoscadena)
+                    Dim pagitos As String() = Split(pagoscadena(lcl), "|")
+                    Dim textao As String = ""
+                    For lcc = 0 To UBound(pagitos)
+                        textao = textao & pagitos(lcc) & "-"
                     Next
-                    If xjirr <> "" Then
-                        PNPTextoNF(Left(xjirr, isizes))
-                        If xjirr.Length > isizes Then
-                            For xnines = isizes + 1 To xjirr.Length
-                                If Xcuenta = isizes - 1 Or xnines = xjirr.Length Then
-                                    xjeje = 1
+                    If textao <> "" Then
+                        PNPTextoNF(Left(textao, isizes))
+                        If textao.Length > isizes Then
+                            For ll = isizes + 1 To textao.Length
+                                If nc = isizes - 1 Or ll = textao.Length Then
+                                    ras = 1
                                 Else
-                                    Xcuenta = Xcuenta + 1
+                                    nc = nc + 1
                                 End If
 
-                                If xjeje = 1 Then
-                                    PNPTextoNF(Mid(xjirr, xnines - Xcuenta, Xcuenta + 1))
-                                    xjeje = 0
-                                    Xcuenta = 0
+                                If ras = 1 Then
+                                    PNPTextoNF(Mid(textao, ll - nc, nc + 1))
+                                    ras = 0
+                                    nc = 0
                                 End If
                             Next
                         End If
                     End If
-                Next Xngoose
+                Next lcl
             End If
             ' The receipt total is printed again at the end of the receipt.
-            PNPTextoNF(Left(xngine.totalRecibo, isizes))
-            PNPTextoNF(Left(xnvr.totalRecibo, isizes))
+            PNPTextoNF(Left(recibito.totalRecibo, isizes))
+            PNPTextoNF(Left(palldata.totalRecibo, isizes))
             PNPTextoNF(Left(NombreEmpresa.ToString & " - " & RifEmpresa.ToString, isizes))
-            Xtens = PNPCerrarDNF()
+            okDnf = PNPCerrarDNF()
 
-            If Xtens = False Then
+            If okDnf = False Then
                 Return False
             Else
                 Return True
