@@ -167,7 +167,7 @@ Partial Public Class FiscalPrinters_TorroBex
         ' Pfdate holds ddMMyy, so "050324" is shown as "05/03/2024". When Pfdate is empty, Left
         ' and Mid return empty strings and the result starts with "//", which the check below
         ' reads as no link to the printer.
-        Dim PfechaSonyProf As String = Left(ModMain.Pfdate.ToString, 2) & "/" & Mid(ModMain.Pfdate.ToString, 3, 2) & "/20" & Mid(ModMain.Pfdate.ToString, 5, 2)
+        Dim lfechapf As String = Left(ModMain.Pfdate.ToString, 2) & "/" & Mid(ModMain.Pfdate.ToString, 3, 2) & "/20" & Mid(ModMain.Pfdate.ToString, 5, 2)
         Dim resultadoRR As Boolean
 
         ' Pfdate is filled by RIGFunciones and cleared there on a printer error, so this method
@@ -176,7 +176,7 @@ Partial Public Class FiscalPrinters_TorroBex
             resultadoRR = True
         Else
 
-            If Left(PfechaSonyProf, 2) = "//" Then
+            If Left(lfechapf, 2) = "//" Then
 
                 MsgBox("¡No Existe comunicación Activa con la Impresora Fiscal!" & vbNewLine & _
                    "¡Verifique que este encendida y correctamente conectada!", MsgBoxStyle.Critical + vbOKOnly, "Error de Comunicación")
@@ -184,7 +184,7 @@ Partial Public Class FiscalPrinters_TorroBex
             Else
 
                 MsgBox("La Fecha de la Impresora fiscal no coincide con la fecha del programa" & vbNewLine & _
-                               "Impresora fiscal: " & PfechaSonyProf & vbNewLine & _
+                               "Impresora fiscal: " & lfechapf & vbNewLine & _
                                "Fecha de Programa: " & Main.LblFecaja.Text & vbNewLine & _
                                "Deben coincidir las fechas para facturar", MsgBoxStyle.Critical + vbOKOnly, "Error de Fecha")
 
@@ -496,53 +496,53 @@ Partial Public Class FiscalPrinters_TorroBex
 
         Try
 
-            ' RECIBO is a fresh instance, so its fields hold the type's defaults. CABEMONEDA
+            ' RECIBO is a fresh instance, so its fields hold the type's defaults. palldata
             ' carries the data of this receipt.
             Dim RECIBO As New ReciboDatos
-            Dim CABEMONEDA As ReciboDatosInlude = CType(alldata, ReciboDatosInlude)
+            Dim palldata As ReciboDatosInlude = CType(alldata, ReciboDatosInlude)
 
             ' Every line is cut to isizes characters, the printable width passed in.
             RIGTextoNF(Left(RECIBO.reciboNro & Format(Val(ModMain.NreciboX), "000000"), isizes))
             RIGTextoNF(Left(RECIBO.nombre, isizes))
-            RIGTextoNF(Left(CABEMONEDA.nombre, isizes))
-            RIGTextoNF(Left(RECIBO.rifCedula & " " & CABEMONEDA.rifCedula, isizes))
+            RIGTextoNF(Left(palldata.nombre, isizes))
+            RIGTextoNF(Left(RECIBO.rifCedula & " " & palldata.rifCedula, isizes))
             RIGTextoNF(Left(RECIBO.concepto, isizes))
-            RIGTextoNF(Left(CABEMONEDA.concepto, isizes))
-            RIGTextoNF(Left(RECIBO.fechaEmite & " " & CABEMONEDA.fechaEmite, isizes))
-            RIGTextoNF(Left(RECIBO.horaEmite & " " & CABEMONEDA.horaEmite, isizes))
+            RIGTextoNF(Left(palldata.concepto, isizes))
+            RIGTextoNF(Left(RECIBO.fechaEmite & " " & palldata.fechaEmite, isizes))
+            RIGTextoNF(Left(RECIBO.horaEmite & " " & palldata.horaEmite, isizes))
             RIGTextoNF(Left(RECIBO.ambitoDocumento, isizes))
-            RIGTextoNF(Left(CABEMONEDA.ambitoDocumentos, isizes))
+            RIGTextoNF(Left(palldata.ambitoDocumentos, isizes))
             RIGTextoNF(Left(RECIBO.numeroDocumento, isizes))
-            RIGTextoNF(Left(CABEMONEDA.numeroDocumento, isizes))
-            RIGTextoNF(Left(RECIBO.monedaDoc & " " & CABEMONEDA.monedaDoc, isizes))
-            RIGTextoNF(Left(RECIBO.tasaCambioMoneda & " " & CABEMONEDA.tasaCambioMoneda, isizes))
+            RIGTextoNF(Left(palldata.numeroDocumento, isizes))
+            RIGTextoNF(Left(RECIBO.monedaDoc & " " & palldata.monedaDoc, isizes))
+            RIGTextoNF(Left(RECIBO.tasaCambioMoneda & " " & palldata.tasaCambioMoneda, isizes))
             ' Optional amounts are printed only when the receipt carries a value for them.
-            If CABEMONEDA.fechaInicio <> "" Then
-                RIGTextoNF(Left(RECIBO.fechaInicio & " " & CABEMONEDA.fechaInicio, isizes))
+            If palldata.fechaInicio <> "" Then
+                RIGTextoNF(Left(RECIBO.fechaInicio & " " & palldata.fechaInicio, isizes))
             End If
             'Deuda inicial
-            If CABEMONEDA.totalDeudaInicial <> "" Then
-                RIGTextoNF(Left(RECIBO.totalDeudaInicial & " " & CABEMONEDA.totalDeudaInicial, isizes))
+            If palldata.totalDeudaInicial <> "" Then
+                RIGTextoNF(Left(RECIBO.totalDeudaInicial & " " & palldata.totalDeudaInicial, isizes))
             End If
             'TOTAL Pagos Previos 
-            If CABEMONEDA.totalPagosPrevios <> "" Then
-                RIGTextoNF(Left(RECIBO.totalPagosPrevios & " " & CABEMONEDA.totalPagosPrevios, isizes))
+            If palldata.totalPagosPrevios <> "" Then
+                RIGTextoNF(Left(RECIBO.totalPagosPrevios & " " & palldata.totalPagosPrevios, isizes))
             End If
             'Total Recibo
-            If CABEMONEDA.totalRecibo <> "" Then
-                RIGTextoNF(Left(RECIBO.totalRecibo & " " & CABEMONEDA.totalRecibo, isizes))
+            If palldata.totalRecibo <> "" Then
+                RIGTextoNF(Left(RECIBO.totalRecibo & " " & palldata.totalRecibo, isizes))
             End If
             'Total Saldo actual
-            If CABEMONEDA.totalDeuda <> "" Then
-                RIGTextoNF(Left(RECIBO.totalDeuda & " " & CABEMONEDA.totalDeuda, isizes))
+            If palldata.totalDeuda <> "" Then
+                RIGTextoNF(Left(RECIBO.totalDeuda & " " & palldata.totalDeuda, isizes))
             End If
 
-            If CABEMONEDA.listadoPagosCodif <> "" Then
+            If palldata.listadoPagosCodif <> "" Then
                 RIGTextoNF(Left(RECIBO.titulodeMediosPagosCobros, isizes))
                 Dim i As Integer
                 ' Payments are separated by " -!>" and their fields by "|". Fields are joined with
                 ' "-", so "EFECTIVO|100" prints as "EFECTIVO-100-".
-                Dim Pagodef() As String = Split(CABEMONEDA.listadoPagosCodif, " -!>")
+                Dim Pagodef() As String = Split(palldata.listadoPagosCodif, " -!>")
                 For i = 0 To UBound(Pagodef)
                     Dim Pagodet() As String = Split(Pagodef(i), "|")
                     Dim sim As Integer
@@ -556,19 +556,19 @@ Partial Public Class FiscalPrinters_TorroBex
 
                         Dim zm As Integer
                         Dim cb As Integer
-                        Dim userPagetal As Integer
+                        Dim ras As Integer
 
                         If msg.Length > isizes Then
                             For cb = isizes + 1 To msg.Length
                                 If zm = isizes - 1 Or cb = msg.Length Then
-                                    userPagetal = 1
+                                    ras = 1
                                     zm = 0
                                 Else
                                     zm = zm + 1
                                 End If
-                                If userPagetal = 1 Then
+                                If ras = 1 Then
                                     RIGTextoNF(Mid(msg, cb - ((cb - isizes - 1) Mod isizes), isizes))
-                                    userPagetal = 0
+                                    ras = 0
                                 End If
                             Next
                         End If
@@ -578,7 +578,7 @@ Partial Public Class FiscalPrinters_TorroBex
             End If
 
             RIGTextoNF(Left(RECIBO.totalRecibo, isizes))
-            RIGTextoNF(Left(CABEMONEDA.totalRecibo, isizes))
+            RIGTextoNF(Left(palldata.totalRecibo, isizes))
             RIGTextoNF(Left(ModMain.NombreEmpresa.ToString & " - " & ModMain.RifEmpresa.ToString, isizes))
 
             If Not RIGCerrarDNF() Then
