@@ -17,11 +17,10 @@ Partial Public Class FiscalPrinters_Lannerel
         ' Mode 1 passes the pfpuerto text as the port name. Modes 2 and 3 pass the IP text, which
         ' defaults to loopback when empty.
         Dim rPort As Short = 1
-        Dim lClosem As Boolean
 
         ' Closes any existing link first so the open starts from a closed state. The close result
         ' is ignored.
-        lClosem = bCerrar_Comunicacion()
+        bCerrar_Comunicacion()
 
         sPuertoF = pfpuerto.ToString
         If sPuertoF = "IP" Then
@@ -48,7 +47,7 @@ Partial Public Class FiscalPrinters_Lannerel
     ''' </summary>
     Friend Sub LANNEREL_Closeport()
         If KeepPortFPOpen = False Then
-            Dim tclose As Boolean = bCerrar_Comunicacion()
+            bCerrar_Comunicacion()
         End If
     End Sub
 
@@ -108,14 +107,11 @@ Partial Public Class FiscalPrinters_Lannerel
                 Dim miSerializador As New JavaScriptSerializer()
                 Dim respuestaDict As Dictionary(Of String, Object) = miSerializador.Deserialize(Of Dictionary(Of String, Object))(errltexto)
 
-                Dim tResponse As Boolean = False
-
                 Dim codigoa As String = CStr(respuestaDict("code"))
                 Dim cmda As String = CStr(respuestaDict("cmd"))
                 Dim dataDa As String = CStr(respuestaDict("dataD"))
 
-                tResponse = LANNEREL_StatusErroR(codigoa)
-                Return tResponse
+                Return LANNEREL_StatusErroR(codigoa)
             Catch ex As Exception
                 Return False
             End Try
