@@ -344,7 +344,7 @@ Repit:
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre diario Z ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly,
                     "Impresora Fiscal")
-            Dim ValReport As Boolean = BIO_GetReadStatus()
+            BIO_GetReadStatus()
             BIO_Closeport()
 
         End Try
@@ -362,7 +362,7 @@ Repit:
         Catch ex As Exception
             MsgBox("Ocurrio un Error al realizar el cierre X ", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly,
                     "Impresora Fiscal")
-            Dim ValReport As Boolean = BIO_GetReadStatus()
+            BIO_GetReadStatus()
             BIO_Closeport()
 
         End Try
