@@ -1253,7 +1253,7 @@ Public Class FiscalPrinters_CorpEcrs
                 ' total: price 100 at 10 with quantity 3 gives 30. A rejection cancels the
                 ' document and returns False.
                 If ltasaIva > 0 Then
-                    Dim vess As String = Format(CDbl(ltasaIva), "0.00")
+                    Dim vess As String = Format(ltasaIva, "0.00")
                     Dim lfd As String = Replace(My_Formati(Artcant * vess / 100, decTot, 0), ",", "")
                     lresp = ModMain.Dfiscal.ItemFactura(2, Left(ModMain.ReemP("***DESCUENTO X PRODUCTO***"), isize), lfd, lstatus)
                     If lresp > 0 Then
@@ -1521,7 +1521,7 @@ Public Class FiscalPrinters_CorpEcrs
                     End If
                 End If
                 If ltasaIva > 0 Then
-                    Dim vess As String = Format(CDbl(ltasaIva), "0.00")
+                    Dim vess As String = Format(ltasaIva, "0.00")
                     Dim lfd As String = Replace(My_Formati(Artcant * vess / 100, decTot, 0), ",", "")
                     ' The product discount here goes through ItemNotaCredito type 2, while the
                     ' item itself goes through ItemFactura type 0.
@@ -1792,11 +1792,11 @@ Public Class FiscalPrinters_CorpEcrs
             ModMain.Dfiscal.LineaDNF(Left("SUBTTL " & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(SubTotal, "#,##0.00"), 17))
             ModMain.Dfiscal.LineaDNF(StrDup(isizes, "-"))
             If prdes > 0 Then
-                Dim es_desc As String = Format(CDbl(prdes), "00.00")
+                Dim es_desc As String = Format(prdes, "00.00")
                 ModMain.Dfiscal.LineaDNF(Left("DESCUENTO " & es_desc & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(Tot_Desc, "#,##0.00"), 17))
             End If
             If prRec > 0 Then
-                Dim rec_desc As String = Format(CDbl(prRec), "00.00")
+                Dim rec_desc As String = Format(prRec, "00.00")
                 ModMain.Dfiscal.LineaDNF(Left("RECARGO " & rec_desc & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(Tot_Recargo, "#,##0.00"), 17))
             End If
             If be > 0 Then ModMain.Dfiscal.LineaDNF(Left("TOTAL EXENTO " & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(be, "#,##0.00"), 17))
@@ -1912,7 +1912,7 @@ Public Class FiscalPrinters_CorpEcrs
             lresp = ModMain.Dfiscal.AbrirDNF()
 
             HeaderDocsPrint(isizes)
-            lresp = ModMain.Dfiscal.LineaDNF("PEDIDO #: " & CStr(npedido))
+            lresp = ModMain.Dfiscal.LineaDNF("PEDIDO #: " & npedido)
             If lresp > 0 Then
                 Return False
             End If
@@ -1976,11 +1976,11 @@ Public Class FiscalPrinters_CorpEcrs
             ModMain.Dfiscal.LineaDNF(Left("SUBTTL " & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(SubTotal, "#,##0.00"), 17))
             ModMain.Dfiscal.LineaDNF(StrDup(isizes, "-"))
             If prdes > 0 Then
-                Dim es_desc As String = Format(CDbl(prdes), "00.00")
+                Dim es_desc As String = Format(prdes, "00.00")
                 ModMain.Dfiscal.LineaDNF(Left("DESCUENTO " & es_desc & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(Tot_Desc, "#,##0.00"), 17))
             End If
             If prRec > 0 Then
-                Dim rec_desc As String = Format(CDbl(prRec), "00.00")
+                Dim rec_desc As String = Format(prRec, "00.00")
                 ModMain.Dfiscal.LineaDNF(Left("RECARGO " & rec_desc & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(Tot_Recargo, "#,##0.00"), 17))
             End If
             If be > 0 Then ModMain.Dfiscal.LineaDNF(Left("TOTAL EXENTO " & Space(isizes), (isizes - 18)) & " " & Right(Space(17) & ModMain.Mone.ToString() & Format(be, "#,##0.00"), 17))
