@@ -31,15 +31,15 @@ Public Class FiscalPrinters_CorpEcrs
     End Sub
 
     Friend Sub QUO_IniciarPuertosInForze()
-        Dim okKEEPPOrt As Boolean
+        Dim okKeepPort As Boolean
         ' KeepPortFPOpen is cleared only around the close, because QUO_CerrarPuerto ignores closes
         ' while it is set and QUO_OpenPort skips a port that is already open. The saved value is
         ' restored afterwards, and the port is left open in both cases.
-        okKEEPPOrt = ModMain.KeepPortFPOpen
+        okKeepPort = ModMain.KeepPortFPOpen
         ModMain.KeepPortFPOpen = False
         QUO_CerrarPuerto()
         QUO_OpenPort()
-        ModMain.KeepPortFPOpen = okKEEPPOrt
+        ModMain.KeepPortFPOpen = okKeepPort
     End Sub
     Friend Sub QUO_Iniciopts()
 
