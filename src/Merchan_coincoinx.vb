@@ -202,23 +202,20 @@ Public Class Merchan_coincoinx
             AsignarVariables()
         End If
         ' Complementar is appended to DirWebLonmin with no separator added.
-        Dim PinpLocalStatus As String = PostCommVpos(DirWebLonmin & Complementar, aldata)
-        Return PinpLocalStatus
+        Return PostCommVpos(DirWebLonmin & Complementar, aldata)
     End Function
     Friend Function Set_GetStaff(aldata As String) As String
         If LuPublicKeyID = "" And Ndatamerchant.ToString <> "" Then
             AsignarVariables()
         End If
-        Dim PinpLocalStatus As String = GetCommVpos(DirWebLonmin, aldata)
-        Return PinpLocalStatus
+        Return GetCommVpos(DirWebLonmin, aldata)
     End Function
 
     Friend Function Set_Delette(aldata As String) As String
         If LuPublicKeyID = "" And Ndatamerchant.ToString <> "" Then
             AsignarVariables()
         End If
-        Dim PinpLocalStatus As String = DeleteCommVpos("https://app.coincoinx.compos", aldata)
-        Return PinpLocalStatus
+        Return DeleteCommVpos("https://app.coincoinx.compos", aldata)
     End Function
     Friend Function Imprime_Voucher(d3xdnro As Integer) As String
         If d3xdnro = 0 Then
