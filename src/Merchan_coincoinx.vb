@@ -273,8 +273,7 @@ Public Class Merchan_coincoinx
         ' If the key is still empty, the settings file is read. False means the file is missing or
         ' unreadable.
         If LuKeyID = "" Then
-            Dim resulcofif = AbreConfInicial()
-            If Not resulcofif Then Return False
+            If Not AbreConfInicial() Then Return False
         End If
 
         Dim ComplemenStr As String = "query/pos?KeyID=" & LuKeyID & "&PublicKeyId=" & LuPublicKeyID & "&OrderNumber=00000000000000000000000000000000"
@@ -368,8 +367,7 @@ Public Class Merchan_coincoinx
 
             If Code = 200 Then
                 Dim reader = New StreamReader(Response.GetResponseStream)
-                Dim raw = reader.ReadToEnd
-                ResponseData = raw
+                ResponseData = reader.ReadToEnd
             ElseIf Code = 102 Then
                 Dim raw = PreparaErrorJasonA(1, " // Post " & Code & " " & "ERR_CONNECTION_REFUSED")
             ElseIf Code = 403 Then
@@ -404,8 +402,7 @@ Public Class Merchan_coincoinx
 
             If Code = 200 Then
                 Dim reader = New StreamReader(Response.GetResponseStream)
-                Dim raw = reader.ReadToEnd
-                ResponseData = raw
+                ResponseData = reader.ReadToEnd
             ElseIf Code = 102 Then
                 Dim raw = PreparaErrorJasonA(1, " // Delete " & Code & " " & "ERR_CONNECTION_REFUSED")
             ElseIf Code = 403 Then
@@ -544,8 +541,7 @@ Public Class Merchan_coincoinx
                     Loperastr = "Proceso anterior " & ITemQueEstatus & " Nro. " & nrefact & vbCrLf
                     nrefact2 = LuEnume(1)
                 Else
-                    Dim algope As String = LuEnume(3)
-                    MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+                    MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
                     nrefact = ""
                     ITemQueEstatus = "Por Aprobar"
                     ' On failure, answer field 1 is passed to ReciboAllPos with the "****" prefix,
@@ -809,8 +805,7 @@ Public Class Merchan_coincoinx
         ' Clearing first leaves the buffer empty when the file cannot be read, so later calls do
         ' not load keys from it.
         Ndatamerchant.Length = 0
-        Dim res = AbreConfInicial()
-        If res Then
+        If AbreConfInicial() Then
             Ndatamerchant.Append("Sistemas DordaBex - Clinicas |" & LuKeyID & "|" & LuPublicKeyID & "|" & PhoneNumberVinculed & "|" & "|" & 0 & "|" & PinpadReady)
             Return True
         Else
@@ -874,8 +869,7 @@ Public Class Merchan_coincoinx
                     Loperastr = "Proceso anterior " & ITemQueEstatus & " Nro. " & nrefact & vbCrLf
                     nrefact2 = LuEnume(1)
                 Else
-                    Dim algope As String = LuEnume(3)
-                    MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+                    MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
                     nrefact = ""
                     ITemQueEstatus = "Por Aprobar"
                     Dim numtiq As String = LuEnume(1)
@@ -931,8 +925,7 @@ Public Class Merchan_coincoinx
             nrefact2 = LuEnume(1)
             ResulTRunsac = True
         Else
-            Dim algope As String = LuEnume(3)
-            MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+            MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
             Dim numtiq As String = LuEnume(1)
             If numtiq <> "" Then
                 ReciboAllPos("****" & numtiq & "|")
