@@ -746,7 +746,7 @@ Public Class Merchan_coincoinx
 
             ' Names over 40 characters get a second line with characters 41 to 80. Anything beyond
             ' that is not printed.
-            If NombreEmpresa.ToString.Length > 40 Then lineatitula += Mid(NombreEmpresa.ToString, sizelinea + 1, sizelinea) & vbCrLf
+            If NombreEmpresa.ToString.Length > sizelinea Then lineatitula += Mid(NombreEmpresa.ToString, sizelinea + 1, sizelinea) & vbCrLf
 
             lineatitula += Left(IDpais.ToString & " " & RifEmpresa.ToString & " " & "AFIL: " & DevStrSecond(arec(15), 1), sizelinea) & vbCrLf
 
