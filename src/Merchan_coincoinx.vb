@@ -490,14 +490,14 @@ Public Class Merchan_coincoinx
                               "|" & 0 & "|"
     End Function
     Friend Function LeerCardsVpos(letiu As Object, cartipo As Short, lacedul As String, Norden As String) As Boolean
-        Dim tetelea As Label = letiu
+        Dim Etiqueta As Label = letiu
         Dim ListaPagos As String = ""
         Dim TipoPagos As String = "Debito"
         If cartipo = 0 Then
-            ListaPagos = tetelea.Text
+            ListaPagos = Etiqueta.Text
             TipoPagos = "Débito"
         Else
-            ListaPagos = tetelea.Text
+            ListaPagos = Etiqueta.Text
             TipoPagos = "Crédito"
         End If
 
@@ -567,7 +567,7 @@ Public Class Merchan_coincoinx
             ' next split.
             lalista = lalista & nrepartoynro & "*" & enumItem(1) & "*" & nrefact & "*" & ITemQueEstatus & "*" & Replace(nrefact2, "*", "~") & "|"
         Next
-        tetelea.Text = Replace(lalista, """", "")
+        Etiqueta.Text = Replace(lalista, """", "")
         ' Returns True only when every item is approved, counting items approved in earlier calls.
         If estavez = largolis Then ' Si todo fue aprobado
             Return True
@@ -576,7 +576,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
+                If ListaPagos <> "" Then ReciboAllPos(Etiqueta.Text)
                 Return False
             Else
                 Return False
@@ -694,21 +694,21 @@ Public Class Merchan_coincoinx
     End Function
 
     Friend Sub Funciones_listadas(oblo As Object)
-        Dim tetelea As New ComboBox
-        tetelea = oblo
-        tetelea.Items.Clear()
-        tetelea.Items.Add("Compra con Tarjeta Débito")
-        tetelea.Items.Add("Compra con Tarjeta Crédito")
-        tetelea.Items.Add("Validar Pago Movil")
-        tetelea.Items.Add("Cambio")
-        tetelea.Items.Add("Anulación Tarjeta Débito")
-        tetelea.Items.Add("Anulación Tarjeta Crédito")
-        tetelea.Items.Add("Verificar PinPad")
-        tetelea.Items.Add("Obtener Serial del PinPad")
-        tetelea.Items.Add("Compras con Otros Medios")
-        tetelea.Items.Add("Imprimir Ultimo Voucher")
-        tetelea.Items.Add("Imprimir Voucher por Nro. DordaBex")
-        tetelea.Items.Add("Mostrar Voucher por Nro. DordaBex")
+        Dim Combo As New ComboBox
+        Combo = oblo
+        Combo.Items.Clear()
+        Combo.Items.Add("Compra con Tarjeta Débito")
+        Combo.Items.Add("Compra con Tarjeta Crédito")
+        Combo.Items.Add("Validar Pago Movil")
+        Combo.Items.Add("Cambio")
+        Combo.Items.Add("Anulación Tarjeta Débito")
+        Combo.Items.Add("Anulación Tarjeta Crédito")
+        Combo.Items.Add("Verificar PinPad")
+        Combo.Items.Add("Obtener Serial del PinPad")
+        Combo.Items.Add("Compras con Otros Medios")
+        Combo.Items.Add("Imprimir Ultimo Voucher")
+        Combo.Items.Add("Imprimir Voucher por Nro. DordaBex")
+        Combo.Items.Add("Mostrar Voucher por Nro. DordaBex")
 
     End Sub
 
@@ -830,8 +830,8 @@ Public Class Merchan_coincoinx
     End Sub
 
     Friend Function LeerPagoMovil(letiu As Object, lacedul As String, Detallestr As String) As Boolean
-        Dim tetelea As Label = letiu
-        Dim ListaPagos As String = tetelea.Text
+        Dim Etiqueta As Label = letiu
+        Dim ListaPagos As String = Etiqueta.Text
         If ListaPagos = "" Then
             Return False
         End If
@@ -891,7 +891,7 @@ Public Class Merchan_coincoinx
 
             lalista = lalista & nrepartoynro & "*" & NMontolocal & "*" & nrefact & "*" & ITemQueEstatus & "*" & Replace(nrefact2, "*", "~") & "|"
         Next
-        tetelea.Text = Replace(lalista, """", "")
+        Etiqueta.Text = Replace(lalista, """", "")
         If estavez = largolis Then ' Si todo fue aprobado
             Return True
         Else
@@ -899,7 +899,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
+                If ListaPagos <> "" Then ReciboAllPos(Etiqueta.Text)
                 Return False
             Else
                 Return False
