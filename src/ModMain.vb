@@ -454,7 +454,7 @@ Friend Sub ReinicioEmpresa()
     EstacionDiarioTurno = ""
     UsuarioEnMemoriaTemporal = ""
     If NroInstancias Then
-        UsuarioWin = System.Environment.UserName.ToString
+        UsuarioWin = System.Environment.UserName
     Else
         UsuarioWin = ""
     End If
