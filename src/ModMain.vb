@@ -294,25 +294,25 @@ Friend Function LeerInicio() As Boolean
     Dim PData() As String, NdataP() As String
     Dim NPref As Int32, NRegPref As Int32
     Pdatos.Length = 0
-    Dim ErrorHere As String
+    Dim Linea As String
     Try
         ' Fixed file number 1 is closed on both the normal and the error path, so the next
         ' FileOpen(1) can reuse it.
         FileOpen(1, check_ini, OpenMode.Input)
         With Pdatos
             While Not (EOF(1))
-                ErrorHere = Trim(LineInput(1))
+                Linea = Trim(LineInput(1))
                 ' Comment and blank lines are tested after trimming, so an indented "//" line also
                 ' counts as a comment.
-                If Not (Left(ErrorHere, 2) = "//") Then
-                    If ErrorHere <> "" Then
-                        If ErrorHere = "[/EMP]" Then
-                            .Append(ErrorHere)
+                If Not (Left(Linea, 2) = "//") Then
+                    If Linea <> "" Then
+                        If Linea = "[/EMP]" Then
+                            .Append(Linea)
                         Else
                             ' Every kept line loses its first character and gets "/~/" as a field
                             ' separator, so "xNAME=Clinic" is stored as "NAME=Clinic/~/". A line
                             ' that is exactly "[/EMP]" is kept whole and closes one company block.
-                            .Append(Mid(ErrorHere, 2) & "/~/")
+                            .Append(Mid(Linea, 2) & "/~/")
                         End If
                     End If
                 End If
