@@ -208,7 +208,7 @@ Partial Module ModMain
             MyAdapter.Fill(MyData)
 
             If MyData.Rows.Count > 0 Then
-                Dim TamGet As Integer = Val(MyData.Rows.Count)
+                Dim TamGet As Integer = MyData.Rows.Count
                 Dim r As Integer
                 ' The array gets one slot more than there are rows. The loop below runs to finOP
                 ' inclusive, so that spare slot is queried as well. With hp1 = 0 it holds code
