@@ -248,7 +248,7 @@ Partial Module ModMain
         Dim r_txt As Integer
         Dim unid As Double
         Dim tar As Double
-        Dim camion As Double
+        Dim costo As Double
         Dim totMon As Double
         Dim totSalidasPen As Double = 0
         Dim totMonImp As Double = 0
@@ -291,19 +291,19 @@ Partial Module ModMain
                             ' printed rounded to 3 digits.
                             If IsNumeric(MyData.Rows(r).Item("phoy").ToString) = True Then unid = unid + My_Formati(Reemplazardecimales(MyData.Rows(r).Item("phoy").ToString), decTot, 0)
                             If IsNumeric(MyData.Rows(r).Item("ptotalhoy").ToString) = True Then tar = My_Formati(Reemplazardecimales(MyData.Rows(r).Item("ptotalhoy").ToString), decTot, 0)
-                            If IsNumeric(MyData.Rows(r).Item("pcosto").ToString) = True Then camion = My_Formati(Reemplazardecimales(MyData.Rows(r).Item("phoy").ToString) * Reemplazardecimales(MyData.Rows(r).Item("pcosto").ToString), decTot, 0)
+                            If IsNumeric(MyData.Rows(r).Item("pcosto").ToString) = True Then costo = My_Formati(Reemplazardecimales(MyData.Rows(r).Item("phoy").ToString) * Reemplazardecimales(MyData.Rows(r).Item("pcosto").ToString), decTot, 0)
 
                             ' Products with pden = 1 still count in units and sales but add
                             ' nothing to the cost total.
                             If Val(MyData.Rows(r).Item("pden").ToString) = 1 Then
-                                camion = 0
+                                costo = 0
                             End If
 
                             Dim piva As Double = Val(MyData.Rows(r).Item("piva").ToString)
                             Dim xIva As Double = DevTaxNowValorDbl(DevTaxNameSTR(piva))
 
                             totSalidasPen = totSalidasPen + tar
-                            totMon = totMon + camion
+                            totMon = totMon + costo
                             ' Tax is rounded per product before it is summed. Format first rounds
                             ' the rate to two decimals. For example, tar 100 at rate 16 adds 16.
                             totMonImp = totMonImp + My_Formati(tar * Format(xIva, "00.00") / 100, decTot, 0)
