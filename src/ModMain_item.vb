@@ -360,7 +360,7 @@ Partial Module ModMain
                                 totMonImp = totMonImp + My_Formati(ips * Format(xIva, "00.00") / 100, decTot, 0)
                             Next
                             MyData.Rows.Clear()
-                            PrintLine(1, CStr(0) & vbTab & "Servicios" & vbTab & My_Formati(unid, 3, 0) & vbTab & My_Formati(totSalidasPen, decTot, 0) & vbTab & My_Formati(totMon, decTot, 0) & vbTab & My_Formati(totMonImp, decTot, 0))
+                            PrintLine(1, "0" & vbTab & "Servicios" & vbTab & My_Formati(unid, 3, 0) & vbTab & My_Formati(totSalidasPen, decTot, 0) & vbTab & My_Formati(totMon, decTot, 0) & vbTab & My_Formati(totMonImp, decTot, 0))
                             unid = 0
                             totSalidasPen = 0
                             totMon = 0
