@@ -147,8 +147,7 @@ Partial Module Module1
                         End If
 
                     Case 1146
-                        Dim VarXYZ = Err.Description
-                        If Left(VarXYZ, 6) = "Table " Then
+                        If Left(Err.Description, 6) = "Table " Then
                             ValidateTablas()
                         End If
 
