@@ -30,7 +30,7 @@ Partial Module Module1
 #Region "Funtions CN MySql"
     Friend Function TestConecctions() As Boolean
 
-        Dim co_json_VoL As Boolean
+        Dim Conectado As Boolean
         Dim PreEstado As Short = 0
 
         Dim SB = New MySqlConnectionStringBuilder() With {
@@ -59,7 +59,7 @@ Partial Module Module1
                         cn.Dispose()
                     End Using
                 End Using
-                co_json_VoL = VerQue
+                Conectado = VerQue
 
             Catch ex As MySqlException
                 Select Case ex.Number
@@ -72,7 +72,7 @@ Partial Module Module1
                                 End
                             Else
                                 If CrearDBase(DBGlobal, 1) Then
-                                    co_json_VoL = True
+                                    Conectado = True
                                     GoTo HOpexitHP
                                 Else
                                     MsgBox("¡Existe un Problema con el servidor de Base de Datos MySql Server!", MsgBoxStyle.Critical, "Error al tratar de Crear las Bases de Datos")
@@ -108,7 +108,7 @@ Partial Module Module1
                             If Vatres Then
                                 'create base de datos
                                 If CrearDBase(DBGlobal, 1) Then
-                                    co_json_VoL = True
+                                    Conectado = True
                                     GoTo HOpexitHP
                                 Else
                                     MsgBox("¡Existe un Problema con el servidor de Base de Datos MySql Server!", MsgBoxStyle.Critical, "Error al tratar de Crear las Bases de Datos")
@@ -157,14 +157,14 @@ Partial Module Module1
                         CN_Close(CoN)
                         End
                 End Select
-                co_json_VoL = False
+                Conectado = False
                 GoTo HOpexitHP
             End Try
             Exit Do
         Loop
 
 HOpexitHP:
-        Return co_json_VoL
+        Return Conectado
     End Function
 
 #Region "MySQLConnection"
