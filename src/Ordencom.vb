@@ -60,16 +60,14 @@ Partial Public Class OrdenC
     End Sub
 
     Private Sub Txtcant_MouseHover(sender As Object, e As EventArgs) Handles txtcant.MouseHover
-        Dim stitle As String = "Indique la cantidad y presione Enter para agregar"
-        tpl1.SetToolTip(txtcant, stitle)
+        tpl1.SetToolTip(txtcant, "Indique la cantidad y presione Enter para agregar")
 
         tpl1.ToolTipTitle = "Cantidad de Items"
         tpl1.ToolTipIcon = ToolTipIcon.Info
     End Sub
 
     Private Sub Txtsearch_MouseHover(sender As Object, e As EventArgs) Handles txtsearch.MouseHover
-        Dim stitle As String = "Escriba el Código y presione Enter para Buscar"
-        tpl1.SetToolTip(txtsearch, stitle)
+        tpl1.SetToolTip(txtsearch, "Escriba el Código y presione Enter para Buscar")
 
         tpl1.ToolTipTitle = "Busqueda de productos"
         tpl1.ToolTipIcon = ToolTipIcon.Info
