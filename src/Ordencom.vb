@@ -237,8 +237,8 @@ Partial Public Class OrdenC
                 If chkexiste.CheckState = CheckState.Unchecked Then chkexiste.CheckState = CheckState.Checked
             End If
 
-            Dim anca As Double = 0
-            If IsNumeric(db1.Item(0, slrow).Value) Then anca = db1.Item(0, slrow).Value
+            Dim cantidad As Double = 0
+            If IsNumeric(db1.Item(0, slrow).Value) Then cantidad = db1.Item(0, slrow).Value
             ' The currency is taken from the line only when it is the last one left in the order.
             If db1.RowCount = 1 Then
                 cmbtipomenda.Text = DevMonedaSTR(CInt(Val(db1.Item(12, slrow).Value)))
@@ -252,7 +252,7 @@ Partial Public Class OrdenC
                 txtcosto.Text = db1.Item(5, slrow).Value
                 CmbUni.Text = db1.Item(7, slrow).Value
             End If
-            txtcant.Text = anca
+            txtcant.Text = cantidad
 
             ' The lookup can change the search text, so the original code is restored.
             txtsearch.Text = serpro
