@@ -246,7 +246,7 @@ Public Class Merchan_coincoinx
             Try
                 ' File number 1 is also used by AbreConfInicial, CierraConfVpos and
                 ' Save_TiquetePos, so only one of them can have it open at a time.
-                FileOpen(1, laDr.ToString, OpenMode.Input)
+                FileOpen(1, laDr, OpenMode.Input)
                 Dim X As String
                 Dim telema(6) As String
 
