@@ -40,8 +40,7 @@ Public Class Merchan_coincoinx
         ' The pinpad is tested only while PinpadReady is 0. A pass sets it to 1, so the next calls
         ' skip the test.
         If PinpadReady = 0 Then
-            Dim PinpLocalStatus = ProbarPinpad()
-            If PinpLocalStatus = True Then
+            If ProbarPinpad() Then
                 PinpadReady = 1
             Else
                 MsgBox("¡No hay respuesta del PinPad!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "No se reconoce el PinPad")
@@ -181,8 +180,7 @@ Public Class Merchan_coincoinx
             AsignarVariables()
         End If
         If PinpadReady = 0 Then
-            Dim PinpLocalStatus = ProbarPinpad()
-            If PinpLocalStatus = True Then
+            If ProbarPinpad() Then
                 PinpadReady = 1
             Else
                 MsgBox("¡No hay respuesta del PinPad!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "No se reconoce el PinPad")
