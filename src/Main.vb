@@ -281,7 +281,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private Sub mnusearch_Click(sender As Object, e As EventArgs) Handles mnubuscaproductos.Click
+    Private Sub mnubuscaproductos_Click(sender As Object, e As EventArgs) Handles mnubuscaproductos.Click
         Busqueda.lblllamada.Text = "General"
         Busqueda.TlAdd.Enabled = False
         Busqueda.MdiParent = Me
@@ -394,8 +394,8 @@ Partial Public Class Main
 
         MsgBox("¡Por favor, Espere un poquito mientras el sistema Inicia el día y prepara todos los procesos", MsgBoxStyle.Information, "Tenga un poquito de paciencia")
         'Iniciar productos y servicios
-        Dim cbokakis As Boolean
-        cbokakis = False
+        Dim copiaCompletaHoy As Boolean
+        copiaCompletaHoy = False
         Dim xcount As Short
         ' Only the month number is compared. A change of month triggers the monthly reports for
         ' Diaiter's month, keyed as "MM-yyyy" with a two-digit month.
@@ -443,7 +443,7 @@ Partial Public Class Main
             End If
             ' A full backup can only be scheduled on a change of month.
             If NBackFullYesHere1 = True Then
-                cbokakis = True
+                copiaCompletaHoy = True
             End If
         End If
 
@@ -486,7 +486,7 @@ Partial Public Class Main
         End If
         ' The pending delivery order check runs only for country code 862. At 200 or more pending
         ' orders, the system is locked right after the warning.
-        If MyCodeCountry = 862 Then
+        If MyCodeCountry = CodigosPaises.Vzla Then
             Dim OrdenesXFact As Object
             OrdenesXFact = ListarOrdenesEntregaPorFacturar()
 
@@ -499,7 +499,7 @@ Partial Public Class Main
                 End If
             End If
         End If
-        If cbokakis = True Then
+        If copiaCompletaHoy = True Then
             MsgBox("¡Hoy corresponde realizar una copia de seguridad completa!", MsgBoxStyle.Information, "Copia de Seguridad Automatica")
 
             backup.Tx2.Text = RutaBackup.ToString

@@ -40,8 +40,7 @@ Public Class Merchan_coincoinx
         ' The pinpad is tested only while PinpadReady is 0. A pass sets it to 1, so the next calls
         ' skip the test.
         If PinpadReady = 0 Then
-            Dim PinpLocalStatus = ProbarPinpad()
-            If PinpLocalStatus = True Then
+            If ProbarPinpad() Then
                 PinpadReady = 1
             Else
                 MsgBox("¡No hay respuesta del PinPad!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "No se reconoce el PinPad")
@@ -181,8 +180,7 @@ Public Class Merchan_coincoinx
             AsignarVariables()
         End If
         If PinpadReady = 0 Then
-            Dim PinpLocalStatus = ProbarPinpad()
-            If PinpLocalStatus = True Then
+            If ProbarPinpad() Then
                 PinpadReady = 1
             Else
                 MsgBox("¡No hay respuesta del PinPad!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "No se reconoce el PinPad")
@@ -202,23 +200,20 @@ Public Class Merchan_coincoinx
             AsignarVariables()
         End If
         ' Complementar is appended to DirWebLonmin with no separator added.
-        Dim PinpLocalStatus As String = PostCommVpos(DirWebLonmin & Complementar, aldata)
-        Return PinpLocalStatus
+        Return PostCommVpos(DirWebLonmin & Complementar, aldata)
     End Function
     Friend Function Set_GetStaff(aldata As String) As String
         If LuPublicKeyID = "" And Ndatamerchant.ToString <> "" Then
             AsignarVariables()
         End If
-        Dim PinpLocalStatus As String = GetCommVpos(DirWebLonmin, aldata)
-        Return PinpLocalStatus
+        Return GetCommVpos(DirWebLonmin, aldata)
     End Function
 
     Friend Function Set_Delette(aldata As String) As String
         If LuPublicKeyID = "" And Ndatamerchant.ToString <> "" Then
             AsignarVariables()
         End If
-        Dim PinpLocalStatus As String = DeleteCommVpos("https://app.coincoinx.compos", aldata)
-        Return PinpLocalStatus
+        Return DeleteCommVpos("https://app.coincoinx.compos", aldata)
     End Function
     Friend Function Imprime_Voucher(d3xdnro As Integer) As String
         If d3xdnro = 0 Then
@@ -249,7 +244,7 @@ Public Class Merchan_coincoinx
             Try
                 ' File number 1 is also used by AbreConfInicial, CierraConfVpos and
                 ' Save_TiquetePos, so only one of them can have it open at a time.
-                FileOpen(1, laDr.ToString, OpenMode.Input)
+                FileOpen(1, laDr, OpenMode.Input)
                 Dim X As String
                 Dim telema(6) As String
 
@@ -276,8 +271,7 @@ Public Class Merchan_coincoinx
         ' If the key is still empty, the settings file is read. False means the file is missing or
         ' unreadable.
         If LuKeyID = "" Then
-            Dim resulcofif = AbreConfInicial()
-            If Not resulcofif Then Return False
+            If Not AbreConfInicial() Then Return False
         End If
 
         Dim ComplemenStr As String = "query/pos?KeyID=" & LuKeyID & "&PublicKeyId=" & LuPublicKeyID & "&OrderNumber=00000000000000000000000000000000"
@@ -371,8 +365,7 @@ Public Class Merchan_coincoinx
 
             If Code = 200 Then
                 Dim reader = New StreamReader(Response.GetResponseStream)
-                Dim raw = reader.ReadToEnd
-                ResponseData = raw
+                ResponseData = reader.ReadToEnd
             ElseIf Code = 102 Then
                 Dim raw = PreparaErrorJasonA(1, " // Post " & Code & " " & "ERR_CONNECTION_REFUSED")
             ElseIf Code = 403 Then
@@ -407,8 +400,7 @@ Public Class Merchan_coincoinx
 
             If Code = 200 Then
                 Dim reader = New StreamReader(Response.GetResponseStream)
-                Dim raw = reader.ReadToEnd
-                ResponseData = raw
+                ResponseData = reader.ReadToEnd
             ElseIf Code = 102 Then
                 Dim raw = PreparaErrorJasonA(1, " // Delete " & Code & " " & "ERR_CONNECTION_REFUSED")
             ElseIf Code = 403 Then
@@ -496,14 +488,14 @@ Public Class Merchan_coincoinx
                               "|" & 0 & "|"
     End Function
     Friend Function LeerCardsVpos(letiu As Object, cartipo As Short, lacedul As String, Norden As String) As Boolean
-        Dim tetelea As Label = letiu
+        Dim Etiqueta As Label = letiu
         Dim ListaPagos As String = ""
         Dim TipoPagos As String = "Debito"
         If cartipo = 0 Then
-            ListaPagos = tetelea.Text
+            ListaPagos = Etiqueta.Text
             TipoPagos = "Débito"
         Else
-            ListaPagos = tetelea.Text
+            ListaPagos = Etiqueta.Text
             TipoPagos = "Crédito"
         End If
 
@@ -547,8 +539,7 @@ Public Class Merchan_coincoinx
                     Loperastr = "Proceso anterior " & ITemQueEstatus & " Nro. " & nrefact & vbCrLf
                     nrefact2 = LuEnume(1)
                 Else
-                    Dim algope As String = LuEnume(3)
-                    MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+                    MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
                     nrefact = ""
                     ITemQueEstatus = "Por Aprobar"
                     ' On failure, answer field 1 is passed to ReciboAllPos with the "****" prefix,
@@ -574,7 +565,7 @@ Public Class Merchan_coincoinx
             ' next split.
             lalista = lalista & nrepartoynro & "*" & enumItem(1) & "*" & nrefact & "*" & ITemQueEstatus & "*" & Replace(nrefact2, "*", "~") & "|"
         Next
-        tetelea.Text = Replace(lalista, """", "")
+        Etiqueta.Text = Replace(lalista, """", "")
         ' Returns True only when every item is approved, counting items approved in earlier calls.
         If estavez = largolis Then ' Si todo fue aprobado
             Return True
@@ -583,7 +574,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
+                If ListaPagos <> "" Then ReciboAllPos(Etiqueta.Text)
                 Return False
             Else
                 Return False
@@ -701,21 +692,21 @@ Public Class Merchan_coincoinx
     End Function
 
     Friend Sub Funciones_listadas(oblo As Object)
-        Dim tetelea As New ComboBox
-        tetelea = oblo
-        tetelea.Items.Clear()
-        tetelea.Items.Add("Compra con Tarjeta Débito")
-        tetelea.Items.Add("Compra con Tarjeta Crédito")
-        tetelea.Items.Add("Validar Pago Movil")
-        tetelea.Items.Add("Cambio")
-        tetelea.Items.Add("Anulación Tarjeta Débito")
-        tetelea.Items.Add("Anulación Tarjeta Crédito")
-        tetelea.Items.Add("Verificar PinPad")
-        tetelea.Items.Add("Obtener Serial del PinPad")
-        tetelea.Items.Add("Compras con Otros Medios")
-        tetelea.Items.Add("Imprimir Ultimo Voucher")
-        tetelea.Items.Add("Imprimir Voucher por Nro. DordaBex")
-        tetelea.Items.Add("Mostrar Voucher por Nro. DordaBex")
+        Dim Combo As New ComboBox
+        Combo = oblo
+        Combo.Items.Clear()
+        Combo.Items.Add("Compra con Tarjeta Débito")
+        Combo.Items.Add("Compra con Tarjeta Crédito")
+        Combo.Items.Add("Validar Pago Movil")
+        Combo.Items.Add("Cambio")
+        Combo.Items.Add("Anulación Tarjeta Débito")
+        Combo.Items.Add("Anulación Tarjeta Crédito")
+        Combo.Items.Add("Verificar PinPad")
+        Combo.Items.Add("Obtener Serial del PinPad")
+        Combo.Items.Add("Compras con Otros Medios")
+        Combo.Items.Add("Imprimir Ultimo Voucher")
+        Combo.Items.Add("Imprimir Voucher por Nro. DordaBex")
+        Combo.Items.Add("Mostrar Voucher por Nro. DordaBex")
 
     End Sub
 
@@ -753,7 +744,7 @@ Public Class Merchan_coincoinx
 
             ' Names over 40 characters get a second line with characters 41 to 80. Anything beyond
             ' that is not printed.
-            If NombreEmpresa.ToString.Length > 40 Then lineatitula += Mid(NombreEmpresa.ToString, sizelinea + 1, sizelinea) & vbCrLf
+            If NombreEmpresa.ToString.Length > sizelinea Then lineatitula += Mid(NombreEmpresa.ToString, sizelinea + 1, sizelinea) & vbCrLf
 
             lineatitula += Left(IDpais.ToString & " " & RifEmpresa.ToString & " " & "AFIL: " & DevStrSecond(arec(15), 1), sizelinea) & vbCrLf
 
@@ -812,8 +803,7 @@ Public Class Merchan_coincoinx
         ' Clearing first leaves the buffer empty when the file cannot be read, so later calls do
         ' not load keys from it.
         Ndatamerchant.Length = 0
-        Dim res = AbreConfInicial()
-        If res Then
+        If AbreConfInicial() Then
             Ndatamerchant.Append("Sistemas DordaBex - Clinicas |" & LuKeyID & "|" & LuPublicKeyID & "|" & PhoneNumberVinculed & "|" & "|" & 0 & "|" & PinpadReady)
             Return True
         Else
@@ -838,8 +828,8 @@ Public Class Merchan_coincoinx
     End Sub
 
     Friend Function LeerPagoMovil(letiu As Object, lacedul As String, Detallestr As String) As Boolean
-        Dim tetelea As Label = letiu
-        Dim ListaPagos As String = tetelea.Text
+        Dim Etiqueta As Label = letiu
+        Dim ListaPagos As String = Etiqueta.Text
         If ListaPagos = "" Then
             Return False
         End If
@@ -877,8 +867,7 @@ Public Class Merchan_coincoinx
                     Loperastr = "Proceso anterior " & ITemQueEstatus & " Nro. " & nrefact & vbCrLf
                     nrefact2 = LuEnume(1)
                 Else
-                    Dim algope As String = LuEnume(3)
-                    MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+                    MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
                     nrefact = ""
                     ITemQueEstatus = "Por Aprobar"
                     Dim numtiq As String = LuEnume(1)
@@ -900,7 +889,7 @@ Public Class Merchan_coincoinx
 
             lalista = lalista & nrepartoynro & "*" & NMontolocal & "*" & nrefact & "*" & ITemQueEstatus & "*" & Replace(nrefact2, "*", "~") & "|"
         Next
-        tetelea.Text = Replace(lalista, """", "")
+        Etiqueta.Text = Replace(lalista, """", "")
         If estavez = largolis Then ' Si todo fue aprobado
             Return True
         Else
@@ -908,7 +897,7 @@ Public Class Merchan_coincoinx
                 MsgBox("¡No se aprobó esta operación, sin embargo se aprobaron " & estavez & " operaciones previamente!", MsgBoxStyle.Exclamation, "Llame al supervisor para finiquitar esta operación")
                 MsgBox("¡Se imprimirán los ticket de las Operaciones aprobadas, por favor corriga e intente nuevamente!", MsgBoxStyle.Information, "Proceso de cobro cancelado")
                 Pagos.AlertadePagoPrevio = 1
-                If ListaPagos <> "" Then ReciboAllPos(tetelea.Text)
+                If ListaPagos <> "" Then ReciboAllPos(Etiqueta.Text)
                 Return False
             Else
                 Return False
@@ -934,8 +923,7 @@ Public Class Merchan_coincoinx
             nrefact2 = LuEnume(1)
             ResulTRunsac = True
         Else
-            Dim algope As String = LuEnume(3)
-            MsgBox(algope, MsgBoxStyle.Exclamation, "Error al procesar")
+            MsgBox(LuEnume(3), MsgBoxStyle.Exclamation, "Error al procesar")
             Dim numtiq As String = LuEnume(1)
             If numtiq <> "" Then
                 ReciboAllPos("****" & numtiq & "|")

@@ -126,7 +126,7 @@ Partial Public Class Etiquet
         tleditone.Enabled = False
     End Sub
 
-    Private Sub ListBox1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles list1.KeyUp
+    Private Sub list1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles list1.KeyUp
         If Db1.RowCount = 0 Then Exit Sub
         ' Delete passes the selected file name to deletefila, but only while the grid has rows.
         If e.KeyCode = Keys.Delete Then
@@ -134,7 +134,7 @@ Partial Public Class Etiquet
         End If
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles list1.SelectedIndexChanged
+    Private Sub list1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles list1.SelectedIndexChanged
         lblreserva.Text = list1.SelectedItem
         ' The selected name is loaded from the Servicios/cde folder. The Boolean result is
         ' ignored, so a failed load leaves the grid cleared.
@@ -171,7 +171,7 @@ Partial Public Class Etiquet
             MyData = New DataTable
             MyCommand.Connection = CoN
             Dim prempa As String = "preferencia,pempaque,"
-            If "5" = 3 Or "5" = 7 Then
+            If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                 prempa = ""
             End If
             MyCommand.CommandText = "select pcode," & prempa & "pdescribe, pventa1,pventa2,pventa3,pventa4,pventa5, piva, pmoneydif,ptasac,pmaxp2,pmaxp3 FROM productos where pcode=@bfind;"
@@ -199,7 +199,7 @@ Partial Public Class Etiquet
                     txtcode.Text = MyData.Rows(0)("pcode").ToString
                     txtdescribe.Text = MyData.Rows(0)("pdescribe").ToString
 
-                    If "5" = 3 Or "5" = 7 Then
+                    If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                         txtref.Text = ""
                     Else
                         txtref.Text = MyData.Rows(0)("preferencia").ToString
@@ -239,7 +239,7 @@ Partial Public Class Etiquet
                         myvp5 = PriceInDifMoneyDownS(myvp5, vadola)
                     End If
 
-                    If "5" = 3 Or "5" = 7 Then
+                    If MyOwnCode = CodigoVersion.Repuestos Or MyOwnCode = CodigoVersion.ARepuestos Then
                         slempaq = ""
                     Else
                         slempaq = ";" & MyData.Rows(0)("pempaque").ToString
