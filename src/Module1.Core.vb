@@ -9,14 +9,18 @@ Partial Module Module1
     ''' <summary>
     ''' Runs one statement on its own connection (CoN is left alone). A failure returns False; with
     ''' Nmodo 0 it is also written to the error log, with 1 (schema steps that may already be done)
-    ''' it is not.
+    ''' it is not. Nvalores, in order, are the statement's parameters @p0, @p1... (Nothing as an
+    ''' empty text).
     ''' </summary>
-    Friend Function CrearVarios(ByVal Nsql As String, ByVal Nmodo As Int16) As Boolean
+    Friend Function CrearVarios(ByVal Nsql As String, ByVal Nmodo As Int16, ParamArray Nvalores() As Object) As Boolean
         Try
             Using cn As MySqlConnection = NuevaConexionDB()
                 cn.Open()
                 Using cmd As New MySqlCommand(Nsql, cn)
                     cmd.CommandTimeout = TimeOutMainSql
+                    For i As Integer = 0 To Nvalores.Length - 1
+                        cmd.Parameters.AddWithValue("@p" & i, If(Nvalores(i), ""))
+                    Next
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
