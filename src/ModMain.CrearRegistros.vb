@@ -6,10 +6,10 @@ Partial Module ModMain
 
     Friend Function CrearPseudoCodigoNuevo(ByVal Ilugar As Single, ByVal Pcode As String, ByVal PcdeMain As String, _
                                            ByVal PdescribeExtra As String, ByVal Pqtyby As Double, ByVal PriceUnit As Integer, ByVal PMore As Integer) As Integer
-        Dim QueryCode As String = "INSERT INTO pseudoprod(pcodeasoc,pcodemain,pdescribeextra,pqtyby,priceunit,pmore) VALUES('" & Replace(Pcode.ToUpper, "'", "") & "','" & Replace(PcdeMain.ToUpper, "'", "") & "','" & Left(Replace(PdescribeExtra.ToUpper, "'", ""), 30) & "'," & PrepararMontosDBLparaDB(Pqtyby) & "," & PriceUnit & "," & PMore & ")"
+        Dim QueryCode As String = "INSERT INTO pseudoprod(pcodeasoc,pcodemain,pdescribeextra,pqtyby,priceunit,pmore) VALUES(@p0,@p1,@p2," & PrepararMontosDBLparaDB(Pqtyby) & "," & PriceUnit & "," & PMore & ")"
         AquiCopiasParam.Length = 0
         If Ilugar = 0 Then
-            If Module1.CrearVarios(QueryCode, 1) = True Then
+            If Module1.CrearVarios(QueryCode, 1, Replace(Pcode.ToUpper, "'", ""), Replace(PcdeMain.ToUpper, "'", ""), Left(Replace(PdescribeExtra.ToUpper, "'", ""), 30)) = True Then
                 Return 1
             Else
                 Return 0
