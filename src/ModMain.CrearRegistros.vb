@@ -155,16 +155,16 @@ Partial Module ModMain
             ButpantallaI.Columns.Item(8).Width = 100 'dept
             ButpantallaI.Columns.Item(9).Width = 100 'otros
             ButpantallaI.Columns.Item(10).Width = 100
-            ButpantallaI.Columns(11).Width = 0 'costo
+            ButpantallaI.Columns(11).Width = ButpantallaI.Columns(11).MinimumWidth 'costo
             ButpantallaI.Columns(12).Width = 50 'obligar
             ButpantallaI.Columns(13).Width = 50 'cce
             ButpantallaI.Columns(14).Width = 50 'vencelote
-            ButpantallaI.Columns(15).Width = 0 'ubica
-            ButpantallaI.Columns(16).Width = 0 'Desc
-            ButpantallaI.Columns(17).Width = 0 'Comi
-            ButpantallaI.Columns(18).Width = 0 'Lote
-            ButpantallaI.Columns(19).Width = 0 'F.Lote
-            ButpantallaI.Columns(20).Width = 0 'T
+            ButpantallaI.Columns(15).Width = ButpantallaI.Columns(15).MinimumWidth 'ubica
+            ButpantallaI.Columns(16).Width = ButpantallaI.Columns(16).MinimumWidth 'Desc
+            ButpantallaI.Columns(17).Width = ButpantallaI.Columns(17).MinimumWidth 'Comi
+            ButpantallaI.Columns(18).Width = ButpantallaI.Columns(18).MinimumWidth 'Lote
+            ButpantallaI.Columns(19).Width = ButpantallaI.Columns(19).MinimumWidth 'F.Lote
+            ButpantallaI.Columns(20).Width = ButpantallaI.Columns(20).MinimumWidth 'T
         Finally
             FileClose(1)
         End Try
