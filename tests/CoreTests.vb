@@ -280,8 +280,9 @@ Public Class CoreTests
             p.Show() : c.Show()
             p.FindProvee("1", 0) : p.txtrif.Text = "J-22222222-2" : p.txtproveedor.Text = "Lab Dos"
             p.btnguardar.PerformClick()
-            c.FindCliente("7", 0) : c.txtrif.Text = "V-8" : c.txtnombre.Text = "Luis"
+            c.FindCliente("7", 0) : c.txtrif.Text = "V-8" : c.txtnombre.Text = "Luis" : c.txtdir.Text = "Calle 5\6"
             c.btnguardar.PerformClick()
+            Assert.Equal("Calle 5\6", TestDb.Scalar("SELECT cdireccion FROM clientes WHERE crif='V-8'"))
             c.txttel.Text = "0251-8"
             c.btnguardar.PerformClick()
             p.Close() : c.Close()
