@@ -85,6 +85,12 @@ Public Class GastosTests
         Dim ref = CInt(Gasto("gref", "A-100"))
         Assert.Equal(1L, CLng(TestDb.Scalar("SELECT count(*) FROM lbcompras WHERE lbref=" & ref)))
         Assert.Equal(1, f.Dbcompra.Rows.Count)
+        ' A supplier whose name holds a backslash enters the book as it is named.
+        TestDb.Exec("UPDATE proveedores SET snombre='Servicios 5\\6' WHERE sproid=2")
+        Escribir(f, "A-101", "100", "0")
+        Assert.True(f.BuscarProveedor("2", 1))
+        Guardar(f)
+        Assert.Equal("SERVICIOS 5\6", TestDb.Scalar("SELECT lbnombre FROM lbcompras WHERE lbref=" & CInt(Gasto("gref", "A-101"))))
         f.Close()
     End Sub
 
