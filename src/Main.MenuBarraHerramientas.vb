@@ -205,6 +205,8 @@ Partial Public Class Main
     Private Sub AuditoriaSeniatToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AuditoriaSeniatToolStripMenuItem.Click
         Dim passd, cvar As String
         Dim FechaCaja As Date
+        Seguro(37, "Auditoría por Deberes Formales")
+        If Not HrespA Then Exit Sub
         passd = InputBox("¡Introduzca su clave de Auditoria!", "Función de Soporte") : FechaCaja = CDate(LblFecaja.Text)
         cvar = "fiscal"
         If MyCodeCountry = 170 Then
