@@ -157,6 +157,25 @@ Public Class CoreTests
                 Assert.Equal(u = "recepcion1", d.Titulos.Contains("Usuario no Autorizado"))
             End Using
         Next
+        ' The fiscal audit asks for the same rights (Reportes generales, position 26) before its key.
+        Dim m = Global.Clinicas.My.MyProject.Forms.Main
+        m.LblFecaja.Text = Today.ToShortDateString() : ModMain.MyCodeCountry = 862
+        Using d As New Dialogos(, Function(w)
+                                     If TypeOf w Is Password Then
+                                         Dim p = DirectCast(w, Password)
+                                         p.txtusuario.Text = "recepcion2" : p.txtclave.Text = "recep123" : p.btnaceptar.PerformClick()
+                                     ElseIf w.Text = "Función de Soporte" Then
+                                         w.Controls.OfType(Of TextBox)().First().Text = "seniat" & Today.Year : w.AcceptButton.PerformClick()
+                                     Else
+                                         Return False
+                                     End If
+                                     Return True
+                                 End Function)
+            m.AuditoriaSeniatToolStripMenuItem.PerformClick()
+            Application.DoEvents()
+            Assert.Contains("Usuario no Autorizado", d.Titulos)
+        End Using
+        Assert.DoesNotContain(m.MdiChildren, Function(x) TypeOf x Is AuditoriaFiscal)
         Global.Clinicas.My.MyProject.Forms.Password.Dispose()
         ModMain.WhitoutSafe = True : ModMain.Quien_es = "25admin"
     End Sub
