@@ -91,6 +91,7 @@ Public Class GastosTests
         Assert.True(f.BuscarProveedor("2", 1))
         Guardar(f)
         Assert.Equal("SERVICIOS 5\6", TestDb.Scalar("SELECT lbnombre FROM lbcompras WHERE lbref=" & CInt(Gasto("gref", "A-101"))))
+        Assert.Equal("SERVICIOS 5\6", Gasto("gprovnombre", "A-101"))
         f.Close()
     End Sub
 
