@@ -226,7 +226,7 @@ Partial Public Class Etiquet
                 ' they are skipped. The fourth slot is never filled.
                 If lbx(c) <> "" Then
                     Dim FStyle As System.Drawing.FontStyle
-
+                    p = False
                     If lbx(c) = "Codigo" Then
 
 
