@@ -258,7 +258,7 @@ Partial Public Class dPdf
                 End If
                 If moned = Mone.ToString Then
                     Dim mone_1 As Double = LTmonedaCH(DevMonedaValorcambioDeCobroDBL(Monex1.ToString), prec, Monex1.ToString)
-                    Dim mone_2 As Double = LTmonedaCH(DevMonedaValorcambioDeCobroDBL(Monex1.ToString), prec, Monex2.ToString)
+                    Dim mone_2 As Double = LTmonedaCH(DevMonedaValorcambioDeCobroDBL(Monex2.ToString), prec, Monex2.ToString)
                     If Factu_Funcs.Plt_Opciones(12) = 1 Then
                         cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, My_Formati(mone_1, decTot, 1), calcularmed(Factu_Funcs.Plt_Opciones(14)), y, 0)
                     End If
