@@ -282,6 +282,12 @@ Public Class EtiquetasTests
             ModMain.yesIva = conIva
             Assert.Equal({3, 3, 3}, d.Paginas)
             Assert.Equal({"Almacenar configuración", "Almacenar configuración"}, d.Titulos)
+            ' A price line chosen before the description and the code leaves them their own lines.
+            For Each orden In {({"Precio", "Descripción", "Codigo"}), ({"Codigo", "Descripción", "Precio"})}
+                f.txtli1.Text = orden(0) : f.txtli2.Text = orden(1) : f.txtli3.Text = orden(2)
+                f.VistaPreviaToolStripMenuItem.PerformClick()
+            Next
+            Assert.Equal(FacturacionTests.Renglones(d.Imagenes(12)), FacturacionTests.Renglones(d.Imagenes(9)))
         End Using
         f.Close()
     End Sub
