@@ -217,8 +217,10 @@ Partial Public Class ReportsAll
         Lreports.lbl22.Text = "Pago Movil " & Monex2.ToString
 
 
-        ' Each lblpN shows slot N-1 next to the caption in lblN. For example, lblp21 shows tl(20),
-        ' the net of grid column 23, under "Pago Movil" Monex1.
+        ' Each lblpN up to lblp19 shows slot N-1 next to the caption in lblN. The three Pago Movil
+        ' captions show slots 20 to 22 (grid columns 23 to 25), so slot 19 ("No definido") has no
+        ' label. For example, lblp21 shows tl(21), the net of grid column 24, under "Pago Movil"
+        ' Monex1.
         Lreports.lblp1.Text = My_Formati(tl(0), decTot, 1)
         Lreports.lblp2.Text = My_Formati(tl(1), decTot, 1)
         Lreports.lblp3.Text = My_Formati(tl(2), decTot, 1)
@@ -244,9 +246,9 @@ Partial Public Class ReportsAll
         Lreports.lblp18.Text = My_Formati(tl(17), decTot, 1)
 
         Lreports.lblp19.Text = My_Formati(tl(18), decTot, 1)
-        Lreports.lblp20.Text = My_Formati(tl(19), decTot, 1)
-        Lreports.lblp21.Text = My_Formati(tl(20), decTot, 1)
-        Lreports.lblp22.Text = My_Formati(tl(21), decTot, 1)
+        Lreports.lblp20.Text = My_Formati(tl(20), decTot, 1)
+        Lreports.lblp21.Text = My_Formati(tl(21), decTot, 1)
+        Lreports.lblp22.Text = My_Formati(tl(22), decTot, 1)
     End Sub
 
 End Class
