@@ -50,11 +50,13 @@ Partial Public Class RventasNew
             Db1.Columns.Add(34, "Total Dctos " & Nmoneda)
             Db1.Columns.Add(35, "Base Imp IGTF 3% " & Nmoneda)
             Db1.Columns.Add(36, "Validación")
+            Db1.Columns.Add(37, "Vencimiento")
             ' Hidden columns are still filled for every row, which keeps the positional Rows.Add
             ' aligned.
             Db1.Columns(31).Visible = False
             Db1.Columns(24).Visible = False
             Db1.Columns(36).Visible = False
+            Db1.Columns(37).Visible = False
             ' The date display format follows EF_fechas applied to fecha1.
             If EF_fechas(fecha1) = True Then Db1.Columns(0).DefaultCellStyle.Format = "MM/dd/yyyy" Else Db1.Columns(0).DefaultCellStyle.Format = "dd/MM/yyyy"
             Db1.Columns(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -300,15 +302,15 @@ Partial Public Class RventasNew
                                 IsChavezMerid = "Alterado"
                             End If
                         End If
-                        ' Values are positional and must follow column order 0 to 36, 37 in all.
+                        ' Values are positional and must follow column order 0 to 37, 38 in all.
                         ' Column 16 adds fiva1, fiva2, fiva3 and fbase1t; column 29 receives fche,
-                        ' 33 fpdesc, 35 fespec and 36 the validation flag.
+                        ' 33 fpdesc, 35 fespec, 36 the validation flag and 37 fvencimiento.
                         Db1.Rows.Add(CDate(FechaFormatedCustomFromYMD(MyData.Rows(MyRow).Item("fdate").ToString)), MyData.Rows(MyRow).Item("ftipo").ToString, MyData.Rows(MyRow).Item("fpedid").ToString, MyData.Rows(MyRow).Item("fnumero").ToString, MyData.Rows(MyRow).Item("fhora").ToString, MyData.Rows(MyRow).Item("fclienten").ToString,
                                 MyData.Rows(MyRow).Item("fclienterif").ToString, MyData.Rows(MyRow).Item("fcondicion").ToString, My_Formati(mForTotal, decTot, 1), MyData.Rows(MyRow).Item("fequipo").ToString, MyData.Rows(MyRow).Item("fuser").ToString,
                         My_Formati(mForIva1, decTot, 1), My_Formati(mForIva2, decTot, 1), My_Formati(mForIva3, decTot, 1), My_Formati(mForIva4, decTot, 1), My_Formati(mForExecute, decTot, 1), My_Formati(mForfiva1 + mForfiva2 + mForfiva3 + mForfbase1tasa, decTot, 1),
                         My_Formati(mForfotrimp, decTot, 1), My_Formati(mForfcostot, decTot, 1), My_Formati(mForfPco, decTot, 1), My_Formati(mForfcobros, decTot, 1), My_Formati(mForretiva, decTot, 1),
                         My_Formati(mForfrecargo, decTot, 1), My_Formati(mForfbase3tasa, decTot, 1), My_Formati(mForma21, decTot, 1), MyData.Rows(MyRow).Item("fvende").ToString, MyData.Rows(MyRow).Item("fmensaje").ToString, MyData.Rows(MyRow).Item("ftransporte").ToString,
-                        UuidForDIG, Val(MyData.Rows(MyRow).Item("fche").ToString), My_Formati(mTCambioA, decTot, 1), My_Formati(mTCambioB, decTot, 1), My_Formati(mForIva1usd, decTot, 1), My_Formati(FPDesc, decTot, 1), My_Formati(mForfdescuento, decTot, 1), My_Formati(mRepresent, decTot, 1), IsChavezMerid)
+                        UuidForDIG, Val(MyData.Rows(MyRow).Item("fche").ToString), My_Formati(mTCambioA, decTot, 1), My_Formati(mTCambioB, decTot, 1), My_Formati(mForIva1usd, decTot, 1), My_Formati(FPDesc, decTot, 1), My_Formati(mForfdescuento, decTot, 1), My_Formati(mRepresent, decTot, 1), IsChavezMerid, MyData.Rows(MyRow).Item("fvencimiento").ToString)
                     End If
                 Next
                 Grid_Autoscrolling(Db1)

@@ -82,7 +82,7 @@ Partial Public Class RventasNew
                 If Db1.Item(7, k).Value = "CREDITO" Then
                     Dim total As Double = 0
                     If IsNumeric(Db1.Item(8, k).Value) = True Then total = CDbl(Db1.Item(8, k).Value)
-                    Lreports.dbh.Rows.Add(Db1.Item(0, k).Value, Db1.Item(1, k).Value, Db1.Item(3, k).Value, Db1.Item(5, k).Value, Db1.Item(6, k).Value, Db1.Item(7, k).Value, Db1.Item(0, k).Value, My_Formati(total, decTot, 1))
+                    Lreports.dbh.Rows.Add(Db1.Item(0, k).Value, Db1.Item(1, k).Value, Db1.Item(3, k).Value, Db1.Item(5, k).Value, Db1.Item(6, k).Value, Db1.Item(7, k).Value, Db1.Item(37, k).Value, My_Formati(total, decTot, 1))
                     sumtot = sumtot + total
                 End If
             Next
