@@ -103,6 +103,18 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub ReporteDeDocumentos_VentasACreditoMuestranSuVencimiento()
+        Preparar() : Ventas()
+        TestDb.Exec("UPDATE ventas SET fvencimiento='01/01/2099' WHERE fpedid=2")
+        Dim f = Global.Clinicas.My.MyProject.Forms.RventasNew
+        f.SetDatosIniciales("", "", Hoy.ToShortDateString(), Hoy.ToShortDateString(), "Reporte de Documentos", "", "", ModMain.Mone.ToString, 1)
+        f.InformeDeVentasACreditoPorCobrarToolStripMenuItem.PerformClick()
+        Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
+        Assert.Equal(1, g.RowCount)
+        Assert.Equal("01/01/2099", CStr(g.Item(6, 0).Value))
+    End Sub
+
+    <Fact>
     Public Sub ReporteDeDocumentos_SeImprimeEnVistaPrevia()
         Preparar() : Ventas()
         ' The Resumen's means received: invoice 1 in two means; its change, the note's refund and
@@ -315,6 +327,21 @@ Public Class ReportesTests
         ' 8 here and 5 in deposit 4: 13 units in all, at a cost of 2 each.
         Assert.Contains("UNIDAD|8|5|0|0|0|0|0|13", lineas)
         Assert.Contains(lineas, Function(l) l.StartsWith("UNIDAD|" & ModMain.My_Formati(26, 2, 1) & "|"))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_DineroPorOperadorMuestraCadaPagoMovilBajoSuMoneda()
+        Preparar()
+        ' One movement: 7 in the undefined column, then 11, 22 and 33 in the three Pago Movil ones.
+        Dim campos As New List(Of String) From {"+", Hoy.ToShortDateString(), "CAJA 1", "ADMIN", "Venta"}
+        For k = 5 To 23 : campos.Add("0") : Next
+        campos.AddRange({"7", "11", "22", "33"})
+        File.WriteAllText(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Servicios/rpfullallxf10_" & Hoy.ToString("dd-MM-yyyy") & ".Res", "*" & String.Join("|", campos) & vbCrLf)
+        AbrirReporte("Día", 6, 80, Hoy)
+        Dim l = Global.Clinicas.My.MyProject.Forms.Lreports
+        Assert.Equal(ModMain.My_Formati(11, 2, 1), l.lblp20.Text)
+        Assert.Equal(ModMain.My_Formati(22, 2, 1), l.lblp21.Text)
+        Assert.Equal(ModMain.My_Formati(33, 2, 1), l.lblp22.Text)
     End Sub
 
     <Fact>
