@@ -51,9 +51,8 @@ Partial Public Class RventasNew
                 End If
             Next
             Lreports.lbl1.Text = "Documentos a Crédito"
-            ' This count is every row in Db1, including rows the type filter skipped, so it can
-            ' differ from the number of listed rows.
-            Lreports.lblp1.Text = My_Formati(Db1.Rows.Count, 0, 1)
+            ' This counts the listed rows, the ones that passed the type filter.
+            Lreports.lblp1.Text = My_Formati(Lreports.dbh.Rows.Count, 0, 1)
             Lreports.lbl2.Text = "Total " + Lblmoneda.Text
             Lreports.lblp2.Text = My_Formati(sumtot, decTot, 1)
             Return True
@@ -87,8 +86,8 @@ Partial Public Class RventasNew
                 End If
             Next
             Lreports.lbl1.Text = "Documentos a Crédito"
-            ' As in the collections report, this counts all rows in Db1, not only the credit rows.
-            Lreports.lblp1.Text = My_Formati(Db1.Rows.Count, 0, 1)
+            ' As in the collections report, this counts the listed credit rows.
+            Lreports.lblp1.Text = My_Formati(Lreports.dbh.Rows.Count, 0, 1)
             Lreports.lbl2.Text = "Total Creditos" + Lblmoneda.Text
             Lreports.lblp2.Text = My_Formati(sumtot, decTot, 1)
             Return True
