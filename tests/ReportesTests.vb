@@ -112,6 +112,8 @@ Public Class ReportesTests
         Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
         Assert.Equal(1, g.RowCount)
         Assert.Equal("01/01/2099", CStr(g.Item(6, 0).Value))
+        ' The count is of the credit documents listed, not of the day's three documents.
+        Assert.Equal("1", Global.Clinicas.My.MyProject.Forms.Lreports.lblp1.Text)
     End Sub
 
     <Fact>
