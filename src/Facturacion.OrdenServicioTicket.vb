@@ -310,5 +310,6 @@ Partial Public Class Facturacion
             MsgBox("No se puede imprimir, Error: " & ex.ToString(), MsgBoxStyle.Critical, "Error de impresora")
             Return False
         End Try
+        Return True
     End Function
 End Class
