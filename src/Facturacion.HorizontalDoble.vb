@@ -36,7 +36,10 @@ Partial Public Class Facturacion
         incy = Plt_Opciones(48) + 4
         Dim HayMasItems As Boolean = False
         CorX = 0 'Para manejar 2 rectangulo de impresion por hoja
+        ' Both copies on a sheet start at the first item not yet printed on an earlier sheet.
+        Dim PrimerItem As Integer = ItemsImpresos
         For Imp As Integer = 0 To 2 - 1
+            ItemsImpresos = PrimerItem
             ' The top gap is option 17 lines. TituloFactura draws the title and returns the Cory
             ' below it.
             Cory = (Plt_Opciones(17) * inc) ''Espacio superior
@@ -728,9 +731,9 @@ Partial Public Class Facturacion
 
                 Cory = Cory + (Val(Plt_Opciones(21)) * inc)
 
-                ' Resetting both counters and Cory means the second pass of the For loop starts
-                ' again at item 0. Once the items are finished, the right-hand copy therefore
-                ' repeats the same items and totals as the left-hand one.
+                ' Resetting both counters and Cory leaves the job ready to start again at item 0;
+                ' the right-hand copy starts again at the sheet's first item and repeats the same
+                ' items and totals as the left-hand one.
                 ItemsImpresos = 0
                 ItemsActuales = 0
                 CorX = 0
@@ -749,7 +752,7 @@ Partial Public Class Facturacion
                 End If
 
                 ' On a continued page only the per-page line count is reset. ItemsImpresos keeps
-                ' its value, so the next pass or page resumes at the next item, not at item 0.
+                ' its value, so the next page resumes at the next item, not at item 0.
                 ItemsActuales = 0
                 Cory = 0
                 CorX = 0
