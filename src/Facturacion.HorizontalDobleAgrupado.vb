@@ -35,10 +35,11 @@ Partial Public Class Facturacion
 
         CorX = 0
 
-        ' Draws three sections side by side on one sheet. ItemsImpresos and ItemsActuales are
-        ' shared across passes, so each pass picks up wherever the previous one left the item
-        ' counters.
+        ' Draws three sections side by side on one sheet. Each pass starts at the first item not
+        ' yet printed on an earlier sheet.
+        Dim PrimerItem As Integer = ItemsImpresos
         For contmayor = 0 To 2 Step 1
+            ItemsImpresos = PrimerItem
 
             ' Plt_Opciones(17) is a top margin counted in lines. For example, 3 lines at 12 units
             ' start the header at 36.
@@ -376,16 +377,15 @@ Partial Public Class Facturacion
                 ' Leaves Plt_Opciones(21) lines of space below the section.
                 Cory += Val(Plt_Opciones(21)) * incremento
 
-                ' The last page was reached, so both counters go back to zero and a later pass
-                ' reprints the item list from the first row.
+                ' The last page was reached, so both counters go back to zero for the next job.
                 ItemsImpresos = 0
                 ItemsActuales = 0
                 CorX = 0
                 Cory = 0
                 copia = False
             Else
-                ' Not the last page: ItemsImpresos is kept, so the next pass or page resumes at
-                ' the first unprinted grid row.
+                ' Not the last page: ItemsImpresos is kept, so the next page resumes at the first
+                ' unprinted grid row.
                 If Plt_Opciones(4) = 1 Then
                     Cory += incremento
                     ev.Graphics.DrawString("Items Impresos " & ItemsImpresos & ",  Continua en la siguiente página ", New Font("Arial", Plt_Opciones(47), FontStyle.Bold), Brushes.Black, Plt_Opciones(24) + CorX, Cory)
