@@ -6,10 +6,10 @@ Partial Module ModMain
 
     Friend Function CrearPseudoCodigoNuevo(ByVal Ilugar As Single, ByVal Pcode As String, ByVal PcdeMain As String, _
                                            ByVal PdescribeExtra As String, ByVal Pqtyby As Double, ByVal PriceUnit As Integer, ByVal PMore As Integer) As Integer
-        Dim QueryCode As String = "INSERT INTO pseudoprod(pcodeasoc,pcodemain,pdescribeextra,pqtyby,priceunit,pmore) VALUES('" & Replace(Pcode.ToUpper, "'", "") & "','" & Replace(PcdeMain.ToUpper, "'", "") & "','" & Left(Replace(PdescribeExtra.ToUpper, "'", ""), 30) & "'," & PrepararMontosDBLparaDB(Pqtyby) & "," & PriceUnit & "," & PMore & ")"
+        Dim QueryCode As String = "INSERT INTO pseudoprod(pcodeasoc,pcodemain,pdescribeextra,pqtyby,priceunit,pmore) VALUES(@p0,@p1,@p2," & PrepararMontosDBLparaDB(Pqtyby) & "," & PriceUnit & "," & PMore & ")"
         AquiCopiasParam.Length = 0
         If Ilugar = 0 Then
-            If Module1.CrearVarios(QueryCode, 1) = True Then
+            If Module1.CrearVarios(QueryCode, 1, Replace(Pcode.ToUpper, "'", ""), Replace(PcdeMain.ToUpper, "'", ""), Left(Replace(PdescribeExtra.ToUpper, "'", ""), 30)) = True Then
                 Return 1
             Else
                 Return 0
@@ -25,10 +25,10 @@ Partial Module ModMain
                                      ByVal cinternalcode As Integer, ByVal cmontotaxret As Double, ByVal Sdaycredit As Short, ByVal Sfrecvisit As Short _
                                      , ByVal Sfrecdesp As Short, ByVal Slasdateped As String, ByVal Sfreemain As Integer) As Boolean
         Dim QueryCode As String = "INSERT INTO proveedores(srif,snombre,sobserva,stelefono,sdireccion,scorreo,scorreo1,svendedor,spaginaweb,scuenta1,scuenta2,sbanco1,sbanco2,otros,svarios,ssaldo,ssaldoa,ssaldob,ssaldoc,scodeint,smontorettax,sdaycredit,sfrecvisit,sfrecdesp,slasdateped,sfreemain) " & _
-                                    "values('" & Left(Replace(crif, "'", "´"), 22) & "','" & Left(Replace(cnombre, "'", "´"), 140) & "','" & Left(Replace(cobserva, "'", "´"), 200) & "','" & Left(Replace(ctelefono, "'", "´"), 120) & "','" & Left(Replace(cdireccion, "'", "´"), 200) & "','" & Left(Replace(ccorreo, "'", "´"), 100) & "','" & Left(Replace(ccorreo1, "'", "´"), 100) & "','" & Left(Replace(cvendedor, "'", "´"), 100) & "','" & Left(Replace(cpaginaweb, "'", "´"), 100) & "','" & Left(Replace(ctabank1, "'", "´"), 22) & "','" & Left(Replace(ctabank2, "'", "´"), 22) & "','" & Left(Replace(cnbank1, "'", "´"), 70) & "','" & Left(Replace(cnbank2, "'", "´"), 70) & "','" & Left(Replace(cotros, "'", "´"), 70) & "','" & Left(Replace(cvarios, "'", "´"), 100) & "',0,0,0,0," & cinternalcode & "," & PrepararMontosDBLparaDB(cmontotaxret) & "," & Sdaycredit & "," & Sfrecvisit & "," & Sfrecdesp & ",'" & FechaFormatedYMD(Slasdateped) & "'," & Sfreemain & ")"
+                                    "values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,0,0,0,0," & cinternalcode & "," & PrepararMontosDBLparaDB(cmontotaxret) & "," & Sdaycredit & "," & Sfrecvisit & "," & Sfrecdesp & ",'" & FechaFormatedYMD(Slasdateped) & "'," & Sfreemain & ")"
         AquiCopiasParam.Length = 0
         If ilugar = 0 Then
-            If Module1.CrearVarios(QueryCode, 1) = True Then
+            If Module1.CrearVarios(QueryCode, 1, Left(Replace(crif, "'", "´"), 22), Left(Replace(cnombre, "'", "´"), 140), Left(Replace(cobserva, "'", "´"), 200), Left(Replace(ctelefono, "'", "´"), 120), Left(Replace(cdireccion, "'", "´"), 200), Left(Replace(ccorreo, "'", "´"), 100), Left(Replace(ccorreo1, "'", "´"), 100), Left(Replace(cvendedor, "'", "´"), 100), Left(Replace(cpaginaweb, "'", "´"), 100), Left(Replace(ctabank1, "'", "´"), 22), Left(Replace(ctabank2, "'", "´"), 22), Left(Replace(cnbank1, "'", "´"), 70), Left(Replace(cnbank2, "'", "´"), 70), Left(Replace(cotros, "'", "´"), 70), Left(Replace(cvarios, "'", "´"), 100)) = True Then
                 Return True
             Else
                 Return False
@@ -50,10 +50,10 @@ Partial Module ModMain
         If cfechapago = "" Then cfechapago = DateDefault
         If cdateinactive = "" Then cdateinactive = DateDefault
         Dim QueryCode As String = "INSERT INTO clientes(crif, cnombre, cdireccion, ccity, cprovince, ctelefono, ccorreo, cobservaciones, cestado, caplicaiva, cfechabloquea, cdeuda, cpagado, ccompras, cultimacompra, cfechainicio, cfechaulcompra, cfechapago, cidvende, cvende1, civendefijo, civacio1, civacio2,ciafavor,ciafavor1,ciafavor2, cigrupo, climitar, cfechamaxlim, cvendesimp,cddncode,cclassfif,cdateinactive,ccontribuy,cidentifica,cjuridic,cinterndtas,ckeyafavor) " & _
-            "values('" & Left(Replace(crif, "'", "´"), 22) & "','" & Left(Replace(cnombre, "'", "´"), 150) & "','" & Left(Replace(cdireccion, "'", "´"), 200) & "','" & Left(Replace(ccity, "'", "´"), 50) & "','" & Left(Replace(cprovince, "'", "´"), 50) & "','" & Left(Replace(ctelefono, "'", "´"), 120) & "','" & Left(Replace(ccorreo, "'", "´"), 100) & "','" & Replace(cobservaciones, "'", "´") & "'," & cestado & "," & caplicaiva & ",'" & FechaFormatedYMD(cfechabloquea) & "'," & Replace(cdeuda, ",", ".") & "," & Replace(cpagado, ",", ".") & "," & Replace(ccompras, ",", ".") & "," & Replace(cultimacompra, ",", ".") & ",'" & FechaFormatedYMD(cfechainicio) & "','" & FechaFormatedYMD(cfechaulcompra) & "','" & FechaFormatedYMD(cfechapago) & "'," & Val(cidvende) & ",'" & Replace(cvende1, "'", "´") & "'," & civendefijo & "," & Replace(civacio1, ",", ".") & "," & civacio2 & "," & PrepararMontosDBLparaDB(ciafavor) & "," & PrepararMontosDBLparaDB(ciafavor1) & "," & PrepararMontosDBLparaDB(ciafavor2) & "," & cigrupo & "," & climitar & "," & cfechamaxlim & "," & cvendesimp & ",'" & MySqlHelper.EscapeString(If(cddncode, "")) & "','" & MySqlHelper.EscapeString(If(cclassfif, "")) & "','" & MySqlHelper.EscapeString(If(cdateinactive, "")) & "'," & ccontribuy & "," & cidentifica & "," & cjuridic & ",'" & MySqlHelper.EscapeString(Left(cinterndtas, 255)) & "','" & Replace(ckeyafavor, "'", "") & "')"
+            "values(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7," & cestado & "," & caplicaiva & ",'" & FechaFormatedYMD(cfechabloquea) & "'," & Replace(cdeuda, ",", ".") & "," & Replace(cpagado, ",", ".") & "," & Replace(ccompras, ",", ".") & "," & Replace(cultimacompra, ",", ".") & ",'" & FechaFormatedYMD(cfechainicio) & "','" & FechaFormatedYMD(cfechaulcompra) & "','" & FechaFormatedYMD(cfechapago) & "'," & Val(cidvende) & ",@p8," & civendefijo & "," & Replace(civacio1, ",", ".") & "," & civacio2 & "," & PrepararMontosDBLparaDB(ciafavor) & "," & PrepararMontosDBLparaDB(ciafavor1) & "," & PrepararMontosDBLparaDB(ciafavor2) & "," & cigrupo & "," & climitar & "," & cfechamaxlim & "," & cvendesimp & ",'" & MySqlHelper.EscapeString(If(cddncode, "")) & "','" & MySqlHelper.EscapeString(If(cclassfif, "")) & "','" & MySqlHelper.EscapeString(If(cdateinactive, "")) & "'," & ccontribuy & "," & cidentifica & "," & cjuridic & ",'" & MySqlHelper.EscapeString(Left(cinterndtas, 255)) & "',@p9)"
         AquiCopiasParam.Length = 0
         If ilugar = 0 Then
-            If Module1.CrearVarios(QueryCode, 1) = True Then
+            If Module1.CrearVarios(QueryCode, 1, Left(Replace(crif, "'", "´"), 22), Left(Replace(cnombre, "'", "´"), 150), Left(Replace(cdireccion, "'", "´"), 200), Left(Replace(ccity, "'", "´"), 50), Left(Replace(cprovince, "'", "´"), 50), Left(Replace(ctelefono, "'", "´"), 120), Left(Replace(ccorreo, "'", "´"), 100), Replace(cobservaciones, "'", "´"), Replace(cvende1, "'", "´"), Replace(ckeyafavor, "'", "")) = True Then
                 Return True
             Else
                 Return False
@@ -155,16 +155,16 @@ Partial Module ModMain
             ButpantallaI.Columns.Item(8).Width = 100 'dept
             ButpantallaI.Columns.Item(9).Width = 100 'otros
             ButpantallaI.Columns.Item(10).Width = 100
-            ButpantallaI.Columns(11).Width = 0 'costo
+            ButpantallaI.Columns(11).Width = ButpantallaI.Columns(11).MinimumWidth 'costo
             ButpantallaI.Columns(12).Width = 50 'obligar
             ButpantallaI.Columns(13).Width = 50 'cce
             ButpantallaI.Columns(14).Width = 50 'vencelote
-            ButpantallaI.Columns(15).Width = 0 'ubica
-            ButpantallaI.Columns(16).Width = 0 'Desc
-            ButpantallaI.Columns(17).Width = 0 'Comi
-            ButpantallaI.Columns(18).Width = 0 'Lote
-            ButpantallaI.Columns(19).Width = 0 'F.Lote
-            ButpantallaI.Columns(20).Width = 0 'T
+            ButpantallaI.Columns(15).Width = ButpantallaI.Columns(15).MinimumWidth 'ubica
+            ButpantallaI.Columns(16).Width = ButpantallaI.Columns(16).MinimumWidth 'Desc
+            ButpantallaI.Columns(17).Width = ButpantallaI.Columns(17).MinimumWidth 'Comi
+            ButpantallaI.Columns(18).Width = ButpantallaI.Columns(18).MinimumWidth 'Lote
+            ButpantallaI.Columns(19).Width = ButpantallaI.Columns(19).MinimumWidth 'F.Lote
+            ButpantallaI.Columns(20).Width = ButpantallaI.Columns(20).MinimumWidth 'T
         Finally
             FileClose(1)
         End Try

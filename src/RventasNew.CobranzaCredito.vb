@@ -51,9 +51,8 @@ Partial Public Class RventasNew
                 End If
             Next
             Lreports.lbl1.Text = "Documentos a Crédito"
-            ' This count is every row in Db1, including rows the type filter skipped, so it can
-            ' differ from the number of listed rows.
-            Lreports.lblp1.Text = My_Formati(Db1.Rows.Count, 0, 1)
+            ' This counts the listed rows, the ones that passed the type filter.
+            Lreports.lblp1.Text = My_Formati(Lreports.dbh.Rows.Count, 0, 1)
             Lreports.lbl2.Text = "Total " + Lblmoneda.Text
             Lreports.lblp2.Text = My_Formati(sumtot, decTot, 1)
             Return True
@@ -82,13 +81,13 @@ Partial Public Class RventasNew
                 If Db1.Item(7, k).Value = "CREDITO" Then
                     Dim total As Double = 0
                     If IsNumeric(Db1.Item(8, k).Value) = True Then total = CDbl(Db1.Item(8, k).Value)
-                    Lreports.dbh.Rows.Add(Db1.Item(0, k).Value, Db1.Item(1, k).Value, Db1.Item(3, k).Value, Db1.Item(5, k).Value, Db1.Item(6, k).Value, Db1.Item(7, k).Value, Db1.Item(0, k).Value, My_Formati(total, decTot, 1))
+                    Lreports.dbh.Rows.Add(Db1.Item(0, k).Value, Db1.Item(1, k).Value, Db1.Item(3, k).Value, Db1.Item(5, k).Value, Db1.Item(6, k).Value, Db1.Item(7, k).Value, Db1.Item(37, k).Value, My_Formati(total, decTot, 1))
                     sumtot = sumtot + total
                 End If
             Next
             Lreports.lbl1.Text = "Documentos a Crédito"
-            ' As in the collections report, this counts all rows in Db1, not only the credit rows.
-            Lreports.lblp1.Text = My_Formati(Db1.Rows.Count, 0, 1)
+            ' As in the collections report, this counts the listed credit rows.
+            Lreports.lblp1.Text = My_Formati(Lreports.dbh.Rows.Count, 0, 1)
             Lreports.lbl2.Text = "Total Creditos" + Lblmoneda.Text
             Lreports.lblp2.Text = My_Formati(sumtot, decTot, 1)
             Return True
