@@ -402,6 +402,8 @@ Partial Public Class OrdenC
                 If IsNumeric(txtislr.Text) = False Then txtislr.Text = 0
                 If GuardaOrdenCompraAqui() = True Then
                     MsgBox("¡Orden Guardada Satisfactoriamente!", MsgBoxStyle.Information, "Orden en Proceso almacenada")
+                Else
+                    Exit Sub
                 End If
             End If
         End If
