@@ -201,6 +201,8 @@ Partial Public Class OrderServices
                 End If
                 If GuardaOrdenCompraAqui() = True Then
                     MsgBox("¡Orden Guardada Satisfactoriamente!", vbInformation, "Orden en Proceso almacenada")
+                Else
+                    Exit Sub
                 End If
             End If
         End If
