@@ -180,6 +180,7 @@ Partial Public Class ReportsAll
                     ' There are 22 slots, indexes 0 to 21, one per grid column.
                     Dim Obj(22 - 1) As String
                     Dim nNega As Short = Val(MyData.Rows(i)("dv_freenow").ToString)
+                    nNeg = ""
                     If nNega = 1 Then
                         nNeg = "-"
                     End If
