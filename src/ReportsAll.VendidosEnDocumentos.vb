@@ -202,7 +202,7 @@ Partial Public Class ReportsAll
                             xTasaEmi = DevMonedaValorcambioInternaDBL(Nmoneda)
                         End If
                         If xTasaEmi = 0 Then xTasaEmi = NtasaA
-                        nPrecUni = nPrecUni / NtasaA
+                        nPrecUni = nPrecUni / xTasaEmi
                     End If
                     '------------------------------------------------------
                     Dim CamPrecUni As Double = nNeg & nPrecUni
