@@ -351,7 +351,7 @@ Partial Public Class ReportsAll
                         End If
                         If xTasaEmi = 0 Then xTasaEmi = nTasaEmi
 
-                        precioUnitarioOriginal = precioUnitarioOriginal / nTasaEmi
+                        precioUnitarioOriginal = precioUnitarioOriginal / xTasaEmi
                     End If
                     '----------------------------------------------------
                     Dim CamPrecUni As Double = Observ & precioUnitarioOriginal
