@@ -233,15 +233,33 @@ Public Class ReportesTests
     Public Sub Historicos_ItemsEnDocumentosDelMesConClienteYVendedor()
         Preparar() : Ventas()
         TestDb.Exec("DELETE FROM docventas")
+        ' Order 2 also holds a line flagged in dv_freenow (a credit note's) ahead of its own.
         TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_taxid,dv_taxvalue,dv_dateseals,dv_freenow) VALUES " &
-                    "(1,'A1',2,'GASA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'B2',4,'JERINGA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
-        TestDb.Exec("UPDATE ventas SET fvende='PEDRO' WHERE fpedid=2")
+                    "(1,'A1',2,'GASA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0),(2,'C3',1,'CURA',10,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',1)," &
+                    "(2,'B2',4,'JERINGA',50,1,16,'" & Hoy.ToString("yyyy-MM-dd") & "',0)")
+        TestDb.Exec("UPDATE ventas SET fvende='PEDRO', fche=10 WHERE fpedid=2")
         AbrirReporte("Mes", 5, 106, Hoy)
         Dim g = Global.Clinicas.My.MyProject.Forms.Lreports.dbh
         Dim i As Integer = Fila(g, 0, "B2")
         Assert.Equal("LUIS", CStr(g.Item(19, i).Value))
         Assert.Equal("V2", CStr(g.Item(20, i).Value))
         Assert.Equal("PEDRO", CStr(g.Item(21, i).Value))
+        Assert.Equal("4", CStr(g.Item(3, i).Value))
+        ' In the second alternate currency the price goes by its own rate (40), not the dollar's (10).
+        ModMain.Monex2.Length = 0 : ModMain.Monex2.Append("EUR") : ModMain.Vmonexb2 = 40
+        Assert.True(New ReportsAll().Rep_ReportedeProductosAndServicesVendidosInDoc(Hoy.ToString("dd-MM-yyyy"), Hoy.ToString("dd-MM-yyyy"), "", "EUR"))
+        Assert.Equal(ModMain.My_Formati(1.25, 2, 1), CStr(g.Item(4, Fila(g, 0, "B2")).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Historicos_MasVendidosEnOtraMonedaVanPorSuTasa()
+        Preparar()
+        TestDb.Exec("DELETE FROM docventas")
+        TestDb.Exec("INSERT INTO docventas (dv_idpedido,dv_code,dv_qty,dv_details,dv_priceunit,dv_tasac1,dv_dateseals) VALUES (1,'A1',2,'GASA',50,10,'" & Hoy.ToString("yyyy-MM-dd") & "')")
+        ModMain.Monex2.Length = 0 : ModMain.Monex2.Append("EUR") : ModMain.Vmonexb2 = 40
+        Assert.True(New ReportsAll().Inf_ProductosMasVendidosInDoc(CStr(Hoy), CStr(Hoy), 0, "EUR"))
+        ' 2 x 50 at the euro's rate of 40, not at the line's dollar rate of 10.
+        Assert.Equal(ModMain.My_Formati(2.5, 2, 1), CStr(Global.Clinicas.My.MyProject.Forms.Lreports.dbh.Item(6, 0).Value))
     End Sub
 
     <Fact>
