@@ -223,15 +223,15 @@ Partial Public Class dPdf
             Contenido.SetFontAndSize(Fuente, 7)
             For R = 0 To Obj.RowCount - 1
                 x = 15
-                ' An empty cell leaves Lob as Nothing. Left then returns an empty string, but the
-                ' Length test throws, which ends in the Catch branch and returns False.
+                ' An empty cell leaves Lob as Nothing. Left and Len take it as an empty string, so
+                ' the row prints with no description.
                 Dim Lob As String = (Obj.Item(0, R).Value)
                 Contenido.ShowTextAligned(0, Left(Lob, 50), x, y, 0)
                 Dim tamy As Integer = 0
                 ' Descriptions are cut into two lines of at most 50 characters each, so characters
                 ' past the hundredth are not printed. tamy adds 10 points so the next row starts
                 ' below the second line.
-                If Lob.Length > 50 Then
+                If Len(Lob) > 50 Then
                     tamy = 10
                     Contenido.ShowTextAligned(0, Mid(Lob, 51, 50), x, y - tamy, 0)
                 End If
