@@ -243,7 +243,7 @@ Partial Public Class dPdf
                 ' limit of 40, a 95-character text shows characters 1–40 and 41–80, and 81–95 are
                 ' dropped.
                 cb.ShowTextAligned(PdfContentByte.ALIGN_LEFT, Left(prod_desc, Factu_Funcs.Plt_Opciones(42)), calcularmed(Factu_Funcs.Plt_Opciones(35)), y, 0)
-                If prod_desc.Length > Factu_Funcs.Plt_Opciones(42) Then
+                If Len(prod_desc) > Factu_Funcs.Plt_Opciones(42) Then
                     ' After a wrap, the remaining columns of this row print on the second line,
                     ' because y has already moved down.
                     y = y - 10
