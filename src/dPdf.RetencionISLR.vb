@@ -142,8 +142,10 @@ Partial Public Class dPdf
                 RegY = RegY - 10
                 T = T + 1
                 ' The break is tested after each row, so a full page after the last row still
-                ' starts a new page and the totals go there.
-                If RegY <= 60 Then
+                ' starts a new page and the totals go there. After the last row it also breaks at
+                ' 110, since the totals box reaches 30 points below RegY and the signature lines
+                ' sit at 80.
+                If RegY <= 60 Or (T > Row And RegY <= 110) Then
                     RegY = RegY - 12
                     mBarcode39.ShowTextAligned(PdfContentByte.ALIGN_LEFT, "Continua en la siguiente pagina ... ", Regx, RegY, 0)
                     RegY = RegY - 12
