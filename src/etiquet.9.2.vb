@@ -307,7 +307,7 @@ Partial Public Class etiquet
             End Try
 
         ElseIf enombre = "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)" Then
-            maxItems = 2
+            maxItems = 1
             maximoTotal = Val(lbltotalA.Text)
             ItemsImpresos = 0
             ItemsActuales = 0
