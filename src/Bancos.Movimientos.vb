@@ -153,7 +153,8 @@ Partial Public Class Bancos
                 tmonede(5) = emonto
             End If
         End If
-        Return AddFondoValor(esimbolo, tmonede(0), tmonede(1), tmonede(2), 0, describelo, 0)
+        Return AddFondoValor(esimbolo, tmonede(0), tmonede(1), tmonede(2), tmonede(3), tmonede(4), tmonede(5), tmonede(6), tmonede(7), tmonede(8),
+                             tmonede(9), tmonede(10), tmonede(11), tmonede(12), describelo)
     End Function
     ''' <summary>
     ''' Closes the entry panel and restores the 87-pixel top row. The panel uses 182 and the filter
