@@ -159,7 +159,7 @@ Partial Module ModMain
                                            CDate(fila(19)), Val(fila(20)), Val(fila(21)), fila(22),
                                            CDbl(fila(23)), fila(24), CDbl(fila(25)), Val(fila(26)),
                                            CDbl(fila(27)), Val(fila(30)), CDate(Ndate), 0, TDX, LGlobalDesc,
-                                           LTasa1, DevCodDocTipoINT(Ante), Val(fila(31)), CDbl(fila(33))) Then
+                                           LTasa1, LTasa2, DevCodDocTipoINT(Ante), Val(fila(31)), CDbl(fila(33))) Then
                     ncuenta += 1
                 End If
                 'fin actualizamos los registros de factura
@@ -239,9 +239,8 @@ Partial Module ModMain
                                        ByVal dv_msellers As Integer, ByVal dv_thirds As Integer,
                                        ByVal dv_Devueltos As Double, ByVal dv_dateseals As Date,
                                        ByVal dv_moneda As Integer, ByVal dv_freenow As Integer,
-                                       ByVal dv_globaldesc As Double, dv_tasac1 As Double,
+                                       ByVal dv_globaldesc As Double, dv_tasac1 As Double, dv_tasac2 As Double,
                                        ByVal dv_ndocstyle As Integer, dv_idthirds As Integer, dv_qtypiezas As Double) As Boolean
-        Dim NTasac2 As Double = 0
         Dim mycommand_insert As String = "INSERT INTO docventas(dv_idpedido,dv_code,dv_ref,dv_qty,dv_details," _
                    & "dv_priceunit,dv_taxid,dv_medida,dv_garantia,dv_extras,dv_iddeparta,dv_idsupdep," _
                    & "dv_seriales,dv_costo,dv_obliga,dv_cce,dv_vencelote,dv_ubica,dv_dctos,dv_comision," _
@@ -311,8 +310,7 @@ Partial Module ModMain
                 cms.Parameters.AddWithValue("@dv_freenow", dv_freenow)
                 cms.Parameters.AddWithValue("@dv_globaldesc", dv_globaldesc)
                 cms.Parameters.AddWithValue("@dv_tasac1", dv_tasac1)
-                ' dv_tasac2 is always stored as 0, since the method has no parameter for it.
-                cms.Parameters.AddWithValue("@dv_tasac2", NTasac2)
+                cms.Parameters.AddWithValue("@dv_tasac2", dv_tasac2)
                 cms.Parameters.AddWithValue("@dv_ndocstyle", dv_ndocstyle)
                 cms.Parameters.AddWithValue("@dv_qtypiezas", dv_qtypiezas)
                 cms.Parameters.AddWithValue("@dv_idthirds", dv_idthirds)
