@@ -29,8 +29,8 @@ Partial Public Class empleados
 
     ''' <summary>
     ''' Converts the old perfilE_01_.dat layout: rebuilds emprofile from up to ten base-salary
-    ''' slots, relinks employees to the new rows, then fills the form fields. Returns False on any
-    ''' error. Database changes made before an error are not undone.
+    ''' slots, relinks employees to the new rows, deletes the old file, then fills the form fields.
+    ''' Returns False on any error. Database changes made before an error are not undone.
     ''' </summary>
     Private Function CONF_Perfil_OpenOlder() As Boolean
         '    perfilE_01_.dat
@@ -273,6 +273,11 @@ Partial Public Class empleados
                     End If
                 End If
             End If
+            ' The profiles are rebuilt and the employees relinked, so the old file goes now: a later
+            ' failure must not run this conversion again, whose DELETE would leave relinked
+            ' employees pointing at deleted profiles.
+            FileClose(ww)
+            My.Computer.FileSystem.DeleteFile(FileIn)
 
             tx1.Text = phrase(18)
             tx2.Text = phrase(19)
@@ -330,16 +335,14 @@ Partial Public Class empleados
     End Function
 
     ''' <summary>
-    ''' The old file is converted first. It is deleted only when both the conversion and
-    ''' CONF_perfil_closed succeed. Otherwise it stays, and the conversion, including the DELETE,
-    ''' runs again on the next open.
+    ''' The old file is converted first, and the conversion deletes it once the profiles are
+    ''' rebuilt. The notice shows only when both the conversion and CONF_perfil_closed succeed.
     ''' </summary>
     Private Function CONF_Perfil_Open() As Boolean
         Dim FileIn As String = RutaMain.ToString & EmpFolder & "Data\perfilE_01_.dat"
         If My.Computer.FileSystem.FileExists(FileIn) Then
             If CONF_Perfil_OpenOlder() = True Then
                 If CONF_perfil_closed() = True Then
-                    My.Computer.FileSystem.DeleteFile(FileIn)
                     MsgBox("¡Los parametros de sueldo han cambiado, debe verificar el ajuste de los sueldos!", MsgBoxStyle.Exclamation, "Nuevos Perfiles de Sueldo")
                 End If
             End If
