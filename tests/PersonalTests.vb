@@ -355,6 +355,19 @@ Public Class PersonalTests
         Assert.Equal(0, f.db1.Rows.Count)
         Cerrar(f)
     End Sub
+
+    <Fact>
+    Public Sub ElPerfilAntiguoSeConvierteUnaVezAunqueSusValoresFallen()
+        Datos()
+        ' The old layout: salary slot 1 of 1500, and 100 extra hours, which the form's 0 to 99 refuses.
+        Dim lineas(99) As String
+        lineas(0) = "1500" : lineas(6) = "5" : lineas(9) = "8" : lineas(48) = "100"
+        File.WriteAllLines(carpeta & ModMain.EmpFolder.Replace("\", "/") & "Data/perfilE_01_.dat", lineas.Select(Function(l) "Ü" & l))
+        TestDb.Exec("INSERT INTO employes (emrif,emnombre,emsueldotxt) VALUES ('V1','ANA','Sueldo Base 1')")
+        Cerrar(Abrir(Of empleados)())
+        Cerrar(Abrir(Of empleados)())
+        Assert.Equal(1L, Contar("employes JOIN emprofile ON emsueldotxt=concat(emprid,'-Sueldo Base') AND emprtotals=1500"))
+    End Sub
 #End Region
 
 #Region "Setup"
