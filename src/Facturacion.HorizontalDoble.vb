@@ -153,8 +153,9 @@ Partial Public Class Facturacion
             Cory += inc
 
             ' The address wraps within the width from the left text position up to option 23,
-            ' where the second copy begins. NoClip lets text draw outside the box.
-            Dim Rectangulodireccion = New Rectangle(CorX + Plt_Opciones(22), Cory, Val(Plt_Opciones(23)) - (CorX + Plt_Opciones(22)), Val(Plt_Opciones(47)) * 2)
+            ' where the second copy begins; each copy gets that same width. NoClip lets text draw
+            ' outside the box.
+            Dim Rectangulodireccion = New Rectangle(CorX + Plt_Opciones(22), Cory, Val(Plt_Opciones(23)) - Plt_Opciones(22), Val(Plt_Opciones(47)) * 2)
 
             ev.Graphics.DrawString("Dirección: " & diri1.ToString, New Drawing.Font("Arial", Plt_Opciones(47)),
                              Brushes.Black,
@@ -274,7 +275,7 @@ Partial Public Class Facturacion
                 If Plt_Opciones(32) = 1 Then
                     ev.Graphics.DrawString(IVApais.ToString, New Drawing.Font("Arial", Plt_Opciones(48), FontStyle.Bold),
                                          Brushes.Black,
-                             Plt_Opciones(39) + CorX,
+                             Plt_Opciones(39),
                             Cory, formatoDer)
                 End If
                 Cory += incy
