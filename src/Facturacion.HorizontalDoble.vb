@@ -275,7 +275,7 @@ Partial Public Class Facturacion
                 If Plt_Opciones(32) = 1 Then
                     ev.Graphics.DrawString(IVApais.ToString, New Drawing.Font("Arial", Plt_Opciones(48), FontStyle.Bold),
                                          Brushes.Black,
-                             Plt_Opciones(39),
+                             Plt_Opciones(39) + CorX,
                             Cory, formatoDer)
                 End If
                 Cory += incy
@@ -404,7 +404,7 @@ Partial Public Class Facturacion
 
                             ev.Graphics.DrawString(txtivaitem, New Drawing.Font("Arial", Plt_Opciones(48), FontStyle.Regular),
                                      Brushes.Black,
-                                 Plt_Opciones(39),
+                                 Plt_Opciones(39) + CorX,
                                 Cory, formatoDer)
 
 
