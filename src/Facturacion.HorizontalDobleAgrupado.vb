@@ -121,9 +121,9 @@ Partial Public Class Facturacion
 
             Cory += incremento
 
-            ' The box spans from the left column to the right-aligned column and is two font sizes
-            ' tall, so a long address can wrap onto a second line.
-            Dim Recdir As New Rectangle(Plt_Opciones(22) + CorX, Cory, Val(Plt_Opciones(23)) - (Plt_Opciones(22) + CorX), Val(Plt_Opciones(47)) * 2)
+            ' The box spans from the left column to the right-aligned column, the same width in each
+            ' section, and is two font sizes tall, so a long address can wrap onto a second line.
+            Dim Recdir As New Rectangle(Plt_Opciones(22) + CorX, Cory, Val(Plt_Opciones(23)) - Plt_Opciones(22), Val(Plt_Opciones(47)) * 2)
 
             ev.Graphics.DrawString("Dirección: " & diri1.ToString, New Font("Arial", Plt_Opciones(47)), Brushes.Black, Recdir, MyStringLEFT)
 
