@@ -375,7 +375,7 @@ Partial Public Class FiscalPrinters_TheFactory
         Try
             Dim ImpCliDir As Integer = 39
 
-            If clinti <> Nothing And cii <> Nothing Then     'Enviando Nombre y Ruc
+            If clinti = Nothing Or cii = Nothing Then     'Enviando Nombre y Ruc
                 If clinti = "" Then
                     clinti = "No Aplica"
                 End If
@@ -386,7 +386,8 @@ Partial Public Class FiscalPrinters_TheFactory
 
             End If
 
-            ' Name and id are sent even when empty. A failure on either cancels the credit note.
+            ' Name and id are always sent, an empty one as "No Aplica". A failure on either cancels the
+            ' credit note.
             swa = Impr_thfka.SendCmd("iS" & Microsoft.VisualBasic.Left(clinti, ImpCliDir))
             If swa = False Then
                 Call BIO_CancelTR()
