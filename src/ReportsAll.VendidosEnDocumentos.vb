@@ -180,6 +180,7 @@ Partial Public Class ReportsAll
                     ' There are 22 slots, indexes 0 to 21, one per grid column.
                     Dim Obj(22 - 1) As String
                     Dim nNega As Short = Val(MyData.Rows(i)("dv_freenow").ToString)
+                    nNeg = ""
                     If nNega = 1 Then
                         nNeg = "-"
                     End If
@@ -201,7 +202,7 @@ Partial Public Class ReportsAll
                             xTasaEmi = DevMonedaValorcambioInternaDBL(Nmoneda)
                         End If
                         If xTasaEmi = 0 Then xTasaEmi = NtasaA
-                        nPrecUni = nPrecUni / NtasaA
+                        nPrecUni = nPrecUni / xTasaEmi
                     End If
                     '------------------------------------------------------
                     Dim CamPrecUni As Double = nNeg & nPrecUni
@@ -350,7 +351,7 @@ Partial Public Class ReportsAll
                         End If
                         If xTasaEmi = 0 Then xTasaEmi = nTasaEmi
 
-                        precioUnitarioOriginal = precioUnitarioOriginal / nTasaEmi
+                        precioUnitarioOriginal = precioUnitarioOriginal / xTasaEmi
                     End If
                     '----------------------------------------------------
                     Dim CamPrecUni As Double = Observ & precioUnitarioOriginal
