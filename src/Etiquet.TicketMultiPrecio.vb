@@ -128,7 +128,7 @@ Partial Public Class Etiquet
                     mpry = txtnameotrmone.Text & " " & PriceInDifMoneyDownS(ofer1, DevMonedaValorcambioInternaDBL(Monex1.ToString))
                 End If
             End If
-            'Precios Pack.
+            'Precio especial (precio 4, columna 9).
             If pack1 > 0 Then
                 If yesIva = False Then
                     pack1 = pack1 + pack1 * vi / 100
@@ -142,7 +142,7 @@ Partial Public Class Etiquet
 
             End If
 
-            'Precio especial.
+            'Precio pack (precio 5, columna 10).
 
             If epx1 > 0 Then
                 If yesIva = False Then
@@ -326,7 +326,7 @@ Partial Public Class Etiquet
                             margintop += fuente.GetHeight(ev.Graphics) + 5
                             ev.Graphics.DrawLine(Pens.Black, marginleft, margintop, Vwidth - 10, margintop)
                         End If
-                        'precio Pack.
+                        'Precio especial.
                         If Spr4 <> "" Then
                             Dim recti As New Rectangle(marginleft, margintop, Vwidth - 10, fuente.GetHeight(ev.Graphics))
                             If pbj(3) <> "" Then

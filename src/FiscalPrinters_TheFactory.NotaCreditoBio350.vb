@@ -136,7 +136,7 @@ Partial Public Class FiscalPrinters_TheFactory
                     fmt_pos = Replace(Replace(Format(cantidad, IdBsFormat), ",", ""), ".", "")
                     fmt_qty = Replace(Replace(Format(CDbl(e.Item(0, i).Value), "00000.000"), ",", ""), ".", "")
                     Dim parati As String
-                    ' Item command: "d", then the tax code, the quantity digits, the price digits
+                    ' Item command: "d", then the tax code, the price digits, the quantity digits
                     ' and the description.
                     parati = "d" & x & fmt_pos & fmt_qty & Left(ReemP(RazonDescripcion), k)
                     ' Waits 60 ms after the send. If it failed, it waits 15 pauses (about 900 ms)
