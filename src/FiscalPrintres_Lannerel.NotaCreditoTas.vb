@@ -230,6 +230,9 @@ Friend Function Tas_LegNotaCr(ByVal det_Pago As String, ByVal Obji As Object, By
             ' Contc starts at zero, independent of Contt, so these lines are numbered again from
             ' 01.
             Contc += 1
+            ' An order and a credit text that pass 38 characters together print on two lines, so the
+            ' due date is not cut.
+            If RTrim(HDR).Length > L Then miStatus = SendCmdToLast("i" & Format(Contc, "00") & "Pedido: " & PedNum, 50) : Contc += 1 : HDR = tcp
             miStatus = SendCmdToLast("i" & Format(Contc, "00") & Left(HDR, L), 50)
 
             If vendedor.Length > 2 Then

@@ -473,10 +473,12 @@ Partial Public Class FiscalPrintres_Lannerel
 
             Dim infat As String = ""
 
-            ' Gives, for example, "Pedido: 1520 CONTADO ", then cut to 38 characters.
+            ' Gives, for example, "Pedido: 1520 CONTADO ", then cut to 38 characters. When the order
+            ' and the credit text pass 38, the order prints alone and the credit text on the next line.
             infat = "Pedido: " & PedNum & " " & infax & " "
 
             y2 = y2 + 1
+            If RTrim(infat).Length > larg Then respuesta = SendCmdToLast("i" & Format(y2, "00") & "Pedido: " & PedNum, 50) : y2 = y2 + 1 : infat = infax
             respuesta = SendCmdToLast("i" & Format(y2, "00") & Left(infat, larg), 50)
 
             If vendedor.Length > 2 Then

@@ -238,7 +238,8 @@ Partial Public Class FiscalPrintres_Lannerel
                 '############################################
                 Dim bb As String = "CONTADO"
                 ' On credit the due date is added and the text is cut to 38 characters, before
-                ' "Pedido:" is put in front and the line is cut again.
+                ' "Pedido:" is put in front. A line that then passes 38 prints the order alone and the
+                ' credit text on the next line, so the due date is not cut.
                 If Cond_pago Then bb = Left("CREDITO, Vence: " & FechaVence, CantLineasDir)
 
                 Dim cdd As String = ""
@@ -246,6 +247,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 ' Cli starts at 0, so the footer lines are numbered from "01" no matter how
                 ' many header lines were sent.
                 Cli += 1
+                If RTrim(cdd).Length > CantLineasDir Then Resultado = SendCmdToLast("i" & Format(Cli, "00") & "Pedido: " & PedNum, 50) : Cli += 1 : cdd = bb
                 Resultado = SendCmdToLast("i" & Format(Cli, "00") & Left(cdd, CantLineasDir), 50)
                 If mensajeNuevo.Length > 2 Then
                     Cli += 1
@@ -517,6 +519,7 @@ Partial Public Class FiscalPrintres_Lannerel
                 Dim cdd As String = ""
                 cdd = "Pedido: " & PedNum & " " & bb & " "
                 Cli += 1
+                If RTrim(cdd).Length > CantLineasDir Then Resultado = SendCmdToLast("i" & Format(Cli, "00") & "Pedido: " & PedNum, 50) : Cli += 1 : cdd = bb
                 Resultado = SendCmdToLast("i" & Format(Cli, "00") & Left(cdd, CantLineasDir), 50)
                 If mensajeNuevo.Length > 2 Then
                     Cli += 1
