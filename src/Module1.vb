@@ -439,6 +439,7 @@ Hopexithp:
                            ByVal cpassword As String, ByVal cDataBase As String) As Boolean
         Dim SB = New MySqlConnectionStringBuilder() With {
                 .Server = cServer,
+                .Database = cDataBase,
                 .UserID = cuser,
                 .Password = cpassword,
                 .ConnectionTimeout = TimeOutMainSql
@@ -452,6 +453,8 @@ Hopexithp:
             Return False
         Catch ex As MySqlException
             CN_Close(CoNsus)
+            ' The connector hands the server's refusal at login on inside an error of number 0.
+            If TypeOf ex.InnerException Is MySqlException Then ex = ex.InnerException
             If ex.Number = 1049 Then
                 Return True
             ElseIf ex.Number = 1044 Then
