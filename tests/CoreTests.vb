@@ -92,6 +92,9 @@ Public Class CoreTests
         TestDb.Exec("DELETE FROM conflocal WHERE cequipo<>''")
         ModMain.YoSoy = "EQUIPO-PRUEBA"
         Assert.True(ModMain.VerificarVerDB())
+        ' CPruebaBase answers True only for a database that the server lacks.
+        Assert.False(Module1.CPruebaBase(TestDb.Server, TestDb.User, TestDb.Password, TestDb.Database))
+        Assert.True(Module1.CPruebaBase(TestDb.Server, TestDb.User, TestDb.Password, TestDb.Database & "_NO"))
         Assert.True(ModMain.CargarSetupValues())
         Assert.Equal("CLINICA DEMO", ModMain.NombreEmpresa.ToString)
         Assert.Equal(16.0, ModMain.Iva1)
