@@ -30,8 +30,8 @@ Public Class ListOc
     End Sub
     Private Sub dbhistoric_Click(sender As Object, e As EventArgs) Handles dbhistoric.Click
         If dbhistoric.Rows.Count = 0 Then Exit Sub
-        ' slrow is only updated by click and key-up. Until then it stays 0, so the first row is
-        ' used.
+        ' slrow is only updated by click and key-up, and FindOrdenes sets it back to 0 when it
+        ' refills the grid. Until then it stays 0, so the first row is used.
         slrow = dbhistoric.CurrentRow.Index
     End Sub
     Private Sub dbhistoric_DoubleClick(sender As Object, e As EventArgs) Handles dbhistoric.DoubleClick
@@ -67,6 +67,7 @@ Public Class ListOc
     ''' </summary>
     Private Function FindOrdenes(bfind As String, opcbuscas As String, nkey As Short) As Boolean
         dbhistoric.Rows.Clear()
+        slrow = 0
         dbhistoric.Columns.Clear()
         ' Column order is relied on elsewhere: hacer reads the number from column 1, and the print
         ' column list uses these indexes.
