@@ -176,7 +176,8 @@ Partial Public Class RecepcInven
             Exit Sub
         End If
         ' Column 1 holds the receipt number and column 6 the currency code. Slrow1 keeps its last
-        ' value until a click or key-up, so before any selection it is 0.
+        ' value until a click or key-up, and is 0 after the list is refilled, so before any
+        ' selection it is 0.
         If AbrirRecepciones(Val(dbhistoric.Item(1, Slrow1).Value), DevMonedaSTR(Val(dbhistoric.Item(6, Slrow1).Value))) = True Then
             TabControl1.SelectTab(0)
         End If

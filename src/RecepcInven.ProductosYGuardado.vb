@@ -360,6 +360,7 @@ Partial Public Class RecepcInven
     Public Function ListadodeRecepciones(bfind As String, opcbuscas As String, nkey As Int16) As Boolean
         ' Columns are rebuilt on every call, so any column changes made elsewhere are lost.
         dbhistoric.Rows.Clear() : dbhistoric.Columns.Clear()
+        Slrow1 = 0
         dbhistoric.Columns.Add(0, "Fecha Recepción")
         dbhistoric.Columns.Add(1, "Número Recepción")
         dbhistoric.Columns.Add(2, "Proveedor")
