@@ -199,6 +199,9 @@ Public Class OrdenesTests
                 l.Show()
                 Application.DoEvents()
                 Assert.Equal(2, l.dbhistoric.RowCount)
+                ' The second row is clicked before the list is cut to one row.
+                l.dbhistoric.CurrentCell = l.dbhistoric(0, 1)
+                Disparar(l.dbhistoric, "OnClick")
                 l.lblque.Text = "Por proveedor"
                 l.txtbuscar.Text = "DROG"
                 Disparar(l.txtbuscar.Control, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
@@ -210,8 +213,13 @@ Public Class OrdenesTests
                 Disparar(l.txtbuscar.Control, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                 Assert.Equal(1, l.dbhistoric.RowCount)
                 Assert.Equal("1", l.dbhistoric(1, 0).Value)
+                ' Enter in the grid, as the order screen's list, opens the one order listed.
+                l.Tag = "12"
+                Enter(l.dbhistoric)
+                Assert.Equal("SUMINISTROS ALFA", Global.Clinicas.My.MyProject.Forms.OrdenC.txtprov.Text)
             Finally
                 l.Close()
+                Global.Clinicas.My.MyProject.Forms.OrdenC.Close()
             End Try
         End Using
     End Sub
@@ -489,6 +497,12 @@ Public Class OrdenesTests
                 Assert.Equal(1, CInt(TestDb.Scalar("SELECT ostatus FROM ordencyr WHERE otipo=1 AND oidlist=1")))
                 Assert.Equal(5.0, Existencia("GUA01", "pexiste"))
                 r.TabControl1.SelectTab(1)
+                TestDb.Exec("INSERT INTO ordencyr (otipo,oidlist,odate,oidprov,onombreprov,ostatus) VALUES (1,2,CURDATE(),2,'DROGUERIA BETA',2)")
+                r.Nbuscar()
+                ' The second reception is clicked before the list is cut to the first one.
+                r.dbhistoric.CurrentCell = r.dbhistoric(0, 1)
+                Disparar(r.dbhistoric, "OnClick")
+                r.lblque.Text = "Por proveedor" : r.txtbuscar.Text = "SUMI"
                 r.Nbuscar()
                 Assert.Equal(1, r.dbhistoric.RowCount)
                 Enter(r.dbhistoric)
