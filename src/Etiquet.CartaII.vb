@@ -330,7 +330,7 @@ Partial Public Class Etiquet
 
             ' Column 3 is how many copies of a row to print. linea moves to the next row only
             ' after the last copy, for example after PorActual 0, 1 and 2 for a count of 3.
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 PorActual = 0
             Else

@@ -264,7 +264,7 @@ Partial Public Class Etiquet
             ' Column 3 holds the number of copies for the row. PorActual counts copies already
             ' drawn, so a count of 3 draws the row at PorActual 0, 1 and 2 before moving to the
             ' next row.
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else

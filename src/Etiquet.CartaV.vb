@@ -233,7 +233,7 @@ Partial Public Class Etiquet
             ' Each label starts its own layout from PosY 0.
             PosY = 0
             'Actualiza
-            If PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea = linea + 1
                 PorActual = 0
             Else

@@ -391,7 +391,7 @@ Partial Public Class Etiquet
             End If
             ' Column 3 holds the copy count for the row, and PorActual counts copies already
             ' printed. With 3 copies the row prints at PorActual 0, 1 and 2 before moving on.
-            If Me.PorActual = Val(Db1.Item(3, linea).Value) - 1 Then
+            If Me.PorActual >= Val(Db1.Item(3, linea).Value) - 1 Then
                 linea += 1
                 Me.PorActual = 0
             Else
