@@ -304,6 +304,7 @@ Partial Public Class Facturacion
         Select Case ModelodeImpresionDoc
             Case "Forma Libre Carta"
                 If Not VeroImprimir Then
+                    Dim X As Integer
                     Try
                         ' The handler is attached once, and the same document is printed for every
                         ' copy.
@@ -324,7 +325,6 @@ Partial Public Class Facturacion
                             Localcopias = ncopiasRemote
                         End If
 
-                        Dim X As Integer
                         ' The loop runs Localcopias + 1 times, because VB's For includes both
                         ' ends. A copy count of 1 prints two pages, and 0 prints one.
                         For X = 0 To Localcopias
@@ -340,11 +340,10 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then
-                            ' This undoes only the advance made at the top of this case, so a
-                            ' number the caller supplied is never rolled back. Any exception from
-                            ' a copy in the loop lands here, even if earlier copies already
-                            ' printed.
+                        If nrft = "0" And X = 0 Then
+                            ' This undoes only the advance made at the top of this case, and only
+                            ' while no copy has printed, so neither a number the caller supplied
+                            ' nor one already on paper is rolled back.
                             DisminuirNumbers("a")
                         End If
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -372,6 +371,7 @@ Partial Public Class Facturacion
                 End If
             Case "Forma Libre Vertical Doble"
                 If Not VeroImprimir Then
+                    Dim X As Integer
                     Try
                         AddHandler PDF.PrintPage, AddressOf FlegalHorizontalDoble
 
@@ -389,7 +389,6 @@ Partial Public Class Facturacion
                             Localcopias = ncopiasRemote
                         End If
 
-                        Dim X As Integer
                         For X = 0 To Localcopias
                             If (ValPrinter(ImpresoraAsignada)) = True Then
                                 PDF.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -400,7 +399,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then
+                        If nrft = "0" And X = 0 Then
                             DisminuirNumbers("a")
                         End If
 
@@ -427,6 +426,7 @@ Partial Public Class Facturacion
 
             Case "Forma Libre Horizontal Doble"
                 If Not VeroImprimir Then
+                    Dim X As Integer
                     Try
                         AddHandler PDF.PrintPage, AddressOf FlegalHorizontalDoble
                         ' Landscape is set once before the loop and no copy resets it, so every
@@ -444,7 +444,6 @@ Partial Public Class Facturacion
                             Localcopias = ncopiasRemote
                         End If
 
-                        Dim X As Integer
                         For X = 0 To Localcopias
                             If (ValPrinter(ImpresoraAsignada)) = True Then
                                 PDF.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -454,7 +453,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then
+                        If nrft = "0" And X = 0 Then
                             DisminuirNumbers("a")
                         End If
 
@@ -481,6 +480,7 @@ Partial Public Class Facturacion
 
             Case "Forma Libre Moderna"
                 If Not VeroImprimir Then
+                    Dim X As Integer
                     Try
                         AddHandler PDF.PrintPage, AddressOf FlegalModerna
 
@@ -496,7 +496,6 @@ Partial Public Class Facturacion
                             Localcopias = ncopiasRemote
                         End If
 
-                        Dim X As Integer
                         For X = 0 To Localcopias
                             If (ValPrinter(ImpresoraAsignada)) = True Then
                                 PDF.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -507,7 +506,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then
+                        If nrft = "0" And X = 0 Then
                             DisminuirNumbers("a")
                         End If
 
