@@ -256,6 +256,7 @@ Partial Public Class Facturacion
         Pd.DefaultPageSettings.Landscape = False
         Select Case ModelodeImpresionDoc
             Case Is = "Forma Libre Carta"
+                Dim w As Integer
                 Try
                     AddHandler Pd.PrintPage, AddressOf Flegal
 
@@ -293,9 +294,9 @@ Partial Public Class Facturacion
                     Next
                     Return True
                 Catch ex As Exception
-                    ' Only a number taken by this call is given back, even if some copies were
-                    ' already printed. A number passed in through nrft is never given back.
-                    If nrft = "0" Then
+                    ' Only a number taken by this call is given back, and only while no copy has
+                    ' printed. A number passed in through nrft is never given back.
+                    If nrft = "0" And w = 0 Then
                         DisminuirNumbers("b"c)
                     End If
 
@@ -305,6 +306,7 @@ Partial Public Class Facturacion
             ' This layout uses the same page handler as the horizontal layout; only the landscape
             ' setting differs.
             Case "Forma Libre Vertical Doble"
+                Dim w As Integer
                 Try
 
                     AddHandler Pd.PrintPage, AddressOf FlegalHorizontalDoble
@@ -331,7 +333,7 @@ Partial Public Class Facturacion
 
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And w = 0 Then
                         DisminuirNumbers("b"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -340,6 +342,7 @@ Partial Public Class Facturacion
             Case "Forma Libre Horizontal Doble"
                 ' Landscape is set before printing starts, so every copy uses it.
                 Pd.DefaultPageSettings.Landscape = True
+                Dim w As Integer
                 Try
 
                     AddHandler Pd.PrintPage, AddressOf FlegalHorizontalDoble
@@ -365,7 +368,7 @@ Partial Public Class Facturacion
                     Next
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And w = 0 Then
                         DisminuirNumbers("b"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -373,6 +376,7 @@ Partial Public Class Facturacion
                 End Try
 
             Case "Forma Libre Moderna"
+                Dim w As Integer
                 Try
                     AddHandler Pd.PrintPage, AddressOf FlegalModerna
 
@@ -399,7 +403,7 @@ Partial Public Class Facturacion
                     Next
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And w = 0 Then
                         DisminuirNumbers("b"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
