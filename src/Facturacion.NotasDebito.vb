@@ -105,6 +105,7 @@ Partial Public Class Facturacion
         LeafDocument.DefaultPageSettings.Landscape = False
         Select Case ModelodeImpresionDoc
             Case "Forma Libre Carta"
+                Dim i As Integer
                 Try
                     AddHandler LeafDocument.PrintPage, AddressOf Flegal
                     ' "0" means a new number is taken and the local copy count is used. Any other
@@ -125,7 +126,7 @@ Partial Public Class Facturacion
                     End If
                     ' The loop bound is inclusive, so it prints Localcopias + 1 pages sets: 0
                     ' prints once, 2 prints three times.
-                    For i As Integer = 0 To Localcopias
+                    For i = 0 To Localcopias
                         ' The printer is set only when it is installed. Otherwise the system
                         ' default printer is used.
                         If ValPrinter(ImpresoraAsignada) Then LeafDocument.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -136,9 +137,9 @@ Partial Public Class Facturacion
                     Next
                     Return True
                 Catch ex As Exception
-                    ' A number is rolled back only if this call took it. A reprint number is never
-                    ' decremented.
-                    If nrft = "0" Then
+                    ' A number is rolled back only if this call took it and no copy has printed. A
+                    ' reprint number is never decremented.
+                    If nrft = "0" And i = 0 Then
                         DisminuirNumbers("c"c)
                     End If
                     ' 0 + 16 is an OK button with the critical icon.
@@ -146,6 +147,7 @@ Partial Public Class Facturacion
                     Return False
                 End Try
             Case "Forma Libre Vertical Doble"
+                Dim i As Integer
                 Try
                     ' The vertical double layout shares its handler with the horizontal one. Only
                     ' the page orientation differs.
@@ -160,20 +162,21 @@ Partial Public Class Facturacion
                         NDebitogeneral = nrft
                         Localcopias = ncopiasRemote
                     End If
-                    For i As Integer = 0 To Localcopias
+                    For i = 0 To Localcopias
                         If ValPrinter(ImpresoraAsignada) Then LeafDocument.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                         LeafDocument.PrintController = New StandardPrintController()
                         LeafDocument.Print()
                     Next
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And i = 0 Then
                         DisminuirNumbers("c"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " + ex.ToString, 0 + 16, "Error de impresora")
                     Return False
                 End Try
             Case "Forma Libre Horizontal Doble"
+                Dim i As Integer
                 Try
                     ' This must be set before Print(), because the handler lays out a landscape
                     ' page.
@@ -189,20 +192,21 @@ Partial Public Class Facturacion
                         NDebitogeneral = nrft
                         Localcopias = ncopiasRemote
                     End If
-                    For i As Integer = 0 To Localcopias
+                    For i = 0 To Localcopias
                         If ValPrinter(ImpresoraAsignada) Then LeafDocument.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                         LeafDocument.PrintController = New StandardPrintController()
                         LeafDocument.Print()
                     Next
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And i = 0 Then
                         DisminuirNumbers("c"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " + ex.ToString, 0 + 16, "Error de impresora")
                     Return False
                 End Try
             Case "Forma Libre Moderna"
+                Dim i As Integer
                 Try
                     AddHandler LeafDocument.PrintPage, AddressOf FlegalModerna
                     If nrft = "0" Then
@@ -215,14 +219,14 @@ Partial Public Class Facturacion
                         NDebitogeneral = nrft
                         Localcopias = ncopiasRemote
                     End If
-                    For i As Integer = 0 To Localcopias
+                    For i = 0 To Localcopias
                         If ValPrinter(ImpresoraAsignada) Then LeafDocument.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                         LeafDocument.PrintController = New StandardPrintController()
                         LeafDocument.Print()
                     Next
                     Return True
                 Catch ex As Exception
-                    If nrft = "0" Then
+                    If nrft = "0" And i = 0 Then
                         DisminuirNumbers("c"c)
                     End If
                     MsgBox("No se puede imprimir, Error: " + ex.ToString, 0 + 16, "Error de impresora")
