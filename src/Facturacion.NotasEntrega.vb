@@ -84,6 +84,7 @@ Partial Public Class Facturacion
             Case "Ticket"
                 TipoTicket = 0
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         ' The handler must be attached before Print is called, or the pages come
                         ' out blank.
@@ -101,7 +102,7 @@ Partial Public Class Facturacion
                         ' The loop runs from 0 to Localcopias inclusive, so it prints Localcopias
                         ' + 1 times. With ncopias2 = 2 that is three prints, and a reprint
                         ' (Localcopias = 0) prints once.
-                        For i As Integer = 0 To Me.Localcopias Step 1
+                        For i = 0 To Me.Localcopias Step 1
                             ' When ValPrinter rejects the name, PrinterName is left alone and the
                             ' document goes to the printer it already targets, the system default
                             ' for a new PrintDocument.
@@ -116,10 +117,9 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        ' The note number is only given back when this call took it. A reprint
-                        ' keeps the number it was handed. The rollback also runs if the failure
-                        ' comes after some copies were already sent.
-                        If nrft = "0" Then DisminuirNumbers("q")
+                        ' The note number is only given back when this call took it and no copy
+                        ' was sent yet. A reprint keeps the number it was handed.
+                        If nrft = "0" And i = 0 Then DisminuirNumbers("q")
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
                         Return False
                     End Try
@@ -147,6 +147,7 @@ Partial Public Class Facturacion
             Case "Ticket Mini"
                 TipoTicket = 1
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_CF
                         If nrft = "0" Then
@@ -157,7 +158,7 @@ Partial Public Class Facturacion
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
                             Me.Localcopias = 0
                         End If
-                        For i As Integer = 0 To Me.Localcopias Step 1
+                        For i = 0 To Me.Localcopias Step 1
                             If ValPrinter(ImpresoraAsignada) = True Then
                                 prtControl.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                             End If
@@ -168,7 +169,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then DisminuirNumbers("q")
+                        If nrft = "0" And i = 0 Then DisminuirNumbers("q")
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
                         Return False
                     End Try
@@ -192,6 +193,7 @@ Partial Public Class Facturacion
             Case "Ticket SF 40"
                 TipoTicket = 0
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_SF
                         If nrft = "0" Then
@@ -202,7 +204,7 @@ Partial Public Class Facturacion
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
                             Me.Localcopias = 0
                         End If
-                        For i As Integer = 0 To Me.Localcopias Step 1
+                        For i = 0 To Me.Localcopias Step 1
                             If ValPrinter(ImpresoraAsignada) = True Then
                                 prtControl.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                             End If
@@ -212,7 +214,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then DisminuirNumbers("q")
+                        If nrft = "0" And i = 0 Then DisminuirNumbers("q")
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
                         Return False
                     End Try
@@ -236,6 +238,7 @@ Partial Public Class Facturacion
             Case "Ticket SF 30"
                 TipoTicket = 1
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_PRT_Ticket_SF
                         If nrft = "0" Then
@@ -246,7 +249,7 @@ Partial Public Class Facturacion
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
                             Me.Localcopias = 0
                         End If
-                        For i As Integer = 0 To Me.Localcopias Step 1
+                        For i = 0 To Me.Localcopias Step 1
                             If ValPrinter(ImpresoraAsignada) = True Then
                                 prtControl.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                             End If
@@ -257,7 +260,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then DisminuirNumbers("q")
+                        If nrft = "0" And i = 0 Then DisminuirNumbers("q")
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
                         Return False
                     End Try
@@ -280,6 +283,7 @@ Partial Public Class Facturacion
             ' left.
             Case Else
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         AddHandler prtControl.PrintPage, AddressOf NotadeEntrega_prt1
                         If nrft = "0" Then
@@ -290,7 +294,7 @@ Partial Public Class Facturacion
                             NNotadeEntrega = nrft ' SOLO PARA REIMPRIMIR PEDIDOS
                             Me.Localcopias = 0
                         End If
-                        For i As Integer = 0 To Me.Localcopias Step 1
+                        For i = 0 To Me.Localcopias Step 1
                             If ValPrinter(ImpresoraAsignada) = True Then
                                 prtControl.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
                             End If
@@ -300,7 +304,7 @@ Partial Public Class Facturacion
                         Next
                         Return True
                     Catch ex As Exception
-                        If nrft = "0" Then DisminuirNumbers("q")
+                        If nrft = "0" And i = 0 Then DisminuirNumbers("q")
                         MsgBox("No se puede imprimir, Error: " & ex.ToString, MsgBoxStyle.Critical, "Error de impresora")
                         Return False
                     End Try
