@@ -77,6 +77,7 @@ Partial Public Class Facturacion
                 ' leaves TipoTicket as the last call set it.
                 TipoTicket = 0
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
 
                         'evento de impresión
@@ -97,7 +98,7 @@ Partial Public Class Facturacion
 
                         ' The bound is inclusive, so Localcopias counts extra copies beyond the
                         ' first.
-                        For i As Integer = 0 To Localcopias
+                        For i = 0 To Localcopias
 
                             ' When the assigned printer does not validate, the name is left alone
                             ' and the document goes to the default printer.
@@ -118,7 +119,7 @@ Partial Public Class Facturacion
                     Catch EX As Exception
                         ' The number is given back only when this call took it. A reprint keeps
                         ' its number.
-                        If nrft = "0" Then
+                        If nrft = "0" And i = 0 Then
                             DisminuirNumbers("d")
                         End If
                         ' The user sees the full exception text, including the stack trace.
@@ -152,6 +153,7 @@ Partial Public Class Facturacion
             Case "Ticket Mini"
                 TipoTicket = 1
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         'evento de impresión
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_CF
@@ -169,7 +171,7 @@ Partial Public Class Facturacion
                             Localcopias = 0
                         End If
 
-                        For i As Integer = 0 To Localcopias
+                        For i = 0 To Localcopias
 
                             If ValPrinter(ImpresoraAsignada) Then
                                 DocumentoaImprimir.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -184,7 +186,7 @@ Partial Public Class Facturacion
                         Return True
                     Catch EX As Exception
                         ' The number is given back only when this call took it.
-                        If nrft = "0" Then
+                        If nrft = "0" And i = 0 Then
                             DisminuirNumbers("d")
                         End If
                         MsgBox("No se puede imprimir, Error: " & EX.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -212,6 +214,7 @@ Partial Public Class Facturacion
             Case "Ticket SF 40"
                 TipoTicket = 0
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         'evento de impresión
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_SF
@@ -227,7 +230,7 @@ Partial Public Class Facturacion
                             Localcopias = 0
                         End If
 
-                        For i As Integer = 0 To Localcopias
+                        For i = 0 To Localcopias
 
                             If ValPrinter(ImpresoraAsignada) Then
                                 DocumentoaImprimir.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -242,7 +245,7 @@ Partial Public Class Facturacion
                         Return True
                     Catch EX As Exception
                         ' The number is given back only when this call took it.
-                        If nrft = "0" Then
+                        If nrft = "0" And i = 0 Then
                             DisminuirNumbers("d")
                         End If
                         MsgBox("No se puede imprimir, Error: " & EX.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -270,6 +273,7 @@ Partial Public Class Facturacion
             Case "Ticket SF 30"
                 TipoTicket = 1
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         'evento de impresión
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespachoTicket_SF
@@ -285,7 +289,7 @@ Partial Public Class Facturacion
                             Localcopias = 0
                         End If
 
-                        For i As Integer = 0 To Localcopias
+                        For i = 0 To Localcopias
 
                             If ValPrinter(ImpresoraAsignada) Then
                                 DocumentoaImprimir.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -301,7 +305,7 @@ Partial Public Class Facturacion
 
                     Catch EX As Exception
                         ' The number is given back only when this call took it.
-                        If nrft = "0" Then
+                        If nrft = "0" And i = 0 Then
                             DisminuirNumbers("d")
                         End If
                         MsgBox("No se puede imprimir, Error: " & EX.ToString, MsgBoxStyle.Critical, "Error de impresora")
@@ -329,6 +333,7 @@ Partial Public Class Facturacion
             ' Any model name not matched above gets the full-page layout through GuiaDespacho1.
             Case Else
                 If VeroImprimir = False Then
+                    Dim i As Integer
                     Try
                         'evento de impresión
                         AddHandler DocumentoaImprimir.PrintPage, AddressOf GuiaDespacho1
@@ -344,7 +349,7 @@ Partial Public Class Facturacion
                             Localcopias = 0
                         End If
 
-                        For i As Integer = 0 To Localcopias
+                        For i = 0 To Localcopias
 
                             If ValPrinter(ImpresoraAsignada) Then
                                 DocumentoaImprimir.DefaultPageSettings.PrinterSettings.PrinterName = ImpresoraAsignada
@@ -359,7 +364,7 @@ Partial Public Class Facturacion
                         Return True
                     Catch EX As Exception
                         ' The number is given back only when this call took it.
-                        If nrft = "0" Then
+                        If nrft = "0" And i = 0 Then
                             DisminuirNumbers("d")
                         End If
                         MsgBox("No se puede imprimir, Error: " & EX.ToString, MsgBoxStyle.Critical, "Error de impresora")
