@@ -112,7 +112,8 @@ Public Class ListOc
         ElseIf opcbuscas = "Parcialmente aplicada" Then
             ssql = " and ostatus=3 order by onombreprov asc"
         ElseIf opcbuscas = "Por aplicar" Then
-            ssql = " and ostatus=0 order by onombreprov asc"
+            ' A saved order waits with status 1 and a saved reception with status 0.
+            ssql = " and ostatus<2 order by onombreprov asc"
         End If
         ' nkey is a Short, so only a number is concatenated here. 0 lists purchase orders and 1
         ' lists prior receptions, as chosen in nbuscar.
