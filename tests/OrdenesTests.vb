@@ -199,6 +199,9 @@ Public Class OrdenesTests
                 l.Show()
                 Application.DoEvents()
                 Assert.Equal(2, l.dbhistoric.RowCount)
+                ' Both saved orders wait to be applied.
+                l.PorAplicarToolStripMenuItem.PerformClick()
+                Assert.Equal(2, l.dbhistoric.RowCount)
                 ' The second row is clicked before the list is cut to one row.
                 l.dbhistoric.CurrentCell = l.dbhistoric(0, 1)
                 Disparar(l.dbhistoric, "OnClick")
