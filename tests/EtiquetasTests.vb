@@ -298,17 +298,20 @@ Public Class EtiquetasTests
         Dim f = Abrir()
         ' The row that each layout reaches once the job is printed.
         Dim linea = GetType(Etiquet).GetField("linea", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim plantillas = {"Carta I 30 Etiq. Hoja (5 x 2.5 cm)", "Carta II 50 Etiq. Hoja (3.7 x 2.5 cm)", "Carta III 18 Etiq. Hoja (6,7 x 4.2 cm)",
-                          "Carta IV 4 Etiq. Hoja (10,6 x 13 Cm)", "Carta V 2 Etiq. Hoja (21 x 13 Cm)", "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)",
-                          "Ticket por Rollo (57 mm)", "Ticket por Rollo (57 mm) Multi Precio", "Termica Personalizada Doble (2 x Linea)", "Termica 1 Rollo (5,5 cm x 3 cm)"}
+        ' Each layout prints the list and ends past its second row.
+        Dim Recorrer = Sub()
+                           For Each nombre In {"Carta I 30 Etiq. Hoja (5 x 2.5 cm)", "Carta II 50 Etiq. Hoja (3.7 x 2.5 cm)", "Carta III 18 Etiq. Hoja (6,7 x 4.2 cm)",
+                                               "Carta IV 4 Etiq. Hoja (10,6 x 13 Cm)", "Carta V 2 Etiq. Hoja (21 x 13 Cm)", "Carta VI 1 Etiq. Hoja con Imagen (21 x 26 Cm)",
+                                               "Ticket por Rollo (57 mm)", "Ticket por Rollo (57 mm) Multi Precio", "Termica Personalizada Doble (2 x Linea)", "Termica 1 Rollo (5,5 cm x 3 cm)"}
+                               Plantilla(f, nombre)
+                               f.VistaPreviaToolStripMenuItem.PerformClick()
+                               Assert.True(2 = CInt(linea.GetValue(f)), nombre)
+                           Next
+                       End Sub
         Using d As New Dialogos(DialogResult.Yes)
             Agregar(f, "GASA01", 0)
             Agregar(f, "7750001000013", 2)
-            For Each nombre In plantillas
-                Plantilla(f, nombre)
-                f.VistaPreviaToolStripMenuItem.PerformClick()
-                Assert.True(2 = CInt(linea.GetValue(f)), nombre)
-            Next
+            Recorrer()
             f.Close()
             ' A purchase of one and a half units, on a machine whose decimal separator is the dot,
             ' leaves a copy count that is no whole number.
@@ -316,11 +319,7 @@ Public Class EtiquetasTests
             ModMain.EtiquetaGuarda(Today.ToShortDateString(), "7750001000013" & vbTab & "JERINGA 5ML" & vbTab & "2.5" & vbTab & "2", "Compra 1 57")
             f = Abrir(False)
             f.list1.SelectedItem = "Compra 1 57.prc"
-            For Each nombre In plantillas
-                Plantilla(f, nombre)
-                f.VistaPreviaToolStripMenuItem.PerformClick()
-                Assert.True(2 = CInt(linea.GetValue(f)), nombre)
-            Next
+            Recorrer()
         End Using
         f.Close()
     End Sub
